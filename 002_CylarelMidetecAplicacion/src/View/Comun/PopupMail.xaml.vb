@@ -1,0 +1,31 @@
+Imports System.Windows.Controls
+
+Namespace View.Comun
+Public Class PopupMail
+
+    Dim popupViewModel As ViewModel.ViewModelPopupMail
+
+    Private Sub Window_Loaded(sender As Object, e As RoutedEventArgs)
+        popupViewModel = Me.DataContext
+        txtEmail.Focus()
+        ' Tipo 1 keeps the template and locks the subject; any other value hides the template.
+        If popupViewModel.Mail.Tipo = 1 Then
+            txtAsunto.IsEnabled = False
+        Else
+            txtPlantilla.Visibility = Visibility.Collapsed
+            ' Shrinks the window to fit once the template box is hidden.
+            Me.Height = 300
+        End If
+    End Sub
+
+    Private Sub Grid_MouseLeftButtonDown(sender As Object, e As System.Windows.Input.MouseButtonEventArgs)
+        Me.DragMove()
+    End Sub
+
+    Private Sub btnClose_Click(sender As Object, e As RoutedEventArgs)
+        ' Both the X and Send buttons call this, so the result is always True.
+        Me.DialogResult = True
+    End Sub
+
+End Class
+End Namespace

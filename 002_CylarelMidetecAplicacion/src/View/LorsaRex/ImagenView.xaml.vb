@@ -1,0 +1,74 @@
+Imports System
+Imports System.Windows
+Imports System.Windows.Input
+Imports System.Windows.Media
+
+Namespace View.LorsaRex
+Public Partial Class ImagenView
+    Inherits Window
+    ''' <summary>
+    ''' Cumulative zoom factor. It starts at 1 and grows by 0.1 on each "+" click, e.g. three clicks
+    ''' give 1.3.
+    ''' </summary>
+    Dim dEscala As Double
+    Private start As Point
+    Private origin As Point
+    Private Sub appBar_MouseLeftButtonDown(sender As Object, e As System.Windows.Input.MouseButtonEventArgs)
+
+        DragMove()
+    End Sub
+
+    Private Sub btnClose_Click(sender As Object, e As RoutedEventArgs)
+        Me.Imatge = Nothing
+        e.Handled = True
+        Me.Close()
+            
+    End Sub
+
+    Public Sub New()
+        InitializeComponent()
+        dEscala = 1
+    End Sub
+
+    Private Sub BotonValidar_Click(sender As Object, e As RoutedEventArgs)
+        ' The zoom and the drag share RenderTransform, so each assignment replaces whatever
+        ' transform the other handler set.
+        Dim myScaleTransform As New ScaleTransform()
+        Dim myScaleTransform2 As ScaleTransform
+
+        dEscala = dEscala + 0.1
+
+
+        myScaleTransform2 = New ScaleTransform(dEscala, dEscala)
+
+        Me.Imatge.RenderTransform = myScaleTransform2
+    End Sub
+
+    Private Sub Imatge_MouseLeftButtonDown(sender As Object, e As MouseButtonEventArgs) Handles Imatge.MouseLeftButtonDown
+        '//make image capture all mouse events until mouse is released
+        '//so we get the event even if the mouse is not over the image
+        Me.Imatge.CaptureMouse()
+        Dim elementoRelativo As IInputElement = Nothing
+        Dim tt As New TranslateTransform()
+        ' With no element given, the point is taken relative to the root of the window, not the
+        ' image.
+        start = e.GetPosition(elementoRelativo)
+    End Sub
+
+    Private Sub Imatge_MouseLeftButtonUp(sender As Object, e As MouseButtonEventArgs) Handles Imatge.MouseLeftButtonUp
+        '//relase mouse capture
+        Me.Imatge.ReleaseMouseCapture()
+    End Sub
+
+    Private Sub Imatge_MouseMove(sender As Object, e As MouseEventArgs) Handles Imatge.MouseMove
+        ' Capture is held only between left button down and up on the image, so plain hovering
+        ' does not move it.
+        If Me.Imatge.IsMouseCaptured Then
+            '//translate transform randers the image
+            Dim tt As New TranslateTransform(start.X, start.Y)
+           
+            Me.Imatge.RenderTransform = tt
+        End If
+    End Sub
+End Class
+End Namespace

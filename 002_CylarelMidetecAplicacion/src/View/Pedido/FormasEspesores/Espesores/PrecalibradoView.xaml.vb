@@ -1,0 +1,28 @@
+Imports System.Windows
+Imports System.Windows.Controls
+
+Namespace View.Pedido.FormasEspesores.Espesores
+    ''' <summary>
+    ''' Lógica de interacción para PrecalibradoView.xaml
+    ''' </summary>
+    Partial Public Class PrecalibradoView
+        Inherits UserControl
+
+        Sub New()
+
+            ' Llamada necesaria para el diseñador.
+            InitializeComponent()
+
+            ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
+
+        End Sub
+
+        ''' <summary>
+        ''' Only collapses this control, so it stays loaded and keeps its values until the parent
+        ''' shows it again.
+        ''' </summary>
+        Private Sub btnAtras_Click(sender As Object, e As System.Windows.RoutedEventArgs)
+            Me.Visibility = Visibility.Collapsed
+        End Sub
+    End Class
+End Namespace

@@ -1,0 +1,4 @@
+Namespace View.Pedido.FormasEspesores.Formas
+    Partial Public Class FormasScanner
+    End Class
+End Namespace
