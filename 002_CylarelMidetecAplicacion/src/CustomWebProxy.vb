@@ -48,12 +48,21 @@ Public Class CustomWebProxy
 
     End Sub
 
+    ''' <summary>
+    ''' The proxy the session was given (the address stored with the user's proxy credentials) is used
+    ''' for every destination; without one, the system proxy decides.
+    ''' </summary>
     Public Function GetProxy(ByVal destination As System.Uri) As System.Uri Implements System.Net.IWebProxy.GetProxy
-
+        Dim sDireccion As String = Cylarel.Midetec.Aplicacion.Model.ModelLocator.GetInstance().sDireccionProxy
+        If Not String.IsNullOrEmpty(sDireccion) Then Return New Uri(sDireccion)
+        Return Me.oWebProxy.GetProxy(destination)
     End Function
 
     Public Function IsBypassed(ByVal host As System.Uri) As Boolean Implements System.Net.IWebProxy.IsBypassed
-
+        If Not String.IsNullOrEmpty(Cylarel.Midetec.Aplicacion.Model.ModelLocator.GetInstance().sDireccionProxy) Then
+            Return Me.BypassProxyOnLocal AndAlso host.IsLoopback
+        End If
+        Return Me.oWebProxy.IsBypassed(host)
     End Function
 
     Public Sub New()

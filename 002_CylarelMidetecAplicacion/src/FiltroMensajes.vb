@@ -35,7 +35,7 @@ Partial Public Class FiltroDeMensajes
     Private Sub EndingScan(ByVal resultat As Integer)
         ' Removing the filter first means no further messages reach this instance once the scan is
         ' over, even if a handler starts another scan.
-        Application.RemoveMessageFilter(Me)
+        System.Windows.Forms.Application.RemoveMessageFilter(Me)
         RaiseEvent finEscaneo(resultat)
     End Sub
 
@@ -190,6 +190,71 @@ Partial Public Class FiltroDeMensajes
 
         End If
 
+    End Sub
+
+    Public Function PreFilterMessage(ByRef m As System.Windows.Forms.Message) As Boolean Implements System.Windows.Forms.IMessageFilter.PreFilterMessage
+        Return ProccesMessages(m.HWnd.ToInt32(), m.Msg, m.WParam.ToInt32(), m.LParam.ToInt32())
+    End Function
+
+    ''' <summary>
+    ''' Hands a window message to TWAIN. Returns False when it is not a TWAIN message. A finished
+    ''' transfer writes the first image to rutaImagen and ends the scan with 0; a source closed by
+    ''' the user ends it with 1.
+    ''' </summary>
+    Public Function ProccesMessages(ByVal hWnd As Integer, ByVal message As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Boolean
+        Dim msg As System.Windows.Forms.Message = System.Windows.Forms.Message.Create(New IntPtr(hWnd), message, New IntPtr(wParam), New IntPtr(lParam))
+        Select Case tw.PassMessage(msg)
+            Case TwainCommand.Not
+                Return False
+            Case TwainCommand.CloseRequest, TwainCommand.CloseOk
+                tw.CloseSrc()
+                EndingScan(1)
+            Case TwainCommand.TransferReady
+                Dim imagenes As ArrayList = tw.TransferPictures()
+                tw.CloseSrc()
+                Dim resultado As Integer = 1
+                For Each dib As IntPtr In imagenes
+                    If resultado <> 0 Then
+                        GuardaImagen(dib)
+                        resultado = 0
+                    End If
+                    GlobalFree(dib)
+                Next
+                EndingScan(resultado)
+        End Select
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Writes a packed DIB to rutaImagen as a bitmap. Its rows are stored bottom-up, hence the
+    ''' negative stride starting at the last row.
+    ''' </summary>
+    Private Sub GuardaImagen(ByVal dib As IntPtr)
+        dibhand = dib
+        bmpptr = GlobalLock(dibhand)
+        pixptr = GetPixelInfo(bmpptr)
+        Dim formato As PixelFormat
+        Select Case bmi.biBitCount
+            Case 1 : formato = PixelFormat.Format1bppIndexed
+            Case 4 : formato = PixelFormat.Format4bppIndexed
+            Case 8 : formato = PixelFormat.Format8bppIndexed
+            Case 32 : formato = PixelFormat.Format32bppRgb
+            Case Else : formato = PixelFormat.Format24bppRgb
+        End Select
+        Dim stride As Integer = bmi.biSizeImage \ bmprect.Height
+        Using bmp As New Bitmap(bmprect.Width, bmprect.Height, -stride, formato, pixptr + (bmprect.Height - 1) * stride)
+            If bmi.biBitCount <= 8 Then
+                ' The colour table (blue, green, red, unused per entry) sits between the header and the bits.
+                Dim paleta As ColorPalette = bmp.Palette
+                Dim tabla As IntPtr = bmpptr + bmi.biSize
+                For i As Integer = 0 To paleta.Entries.Length - 1
+                    Dim bgr As Integer = Marshal.ReadInt32(tabla, i * 4)
+                    paleta.Entries(i) = Color.FromArgb((bgr >> 16) And &HFF, (bgr >> 8) And &HFF, bgr And &HFF)
+                Next
+                bmp.Palette = paleta
+            End If
+            bmp.Save(rutaImagen, ImageFormat.Bmp)
+        End Using
     End Sub
 
 End Class

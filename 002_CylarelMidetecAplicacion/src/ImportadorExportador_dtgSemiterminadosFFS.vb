@@ -16,6 +16,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 Imports System.IO
 Imports System.IO.File
 
+Namespace View.ConfiguracionFFS
 ''' <summary>
 ''' Holds one DataTable and moves it to and from an XML file the user picks, through
 ''' TableImporExport_XML.
@@ -105,3 +106,4 @@ Public Class ImportadorExportador_dtgSemiterminadosFFS
         MsgBox(exporter.ExportTable(oDS, sPath), MsgBoxStyle.Information, "Saving Blanks Information.")
     End Sub
 End Class
+End Namespace

@@ -55,6 +55,11 @@ Partial Public Class Login
     Public Sub New()
 
         InitializeComponent()
+        ' The interface languages Strings.resx is translated into: the culture name and its own name
+        ' for it.
+        For Each sIdioma As String In {"es-ES", "fr-FR", "pt-PT", "en-GB", "en-US", "ru-RU"}
+            cmbIdioma.Items.Add(New KeyValuePair(Of String, String)(sIdioma, New Globalization.CultureInfo(sIdioma).NativeName))
+        Next
         Try
             oWS = New Cylarel.Midetec.Aplicacion.WSAlrozaSOAP.Service1
             Dim sUrl As String = ""
@@ -834,7 +839,7 @@ Partial Public Class Login
                     Dim sScliente As String = txtCodigo.Text.PadLeft(10, "0")
 
                     Dim oCondicionesSesion As Object = Nothing
-                    If ModelLocator.GetInstance().bParamEsCylarelMediCareOFT Or Modelocator.GetInstance().bParamEsCylarelMediCare Then
+                    If ModelLocator.GetInstance().bParamEsCylarelMediCareOFT Or ModelLocator.GetInstance().bParamEsCylarelMediCare Then
                         Dim sURL As String = Cylarel.Midetec.Aplicacion.Resources.Strings.url_condiciones_lorsarex_new
                         oCondicionesSesion = New View.Comun.CondicionesView2(sURL)
                         sScapadeTipo2 = "LorsaRex"
@@ -979,7 +984,7 @@ Partial Public Class Login
 
         Dim sScapadeTipo As String = ""
 
-        If ModelLocator.GetInstance().bParamEsCylarelMediCareOFT Or Modelocator.GetInstance().bParamEsCylarelMediCare Then
+        If ModelLocator.GetInstance().bParamEsCylarelMediCareOFT Or ModelLocator.GetInstance().bParamEsCylarelMediCare Then
             Dim cURLcondicionesFINAL As String = Cylarel.Midetec.Aplicacion.Resources.Strings.url_condiciones_lorsarex_new
 
             ventanaCondiciones = New View.Comun.CondicionesView2(cURLcondicionesFINAL)
@@ -1116,6 +1121,8 @@ Partial Public Class Login
         oMailVO.Asunto = Cylarel.Midetec.Aplicacion.Resources.Strings.solicitar_acceso
         oViewModel.Mail = oMailVO
         popup.DataContext = oViewModel
+        ' The request is sent behind the wait window, which covers this window.
+        Modulos.Utilidades.SetOwnerParaVentanaEspera(Me)
         Me.IsEnabled = False
         popup.Owner = Me
         popup.ShowDialog()
@@ -1258,8 +1265,8 @@ Partial Public Class Login
 
     Private Sub cmbIdioma_SelectionChanged(ByVal sender As Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs)
 
-        ci = New Globalization.CultureInfo(cmbIdioma.SelectedItem.key)
-        ModelLocator.GetInstance().ci = New Globalization.CultureInfo(cmbIdioma.SelectedItem.key)
+        ci = New Globalization.CultureInfo(CStr(cmbIdioma.SelectedItem.key))
+        ModelLocator.GetInstance().ci = New Globalization.CultureInfo(CStr(cmbIdioma.SelectedItem.key))
 
         Thread.CurrentThread.CurrentCulture = ci
         Thread.CurrentThread.CurrentUICulture = ci
@@ -1340,7 +1347,7 @@ Partial Public Class Login
                 If sParametroMedcare.Trim.ToUpper = "O" Then
 
                     bParametroEsCylarelMediCare = True
-                    Modelocator.GetInstance().bParamEsCylarelMediCare = True
+                    ModelLocator.GetInstance().bParamEsCylarelMediCare = True
 
                 ElseIf sParametroMedcare.Trim.ToUpper = "F" Then
 
@@ -1591,7 +1598,7 @@ salegit:
             If sParametroMedcare.Trim.ToUpper = "O" Then
 
                 bParametroEsCylarelMediCare = True
-                Modelocator.GetInstance().bParamEsCylarelMediCare = True
+                ModelLocator.GetInstance().bParamEsCylarelMediCare = True
 
             ElseIf sParametroMedcare.Trim.ToUpper = "F" Then
 
@@ -1639,7 +1646,7 @@ salegit:
                 If sRetorno = "OK" Then
                     bTieneQueLogin = False
 
-                    Dim kvp As New ClassLibraryAlroza.EntidadesAlroza.ValuePair(Me.sParametroLenguaje, Me.sParametroLenguaje)
+                    Dim kvp As New KeyValuePair(Of String, String)(Me.sParametroLenguaje, New Globalization.CultureInfo(Me.sParametroLenguaje).NativeName)
                     Me.cmbIdioma.SelectedItem = kvp
 
                     Me.sParametroTIPO = GetQueryStringParameters().Item("tipo")

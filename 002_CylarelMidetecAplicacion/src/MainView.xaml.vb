@@ -98,6 +98,9 @@ Public Class MainView
             ' window has to finish the FFS query before it returns.
             Me.Model.TablaConfiguracionPantallasFFS = oTablasFFS.oDataTable
             Call Utilidades.LeeRutaPrintingOTFFS()
+            Dim viewConfiguracionFFS As New View.ConfiguracionFFS.ConfiguracionFFSView
+            AddHandler viewConfiguracionFFS.IsVisibleChanged, AddressOf viewConfiguracionFFS_IsVisibleChanged
+            MainTab.Items.Add(New TabItem With {.Name = "TabConfiguracionFFS", .Header = "Configuración FFS", .Content = viewConfiguracionFFS})
         End If
 
         LogAlroza.EscribirEventLog("Antes de persistencia", "")

@@ -177,7 +177,7 @@ Partial Public Class MainViewCYLARELMediCare
 
         ' The result is stored as MsgBoxResult and compared with it. This works because Yes
         ' has the value 6 in both enumerations.
-        Dim bClose As MsgBoxResult = MessageBox.Show(Resources.Strings.seguro_que_quiere_salir, Resources.Strings.alroza, MessageBoxButton.YesNo, MessageBoxImage.Exclamation, MessageBoxResult.Yes, MessageBoxOptions.None)
+        Dim bClose As MsgBoxResult = MessageBox.Show(Aplicacion.Resources.Strings.seguro_que_quiere_salir, Aplicacion.Resources.Strings.alroza, MessageBoxButton.YesNo, MessageBoxImage.Exclamation, MessageBoxResult.Yes, MessageBoxOptions.None)
 
         If bClose = MsgBoxResult.Yes Then
             Try
@@ -207,11 +207,11 @@ Partial Public Class MainViewCYLARELMediCare
     End Sub
 
     Private Sub OpenAlrozaDirect(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
-        Process.Start(Resources.Strings.url_alroza_direct)
+        Process.Start(Aplicacion.Resources.Strings.url_alroza_direct)
     End Sub
 
     Private Sub btnLogOut_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
-        Dim bClose As MsgBoxResult = MessageBox.Show(Resources.Strings.seguro_que_quiere_desconectarse, Resources.Strings.alroza, MessageBoxButton.YesNo, MessageBoxImage.Exclamation, MessageBoxResult.Yes, MessageBoxOptions.None)
+        Dim bClose As MsgBoxResult = MessageBox.Show(Aplicacion.Resources.Strings.seguro_que_quiere_desconectarse, Aplicacion.Resources.Strings.alroza, MessageBoxButton.YesNo, MessageBoxImage.Exclamation, MessageBoxResult.Yes, MessageBoxOptions.None)
 
         If bClose = MsgBoxResult.Yes Then
 
@@ -258,7 +258,7 @@ Partial Public Class MainViewCYLARELMediCare
 
     Private Sub btnSugerencias_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
         popupMail = New View.Comun.PopupMail()
-        popupMail.Title = Resources.Strings.enviar_sugerencias
+        popupMail.Title = Aplicacion.Resources.Strings.enviar_sugerencias
 
         Dim mailViewModel As New ViewModel.ViewModelPopupMail
 
@@ -294,7 +294,7 @@ Partial Public Class MainViewCYLARELMediCare
     End Sub
 
     Private Sub btnTutoriales_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
-        Process.Start(Resources.Strings.url_tutoriales)
+        Process.Start(Aplicacion.Resources.Strings.url_tutoriales)
     End Sub
 
     Private Sub btnSimulador_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)

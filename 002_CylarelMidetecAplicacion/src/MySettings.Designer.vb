@@ -1,6 +1,7 @@
 Option Strict On
 Option Explicit On
 
+Namespace My
 
 <Global.System.Runtime.CompilerServices.CompilerGeneratedAttribute(), _
  Global.System.CodeDom.Compiler.GeneratedCodeAttribute("Microsoft.VisualStudio.Editors.SettingsDesigner.SettingsSingleFileGenerator", "9.0.0.0"), _
@@ -109,7 +110,7 @@ Partial Friend NotInheritable Class MySettings
 
     <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
-     Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8700/DataFeed.asmx"), _
+     Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/WSDataFeedLocal.asmx"), _
      Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl)> _
     Public ReadOnly Property Alroza_WSDataFeedLocal_ServiceDataFeed() As String
         Get
@@ -119,7 +120,7 @@ Partial Friend NotInheritable Class MySettings
 
     <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
-     Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8697/WSAlroza.asmx"), _
+     Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/WSAlrozaFFSR.asmx"), _
      Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl)> _
     Public ReadOnly Property Alroza_WSAlrozaFFSR_ServiceAlrozaFFS() As String
         Get
@@ -129,7 +130,7 @@ Partial Friend NotInheritable Class MySettings
 
     <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
-     Global.System.Configuration.DefaultSettingValueAttribute("https://portal.example/alroza2010/WSZaldaNix/Service1.asmx"), _
+     Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/WSZaldaNix.asmx"), _
      Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl)> _
     Public ReadOnly Property Alroza_WSZaldaNix_Service1() As String
         Get
@@ -149,7 +150,7 @@ Partial Friend NotInheritable Class MySettings
 
     <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
-     Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:47997/Service1.asmx"), _
+     Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/ValriRia.asmx"), _
      Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl)> _
     Public ReadOnly Property Alroza_ValriRia_Service1() As String
         Get
@@ -159,7 +160,7 @@ Partial Friend NotInheritable Class MySettings
 
     <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
-     Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:65387/mainservice.asmx"), _
+     Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/SpycaWS.asmx"), _
      Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl)> _
     Public ReadOnly Property Alroza_SpycaWS_SpycaWS() As String
         Get
@@ -169,7 +170,7 @@ Partial Friend NotInheritable Class MySettings
 
     <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
-     Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:51761/Service1.asmx"), _
+     Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/WSAlrozaSOAP.asmx"), _
      Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl)> _
     Public ReadOnly Property Alroza_WSAlrozaSOAP_Service1() As String
         Get
@@ -177,6 +178,4 @@ Partial Friend NotInheritable Class MySettings
         End Get
     End Property
 End Class
-
-Namespace My
 End Namespace

@@ -1,3 +1,4 @@
+Imports System.Drawing
 Imports System.Drawing.Printing
 
 ''' <summary>

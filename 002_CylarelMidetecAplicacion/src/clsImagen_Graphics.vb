@@ -1,3 +1,4 @@
+Imports System.Drawing
 ''' <summary>
 ''' GDI+ surface that draws each object onto mGraphics, which must be set before any drawing or
 ''' any read of tamano.
@@ -279,6 +280,12 @@ Public Class clsImagen_Graphics
         End If
 
         mGraphics.DrawLine(pen, X_1, Y_1, X_2, Y_2)
+    End Sub
+
+    Public Overrides Sub DrawLines(ByVal pen As Pen, ByVal points() As PointF)
+        For i As Integer = 1 To points.Length - 1
+            DrawLine(pen, points(i - 1).X, points(i - 1).Y, points(i).X, points(i).Y)
+        Next
     End Sub
 
 

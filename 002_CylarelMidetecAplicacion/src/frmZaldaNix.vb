@@ -278,7 +278,7 @@ Public Class frmZaldaNix
     Else
       Button1.Enabled = False
     End If
-    Dim CW As ComboBox.ObjectCollection = Me.ComboBox1.Items
+    Dim CW As System.Windows.Forms.ComboBox.ObjectCollection = Me.ComboBox1.Items
     ' IndexOf returns -1 when the saved branch is not listed, which leaves the combo unselected.
     Me.ComboBox1.SelectedIndex = CW.IndexOf(miDestino)
   End Sub

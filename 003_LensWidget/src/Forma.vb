@@ -772,7 +772,7 @@ Public Class Forma
         Dim result As New GeometryGroup
         ' Replaces "." with the current culture's separator so "28.5" parses under a comma
         ' culture. A Nothing width throws.
-        Dim anchoEnMilimetros As Double = CDbl(anchoLentilla.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)) * escala
+        Dim anchoEnMilimetros As Double = CDbl(anchoLentilla.Replace(".", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)) * escala
         Dim circulo As New EllipseGeometry
         If ojo = tipoOjo.D Then
             ' The centre is moved down by half the width so the top of the circle sits at
@@ -791,7 +791,7 @@ Public Class Forma
 
     Private Function DibujaLentillaTelegrand(ByVal anchoLentilla As String) As GeometryGroup
         Dim result As New GeometryGroup
-        Dim anchoEnMilimetros As Double = CDbl(anchoLentilla.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)) * escala
+        Dim anchoEnMilimetros As Double = CDbl(anchoLentilla.Replace(".", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)) * escala
         ' A fixed radius of 50 times escala, which is 166 units at 3.32.
         Dim radioMachakladora As Double = 50 * escala
         ' Asin needs the width to be at most twice this radius, so a width above 100 yields NaN.

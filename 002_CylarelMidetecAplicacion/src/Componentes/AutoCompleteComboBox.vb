@@ -11,6 +11,8 @@ Public Class AutoCompleteComboBox
 
     Inherits ComboBox
     Private txtInput As TextBox
+    Public Property TypeCombo As String
+    Public Property StateCombo As String
     Private popUp As Popup
     Private listFilted As ListBox
     Dim list As List(Of ValuePair)

@@ -16,6 +16,9 @@ Public Class CustomComboBox
             GetType(CustomComboBox), New PropertyMetadata(False, AddressOf onAutoSelectChanged))
 
     Private buffer As String = ""
+    Public Property SKConnectorName As String
+    Public Property TypeCombo As String
+    Public Property StateCombo As String
 
     Public ReadOnly Property popUp As Popup
         Get

@@ -39,7 +39,9 @@ Public Class BaseDaoManager
     ''' Path is FolderAlroza\client[_Entorno]_NombreBD. For example, client "C01", Entorno
     ''' "PRUEBAS" and NombreBD "x.db" give "...\C01_PRUEBAS_x.db".
     ''' </summary>
-    Public Shared Function formatConectionString(ClienteInternet As String) As String
+    Public Shared Function formatConectionString(Optional ClienteInternet As String = Nothing) As String
+        ' Without a client, the current one in ModelLocator is used.
+        If ClienteInternet Is Nothing Then ClienteInternet = Model.ModelLocator.GetInstance().Cliente.CLIENTE
         Dim pwd As String = "CHANGE_ME_DB_PASSWORD"
         Dim ClienteInternet_EntornoBD As String = ClienteInternet.Trim()
 
@@ -54,8 +56,12 @@ Public Class BaseDaoManager
         ClienteInternet_EntornoBD = Modulos.Utilidades.FolderAlroza() + "\" + ClienteInternet_EntornoBD
 
         ' The path is double-quoted inside the single-quoted provider string. It must match
-        ' formatConectionStringSQL so both open the same file.
-        Return "metadata=res://*/Dao.ModelCylarelDB.csdl|res://*/Dao.ModelCylarelDB.ssdl|res://*/Dao.ModelCylarelDB.msl;provider=System.Data.SQLite; provider connection string='data source=""" + ClienteInternet_EntornoBD + """;password=" + pwd + "'"
+        ' formatConectionStringSQL so both open the same file. The model files are embedded in this
+        ' assembly: naming it spares Entity Framework the search of every assembly ("res://*/"),
+        ' which also asks ASP.NET for its path, and under Mono that swaps the application's
+        ' settings for the web ones.
+        Dim sModelo As String = "res://" + GetType(BaseDaoManager).Assembly.GetName().Name + "/Dao.ModelCylarelDB."
+        Return "metadata=" + sModelo + "csdl|" + sModelo + "ssdl|" + sModelo + "msl;provider=System.Data.SQLite; provider connection string='data source=""" + ClienteInternet_EntornoBD + """" + If(CifradoDisponible(), ";password=" + pwd, "") + "'"
     End Function
 
     ''' <summary>
@@ -73,7 +79,16 @@ Public Class BaseDaoManager
         ClienteInternet_EntornoBD = ClienteInternet_EntornoBD + "_" + System.Configuration.ConfigurationManager.AppSettings("NombreBD")
         ClienteInternet_EntornoBD = Modulos.Utilidades.FolderAlroza() + "\" + ClienteInternet_EntornoBD
 
-        Return "provider=System.Data.SQLite;Data Source=" + ClienteInternet_EntornoBD + ";Version=3;password='" + pwd + "'"
+        Return "provider=System.Data.SQLite;Data Source=" + ClienteInternet_EntornoBD + ";Version=3" + If(CifradoDisponible(), ";password='" + pwd + "'", "")
+    End Function
+
+    ''' <summary>
+    ''' The password needs the codec built into System.Data.SQLite, which only its older Windows
+    ''' engines have (1.0.111 has it; 1.0.115.5 asks for a paid extension instead), so elsewhere
+    ''' the file is opened without it.
+    ''' </summary>
+    Private Shared Function CifradoDisponible() As Boolean
+        Return Environment.OSVersion.Platform = PlatformID.Win32NT AndAlso SQLite.SQLiteConnection.DefineConstants.Contains("INTEROP_CODEC")
     End Function
 
     ''' <summary>

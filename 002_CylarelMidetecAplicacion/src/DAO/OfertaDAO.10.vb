@@ -74,7 +74,7 @@ Namespace DAO
                     ' A missing code makes First throw, so the caller gets "" rather than an
                     ' error.
                     tratam = (From claves In content.OFT_CLAVES
-                             Where claves.CLASE_CARACT.Equals(TRATAMIENTO) AndAlso claves.CARACTERISTICA = tratamiento
+                             Where claves.CLASE_CARACT.Equals(OfertaDAO.TRATAMIENTO) AndAlso claves.CARACTERISTICA = tratamiento
                              Select claves.DESC_CARACT).First
                 Catch e As Exception
                     Modulos.LogAlroza.EscribirEventLog(e.ToString, "getDescripcionTratamiento")

@@ -222,5 +222,19 @@ Partial Public Class OfertaDAO
         End Using
     End Function
 
+    ''' <summary>
+    ''' The filters chosen on the order screen, as getLentesList hands them to its queries.
+    ''' </summary>
+    Private Class criteria
+        Public focoMaterial As String
+        Public fotocromatico As String
+        Public coloracion As String
+        Public color As String
+        Public tono As String
+        Public indice As String
+        Public tratamiento As String
+        Public tratamiento2 As String
+    End Class
+
 End Class
 End Namespace

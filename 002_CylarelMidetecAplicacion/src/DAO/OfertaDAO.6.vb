@@ -50,7 +50,7 @@ Namespace DAO
 
                     ' ToList runs the query here, inside the Try, so database errors are logged
                     ' rather than thrown.
-                    For Each tratamiento In tratamientoList.ToList
+                    For Each tratamiento As OFT_CLAVES In tratamientoList.ToList
                         listaColor.Add(New ValuePair(tratamiento.CARACTERISTICA, tratamiento.DESC_CARACT))
                     Next
 

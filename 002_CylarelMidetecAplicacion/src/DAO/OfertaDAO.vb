@@ -4,6 +4,8 @@ Imports Cylarel.Midetec.Aplicacion.Modulos
 Namespace DAO
 
     Partial Public Class OfertaDAO
+        Inherits BaseDaoManager
+
         Public Const FOTOCROMATICO As String = "FT"
         Public Const COLORACION As String = "CO"
         Public Const COLOR As String = "CL"

@@ -25,6 +25,18 @@ Public Module Enumeraciones
         enumEXCEPCION = -2
         enumNULO = -3
         enumReinicioContrasenya = 20
+        ' HTTP 407 (proxy authentication required) and 403 (forbidden, certificates) from a call.
+        enumERRORPROXY = 407
+        enumERRORCERTIFICADOS = 403
+        enumERROR407 = 407
+        enumERROR403 = 403
+    End Enum
+
+    ''' <summary>
+    ''' The result of a service function as NoticiaEmergenteView reads it: NO_ERROR is enumOK.
+    ''' </summary>
+    Public Enum GenericError As Integer
+        NO_ERROR = eErrores.enumOK
     End Enum
 
     ''' <summary>
@@ -170,6 +182,31 @@ Public Module Enumeraciones
     End Enum
 
     ''' <summary>
+    ''' Wait-window jobs named after their window; each is the eServicios code the wait window runs.
+    ''' </summary>
+    Public Enum eVentanasEspera As Integer
+        frmVentanaEspera5 = eServicios.eDescargaTablaConfiguracionPantallas
+        frmVentanaEspera13 = eServicios.eGuardaFavoritos
+    End Enum
+
+    Public Enum eServiciosVentanaEspera As Integer
+        enumLecturasAgenteTrazador = eServicios.eLecturasTrazador
+        enumLecturasJalmeNia = eServicios.eLecturasJalmeNia
+    End Enum
+
+    ''' <summary>
+    ''' Main window workflows: each is the index of its tab; GESTION is the GalleRen tab.
+    ''' </summary>
+    Public Enum VistasWF As Integer
+        REALIZARPEDIDO = 1
+        PEDIDOSREALIZADOS = 2
+        DEVOLUCIONES = 3
+        RECETASGUARDADAS = 4
+        RECOGIDASLENTESCONTACTO = 5
+        GESTION = 7
+    End Enum
+
+    ''' <summary>
     ''' Numbering starts at 1, so an unset variable holds 0, which matches no member. The same holds
     ''' for eTipoBisel, eTipoConsultaBD and eTipoLente.
     ''' </summary>
@@ -214,4 +251,15 @@ Public Module Enumeraciones
 
 End Module
 
+End Namespace
+
+Namespace ViewModel
+''' <summary>
+''' MediCare window workflows: each is the index of its tab. STD opens Inicio; FFS opens Crear, as the
+''' main window opens its order tab in ALROZAFFS mode.
+''' </summary>
+Public Enum WorkFlowLorsaRex As Integer
+    STD = 0
+    FFS = 1
+End Enum
 End Namespace

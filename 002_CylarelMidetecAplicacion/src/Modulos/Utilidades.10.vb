@@ -339,7 +339,7 @@ Namespace Modulos
             Return True
         End Function
 
-        Public Function InstalaProxy(ByVal bPideUseriPwd As Boolean, Optional ByVal oOwner As Window = Nothing, Optional ByVal sUri As String = Nothing) As Boolean
+        Public Function InstalaProxy(Optional ByVal bPideUseriPwd As Boolean = False, Optional ByVal oOwner As Object = Nothing, Optional ByVal sUri As String = Nothing) As Boolean
             'USANDO PROXY TRANSPARENTE Y PASÁNDOLE LAS CREDENCIALES POR CÓDIGO (FUNCIÓN: NetworkCredential())
             Dim sUploaderPwd As String
             Dim sUploderUsuario As String
@@ -389,17 +389,9 @@ Namespace Modulos
                 If Not oProxyUri.Authority = "www.portal.example" Then ' Si no encuentra el proxy no hace caso de la URL, el que si lo encuentra, o eso entendi.
                     If bPideUseriPwd Then
                         model.sDireccionProxy = oProxyUri.AbsoluteUri.ToString
-                        Dim oPopUpProxy As New View.Comun.PopUpProxy
-                        Dim vm As New ViewModelPedido("kkk")
-                        oPopUpProxy.DataContext = vm
-                        Dim oResultado
-                        oPopUpProxy.Owner = FindAncestorOrSelf(oPopUpProxy.Parent)
-                        oResultado = oPopUpProxy.ShowDialog
-                        oPopUpProxy = Nothing
-                        vm = Nothing
                         ' If the credentials popup is cancelled, the function exits with False and
                         ' the default proxy is left untouched.
-                        If oResultado = False Then
+                        If PideCredencialesProxy() = False Then
                             Exit Function
                         End If
                     End If
@@ -423,6 +415,22 @@ Namespace Modulos
                 InstalaProxy = False
             Finally
             End Try
+        End Function
+
+        ''' <summary>
+        ''' The PopUpProxy part of InstalaProxy, kept apart so that InstalaProxy names no WPF type
+        ''' and runs where WPF does not.
+        ''' </summary>
+        Private Function PideCredencialesProxy() As Boolean
+            Dim oPopUpProxy As New View.Comun.PopUpProxy
+            Dim vm As New ViewModelPedido("kkk")
+            oPopUpProxy.DataContext = vm
+            Dim oResultado
+            oPopUpProxy.Owner = FindAncestorOrSelf(oPopUpProxy.Parent)
+            oResultado = oPopUpProxy.ShowDialog
+            oPopUpProxy = Nothing
+            vm = Nothing
+            Return oResultado
         End Function
 
 #Region "Sin Uso"

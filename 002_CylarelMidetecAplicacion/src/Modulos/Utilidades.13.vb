@@ -216,6 +216,13 @@ Partial Module Utilidades
     End Sub
 
     ''' <summary>
+    ''' Banners in the order the lab numbers them (ORDEN).
+    ''' </summary>
+    Private Function ord_banner(ByVal a As clsBanner, ByVal b As clsBanner) As Integer
+        Return Val(a.ORDEN).CompareTo(Val(b.ORDEN))
+    End Function
+
+    ''' <summary>
     ''' Upper-cases the text and puts "_XP" before the last dot: "promo/oferta.html" gives
     ''' "PROMO/OFERTA_XP.HTML". With no dot, Substring(0, -1) throws and the text comes back
     ''' unchanged and not upper-cased. Nothing also comes back as Nothing.

@@ -87,7 +87,7 @@ Partial Module Utilidades
     ''' <summary>
     ''' LOG de uso de la aplicación
     ''' </summary>
-    Public Sub GuardaRegistroUsos(ByVal sCLIENTE As String, ByVal sTOKEN_REGISTRO As String, ByVal sPANTALLA As String, ByVal dFECHA_INICIO As DateTime, ByVal dFECHA_FIN As DateTime, ByVal sUSO As String, ByVal sFUNCION As String, ByVal sRESULTADO_ERROR As String, ByVal sMENSAJE_ERROR As String, ByVal sTRAZAS_ERROR As String, ByVal sC_VAR_0 As String, ByVal sC_VAR_1 As String, ByVal sC_VAR_2 As String, ByVal sC_VAR_3 As String, ByVal sC_VAR_4 As String, ByVal sC_VAR_5 As String)
+    Public Sub GuardaRegistroUsos(ByVal sCLIENTE As String, ByVal sTOKEN_REGISTRO As String, ByVal sPANTALLA As String, ByVal dFECHA_INICIO As DateTime, ByVal dFECHA_FIN As DateTime, ByVal sUSO As String, ByVal sFUNCION As String, Optional ByVal sRESULTADO_ERROR As String = "", Optional ByVal sMENSAJE_ERROR As String = "", Optional ByVal sTRAZAS_ERROR As String = "", Optional ByVal sC_VAR_0 As String = "", Optional ByVal sC_VAR_1 As String = "", Optional ByVal sC_VAR_2 As String = "", Optional ByVal sC_VAR_3 As String = "", Optional ByVal sC_VAR_4 As String = "", Optional ByVal sC_VAR_5 As String = "")
 
 
         Dim oRegistroUsos As New clsRegistroUsos

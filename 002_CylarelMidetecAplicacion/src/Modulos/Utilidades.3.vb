@@ -147,7 +147,7 @@ Partial Module Utilidades
                     End If
                 Next
                 If bHaSacado = False AndAlso Not (String.IsNullOrEmpty(row.NOM_NEWS) And String.IsNullOrEmpty(sTexto)) Then
-                    Dim oPair As New ValuePair(row.NOM_NEWS, sTexto)
+                    Dim oPair As New ClassLibraryAlroza.EntidadesAlroza.ValuePair(row.NOM_NEWS, sTexto)
                     oPair.oObjetoACargar = row
                     model.AreaVenta.noticiaEmergente = oPair
                 End If

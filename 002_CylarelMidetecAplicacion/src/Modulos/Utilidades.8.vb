@@ -283,7 +283,7 @@ Partial Module Utilidades
         AbrirVentanaEspera(15, mensaje, idError, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, pedido, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
         LogAlroza.EscribirEventLog("13.Fin Recupera Pedido VBELN->" & pedido.VBELN, "")
         ' A failed load only shows a message, unlike CargarReceta, which also throws.
-        If idError <> Errores.Ninguno Then
+        If idError <> eErrores.enumOK Then
             MsgBox(Resources.Strings.error_recuperando_pedido, vbOKOnly + vbExclamation)
         Else
             'modificación para que los campos que no se rellenen no se queden con la información original
@@ -301,7 +301,7 @@ Partial Module Utilidades
         mensaje = Resources.Strings.ventana_espera_carga_receta
         mensaje = mensaje.Replace("{0}", receta.RECETA)
         AbrirVentanaEspera(15, mensaje, idError, "", Nothing, Nothing, Nothing, Nothing, "", receta, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
-        If idError <> Errores.Ninguno Then
+        If idError <> eErrores.enumOK Then
             MsgBox(Resources.Strings.error_recuperando_receta, vbOKOnly + vbExclamation)
             ' Callers must catch this. The message has already been shown.
             Throw New ExcepcionRecuperandoReceta

@@ -13,7 +13,7 @@ Namespace Modulos
         ''' time, so a missing member fails only when it is reached.
         ''' </summary>
         Public BBDD As Object
-        Private model As Cylarel.Midetec.Aplicacion.Model.ModelLocator
+        Private model As Cylarel.Midetec.Aplicacion.Model.ModelLocator = Cylarel.Midetec.Aplicacion.Model.ModelLocator.GetInstance()
 
         ''' <summary>
         ''' Nothing gives Nothing, value types and strings are returned as they are, and cloneable

@@ -34,11 +34,13 @@ Namespace Modulos
 
 #Region "Variables"
 
-        Private ownerWindow_VentanaEspera As System.Windows.Window
-        Private ownerWindow_VentanaEspera2 As System.Windows.Window
-        Private PantallaEspera As System.Windows.SplashScreen
+        ' The wait-window owners and the splash screen are held As Object, so the module loads where
+        ' WPF is absent (the service layer and its tests); their members are reached late-bound.
+        Private ownerWindow_VentanaEspera As Object
+        Private ownerWindow_VentanaEspera2 As Object
+        Private PantallaEspera As Object
         Private webproxy As WebProxy
-        Private modelo As Model.ModelLocator = Model.ModelLocator.GetInstance()
+        Private modelo As Model.ModelLocator = Global.Cylarel.Midetec.Aplicacion.Model.ModelLocator.GetInstance()
         Private _mediator As New MediatorLib.Mediator
 #End Region
 

@@ -116,29 +116,29 @@ Partial Public Class Previsualizacion
         params = New ReportParameter(16) {}
 
         'Traducciones
-        params(0) = New ReportParameter("NumPedido", Resources.Strings.n_pedido, False)       'Número de pedido
-        params(1) = New ReportParameter("Referencia", Resources.Strings.referencia, False)    'Referencia
-        params(2) = New ReportParameter("Fecha", Resources.Strings.fecha, False)              'Fecha
-        params(3) = New ReportParameter("Hora", Resources.Strings.hora, False)                'Hora
-        params(4) = New ReportParameter("Prevision", Resources.Strings.prevision, False)      'Previsión
-        params(5) = New ReportParameter("NuevaPrevision", Resources.Strings.nueva_prev, False)    'Nueva previsión
+        params(0) = New ReportParameter("NumPedido", Aplicacion.Resources.Strings.n_pedido, False)       'Número de pedido
+        params(1) = New ReportParameter("Referencia", Aplicacion.Resources.Strings.referencia, False)    'Referencia
+        params(2) = New ReportParameter("Fecha", Aplicacion.Resources.Strings.fecha, False)              'Fecha
+        params(3) = New ReportParameter("Hora", Aplicacion.Resources.Strings.hora, False)                'Hora
+        params(4) = New ReportParameter("Prevision", Aplicacion.Resources.Strings.prevision, False)      'Previsión
+        params(5) = New ReportParameter("NuevaPrevision", Aplicacion.Resources.Strings.nueva_prev, False)    'Nueva previsión
         ' Recipe rows carry a single product in Lente_OD, so the heading becomes the lens/product
         ' label instead of the lens label.
         Select Case (TIPO_REPORT)
             Case 0 'Pedidos
-                params(6) = New ReportParameter("Lente", Resources.Strings.lente, False)      'Lente
+                params(6) = New ReportParameter("Lente", Aplicacion.Resources.Strings.lente, False)      'Lente
             Case 1 'Recetas
-                params(6) = New ReportParameter("Lente", Resources.Strings.producto_lente, False)      'Lente/Producto
+                params(6) = New ReportParameter("Lente", Aplicacion.Resources.Strings.producto_lente, False)      'Lente/Producto
         End Select
-        params(7) = New ReportParameter("RX", Resources.Strings.rx, False)
-        params(8) = New ReportParameter("Esfera", Resources.Strings.esfera, False)
-        params(9) = New ReportParameter("Cilindro", Resources.Strings.cilindro, False)
-        params(10) = New ReportParameter("Eje", Resources.Strings.eje, False)
-        params(11) = New ReportParameter("Adicion", Resources.Strings.adicion, False)
-        params(12) = New ReportParameter("Estado", Resources.Strings.estado, False)   'Estado
+        params(7) = New ReportParameter("RX", Aplicacion.Resources.Strings.rx, False)
+        params(8) = New ReportParameter("Esfera", Aplicacion.Resources.Strings.esfera, False)
+        params(9) = New ReportParameter("Cilindro", Aplicacion.Resources.Strings.cilindro, False)
+        params(10) = New ReportParameter("Eje", Aplicacion.Resources.Strings.eje, False)
+        params(11) = New ReportParameter("Adicion", Aplicacion.Resources.Strings.adicion, False)
+        params(12) = New ReportParameter("Estado", Aplicacion.Resources.Strings.estado, False)   'Estado
         ' Index 16 is the last slot, because New ReportParameter(16) {} declares bounds 0 to 16,
         ' giving 17 parameters. A new parameter needs that bound raised.
-        params(16) = New ReportParameter("Cliente", Resources.Strings.cliente, False)   'Cliente
+        params(16) = New ReportParameter("Cliente", Aplicacion.Resources.Strings.cliente, False)   'Cliente
 
         'Tipo de Report a través del texto de la tabla correspondiente
         params(13) = New ReportParameter("tipoReport", CStr(TIPO_REPORT), False)
@@ -148,11 +148,11 @@ Partial Public Class Previsualizacion
         With ModelLocator.GetInstance
             Select Case TIPO_REPORT
                 Case 0
-                    txtTitulo = Resources.Strings.pedidos_realizados
+                    txtTitulo = Aplicacion.Resources.Strings.pedidos_realizados
                     fechaFrom = .PedidosListaBusqueda.FECHA_REC_LOW
                     fechaTo = .PedidosListaBusqueda.FECHA_REC_HI
                 Case 1
-                    txtTitulo = Resources.Strings.recetas_guardadas
+                    txtTitulo = Aplicacion.Resources.Strings.recetas_guardadas
                     fechaFrom = .RecetasListaBusqueda.FECHA_REC_LOW
                     fechaTo = .RecetasListaBusqueda.FECHA_REC_HI
             End Select
@@ -227,9 +227,9 @@ Partial Public Class Previsualizacion
                         nuevaFila("Lente_OI") = .PROD_OI
 
                         'OD
-                        nuevaFila("RX_OD") = Resources.Strings.OD
+                        nuevaFila("RX_OD") = Aplicacion.Resources.Strings.OD
                         'OI
-                        nuevaFila("RX_OI") = Resources.Strings.OI
+                        nuevaFila("RX_OI") = Aplicacion.Resources.Strings.OI
 
                         'Esfera OD
                         nuevaFila("Esfera_OD") = .Z_SIGNO_ES_OD & .Z_ESFERA_OD

@@ -99,26 +99,26 @@ Public Class PrevisualizacionDevoluciones
         ' The array holds slots 0 to 24, and every slot must be filled before SetParameters. A new
         ' parameter needs a larger ReDim and its own index.
         ReDim params(24)
-        params(0) = New ReportParameter("Devolucion", Resources.Strings.devolucion, False)
-        params(1) = New ReportParameter("FechaDevolucion", Resources.Strings.fecha_devolucion, False)
-        params(2) = New ReportParameter("Pedido", Resources.Strings.pedido, False)
-        params(3) = New ReportParameter("FechaPedido", Resources.Strings.fecha_pedido, False)
-        params(4) = New ReportParameter("Ojo", Resources.Strings.ojo, False)
-        params(5) = New ReportParameter("MotivoDevolucion", Resources.Strings.motivo_devolucion, False)
-        params(6) = New ReportParameter("Estado", Resources.Strings.estado, False)
+        params(0) = New ReportParameter("Devolucion", Aplicacion.Resources.Strings.devolucion, False)
+        params(1) = New ReportParameter("FechaDevolucion", Aplicacion.Resources.Strings.fecha_devolucion, False)
+        params(2) = New ReportParameter("Pedido", Aplicacion.Resources.Strings.pedido, False)
+        params(3) = New ReportParameter("FechaPedido", Aplicacion.Resources.Strings.fecha_pedido, False)
+        params(4) = New ReportParameter("Ojo", Aplicacion.Resources.Strings.ojo, False)
+        params(5) = New ReportParameter("MotivoDevolucion", Aplicacion.Resources.Strings.motivo_devolucion, False)
+        params(6) = New ReportParameter("Estado", Aplicacion.Resources.Strings.estado, False)
         ' The integer is passed to the report as text, for example "3".
         params(7) = New ReportParameter("tipoReport", TIPO_REPORT, False)
-        params(8) = New ReportParameter("ABGRU", Resources.Strings.motivo_rechazo, False)
-        params(9) = New ReportParameter("BEZEI", Resources.Strings.denominacion, False)
-        params(10) = New ReportParameter("OBSERV", Resources.Strings.observaciones, False)
-        params(11) = New ReportParameter("RECOGIDA", Resources.Strings.recogida, False)
+        params(8) = New ReportParameter("ABGRU", Aplicacion.Resources.Strings.motivo_rechazo, False)
+        params(9) = New ReportParameter("BEZEI", Aplicacion.Resources.Strings.denominacion, False)
+        params(10) = New ReportParameter("OBSERV", Aplicacion.Resources.Strings.observaciones, False)
+        params(11) = New ReportParameter("RECOGIDA", Aplicacion.Resources.Strings.recogida, False)
 
 
         Dim strTitoloReport As String = ""
         Dim FechaDevoluciones_Low As String = ""
         Dim FechaDevoluciones_High As String = ""
 
-        strTitoloReport = Resources.Strings.devoluciones
+        strTitoloReport = Aplicacion.Resources.Strings.devoluciones
 
         With ModelLocator.GetInstance()
             Select Case TIPO_REPORT
@@ -140,34 +140,34 @@ Public Class PrevisualizacionDevoluciones
 
         params(12) = New ReportParameter("TitoloReport", strTitoloReport, False)
         params(13) = New ReportParameter("PiePaginaReport", Cylarel.Midetec.Aplicacion.Modulos.Utilidades.Report_Pie_de_Pagina, False)
-        params(14) = New ReportParameter("TituloCliente", Resources.Strings.cliente, False)
+        params(14) = New ReportParameter("TituloCliente", Aplicacion.Resources.Strings.cliente, False)
         params(15) = New ReportParameter("CLIENTE", ModelLocator.GetInstance().Cliente.CLIENTE, False)
         ' Builds "first last - city" from the contact address, not from the Cliente object used
         ' for the code above.
         params(16) = New ReportParameter("CLIENTE_NOMBRE", ModelLocator.GetInstance().DatosConfig.DIRECCIONCONTACTO.FIRSTNAME & " " _
                                         + ModelLocator.GetInstance().DatosConfig.DIRECCIONCONTACTO.LASTNAME & " - " & ModelLocator.GetInstance().DatosConfig.DIRECCIONCONTACTO.CITY, False)
-        params(17) = New ReportParameter("REF_CLIENTE", Resources.Strings.ref_cliente, False)
-        params(18) = New ReportParameter("PRODUCTO_OD", Resources.Strings.OD, False)
-        params(19) = New ReportParameter("PRODUCTO_OI", Resources.Strings.OI, False)
+        params(17) = New ReportParameter("REF_CLIENTE", Aplicacion.Resources.Strings.ref_cliente, False)
+        params(18) = New ReportParameter("PRODUCTO_OD", Aplicacion.Resources.Strings.OD, False)
+        params(19) = New ReportParameter("PRODUCTO_OI", Aplicacion.Resources.Strings.OI, False)
 
         ' Sales organisation 5503 prints a different return address. Every other organisation gets
         ' the default returns address.
         Select Case Cylarel.Midetec.Aplicacion.Model.ModelLocator.GetInstance().AreaVenta.ORG_VENTA
             Case "5503"
-                params(20) = New ReportParameter("DireccionEnvio", Resources.Strings.enviar_a + ":" + Resources.Strings.direccion_Maroc, False)
+                params(20) = New ReportParameter("DireccionEnvio", Aplicacion.Resources.Strings.enviar_a + ":" + Aplicacion.Resources.Strings.direccion_Maroc, False)
             Case Else
-                params(20) = New ReportParameter("DireccionEnvio", Resources.Strings.enviar_a + ":" + Resources.Strings.direccion_cylarel_devoluciones, False)
+                params(20) = New ReportParameter("DireccionEnvio", Aplicacion.Resources.Strings.enviar_a + ":" + Aplicacion.Resources.Strings.direccion_cylarel_devoluciones, False)
         End Select
 
         Select Case TIPO_REPORT
             Case 3, 6
-                params(21) = New ReportParameter("Aviso", Resources.Strings.aviso_documento_devoluciones_2, False)
-                params(23) = New ReportParameter("importante", Resources.Strings.importante.ToUpper(), False)
-                params(24) = New ReportParameter("MensajeImportanteDevolucion", Resources.Strings.texto_importante_devoluciones, False)
+                params(21) = New ReportParameter("Aviso", Aplicacion.Resources.Strings.aviso_documento_devoluciones_2, False)
+                params(23) = New ReportParameter("importante", Aplicacion.Resources.Strings.importante.ToUpper(), False)
+                params(24) = New ReportParameter("MensajeImportanteDevolucion", Aplicacion.Resources.Strings.texto_importante_devoluciones, False)
             Case 4, 7
-                params(21) = New ReportParameter("Aviso", Resources.Strings.aviso_documento_devoluciones_1, False)
-                params(23) = New ReportParameter("importante", Resources.Strings.importante.ToUpper(), False)
-                params(24) = New ReportParameter("MensajeImportanteDevolucion", Resources.Strings.texto_importante_devoluciones, False)
+                params(21) = New ReportParameter("Aviso", Aplicacion.Resources.Strings.aviso_documento_devoluciones_1, False)
+                params(23) = New ReportParameter("importante", Aplicacion.Resources.Strings.importante.ToUpper(), False)
+                params(24) = New ReportParameter("MensajeImportanteDevolucion", Aplicacion.Resources.Strings.texto_importante_devoluciones, False)
             ' Type 5 and any other type still send these three parameters as empty strings, so the
             ' report always receives all of them.
             Case Else

@@ -81,7 +81,7 @@ Public Class PrevisualizacionFacturas
                 ' For any other report type the title and dates stay empty, which gives "   ( -
                 ' )".
                 Select Case TIPO_REPORT
-                    Case clsTempCambiaData.tTypeRec.facturacionRec2
+                    Case Enumeraciones.eTipoReport.eListaFacturas
                         titolo = Cylarel.Midetec.Aplicacion.Resources.Strings.facturacion
                         vFecha1 = Me.DataContext.FECHA_REC2_LOW
                         vFecha2 = Me.DataContext.FECHA_REC2_HI
@@ -100,7 +100,7 @@ Public Class PrevisualizacionFacturas
             Dim dtRigaListaBusqueda As DataRow
             '
             Select Case TIPO_REPORT
-                Case clsTempCambiaData.tTypeRec.facturacionRec2
+                Case Enumeraciones.eTipoReport.eListaFacturas
                     ' First pass: if any invoice is ticked, only the ticked ones print. If none is
                     ' ticked, all of them print.
                     Dim vAllSLECT As Boolean = True

@@ -86,7 +86,7 @@ Public Class PrevisualizacionPuntosBonos
 
         With ModelLocator.GetInstance()
             Select Case TIPO_REPORT
-                Case clsTempCambiaData.tTypeRec.puntosBonos
+                Case Enumeraciones.eTipoReport.eListaDetallePuntosBonos
                     titolo = Cylarel.Midetec.Aplicacion.Resources.Strings.equivalencia_puntos_bonos.ToUpper()
             End Select
         End With
@@ -106,7 +106,7 @@ Public Class PrevisualizacionPuntosBonos
         Dim dtRigaListaBusqueda As DataRow
         '
         Select Case TIPO_REPORT
-            Case clsTempCambiaData.tTypeRec.puntosBonos
+            Case Enumeraciones.eTipoReport.eListaDetallePuntosBonos
                 ' The flag never changes, so every item in the list is printed. There is no
                 ' selection filter.
                 Dim vAllSLECT As Boolean = True

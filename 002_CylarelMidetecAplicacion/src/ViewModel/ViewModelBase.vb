@@ -34,7 +34,9 @@ Namespace ViewModel
             End Set
         End Property
 
-        Private _parentWindow As Window
+        ' Held as Object, so that view models load where WPF does not; it is only handed on as
+        ' the Owner of the dialogs they open.
+        Private _parentWindow As Object
 
         Public ReadOnly Property Model() As ModelLocator
             Get
@@ -42,11 +44,11 @@ Namespace ViewModel
             End Get
         End Property
 
-        Public Property ParentWindow() As Window
+        Public Property ParentWindow() As Object
             Get
                 Return _parentWindow
             End Get
-            Set(value As Window)
+            Set(value As Object)
                 _parentWindow = value
             End Set
         End Property

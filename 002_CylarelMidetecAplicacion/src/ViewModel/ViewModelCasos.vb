@@ -12,6 +12,7 @@ Imports Cylarel.Midetec.Aplicacion.ValriRia
 Imports Cylarel.Midetec.Aplicacion.Resources
 Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
+Imports ValuePair = Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza.ValuePair
 
 
 Namespace ViewModel

@@ -23,7 +23,7 @@ Namespace ViewModel
 Public Class ViewModelDevoluciones
     Inherits ViewModelBase
 
-    Public view As Devoluciones.k
+    Public view As Devoluciones.MainDevolucionesView
 
 #Region " Declaraciones generales"
     ''' <summary>
@@ -108,7 +108,7 @@ Public Class ViewModelDevoluciones
 
     Private Sub ImprimirListadoDevoluciones()
 
-        Dim win As New PrevisualizacionDevoluciones(Enumeraciones.eReport.eDevoluciones)
+        Dim win As New PrevisualizacionDevoluciones(Enumeraciones.eTipoReport.eListaDevoluciones)
         win.ShowDialog()
 
     End Sub
@@ -176,7 +176,7 @@ Public Class ViewModelDevoluciones
         ' The rebuilt list is assigned back so the report reads the updated rows.
         Me.Model.DevolucionesListaBusqueda.listDEVOLUCIONES = lDevol
 
-        Dim win As New PrevisualizacionDevoluciones(Enumeraciones.eReport.eDevolucionesPedidos)
+        Dim win As New PrevisualizacionDevoluciones(Enumeraciones.eTipoReport.eDevoluciones)
         win.ShowDialog()
     End Sub
 #End Region
@@ -192,7 +192,7 @@ Public Class ViewModelDevoluciones
         End Get
     End Property
     Private Sub ImprimirListadoCestaDevoluciones()
-        Dim win As New PrevisualizacionDevoluciones(Enumeraciones.eReport.eDevolucionesCesta)
+        Dim win As New PrevisualizacionDevoluciones(Enumeraciones.eTipoReport.eListaCestaDevoluciones)
         win.ShowDialog()
     End Sub
 
@@ -246,7 +246,7 @@ Public Class ViewModelDevoluciones
         Next
         Me.Model.listaDevolucionesCesta = lDevol
 
-        Dim win As New PrevisualizacionDevoluciones(Enumeraciones.eReport.eDevolucionesPedidosCesta)
+        Dim win As New PrevisualizacionDevoluciones(Enumeraciones.eTipoReport.eDevolucionesCesta)
         win.ShowDialog()
 
     End Sub
@@ -390,6 +390,8 @@ Public Class ViewModelDevoluciones
             ' When lOK is False, the result of the previous search held in _listaCompleta is put
             ' back.
             Me.Model.DevolucionesListaBusqueda.listDEVOLUCIONES = _listaCompleta
+            ' The service hands back a new list object: the grids bound through Model read it again.
+            OnPropertyChanged("Model")
         Catch ex As Exception
             LogAlroza.EscribirEventLog(ex.ToString(), "ViewModelPedidos.BuscarDevoluciones")
         End Try
@@ -780,6 +782,7 @@ NuevaComprobacionDeRecogidas:
             Next
             Me.Model.listaDevolucionesCesta = lNuevaListaucesta
             Utilidades.PersistenciaCestaDevoluciones()
+            OnPropertyChanged("Model")
         Catch ex As Exception
             LogAlroza.EscribirEventLog(ex.ToString(), "ViewModelDevoluciones.TramitarDevolucionesPendientes")
         End Try

@@ -6,7 +6,6 @@ Imports iTextSharp.text
 Imports iTextSharp.text.pdf.security
 Imports System.Security.Cryptography.X509Certificates
 Imports System.Security.Cryptography
-Imports Org.BouncyCastle.Crypto
 Imports Org.BouncyCastle.X509
 Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 Imports Cylarel.Midetec.Aplicacion.Modulos
@@ -380,7 +379,7 @@ Namespace ViewModel
                             Apariencia.Reason = sReason
                             Apariencia.Location = sLocation
                             Apariencia.SetVisibleSignature(New Rectangle(335, 200, 585, 340), reader.NumberOfPages, "Firma Digital")
-                            Apariencia.Certificate = _objCertificate.ElementAtOrDefault(0)
+                            ' SignDetached sets the certificate chain on the appearance itself.
 
                             MakeSignature.SignDetached(Apariencia, _signature, _objCertificate, Nothing, Nothing, Nothing, 0, CryptoStandard.CADES)
 

@@ -480,7 +480,8 @@ Partial Public Class ViewModelLorsaRexMainView
                             ' forceBW True stores the bitmap as one-bit black and white. The image
                             ' is placed at its pixel size in points, so the 100 px code covers x
                             ' 250–350 and y 40–140.
-                            Dim oImage_QRCode As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(bm, Nothing, True)
+                            Dim qrPng As New IO.MemoryStream() : bm.Save(qrPng, System.Drawing.Imaging.ImageFormat.Png)
+                            Dim oImage_QRCode As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(qrPng.ToArray())
                             oImage_QRCode.Alignment = Element.ALIGN_MIDDLE
                             oImage_QRCode.SetAbsolutePosition(250, 40)
                             cb.AddImage(oImage_QRCode)

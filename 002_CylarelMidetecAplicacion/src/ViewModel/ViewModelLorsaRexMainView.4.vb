@@ -433,14 +433,15 @@ Namespace ViewModel
                                 ' The True argument forces the bitmap to black and white before it
                                 ' is embedded. The QR is placed with its lower-left corner at
                                 ' (250, 25).
-                                Dim oImagenQRPorFirmar As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(bm, Nothing, True)
+                                Dim qrPng As New IO.MemoryStream() : bm.Save(qrPng, System.Drawing.Imaging.ImageFormat.Png)
+                                Dim oImagenQRPorFirmar As iTextSharp.text.Image = iTextSharp.text.Image.GetInstance(qrPng.ToArray())
                                 oImagenQRPorFirmar.Alignment = iTextSharp.text.Element.ALIGN_MIDDLE
                                 oImagenQRPorFirmar.SetAbsolutePosition(250, 25)
                                 over.AddImage(oImagenQRPorFirmar)
                             Catch ex As Exception
                                 ' A QR failure only shows a message box; the report continues and
                                 ' the function can still return True.
-                                MessageBox.Show(ex.Message, "LorsaRex", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                System.Windows.Forms.MessageBox.Show(ex.Message, "LorsaRex", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
                             End Try
                         ElseIf i = 3 Then
                             over.AddTemplate(page, 0, 0)

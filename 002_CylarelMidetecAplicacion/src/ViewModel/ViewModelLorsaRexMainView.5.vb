@@ -161,7 +161,7 @@ Partial Public Class ViewModelLorsaRexMainView
 
     End Function
     Public Function recuperaCertificado()
-        Dim t As New Threading.Thread(AddressOf CreaVentanaEspera)
+        Dim t As New System.Threading.Thread(AddressOf CreaVentanaEspera)
         Try
 
             ' Start the thread 
@@ -201,7 +201,7 @@ Partial Public Class ViewModelLorsaRexMainView
             Exit Function
         End If
 
-        Dim winecografia As View.LorsaRex.q
+        Dim winecografia As View.LorsaRex.ImagenView
         imgEcografia = New System.Windows.Controls.Image
 
         Dim myBitmapImage As System.Windows.Media.Imaging.BitmapImage
@@ -276,7 +276,7 @@ Partial Public Class ViewModelLorsaRexMainView
         imgEcografia.ToolTip = imgEcografia.Tag
 
 
-        winecografia = New View.LorsaRex.q
+        winecografia = New View.LorsaRex.ImagenView
         winecografia.Imatge.Source = imgEcografia.Source
         winecografia.Visibility = Visibility.Visible
         winecografia.txtTitolImatge.Content = imgEcografia.Tag
@@ -380,7 +380,7 @@ Partial Public Class ViewModelLorsaRexMainView
         Dim sres As String = ""
 
         'Recuperamos diagnóstico
-        Dim t As New Threading.Thread(AddressOf CreaVentanaEspera)
+        Dim t As New System.Threading.Thread(AddressOf CreaVentanaEspera)
         Try
 
             ' Start the thread 

@@ -66,7 +66,7 @@ Namespace ViewModel
                 With thread
                     ' WPF windows need an STA thread. The dialog runs its own ShowDialog loop
                     ' there while this thread blocks on the web service calls.
-                    .SetApartmentState(Threading.ApartmentState.STA)
+                    .SetApartmentState(System.Threading.ApartmentState.STA)
                     ' Background, so a dialog that is still open cannot keep the process alive.
                     .IsBackground = True
                     .Start()
@@ -207,7 +207,7 @@ Namespace ViewModel
 
             Try
                 With thread
-                    .SetApartmentState(Threading.ApartmentState.STA)
+                    .SetApartmentState(System.Threading.ApartmentState.STA)
                     .IsBackground = True
                     .Start()
                 End With

@@ -83,7 +83,7 @@ Partial Public Class ViewModelPedido
             End If
             ' Ok and Yes are both taken as acceptance. The dialogs default to No.
             If resultDirecUsu = MsgBoxResult.Ok Or resultDirecUsu = MsgBoxResult.Yes Then
-                Dim wEnviarPedido As New Cylarel.Midetec.Aplicacion.View.Pedido.EnviarPedido.r
+                Dim wEnviarPedido As New Cylarel.Midetec.Aplicacion.View.Pedido.EnviarPedido.EntraDestinatarioFinalView
                 wEnviarPedido.lblTextoSelecciona.Visibility = System.Windows.Visibility.Collapsed
                 wEnviarPedido.cmbDestinatarios.Visibility = System.Windows.Visibility.Collapsed
                 wEnviarPedido.DataContext = Me
@@ -117,7 +117,7 @@ Partial Public Class ViewModelPedido
 
         ' The conversion comes after every edit above, so the adjusted diameters and the delivery
         ' data reach the prescription.
-        Dim aReceta As clsReceta = Utilidades.pedidoToReceta(pedido)
+        Dim aReceta As ClassLibraryAlroza.EntidadesAlroza.clsReceta = Utilidades.pedidoToReceta(pedido)
 
         Dim ventanaEspera As String = Resources.Strings.ventana_espera_guardar_receta
         ventanaEspera = ventanaEspera.Replace("{0}", aReceta.RECETA)
@@ -147,7 +147,7 @@ Partial Public Class ViewModelPedido
             ' Errors are shown and logged only when the save returned messages. A failure with an
             ' empty list ends silently.
             If aReceta.listTRETURN.Count > 0 Then
-                For Each aBAPIRET1 As clsBAPIRET1 In aReceta.listTRETURN
+                For Each aBAPIRET1 As ClassLibraryAlroza.Estructuras.clsBAPIRET1 In aReceta.listTRETURN
                     sError += aBAPIRET1.MESSAGE & vbCr
                 Next
                 Utilidades.GuardaRegistroUsos(Model.Cliente.CLIENTE, Utilidades.TokenRegistro(dHoraRegistroEntradaPantallaRealizarPedido), "PEDIDO", dHoraInicioRegistro, Date.Now, "Guardar receta", "ViewModelPedido.vb", "", "", "", "Error al guardar receta:" & sError)
@@ -431,8 +431,8 @@ Partial Public Class ViewModelPedido
     ''' <summary>
     ''' The list is built from the right eye's hierarchy, cylinder and sphere only.
     ''' </summary>
-    Private Function BuscaListaDiametros() As List(Of ValuePair)
-        Dim diametrosList As List(Of ValuePair)
+    Private Function BuscaListaDiametros() As List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair)
+        Dim diametrosList As List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair)
         Dim sTipoLenteOjoDerecho As String = OfertaDAO.getTipoLente(pedido.ojoInDerecho.JER_EDI_INET)
         Dim sSigno As String
         If Not String.IsNullOrEmpty(pedido.ojoInDerecho.SIGNO_ESF) Then

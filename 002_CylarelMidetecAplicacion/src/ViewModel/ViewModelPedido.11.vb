@@ -204,7 +204,7 @@ Namespace ViewModel
                 ' object handed to the worker.
                 rellenar_datos_Secundarios()
 
-                Dim ventana As New ab(-1, Resources.Strings.ventana_espera_obteniendo_bases)
+                Dim ventana As New View.ProgressBar.VentanaProgreso(-1, Resources.Strings.ventana_espera_obteniendo_bases)
 
                 Dim uploadWorkerOD As BackgroundWorker = New BackgroundWorker()
                 Dim uploadinputOD As New List(Of Object)

@@ -231,7 +231,6 @@ Namespace ViewModel
         ''' al momento de mandar el pedido guardar el dato en elastic y luego poner a nulo menos cuando es duplicar
         ''' </summary>
         Public Property dHoraRegistroEntradaPantallaRealizarPedido As DateTime
-        Public Property ListaPromos As List(Of Midetec.ClassLibraryAlroza.Estructuras.clsZUNL_PROM_PROMO)
         Private _biselarCommand As Commands.RelayCommand
         Private _modEspesoresCommand As Commands.RelayCommand
         Private _selectFormaBasicaCommand As Commands.RelayCommand
@@ -241,10 +240,6 @@ Namespace ViewModel
         Private listaFormas As List(Of Midetec.ClassLibraryAlroza.Estructuras.clsZFORMAS)
         Private _volverCommand As Commands.RelayCommand
         Private _printCommand As Commands.RelayCommand
-        Public Property SOLO_PROMO_ESCOGIDA As String
-        Public Property showSmallPromo As Boolean
-        Public Property showLargePromo As Boolean
-        Public Property showPromoMAXIMA As Boolean
         Private _toolTipSuplementos As String
         Private _enableDHNOD As Boolean
         Private _enableDHNOI As Boolean
@@ -267,9 +262,6 @@ Namespace ViewModel
         Private _showSuplementos As Boolean
         Private _showDatosTecnicos As Boolean
         Private _isExpandedSuplementos As Boolean
-        Public Property pedido As Midetec.ClassLibraryAlroza.EntidadesAlroza.clsPedido
-        Public Property IgualOjos As Boolean
-        Public Property MainWorkFlow As Integer
 
 #End Region
 

@@ -65,11 +65,6 @@ Partial Public Class ViewModelPedido
     Private _dHoraInicioRegistro As Date
 
     ''' <summary>
-    ''' This is an auto-property with no change notification. The isExpandedSuplementos setter reads
-    ''' it, so set it before changing isExpandedSuplementos.
-    ''' </summary>
-    Property showSuplementos As Boolean
-    ''' <summary>
     ''' Setting this also decides which promos show. Expanding hides both promos when supplements
     ''' are shown, and otherwise shows only the large one. Collapsing restores promos only while the
     ''' additional-data panel is hidden and neither the basket nor the alert is expanded. In every

@@ -23,29 +23,6 @@ Partial Public Class ViewModelPedido
 #Region "Property"
 
     Public Property puedeVerMontaje As Windows.Visibility
-    Public Property enableRedimSup As Boolean
-    Public Property enableRedimInf As Boolean
-    Public Property enableRedimTemp As Boolean
-    Public Property enableRedimComp As Boolean
-    Public Property hasAditionalData As Boolean
-    Public Property showSuplementos As Boolean
-    Public Property showSmallPromo As Boolean
-    Public Property showLargePromo As Boolean
-    Public Property pedido As EntidadesAlroza.clsPedido
-    Public Property bTieneForma As Boolean
-    Public Property workFlowComparador As Boolean
-    Public Property MainWorkFlow As Integer
-    Public Property espesoresWorkflow As Integer
-    Public Property ListaMarcas As List(Of String)
-    Public Property ListaModelos As List(Of String)
-    Public Property ListaColores As List(Of String)
-
-    Public Property ListaCalibres As List(Of String)
-
-    Public Property ListaMonturas As List(Of EntidadesAlroza.ValuePair)
-    Public Property ListaBisel As List(Of EntidadesAlroza.ValuePair)
-    Public Property listaOrientacionBisel As List(Of EntidadesAlroza.ValuePair)
-
 
 #End Region
 
@@ -222,8 +199,8 @@ Partial Public Class ViewModelPedido
                     sAlturaBoxing = MonturasDAO.getAlturaBoxing(cabFrm.MARCA, cabFrm.CALIBRE, cabFrm.MODELO, cabFrm.ORIGEN_DATOS)
                     'aquí viene con puntos
                     '916603 - Puentes erróneos en productos ZAE, Carrera y 2ª venta.
-                    cabFrm.PUENTE = sPuente.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
-                    cabFrm.ALT_BOX = sAlturaBoxing.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
+                    cabFrm.PUENTE = sPuente.Replace(".", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
+                    cabFrm.ALT_BOX = sAlturaBoxing.Replace(".", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
 
                     cabFrm.EAN11 = MonturasDAO.filterEAN11SegundaGafa(cabFrm.MARCA, cabFrm.MODELO, cabFrm.ORIGEN_DATOS, pedido.CABFRM.COLOR_TXT, cabFrm.CALIBRE)
 
@@ -511,8 +488,8 @@ Partial Public Class ViewModelPedido
         pedido.CABIN.TIPO_POS_USO = Me.Model.DatosConfig.CONFIGURACION.TIPO_POS_USO
         pedido.CABFRM.TIPO_ALTURA = Me.Model.DatosConfig.DETALLES.TIPO_ALT
         ' Handlers are attached to the new order object, so later edits reach the change handlers.
-        AddHandler pedido.datosOjoInCambiados, AddressOf OnDatosOjoInCambiados
-        AddHandler pedido.datosCabFrmCambiados, AddressOf OnDatosCabFrmCambiados
+        AddHandler pedido.datosOjoInCambiados, AddressOf OjoInChange
+        AddHandler pedido.datosCabFrmCambiados, AddressOf CabFrmChange
         AddHandler pedido.datosCabINCambiados, AddressOf OnDatosCabINCambiados
 
         showSmallPromo = False

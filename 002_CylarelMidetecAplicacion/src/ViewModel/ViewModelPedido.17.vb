@@ -17,16 +17,16 @@ Namespace ViewModel
             ' from a previous order survives. copiarValoresOjo accepts any diameter while
             ' DiametrosOI is empty.
             Me.EnableSoloOjoInformado = False
-            Me.Colores = New List(Of ValuePair)
-            Me.Tonos = New List(Of ValuePair)
-            Me.IndicesOD = New List(Of ValuePair)
-            Me.IndicesOI = New List(Of ValuePair)
-            Me.TratamientosOD = New List(Of ValuePair)
-            Me.TratamientosOI = New List(Of ValuePair)
-            Me.DiametrosOD = New List(Of ValuePair)
-            Me.DiametrosOI = New List(Of ValuePair)
-            Me.DiametrosEspOD = New List(Of ValuePair)
-            Me.DiametrosEspOI = New List(Of ValuePair)
+            Me.Colores = New List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair)
+            Me.Tonos = New List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair)
+            Me.IndicesOD = New List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair)
+            Me.IndicesOI = New List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair)
+            Me.TratamientosOD = New List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair)
+            Me.TratamientosOI = New List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair)
+            Me.DiametrosOD = New List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair)
+            Me.DiametrosOI = New List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair)
+            Me.DiametrosEspOD = New List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair)
+            Me.DiametrosEspOI = New List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair)
 
             MonturasDAO.filterListaMarcas("")
 
@@ -66,35 +66,35 @@ Namespace ViewModel
                 Else
                     Select Case propiedad
                         Case "FOCO_MATERIAL"
-                            For Each item As ValuePair In Me.FocoMaterialesOI
+                            For Each item As ClassLibraryAlroza.EntidadesAlroza.ValuePair In Me.FocoMaterialesOI
                                 If item.id = valueOD Then
                                     validezCopiaICEnInet = True
                                     Exit For
                                 End If
                             Next
                         Case "IND_REF"
-                            For Each item As ValuePair In Me.IndicesOI
+                            For Each item As ClassLibraryAlroza.EntidadesAlroza.ValuePair In Me.IndicesOI
                                 If item.id = valueOD Then
                                     validezCopiaICEnInet = True
                                     Exit For
                                 End If
                             Next
                         Case "TRATAM1"
-                            For Each item As ValuePair In Me.TratamientosOI
+                            For Each item As ClassLibraryAlroza.EntidadesAlroza.ValuePair In Me.TratamientosOI
                                 If item.id = valueOD Then
                                     validezCopiaICEnInet = True
                                     Exit For
                                 End If
                             Next
                         Case "TRATAM2"
-                            For Each item As ValuePair In Me.TratamientosAdicionalesOI
+                            For Each item As ClassLibraryAlroza.EntidadesAlroza.ValuePair In Me.TratamientosAdicionalesOI
                                 If item.id = valueOD Then
                                     validezCopiaICEnInet = True
                                     Exit For
                                 End If
                             Next
                         Case "JER_EDI_INET"
-                            For Each item As ValuePair In Me.LentesOI
+                            For Each item As ClassLibraryAlroza.EntidadesAlroza.ValuePair In Me.LentesOI
                                 If item.id = valueOD Then
                                     validezCopiaICEnInet = True
                                     Exit For
@@ -112,7 +112,7 @@ Namespace ViewModel
                                 ' An empty diameter list, or one holding a "Selec." entry, accepts
                                 ' any value.
                                 If Me.DiametrosOI.Count = 0 Then validezCopiaICEnInet = True
-                                For Each item As ValuePair In Me.DiametrosOI
+                                For Each item As ClassLibraryAlroza.EntidadesAlroza.ValuePair In Me.DiametrosOI
                                     If item.id = "Selec." Then
                                         validezCopiaICEnInet = True
                                         Exit For
@@ -592,12 +592,12 @@ Namespace ViewModel
                 pedido.VBOXOriginal = pedido.CABFRM.ALT_BOX
             End If
         End Sub
-        Private _lecturasICenter As List(Of clsLecturaJalmeNia)
-        Public Property LecturasICenter As List(Of clsLecturaJalmeNia)
+        Private _lecturasICenter As List(Of ValriRia.clsLecturaJalmeNia)
+        Public Property LecturasICenter As List(Of ValriRia.clsLecturaJalmeNia)
             Get
                 Return _lecturasICenter
             End Get
-            Set(ByVal Value As List(Of clsLecturaJalmeNia))
+            Set(ByVal Value As List(Of ValriRia.clsLecturaJalmeNia))
                 _lecturasICenter = Value
             End Set
         End Property

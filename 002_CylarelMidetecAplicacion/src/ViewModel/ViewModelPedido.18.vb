@@ -27,13 +27,10 @@ Partial Public Class ViewModelPedido
 
 #Region "Properties"
 
-    Public Property dHoraRegistroEntradaPantallaRealizarPedido As Date
 
     Public Property DatosAdicionales As List(Of OFT_LENDAT)
 
-    Public Property pedido As EntidadesAlroza.clsPedido
 
-    Public Property LecturasTrazador As List(Of EntidadesAlroza.clsLecturasTrazador)
 
 #End Region
 

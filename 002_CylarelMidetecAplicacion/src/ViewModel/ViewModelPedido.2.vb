@@ -24,7 +24,6 @@ Imports Cylarel.Midetec.Aplicacion.Clases
 Namespace ViewModel
     Partial Public Class ViewModelPedido
         Inherits ViewModelBase
-        Public Property dHoraRegistroEntradaPantallaRealizarPedido As Date
         Public Property BasesPrisma As List(Of OFT_VALFIJ)
         Public Property BasesEspecialesOD As List(Of ValuePair)
         Public Property BasesEspecialesOI As List(Of ValuePair)
@@ -77,15 +76,6 @@ Namespace ViewModel
 
             If BasesPrisma.Count > 0 Then SetValorPrompt(BasesPrisma, Resources.Strings.selecciona)
         End Sub
-        Public Property enableDHNOD As Boolean
-        Public Property enableDHNOI As Boolean
-        Public Property enableBNEOD As Boolean
-        Public Property enableBNEOI As Boolean
-        Public Property enablePR1OD As Boolean
-        Public Property enablePR1OI As Boolean
-        Public Property enablePR2OD As Boolean
-        Public Property enablePR2OI As Boolean
-        Public Property hasAditionalData As Boolean
 
         ''' <summary>
         ''' Enables each supplement whose code appears in the list for the eye's jerga. It clears
@@ -591,23 +581,8 @@ Namespace ViewModel
 
         End Sub
 
-        Public Property showSuplementos As Boolean
-        Public Property showPromoMAXIMA As Boolean
-        Public Property showModEspesorMAXIMA As Boolean
-        Public Property TextoOptimMaxima As String
 
-        Public Property pedido As clsPedido
-        Public Property ListaMarcas As List(Of String)
-        Public Property ListaModelos As List(Of String)
-        Public Property ListaColores As List(Of String)
-        Public Property ListaCalibres As List(Of String)
-        Public Property ListaBisel As List(Of ValuePair)
-        Public Property listaOrientacionBisel As List(Of ValuePair)
 
-        Public Property ListaMarcasClips As List(Of String)
-        Public Property ListaModelosClips As List(Of String)
-        Public Property ListaColoresClips As List(Of String)
-        Public Property ListaCalibresClips As List(Of String)
 
     End Class
 End Namespace

@@ -29,10 +29,6 @@ Partial Public Class ViewModelPedido
 
 #Region "Propiedades Públicas"
 
-    Property pedidoComparar As clsPedido
-    Property pedido As clsPedido
-    Property workFlowComparador As Boolean
-    Property MainWorkFlow As Integer
 
     Public Sub BorraMiBiselado(ByRef Codigo_Retorno As Integer, ByRef sMensajeError As String)
         Dim foL As clsForma = New clsForma

@@ -43,7 +43,7 @@ Namespace ViewModel
         ''' </summary>
         Public Sub CompactarListaPedidosCesta()
             Do While bSemaforo
-                Threading.Thread.Sleep(500)
+                System.Threading.Thread.Sleep(500)
             Loop
             bSemaforo = True
             'Se rectifican los indexos puestos manualmente para que el pedido mas arriba del grid tenga el index 1
@@ -153,7 +153,7 @@ Namespace ViewModel
 
                     'Esperamos a que acabe el calculo del paso2 abandonado de esta background sin respuesta adecuada
                     Do While fila.EnCalculo = True
-                        Threading.Thread.Sleep(500)
+                        System.Threading.Thread.Sleep(500)
                     Loop
 
                     If fila.enviadoEnPaso2 = False Then
@@ -345,7 +345,7 @@ Namespace ViewModel
         ''' </summary>
         Private Sub EnviarPedidosCestaPaso2Consecutivos()
             Utilidades.GuardaRegistroUsos(Model.Cliente.CLIENTE, "", "REALIZAR PEDIDO", Now, Now, "BOTON CESTA ENVIAR PASO2", "ViewModelPedido.vb", "", "", "", "", "", "", "", "", "")
-            Dim thr As New Threading.Thread(AddressOf EnviarPedidosCestaPaso2)
+            Dim thr As New System.Threading.Thread(AddressOf EnviarPedidosCestaPaso2)
             With thr
                 .Priority = ThreadPriority.Highest
                 .SetApartmentState(ApartmentState.STA)
@@ -428,7 +428,7 @@ Namespace ViewModel
                     oFita.DescripcionOI = buscaDescripcionParaPedidoEnCesta(oFita.pedido.ojoInIzquierdo)
                     'Grabamos los pedidos de la cesta en disco para recargarlos si la aplicación se cierra
                     Do While bSemaforo
-                        Threading.Thread.Sleep(500)
+                        System.Threading.Thread.Sleep(500)
                     Loop
                     bSemaforo = True
                     Utilidades.PersistenciaCestaPedidos()
@@ -442,7 +442,7 @@ Namespace ViewModel
                     lParams(0) = oPedidoLimpio
                     lParams(1) = ""
 
-                    Dim thr As New Threading.Thread(New Threading.ParameterizedThreadStart(AddressOf EnviarPedidoThread))
+                    Dim thr As New System.Threading.Thread(New System.Threading.ParameterizedThreadStart(AddressOf EnviarPedidoThread))
                     With thr
                         .Priority = ThreadPriority.Highest
                         .SetApartmentState(ApartmentState.STA)
@@ -498,7 +498,7 @@ Namespace ViewModel
             lParams(0) = oFila.pedido
             lParams(1) = ""
 
-            Dim thr As New Threading.Thread(New Threading.ParameterizedThreadStart(AddressOf EnviarPedidoThread))
+            Dim thr As New System.Threading.Thread(New System.Threading.ParameterizedThreadStart(AddressOf EnviarPedidoThread))
             With thr
                 .Priority = ThreadPriority.Highest
                 .SetApartmentState(ApartmentState.STA)

@@ -427,5 +427,593 @@ Partial Public Class ViewModelPedido
         DatosAdicionales = listRes
     End Sub
 
+#Region "Constructores y Mediator"
+
+    ''' <summary>
+    ''' Comparator that the material filter hands its list to; ComparadorView binds to it.
+    ''' </summary>
+    Public ReadOnly Property viewModelComparador As New ViewModelComparador
+
+    ''' <summary>
+    ''' The order screen's view model: starts a new, empty order. The caller registers it with
+    ''' RegisterMediator once it is the DataContext.
+    ''' </summary>
+    Public Sub New()
+        dHoraRegistroEntradaPantallaRealizarPedido = Now
+        PedidoRapidoClasico = ConfiguracionDAO.GetPEDIDORAPIDO()
+        nuevoPedido()
+    End Sub
+
+    ''' <summary>
+    ''' A helper instance with no order: the caller assigns pedido or calls nuevoPedido. The
+    ''' argument only selects this overload.
+    ''' </summary>
+    Public Sub New(ByVal sSinPedido As String)
+    End Sub
+
+    Public Sub RegisterMediator()
+        Mediator.Register(Me)
+    End Sub
+
+#End Region
+
+#Region "Listas de la oferta"
+
+    Private _fotocromaticos, _coloraciones, _colores, _tonos As List(Of ValuePair)
+    Private _focoMaterialesOD, _focoMaterialesOI, _rawMaterialesOI As List(Of ValuePair)
+    Private _indicesOD, _indicesOI, _tratamientosOD, _tratamientosOI As List(Of ValuePair)
+    Private _tratamientosAdicionalesOD, _tratamientosAdicionalesOI As List(Of ValuePair)
+    Private _diametrosOD, _diametrosOI, _diametrosEspOD, _diametrosEspOI As List(Of ValuePair)
+    Private _lentesOD, _lentesOI As List(Of ValuePair)
+    Private _lista_ST_FFS_OD, _lista_ST_FFS_OI, _lista_MacrosTalla_OD, _lista_MacrosTalla_OI As List(Of ValuePair)
+
+    ''' <summary>
+    ''' The filter* methods replace these lists whole; each setter notifies the bound combo.
+    ''' </summary>
+    Public Property Fotocromaticos As List(Of ValuePair)
+        Get
+            Return _fotocromaticos
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _fotocromaticos = value
+            OnPropertyChanged("Fotocromaticos")
+        End Set
+    End Property
+    Public Property Coloraciones As List(Of ValuePair)
+        Get
+            Return _coloraciones
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _coloraciones = value
+            OnPropertyChanged("Coloraciones")
+        End Set
+    End Property
+    Public Property Colores As List(Of ValuePair)
+        Get
+            Return _colores
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _colores = value
+            OnPropertyChanged("Colores")
+        End Set
+    End Property
+    Public Property Tonos As List(Of ValuePair)
+        Get
+            Return _tonos
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _tonos = value
+            OnPropertyChanged("Tonos")
+        End Set
+    End Property
+    Public Property FocoMaterialesOD As List(Of ValuePair)
+        Get
+            Return _focoMaterialesOD
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _focoMaterialesOD = value
+            OnPropertyChanged("FocoMaterialesOD")
+        End Set
+    End Property
+    Public Property FocoMaterialesOI As List(Of ValuePair)
+        Get
+            Return _focoMaterialesOI
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _focoMaterialesOI = value
+            OnPropertyChanged("FocoMaterialesOI")
+        End Set
+    End Property
+    Public Property RawMaterialesOI As List(Of ValuePair)
+        Get
+            Return _rawMaterialesOI
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _rawMaterialesOI = value
+            OnPropertyChanged("RawMaterialesOI")
+        End Set
+    End Property
+    Public Property IndicesOD As List(Of ValuePair)
+        Get
+            Return _indicesOD
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _indicesOD = value
+            OnPropertyChanged("IndicesOD")
+        End Set
+    End Property
+    Public Property IndicesOI As List(Of ValuePair)
+        Get
+            Return _indicesOI
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _indicesOI = value
+            OnPropertyChanged("IndicesOI")
+        End Set
+    End Property
+    Public Property TratamientosOD As List(Of ValuePair)
+        Get
+            Return _tratamientosOD
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _tratamientosOD = value
+            OnPropertyChanged("TratamientosOD")
+        End Set
+    End Property
+    Public Property TratamientosOI As List(Of ValuePair)
+        Get
+            Return _tratamientosOI
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _tratamientosOI = value
+            OnPropertyChanged("TratamientosOI")
+        End Set
+    End Property
+    Public Property TratamientosAdicionalesOD As List(Of ValuePair)
+        Get
+            Return _tratamientosAdicionalesOD
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _tratamientosAdicionalesOD = value
+            OnPropertyChanged("TratamientosAdicionalesOD")
+        End Set
+    End Property
+    Public Property TratamientosAdicionalesOI As List(Of ValuePair)
+        Get
+            Return _tratamientosAdicionalesOI
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _tratamientosAdicionalesOI = value
+            OnPropertyChanged("TratamientosAdicionalesOI")
+        End Set
+    End Property
+    Public Property DiametrosOD As List(Of ValuePair)
+        Get
+            Return _diametrosOD
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _diametrosOD = value
+            OnPropertyChanged("DiametrosOD")
+        End Set
+    End Property
+    Public Property DiametrosOI As List(Of ValuePair)
+        Get
+            Return _diametrosOI
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _diametrosOI = value
+            OnPropertyChanged("DiametrosOI")
+        End Set
+    End Property
+    Public Property DiametrosEspOD As List(Of ValuePair)
+        Get
+            Return _diametrosEspOD
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _diametrosEspOD = value
+            OnPropertyChanged("DiametrosEspOD")
+        End Set
+    End Property
+    Public Property DiametrosEspOI As List(Of ValuePair)
+        Get
+            Return _diametrosEspOI
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _diametrosEspOI = value
+            OnPropertyChanged("DiametrosEspOI")
+        End Set
+    End Property
+    Public Property LentesOD As List(Of ValuePair)
+        Get
+            Return _lentesOD
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _lentesOD = value
+            OnPropertyChanged("LentesOD")
+        End Set
+    End Property
+    Public Property LentesOI As List(Of ValuePair)
+        Get
+            Return _lentesOI
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _lentesOI = value
+            OnPropertyChanged("LentesOI")
+        End Set
+    End Property
+    Public Property Lista_ST_FFS_OD As List(Of ValuePair)
+        Get
+            Return _lista_ST_FFS_OD
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _lista_ST_FFS_OD = value
+            OnPropertyChanged("Lista_ST_FFS_OD")
+        End Set
+    End Property
+    Public Property Lista_ST_FFS_OI As List(Of ValuePair)
+        Get
+            Return _lista_ST_FFS_OI
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _lista_ST_FFS_OI = value
+            OnPropertyChanged("Lista_ST_FFS_OI")
+        End Set
+    End Property
+    Public Property Lista_MacrosTalla_OD As List(Of ValuePair)
+        Get
+            Return _lista_MacrosTalla_OD
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _lista_MacrosTalla_OD = value
+            OnPropertyChanged("Lista_MacrosTalla_OD")
+        End Set
+    End Property
+    Public Property Lista_MacrosTalla_OI As List(Of ValuePair)
+        Get
+            Return _lista_MacrosTalla_OI
+        End Get
+        Set(ByVal value As List(Of ValuePair))
+            _lista_MacrosTalla_OI = value
+            OnPropertyChanged("Lista_MacrosTalla_OI")
+        End Set
+    End Property
+
+#End Region
+
+#Region "Enviar pedido"
+
+    ''' <summary>
+    ''' btnEnviar and btnEnviarRapido ("R"). Counts the press that the send logs report.
+    ''' </summary>
+    Public Sub EnviarPedidoDesdeBoton(Optional ByVal sModo As String = "")
+        Model.iContadorEnvios += 1
+        dHoraInicioRegistro = Now
+        enviarPedido(sModo)
+    End Sub
+
+    ''' <summary>
+    ''' Step 1 of a send: the checks, then SAP validates the order (MODO_FUNCIONAM "V") and
+    ''' cargaPaso1 shows the result in the send dialog, where Aceptar sends it. When
+    ''' AnadirPedidoACesta asked for it, the order goes to the basket and is validated there in the
+    ''' background instead. sModo "A" sends it for review (provisional) from the dialog.
+    ''' </summary>
+    Public Sub enviarPedido(ByVal sModo As Object)
+        Dim bACesta As Boolean = AnadirACesta
+        AnadirACesta = False
+        ' ControlaCondicionesIniciales may put "-1" in ESP_BORDE; cargaPaso1 restores these.
+        Dim sEspPrevioOD As String = pedido.ojoInDerecho.ESP_BORDE
+        Dim sEspPrevioOI As String = pedido.ojoInIzquierdo.ESP_BORDE
+        If Not ControlaCondicionesIniciales() Then Exit Sub
+        pedido.MODO_FUNCIONAM = "V"
+        pedido.listCABIN.Item(0).AUGRU = "INET"
+        If bACesta Then
+            EnviarPedidoCestaBackground(pedido)
+            Exit Sub
+        End If
+        Dim resultado As Enumeraciones.eErrores = Servicios.ServicioPedidos.EnviarPedido(pedido)
+        If "" & sModo = "A" Then pedido.MODO_FUNCIONAM = "A"
+        cargaPaso1(pedido, resultado, Nothing, sEspPrevioOD, sEspPrevioOI)
+    End Sub
+
+    Private Function canEnviarPedido() As Boolean
+        Return canSendPedido()
+    End Function
+
+    ''' <summary>
+    ''' btnEnviarRevision: the order goes through step 1 and is then sent for review.
+    ''' </summary>
+    Private Sub enviarARevisarPedido()
+        dHoraInicioRegistro = Now
+        enviarPedido("A")
+    End Sub
+
+    Private Sub anadirPedido()
+        enviarARevisarPedido()
+    End Sub
+
+    ''' <summary>
+    ''' btnAnadirCesta: adds the order to the basket.
+    ''' </summary>
+    Private Sub MulitpedidoListo()
+        AnadirPedidoACesta()
+    End Sub
+
+    Private Function canMultipedidoListo() As Boolean
+        Return canAnadirPedido()
+    End Function
+
+    ''' <summary>
+    ''' Sends each clip unit of the order as its own order in mode sModo ("V" validates) and keeps
+    ''' the answer in the clip's mensaje, which cargaPaso1 shows. oPedido Nothing means this
+    ''' order.
+    ''' </summary>
+    Private Sub enviarClips(ByVal sModo As String, ByVal bPaso1 As Boolean, ByVal bOculto As Boolean, ByVal oPedido As clsPedido)
+        If oPedido Is Nothing Then oPedido = pedido
+        Dim iContador As Integer = 0
+        For Each clip As clsClip In oPedido.ListaClipsPedido
+            clip.mensaje = ""
+            For i As Integer = 1 To clip.cantidad
+                iContador += 1
+                Dim cPedidoClip As New clsPedido()
+                cPedidoClip.CLIENTE = oPedido.CLIENTE
+                cPedidoClip.NUM_REC = oPedido.NUM_REC
+                cPedidoClip.listCABFRM.Clear()
+                With cPedidoClip.CABFRM
+                    .ORIGEN_DATOS = "G"
+                    .CALIBRE = clip.calibre
+                    .COLOR_TXT = clip.color
+                    .EAN11 = clip.codigoEAN
+                    .MARCA = clip.marca
+                    .MODELO = clip.modelo
+                End With
+                With cPedidoClip.CABIN
+                    .AUGRU = oPedido.CABIN.AUGRU
+                    .KUNNR = oPedido.CABIN.KUNNR
+                    .KUNWE = oPedido.CABIN.KUNWE
+                    .OBSERV = oPedido.CABIN.OBSERV
+                    .REF_CLIENT = oPedido.CABIN.REF_CLIENT
+                    .SERVIR_GAFA = "X"
+                    .EAN11 = clip.codigoEAN
+                End With
+                cPedidoClip.MODO_FUNCIONAM = sModo
+                If Servicios.ServicioPedidos.EnviarPedido(cPedidoClip) = Enumeraciones.eErrores.enumOK AndAlso cPedidoClip.listTRETURN.Count > 0 Then
+                    Dim ret As ClassLibraryAlroza.Estructuras.clsBAPIRET1 = cPedidoClip.listTRETURN.Item(0)
+                    clip.mensaje &= "Clip#" & iContador.ToString() & ": " & clip.marca & ". " & clip.modelo & ". " & clip.color & ". " & ret.MESSAGE & vbCrLf
+                End If
+            Next
+        Next
+    End Sub
+
+#End Region
+
+#Region "Estado de la pantalla"
+
+    ''' <summary>
+    ''' "C" classic send (basket and send buttons) or "R" quick send; the last choice is kept in
+    ''' the local configuration.
+    ''' </summary>
+    Public Property PedidoRapidoClasico As String
+
+    ''' <summary>
+    ''' Bevel defaults read by the special-bevel dialog.
+    ''' </summary>
+    Public DEFAULT_GWIDTH_STEPBACK, DEFAULT_GWIDTH_MINIBISEL, DEFAULT_GWIDTH_BISEL_ESPECIAL As String
+    Public DEFAULT_GDEPTH_BASICA, DEFAULT_GDEPTH_SEGURIDAD As String
+
+    Public Sub ObtenerMisBiselados()
+        Utilidades.obtenerMisBiselados()
+    End Sub
+
+    Public Property AvisoPuedeCopiarPedido As Boolean
+    Public Property bPedidoEsCopiado As Boolean
+    ''' <summary>
+    ''' True while rellenaValoresDesplegables loads an order, so OjoInChange skips its per-edit work.
+    ''' </summary>
+    Public Property cargandoPedido As Boolean
+    ''' <summary>
+    ''' Set by an ALT_PAS change so the following ALT_ARO change does not warn twice.
+    ''' </summary>
+    Private bVieneDeAltPas As Boolean
+
+    Private _showAyudaAltPas_1c, _showAyudaAltPas_2c As Boolean
+    Public Property showAyudaAltPas_1c As Boolean
+        Get
+            Return _showAyudaAltPas_1c
+        End Get
+        Set(ByVal value As Boolean)
+            _showAyudaAltPas_1c = value
+            OnPropertyChanged("showAyudaAltPas_1c")
+        End Set
+    End Property
+    Public Property showAyudaAltPas_2c As Boolean
+        Get
+            Return _showAyudaAltPas_2c
+        End Get
+        Set(ByVal value As Boolean)
+            _showAyudaAltPas_2c = value
+            OnPropertyChanged("showAyudaAltPas_2c")
+        End Set
+    End Property
+
+    Private Sub PresentaAvisoAlturaDePasillo(ByVal sMensaje As String)
+        MsgBox(sMensaje, MsgBoxStyle.Exclamation, Resources.Strings.alroza)
+    End Sub
+
+    ''' <summary>
+    ''' Started on its own thread by an ALT_PAS change that exceeds the frame height: once that
+    ''' change has finished, the corridor height is brought down to the frame height on each eye.
+    ''' </summary>
+    Private Sub ModificaAlt_Pas()
+        System.Threading.Thread.Sleep(100)
+        For Each ojo As ClassLibraryAlroza.Estructuras.clsZES_OJO_INPUT In {pedido.ojoInDerecho, pedido.ojoInIzquierdo}
+            Dim dAro As Double = Val("0" & ("" & ojo.ALT_ARO).Trim)
+            If dAro > 0 And dAro < Val("0" & ("" & ojo.ALT_PAS).Trim) Then ojo.ALT_PAS = ojo.ALT_ARO
+        Next
+    End Sub
+
+    Private _message As String
+    ''' <summary>
+    ''' guardarRecetaCommand names its action here: "GuardarReceta" saves the prescription.
+    ''' </summary>
+    Public Property Message As String
+        Get
+            Return _message
+        End Get
+        Set(ByVal value As String)
+            _message = value
+            OnPropertyChanged("Message")
+            If value = "GuardarReceta" Then guardarReceta()
+        End Set
+    End Property
+
+    Public ReadOnly Property canUseRecetas As Boolean
+        Get
+            Return canGuardarReceta()
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' actualizarCommand saves the prescription, under the same rule as guardarRecetaCommand.
+    ''' </summary>
+    Private Sub Actualizar()
+        guardarReceta()
+    End Sub
+
+    Private Function canActualizar() As Boolean
+        Return canGuardarReceta()
+    End Function
+
+    Private Function canCopiarDatos() As Boolean
+        Return pedido.EDITABLE
+    End Function
+
+    Private Function canCopiarSuplementos() As Boolean
+        Return pedido.EDITABLE
+    End Function
+
+    Private Function canJalmeNia() As Boolean
+        Return pedido.EDITABLE
+    End Function
+
+    Private Function canSelectFormaBasica() As Boolean
+        Return pedido.EDITABLE
+    End Function
+
+    Private Function canSaltaPantallaFormas() As Boolean
+        Return True
+    End Function
+
+    Private Function canSaltaPantallaBasicData() As Boolean
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' The blank range is the FFS step.
+    ''' </summary>
+    Private Function canSaltaPantallaBlankRange() As Boolean
+        Return Model.Mode = "ALROZAFFS"
+    End Function
+
+    Private Function canVerCommand() As Boolean
+        Return True
+    End Function
+
+    Private Function canImprimir() As Boolean
+        Return True
+    End Function
+
+    Private Function CanExecute(ByVal parameter As Object) As Boolean
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' BiselarCommand switches edging on or off.
+    ''' </summary>
+    Private Sub biselar()
+        pedido.CABIN.BISEL = If(pedido.CABIN.BISEL = "X", "", "X")
+    End Sub
+
+    ''' <summary>
+    ''' A shape can be saved as "my bevel" once the order has one.
+    ''' </summary>
+    Private Function guardarFormaPuedeEjecutar() As Boolean
+        Return bMiraSiTieneFormas()
+    End Function
+
+    Private Sub EjecutarSelectPositionBevel(ByVal opcion As Object)
+        selectPositionBevel(CInt(opcion))
+    End Sub
+
+    Private Function PuedeEjecutarSelectPositionBevel() As Boolean
+        Return True
+    End Function
+
+    Private Sub EjecutarAbrirFrmBiselEspecial()
+        AbrirFrmBiselEspecial()
+    End Sub
+
+    Private Function PuedeEjecutarAbrirFrmBiselEspecial() As Boolean
+        Return pedido.EDITABLE
+    End Function
+
+    ''' <summary>
+    ''' CargarListaSegundaGafasCommand: reloads the second-pair and clip frames.
+    ''' </summary>
+    Private Sub ExecuteLoadData()
+        CargaMonturasSegundaGafa()
+    End Sub
+
+    Private Function MiraTodo() As Boolean
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Orders promotion products by promotion, group and product, so equal products of one
+    ''' promotion end up together.
+    ''' </summary>
+    Private Function ComparaSoloPromosIndiceGrupo(ByVal x As ClassLibraryAlroza.Estructuras.clsZES_PROM_PROD, ByVal y As ClassLibraryAlroza.Estructuras.clsZES_PROM_PROD) As Integer
+        Dim r As Integer = String.Compare(x.PROMO, y.PROMO)
+        If r = 0 Then r = String.Compare(x.GRUPO, y.GRUPO)
+        If r = 0 Then r = String.Compare(x.JERGA_EDI, y.JERGA_EDI)
+        Return r
+    End Function
+
+    ''' <summary>
+    ''' Makes pedidoToLoad the current order and refills every offer list from its values.
+    ''' </summary>
+    Private Sub rellenaValoresDesplegables(ByVal pedidoToLoad As clsPedido, ByVal changeWorkflow As Boolean)
+        cargandoPedido = True
+        Try
+            pedido = pedidoToLoad
+            AddHandler pedido.datosOjoInCambiados, AddressOf OjoInChange
+            AddHandler pedido.datosCabFrmCambiados, AddressOf CabFrmChange
+            AddHandler pedido.datosCabINCambiados, AddressOf OnDatosCabINCambiados
+            filterFotrocromaticos()
+            filterColoraciones()
+            filterColores()
+            filterTonos()
+            For Each ojo As String In {"D", "I"}
+                filterFocoMaterial(ojo)
+                filterIndices(ojo)
+                filterTratamientos(ojo)
+                filterLentes(ojo)
+                filterDiametros(ojo)
+            Next
+            filterBases()
+            enableBloques()
+        Finally
+            cargandoPedido = False
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' A header change can enable or disable the commands that read it (edging, mounting).
+    ''' </summary>
+    Private Sub OnDatosCabINCambiados(ByVal sender As ClassLibraryAlroza.Estructuras.clsZES_CAB_INPUT, ByVal e As System.ComponentModel.PropertyChangedEventArgs)
+        System.Windows.Input.CommandManager.InvalidateRequerySuggested()
+    End Sub
+
+#End Region
+
 End Class
 End Namespace

@@ -35,15 +35,15 @@ Namespace View.Comun
             If strCurrentculture = "ES-ES" Then
                 ' The resource image is re-encoded as PNG into memory because the WPF Image
                 ' control needs an ImageSource, not a drawing image.
-                Resources.Strings.AyudaAlturaPasillo_ES.Save(ms, ImageFormat.Png)
+                Aplicacion.Resources.Strings.AyudaAlturaPasillo_ES.Save(ms, ImageFormat.Png)
             ElseIf strCurrentculture = "FR-FR" Then
-                Resources.Strings.AyudaAlturaPasillo_FR.Save(ms, ImageFormat.Png)
+                Aplicacion.Resources.Strings.AyudaAlturaPasillo_FR.Save(ms, ImageFormat.Png)
             ElseIf strCurrentculture = "PT-PT" Then
-                Resources.Strings.AyudaAlturaPasillo_PT.Save(ms, ImageFormat.Png)
+                Aplicacion.Resources.Strings.AyudaAlturaPasillo_PT.Save(ms, ImageFormat.Png)
             ElseIf strCurrentculture = "EN-US" Then
-                Resources.Strings.AyudaAlturaPasillo_EN.Save(ms, ImageFormat.Png)
+                Aplicacion.Resources.Strings.AyudaAlturaPasillo_EN.Save(ms, ImageFormat.Png)
             Else
-                Resources.Strings.AyudaAlturaPasillo_EN.Save(ms, ImageFormat.Png)
+                Aplicacion.Resources.Strings.AyudaAlturaPasillo_EN.Save(ms, ImageFormat.Png)
             End If
             ' Rewound so the bitmap decodes from the start; otherwise it would read from the end
             ' and find no data.

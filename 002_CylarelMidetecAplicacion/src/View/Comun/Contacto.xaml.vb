@@ -249,7 +249,7 @@ Public Class Contacto
         End Select
     End Function
     Private oControlText As New TextBox
-    Private oControlCombo As New Componentes.CustomComboBox
+    Private oControlCombo As New Aplicacion.Componentes.CustomComboBox
     ''' <summary>
     ''' Holds the control highlighted by the last failed check until the next press of Send.
     ''' </summary>

@@ -34,14 +34,14 @@ Namespace View.Comun
                 If CambiarClave() = True Then
                     ' Ahora es obligatorio que confirme la clave
                     If txtNuevaClave.Password.Trim <> txtConfirmarClave.Password.Trim Then
-                        MsgBox(Resources.Strings.error_caracteres_diferentes_clave_acceso, MsgBoxStyle.Exclamation)
+                        MsgBox(Aplicacion.Resources.Strings.error_caracteres_diferentes_clave_acceso, MsgBoxStyle.Exclamation)
                         bResultado = False
                         Exit Sub
                     End If
 
                     ' No se puede usar la misma clave del cliente que la del agente
                     If txtNuevaClave.Password.ToString().ToUpper().Trim() = txtClaveActual.Password.ToString().ToUpper().Trim() Then
-                        MsgBox(Resources.Strings.error_clave_no_puede_ser_misma, MsgBoxStyle.Exclamation)
+                        MsgBox(Aplicacion.Resources.Strings.error_clave_no_puede_ser_misma, MsgBoxStyle.Exclamation)
                         bResultado = False
 
                         Exit Sub
@@ -49,17 +49,17 @@ Namespace View.Comun
 
                     Dim clave As String = ""
                     clave = temptemp()
-                    Modulos.Utilidades.AbrirVentanaEspera(6, Resources.Strings.ventana_espera_cambio_clave, lRet, szPopError, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, _
+                    Modulos.Utilidades.AbrirVentanaEspera(6, Aplicacion.Resources.Strings.ventana_espera_cambio_clave, lRet, szPopError, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, _
                                                           Model.ModelLocator.GetInstance.Cliente.CLIENTESAP, clave.Trim, txtNuevaClave.Password.Trim, Nothing, "", "", "", Nothing, Nothing, False, _
                                                           Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
                     If lRet <> 0 Then
                         If Modulos.Utilidades.EsErrorSAP(lRet) Then
                             szPopError = Modulos.Utilidades.GetMensajeErrorSAP(lRet)
                         Else
-                            szPopError = Resources.Strings.error_cambiando_password
+                            szPopError = Aplicacion.Resources.Strings.error_cambiando_password
                         End If
 
-                        MsgBox(szPopError, MsgBoxStyle.Exclamation, Resources.Strings.error_cambiando_password)
+                        MsgBox(szPopError, MsgBoxStyle.Exclamation, Aplicacion.Resources.Strings.error_cambiando_password)
                     Else
                         bResultado = True
                         Me.Close()
@@ -67,7 +67,7 @@ Namespace View.Comun
                 End If
 
             Catch ex As Exception
-                MsgBox(Resources.Strings.error_autenticar_usuario, MsgBoxStyle.Exclamation, Resources.Strings.error_cambiando_password)
+                MsgBox(Aplicacion.Resources.Strings.error_autenticar_usuario, MsgBoxStyle.Exclamation, Aplicacion.Resources.Strings.error_cambiando_password)
                 Modulos.LogAlroza.EscribirEventLog("Error al cambiar la clave." & ex.ToString, "btnCambiarClave_Click")
             End Try
         End Sub

@@ -23,7 +23,7 @@ Public Class PopupMail
     End Sub
 
     Private Sub btnClose_Click(sender As Object, e As RoutedEventArgs)
-        ' Both the X and Send buttons call this, so the result is always True.
+        ' The X button. Enviar closes through the view model's RequestClose.
         Me.DialogResult = True
     End Sub
 

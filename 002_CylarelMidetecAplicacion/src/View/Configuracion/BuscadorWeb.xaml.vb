@@ -186,7 +186,7 @@ Namespace View.Configuracion
             Dim wsServicios As ValriRia.Service1
             Dim oRespuesta_borrar() As ValriRia.clsRespuesta = Nothing
             Dim aviso As String = ""
-            aviso = Resources.Strings.aviso_eliminar_buscador_web
+            aviso = Aplicacion.Resources.Strings.aviso_eliminar_buscador_web
 
             Dim veces As MessageBoxResult = MsgBox(aviso, MsgBoxStyle.YesNo)
             ' MsgBox returns a MsgBoxResult, where 1 is OK and 6 is Yes.
@@ -601,21 +601,21 @@ Namespace View.Configuracion
                             For Each sTipo In oServicios
 
                                 Select Case sTipo.ToString.ToUpper.Trim
-                                    Case "OPTOMETRÍA", "OPTOMETRIA", Resources.Strings.optometria.ToUpper
+                                    Case "OPTOMETRÍA", "OPTOMETRIA", Aplicacion.Resources.Strings.optometria.ToUpper
                                         DataContext.bOptometria = True
 
-                                    Case "TERAPIA VISUAL", Resources.Strings.terapia_visual.ToUpper
+                                    Case "TERAPIA VISUAL", Aplicacion.Resources.Strings.terapia_visual.ToUpper
                                         DataContext.bTerapia_visual = True
 
-                                    Case "BAJA VISIÓN", "BAJA VISION", Resources.Strings.baja_vision.ToUpper
+                                    Case "BAJA VISIÓN", "BAJA VISION", Aplicacion.Resources.Strings.baja_vision.ToUpper
                                         DataContext.bBaja_vision = True
 
-                                    Case "AUDIOLOGÍA", "AUDIOLOGIA", Resources.Strings.audiologia.ToUpper
+                                    Case "AUDIOLOGÍA", "AUDIOLOGIA", Aplicacion.Resources.Strings.audiologia.ToUpper
                                         DataContext.bAudiologia = True
 
-                                    Case "TALLER DE MONTAJE", Resources.Strings.taller_de_montaje.ToUpper
+                                    Case "TALLER DE MONTAJE", Aplicacion.Resources.Strings.taller_de_montaje.ToUpper
                                         DataContext.bTaller_montaje = True
-                                    Case "VENTA ONLINE", Resources.Strings.venta_online.ToUpper
+                                    Case "VENTA ONLINE", Aplicacion.Resources.Strings.venta_online.ToUpper
                                         DataContext.bVenta_online = True
                                     Case ""
                                     Case Else
@@ -700,7 +700,7 @@ Namespace View.Configuracion
         End Function
 
         Private Sub Hyperlink_BRIDAVIA_Click(sender As Object, e As RoutedEventArgs)
-            Process.Start(Resources.Strings.url_contacto_bridavia)
+            Process.Start(Aplicacion.Resources.Strings.url_contacto_bridavia)
         End Sub
 
         Private Sub cmbDestinatario_SelectionChanged(sender As System.Object, e As System.Windows.Controls.SelectionChangedEventArgs) Handles cmbDestinatario.SelectionChanged
@@ -751,17 +751,17 @@ Namespace View.Configuracion
                     Exit Sub
                 End If
 
-                Dim imagenFile As Drawing.Bitmap = New Drawing.Bitmap(sRutaFichero)
-                Dim imagenRedimens As New Drawing.Bitmap(100, 100)
+                Dim imagenFile As System.Drawing.Bitmap = New System.Drawing.Bitmap(sRutaFichero)
+                Dim imagenRedimens As New System.Drawing.Bitmap(100, 100)
 
 
-                Using g As Drawing.Graphics = Drawing.Graphics.FromImage(imagenRedimens)
+                Using g As System.Drawing.Graphics = System.Drawing.Graphics.FromImage(imagenRedimens)
                     'dibuja la nueva imagen con la escala especificada
                     g.DrawImage(imagenFile, 0, 0, 100, 100)
                 End Using
 
 
-                Dim ic As New Drawing.ImageConverter
+                Dim ic As New System.Drawing.ImageConverter
                 Dim ImgBytes As Byte() = Nothing
                 ImgBytes = ic.ConvertTo(imagenRedimens, GetType(Byte()))
 

@@ -66,7 +66,7 @@ Partial Public Class PopUpAgenteTrazador
     ''' ShowDialog returns.
     ''' </summary>
     Private Sub Anular(sender As System.Object, e As System.Windows.RoutedEventArgs)
-        Me._SelecionAnulada = True
+        Me.SELECION_ANULADA = True
         Me.Close()
     End Sub
 
@@ -83,14 +83,14 @@ Partial Public Class PopUpAgenteTrazador
 
             'COMPRUEBO QUE HAY CONEXION....CON EL TRAZADOR
             If Modulos.Utilidades.EsAgenteTrazadorConectado(Trazador) = False Then
-                MsgBox(Resources.Strings.error_conexion_agente_trazador_insertado, MsgBoxStyle.Exclamation)
+                MsgBox(Aplicacion.Resources.Strings.error_conexion_agente_trazador_insertado, MsgBoxStyle.Exclamation)
                 ' The window stays open after a failed test, so the user can correct the data and
                 ' try again.
-                Me._SelecionAnulada = True
+                Me.SELECION_ANULADA = True
                 Exit Sub
             End If
 
-            Dim mensaje As String = Resources.Strings.trazadores_conexion_agente_trazador_OK
+            Dim mensaje As String = Aplicacion.Resources.Strings.trazadores_conexion_agente_trazador_OK
             ' An ID above 0 is an existing agent. For a new one the placeholder is dropped, so
             ' "agent {0} ok" becomes "agent ok".
             If Me._Trazador.ID > 0 Then
@@ -100,7 +100,7 @@ Partial Public Class PopUpAgenteTrazador
             End If
             MsgBox(mensaje, MsgBoxStyle.Information)
 
-            Me._SelecionAnulada = False
+            Me.SELECION_ANULADA = False
             ' When editing, this is the object the caller passed in, so its fields are overwritten
             ' here.
             Me._Trazador.DIRECCION = Me.txtDireccion.Text.Trim
@@ -191,7 +191,7 @@ Partial Public Class PopUpAgenteTrazador
                     ' The shell writes the chosen name into this buffer, so it must hold MAX_PATH
                     ' characters.
                     .pszDisplayName = Space(MAX_PATH)
-                    .lpszTitle = Resources.Strings.trazador_busqueda_ordenadores_red.ToUpper()
+                    .lpszTitle = Aplicacion.Resources.Strings.trazador_busqueda_ordenadores_red.ToUpper()
                     ' Only computers can be picked, not folders.
                     .ulFlags = BIF_BROWSEFORCOMPUTER
                 End With

@@ -88,12 +88,12 @@ Partial Public Class Trazadores
             'COMPRUEBA LA CONEXION CON EL AGENTE TRAZADOR
             Dim trazador As INFO_AGENTESTRAZADOR = Me.dgTrazadores.SelectedItems(0)
             If Modulos.Utilidades.EsAgenteTrazadorConectado(trazador) = False Then
-                MsgBox(Resources.Strings.error_conexion_agente_trazador_elegido, MsgBoxStyle.Exclamation)
+                MsgBox(Aplicacion.Resources.Strings.error_conexion_agente_trazador_elegido, MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
 
             'SACAR EL TRAZADOR DE LA CONFIGURACION Y LO COMPROBAMOS
-            Dim mensaje As String = Resources.Strings.trazadores_conexion_agente_trazador_OK
+            Dim mensaje As String = Aplicacion.Resources.Strings.trazadores_conexion_agente_trazador_OK
             mensaje = mensaje.Replace("{0}", trazador.ID)
             MsgBox(mensaje, MsgBoxStyle.Information)
 

@@ -27,6 +27,7 @@ Public Class anillas
             oObjetoConsulta.oDataTable.AcceptChanges()
         End If
 
+        Model.ModelLocator.GetInstance.sConPrisma = If(rdbConPrisma.IsChecked, "CON", "SIN")
         If Model.ModelLocator.GetInstance.sConPrisma = "CON" Then
             oObjetoConsulta.bConPrisma = True
         Else

@@ -21,6 +21,7 @@ Partial Public Class configuracion_taller
         ' Llamada necesaria para el diseñador.
         InitializeComponent()
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
+        txtRutaOTPrinting.Text = ModelLocator.GetInstance.sRutaPrintingOT
         CreaTaulaConf()
         ' CreaTaulaConf has to run first, because this call builds the controls from oMevaTaula.
         BuscaConfiguracionFFSCommand()
@@ -55,12 +56,12 @@ Partial Public Class configuracion_taller
 
         oDatos.sCadena = sCadena
 
-        AbrirVentanaEspera(131, Resources.Strings.ventana_espera_guardar_datos, iResultado, sError, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", oDatos, Nothing, Nothing, Nothing)
+        AbrirVentanaEspera(131, Aplicacion.Resources.Strings.ventana_espera_guardar_datos, iResultado, sError, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", oDatos, Nothing, Nothing, Nothing)
 
         ' Any nonzero iResultado counts as failure. The text boxes keep the edited text and
         ' nothing is reloaded.
         If iResultado <> 0 Then
-            MsgBox(Resources.Strings.error_al_salvar_los_datos)
+            MsgBox(Aplicacion.Resources.Strings.error_al_salvar_los_datos)
         End If
     End Sub
     ''' <summary>
@@ -188,7 +189,7 @@ Partial Public Class configuracion_taller
         oDataTable = Nothing
         oDatos.oDataTable = oDataTable
         oDatos.sCadena = ""
-        AbrirVentanaEspera(110, Resources.Strings.ventana_espera_recuperar_datos, iResultado, sError, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", oDatos, Nothing, Nothing, Nothing)
+        AbrirVentanaEspera(110, Aplicacion.Resources.Strings.ventana_espera_recuperar_datos, iResultado, sError, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", oDatos, Nothing, Nothing, Nothing)
 
         If iResultado = 0 Then
             Try
@@ -909,9 +910,9 @@ Partial Public Class configuracion_taller
 
         Dim stepper As New NumericStepper
         With stepper
-            .MinValue = Decimal.Parse(caracteristicas.VALOR_DESDE.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
-            .MaxValue = Decimal.Parse(caracteristicas.VALOR_HASTA.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
-            .StepValue = Decimal.Parse(caracteristicas.STEP.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+            .MinValue = Decimal.Parse(caracteristicas.VALOR_DESDE.Replace(".", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+            .MaxValue = Decimal.Parse(caracteristicas.VALOR_HASTA.Replace(".", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+            .StepValue = Decimal.Parse(caracteristicas.STEP.Replace(".", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
             .Margin = New Thickness(0, 0, 0, 4)
             .VerticalAlignment = VerticalAlignment.Center
 
@@ -1111,6 +1112,7 @@ Partial Public Class configuracion_taller
         ' Errors are only written to the event log, and the user gets no message.
         Try
             LeeRutaPrintingOTFFS()
+            txtRutaOTPrinting.Text = ModelLocator.GetInstance.sRutaPrintingOT
         Catch ex As Exception
             LogAlroza.EscribirEventLog(ex.Message, "Error en BuscaRutaFFSCommand")
         End Try
@@ -1123,6 +1125,7 @@ Partial Public Class configuracion_taller
     Private Sub GuardaRutaOTPrintFFSCommand()
         ' Errors are only written to the event log, and the user gets no message.
         Try
+            ModelLocator.GetInstance.sRutaPrintingOT = txtRutaOTPrinting.Text.Trim
             GuardaRutaPrintingOTFFS()
         Catch ex As Exception
             LogAlroza.EscribirEventLog(ex.Message, "Error en GuardaRutaOTPrintFFSCommand")

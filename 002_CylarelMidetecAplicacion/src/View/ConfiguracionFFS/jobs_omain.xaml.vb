@@ -63,7 +63,7 @@ Partial Public Class jobs_omain
         ' never sets it shows nothing.
         Call Modulos.Utilidades.AbrirVentanaEspera(101, _
                                                     Strings.ventana_espera_recuperar_datos, iHayError, sHayError, _
-                                                ogclsConsultaTablasFFS:=ogclsConsultaTablasFFS)
+                                                oConsultaTablaFFS:=ogclsConsultaTablasFFS)
 
         If iHayError = 0 Then
             Try
@@ -188,12 +188,12 @@ Partial Public Class jobs_omain
 
         Call AbrirVentanaEspera(102, _
                                          Strings.ventana_espera_cargando_clientes, iHayError, sCadena, _
-                                        ogclsConsultaTablasFFS:=ogclsConsultaTablasFFS)
+                                        oConsultaTablaFFS:=ogclsConsultaTablasFFS)
 
         ' The detail window opens only on 0 and shows the sCadena text filled by the service call.
         If iHayError = 0 Then
             Try
-                Dim vHerData As New DetalleOMA.DetalleJOB
+                Dim vHerData As New DetalleOMA.DetalleOMAWindow
 
                 vHerData.txtAviso.Text = ogclsConsultaTablasFFS.sCadena
                 Dim oControl As Object = vHerData.ShowDialog()

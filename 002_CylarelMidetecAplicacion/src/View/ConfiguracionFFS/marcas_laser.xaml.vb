@@ -40,7 +40,7 @@ Namespace View.ConfiguracionFFS
             End If
             oObjetoConsulta.sProducto = txtId_Producto.Text()
 
-            Dim Mensaje As String = Resources.Strings.ventana_espera_recuperar_datos
+            Dim Mensaje As String = Aplicacion.Resources.Strings.ventana_espera_recuperar_datos
             Dim Imagen As Int32 = 105
             ' The wait window runs the query held in oObjetoConsulta and reports through iRetorno
             ' and sDescRetorno, where 0 means success.
@@ -145,7 +145,7 @@ Namespace View.ConfiguracionFFS
             oObjetoConsulta.oDataTable = oDatatableCambios
 
             Try
-                Dim Mensaje As String = Resources.Strings.ventana_espera_guardar_datos
+                Dim Mensaje As String = Aplicacion.Resources.Strings.ventana_espera_guardar_datos
                 Dim Imagen As Int32 = 125
                 Modulos.Utilidades.AbrirVentanaEspera(Imagen, Mensaje, iRetorno, sDescripcion, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", oObjetoConsulta, Nothing, Nothing, Nothing)
 

@@ -97,12 +97,12 @@ Public Class peticiones_talla
         entRec.FECHA_DESDE = sFechaDesde
         entRec.FECHA_HASTA = sFechaHasta
         entRec.oDataTable = oDataTable
-        entRec.sJOB = txtId_Producto.Text
-        entRec.sProducto = txtJob.Text
+        entRec.sJOB = txtJob.Text
+        entRec.sProducto = txtId_Producto.Text
 
         ' Runs query 103 for entRec behind a wait window. Results are read back from nCodRespuesta
         ' and entRec.oDataSet.
-        Utilidades.AbrirVentanaEspera(103, Resources.Strings.ventana_espera_recuperar_datos, nCodRespuesta, sNombre, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", entRec, Nothing, Nothing, Nothing)
+        Utilidades.AbrirVentanaEspera(103, Aplicacion.Resources.Strings.ventana_espera_recuperar_datos, nCodRespuesta, sNombre, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", entRec, Nothing, Nothing, Nothing)
 
         If nCodRespuesta = 0 Then
             Try

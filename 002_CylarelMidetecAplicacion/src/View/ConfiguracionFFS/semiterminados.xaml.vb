@@ -479,6 +479,7 @@ Public Class semiterminados
         ' whatever the lists hold.
         Try
             Me.DataContext.BuscaFamiliasIFabricantes()
+            Me.DataContext.oListaRawMateriales = OfertaDAO.getRawMaterialesList()
         Catch ex As Exception
         End Try
 

@@ -36,13 +36,13 @@ Public Class DevolucionPedidoView
             ' Turns the LENTES code into display text. "P" becomes both lens labels joined by a
             ' comma, and the product tests below compare against that exact text.
             If .OJO = "D" Then
-                .OJO = Resources.Strings.OD
+                .OJO = Aplicacion.Resources.Strings.OD
             End If
             If .OJO = "I" Then
-                .OJO = Resources.Strings.OI
+                .OJO = Aplicacion.Resources.Strings.OI
             End If
             If .OJO = "P" Then
-                .OJO = Resources.Strings.OD & "," & Resources.Strings.OI
+                .OJO = Aplicacion.Resources.Strings.OD & "," & Aplicacion.Resources.Strings.OI
             End If
             Dim opt1 = Cylarel.Midetec.Aplicacion.Resources.Strings.OD
             Dim opt2 = Cylarel.Midetec.Aplicacion.Resources.Strings.OI
@@ -62,14 +62,14 @@ Public Class DevolucionPedidoView
         ' At least one lens must be ticked. Both flags live on the shared order object, bound
         ' two-way to the checkboxes.
         If _PedidoParaDevolucion(0).SELECCION_OD = False And _PedidoParaDevolucion(0).SELECCION_OI = False Then
-            MsgBox(Resources.Strings.debe_escoger_una_lente)
+            MsgBox(Aplicacion.Resources.Strings.debe_escoger_una_lente)
             Return
         End If
 
         ' Either a return reason or a check reason is required. The placeholder entry selecciona
         ' counts as no selection.
-        If (lvMotivoDevolucion.SelectedValue = Resources.Strings.selecciona Or lvMotivoDevolucion.SelectedValue Is Nothing) And (lvMotivoComprobacion.SelectedValue = Resources.Strings.selecciona Or lvMotivoComprobacion.SelectedValue Is Nothing) Then
-            MsgBox(Resources.Strings.debe_escoger_un_motivo_devolucion)
+        If (lvMotivoDevolucion.SelectedValue = Aplicacion.Resources.Strings.selecciona Or lvMotivoDevolucion.SelectedValue Is Nothing) And (lvMotivoComprobacion.SelectedValue = Aplicacion.Resources.Strings.selecciona Or lvMotivoComprobacion.SelectedValue Is Nothing) Then
+            MsgBox(Aplicacion.Resources.Strings.debe_escoger_un_motivo_devolucion)
             Return
         End If
 
@@ -86,13 +86,13 @@ Public Class DevolucionPedidoView
         Dim MsgBox1 As New PopUpMsgBoxGeneral2
         Dim Mensaje As String = ""
         If Not lvMotivoDevolucion.SelectedItem Is Nothing Then
-            Mensaje = Resources.Strings.ha_escogido_esta_devolucion & ": " & vbNewLine & Resources.Strings.pedido & ": " & _PedidoParaDevolucion(0).PEDIDO & vbNewLine & Resources.Strings.motivo_devolucion & " " & lvMotivoDevolucion.SelectedItem.bezei.ToString.Replace("(Especificar en observaciones)", "") & vbNewLine
+            Mensaje = Aplicacion.Resources.Strings.ha_escogido_esta_devolucion & ": " & vbNewLine & Aplicacion.Resources.Strings.pedido & ": " & _PedidoParaDevolucion(0).PEDIDO & vbNewLine & Aplicacion.Resources.Strings.motivo_devolucion & " " & lvMotivoDevolucion.SelectedItem.bezei.ToString.Replace("(Especificar en observaciones)", "") & vbNewLine
         ElseIf Not lvMotivoComprobacion.SelectedItem Is Nothing Then
-            Mensaje = Resources.Strings.ha_escogido_esta_comprobación & ": " & vbNewLine & Resources.Strings.pedido & ": " & _PedidoParaDevolucion(0).PEDIDO & vbNewLine & Resources.Strings.motivo_comprobacion & " " & lvMotivoComprobacion.SelectedItem.bezei.ToString.Replace("(Especificar en observaciones)", "") & vbNewLine
+            Mensaje = Aplicacion.Resources.Strings.ha_escogido_esta_comprobación & ": " & vbNewLine & Aplicacion.Resources.Strings.pedido & ": " & _PedidoParaDevolucion(0).PEDIDO & vbNewLine & Aplicacion.Resources.Strings.motivo_comprobacion & " " & lvMotivoComprobacion.SelectedItem.bezei.ToString.Replace("(Especificar en observaciones)", "") & vbNewLine
         End If
 
-        Mensaje = Mensaje & Resources.Strings.observaciones & ": " & txtObservaciones.Text & vbNewLine & vbNewLine
-        Mensaje = Mensaje & Resources.Strings.pregunta_desea_continuar & vbNewLine
+        Mensaje = Mensaje & Aplicacion.Resources.Strings.observaciones & ": " & txtObservaciones.Text & vbNewLine & vbNewLine
+        Mensaje = Mensaje & Aplicacion.Resources.Strings.pregunta_desea_continuar & vbNewLine
 
         ' Adds 50 to the text box height so the multi-line summary fits.
         MsgBox1.txtTextoMsgBox.Height = MsgBox1.txtTextoMsgBox.Height + 50
@@ -100,8 +100,8 @@ Public Class DevolucionPedidoView
         MsgBox1.btnIzqdo.Visibility = Windows.Visibility.Hidden
         MsgBox1.btnCentral.Visibility = Windows.Visibility.Visible
         MsgBox1.btnDcho.Visibility = Windows.Visibility.Visible
-        MsgBox1.btnDcho.Content = Resources.Strings.si
-        MsgBox1.btnCentral.Content = Resources.Strings.no
+        MsgBox1.btnDcho.Content = Aplicacion.Resources.Strings.si
+        MsgBox1.btnCentral.Content = Aplicacion.Resources.Strings.no
         MsgBox1.Owner = Me
         MsgBox1.ShowDialog()
 
@@ -152,19 +152,19 @@ Public Class DevolucionPedidoView
                 End If
 
                 If .OJO = "D" Then
-                    .OJO = Resources.Strings.OD
+                    .OJO = Aplicacion.Resources.Strings.OD
                 End If
                 If .OJO = "I" Then
-                    .OJO = Resources.Strings.OI
+                    .OJO = Aplicacion.Resources.Strings.OI
                 End If
                 If .OJO = "P" Then
-                    .OJO = Resources.Strings.OD & "," & Resources.Strings.OI
+                    .OJO = Aplicacion.Resources.Strings.OD & "," & Aplicacion.Resources.Strings.OI
                 End If
 
 
-                Dim opt1 = Resources.Strings.OD
-                Dim opt2 = Resources.Strings.OI
-                Dim opt3 = Resources.Strings.OD & "," & Resources.Strings.OI
+                Dim opt1 = Aplicacion.Resources.Strings.OD
+                Dim opt2 = Aplicacion.Resources.Strings.OI
+                Dim opt3 = Aplicacion.Resources.Strings.OD & "," & Aplicacion.Resources.Strings.OI
                 .PRODUCTO_OD = IIf(.OJO = opt1 Or .OJO = opt3, _PedidoParaDevolucion(0).PROD_OD, "X")
                 .PRODUCTO_OI = IIf(.OJO = opt2 Or .OJO = opt3, _PedidoParaDevolucion(0).PROD_OI, "X")
 
@@ -206,7 +206,7 @@ Public Class DevolucionPedidoView
 
             Else
                 D = -1
-                oDevolucion.MENSAJEERROR = Resources.Strings.devolucion_en_tramite
+                oDevolucion.MENSAJEERROR = Aplicacion.Resources.Strings.devolucion_en_tramite
             End If
 
 
@@ -215,10 +215,10 @@ Public Class DevolucionPedidoView
                 FechaDevolucion = Now
                 Dim MsgBox2 As New PopUpMsgBoxGeneral2
                 MsgBox2.btnCentral.Visibility = Windows.Visibility.Hidden
-                MsgBox2.btnIzqdo.Content = Resources.Strings.añadir_mas_devoluciones
+                MsgBox2.btnIzqdo.Content = Aplicacion.Resources.Strings.añadir_mas_devoluciones
 
-                MsgBox2.btnDcho.Content = Resources.Strings.ir_a_tramitar
-                MsgBox2.txtTextoMsgBox.Text = Resources.Strings.oferta_devolucion_creada
+                MsgBox2.btnDcho.Content = Aplicacion.Resources.Strings.ir_a_tramitar
+                MsgBox2.txtTextoMsgBox.Text = Aplicacion.Resources.Strings.oferta_devolucion_creada
 
                 MsgBox2.Height = 200
                 MsgBox2.Owner = Me
@@ -228,7 +228,7 @@ Public Class DevolucionPedidoView
                 _PedidoParaDevolucion(0).DEVOL_POSIBLE = "" 'ya ha hecho una devolucion, no puede hacer más
                 btnAceptar.IsEnabled = False
 
-                btnCancelar.Content = Resources.Strings.salir
+                btnCancelar.Content = Aplicacion.Resources.Strings.salir
 
                 ' "D" is the right button, "ir a tramitar". It loads the returns search and
                 ' switches both workflows before this window closes.
@@ -244,7 +244,7 @@ Public Class DevolucionPedidoView
                 End If
             Else
 
-                MsgBox(Resources.Strings.error_en_devolucion & ":" & vbCr & oDevolucion.MENSAJEERROR)
+                MsgBox(Aplicacion.Resources.Strings.error_en_devolucion & ":" & vbCr & oDevolucion.MENSAJEERROR)
 
             End If
 

@@ -22,6 +22,8 @@ Namespace View.Devoluciones
             ' Late-bound, so DataContext must already be set and expose a writable view member
             ' when Loaded fires.
             Me.DataContext.view = Me
+            ' The orders view model exists only once MainView has made it, after this view's constructor.
+            Me.consultaPedidos.DataContext = Model.ModelLocator.GetInstance.DataContextMisPedidos
             If IsVisible Then
                 ' The notice block runs only while the current time is before the cut-off; after
                 ' that the whole block is skipped on every load.
@@ -34,7 +36,7 @@ Namespace View.Devoluciones
                         Case "SQLite"
                             BD = New Model.clsSQLite(Model.ModelLocator.GetInstance.Cliente.CLIENTE)
                         Case Else
-                            Modulos.LogAlroza.EscribirEventLog(Resources.Strings.error_tipo_de_base_de_datos_desconocida, "Utilidades.ActualizarOfertaOFFLine")
+                            Modulos.LogAlroza.EscribirEventLog(Aplicacion.Resources.Strings.error_tipo_de_base_de_datos_desconocida, "Utilidades.ActualizarOfertaOFFLine")
                     End Select
 
                     ' BD stays Nothing for any setting other than "SQLite", so the notice is
@@ -51,8 +53,8 @@ Namespace View.Devoluciones
                             With popUpAvisoGenerico
                                 .btnDcho.Visibility = Windows.Visibility.Collapsed
                                 .btnIzqdo.Visibility = Windows.Visibility.Collapsed
-                                .btnCentral.Content = Resources.Strings.entendido
-                                .txtTextoMsgBox.Text = Resources.Strings.aviso_comprobaciones
+                                .btnCentral.Content = Aplicacion.Resources.Strings.entendido
+                                .txtTextoMsgBox.Text = Aplicacion.Resources.Strings.aviso_comprobaciones
                             End With
 
 
@@ -88,6 +90,14 @@ Namespace View.Devoluciones
                 End If
             End If
         End Sub
+
+		''' <summary>
+		''' "Ir a tramitar" switches this view's tab before it has ever been shown, so the view model
+		''' knows the view as soon as it becomes its DataContext.
+		''' </summary>
+		Private Sub MainDevolucionesView_DataContextChanged(sender As Object, e As DependencyPropertyChangedEventArgs) Handles Me.DataContextChanged
+			If DataContext IsNot Nothing Then DataContext.view = Me
+		End Sub
 
 		Private Sub consultaDevoluciones_Loaded(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles consultaDevoluciones.Loaded
 			Me.consultaPedidos.DataContext = Model.ModelLocator.GetInstance.DataContextMisPedidos

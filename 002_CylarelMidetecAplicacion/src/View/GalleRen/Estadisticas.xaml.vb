@@ -81,7 +81,7 @@ Partial Public Class Estadisticas
             GuardaRegistroUsos(ModelLocator.GetInstance().Cliente.CLIENTE, "", "GALLEREN", Now(), Now(), "Entra en ESTADISTICAS", "Estadisticas.xaml.vb", "", "", "", "", "", "", "", "", "")
 
             If ModelLocator.GetInstance().AreaVenta.ORG_VENTA = "0803" Then
-                ModelLocator.GetInstance().mensaje_ayuda_gestora = " " + Resources.Strings.galleren + " "
+                ModelLocator.GetInstance().mensaje_ayuda_gestora = " " + Aplicacion.Resources.Strings.galleren + " "
             Else
                 ModelLocator.GetInstance().mensaje_ayuda_gestora = "*#@*"
             End If
@@ -94,7 +94,7 @@ Partial Public Class Estadisticas
         rdo = oWS.MantenerSesionActiva_IP_IM(Me.DataContext.CodigoIM, comprobarip())
 
         If rdo <> "OK" AndAlso Me.DataContext.abiertoLogin = False Then
-            Dim oView As Main = CType(Me.DataContext.view, Main)
+            Dim oView As n = CType(Me.DataContext.view, n)
             Dim p_value As Integer
             p_value = oView.MainTab.SelectedIndex
             Me.DataContext.ChangeWorkFlowlogin(0, p_value)
@@ -119,12 +119,127 @@ Partial Public Class Estadisticas
         ' months are accepted, so each month fills its own cons_m column without mixing years. A
         ' "to" month earlier than the "from" month gives a negative count and passes this check.
         If iMonths >= 12 Then
-            MsgBox(Resources.Strings.periodo_maximo_es_un_año)
+            MsgBox(Aplicacion.Resources.Strings.periodo_maximo_es_un_año)
             Exit Sub
         End If
 
 
         buscarEstadisticas2()
+    End Sub
+    ''' <summary>
+    ''' Asks for the consumption (code 202) and service (code 203) statistics of the chosen months,
+    ''' then fills the grid at level 1, one line chart per family group with its checkboxes, and the
+    ''' pie charts with their totals. Service errors are shown as a message.
+    ''' </summary>
+    Private Sub buscarEstadisticas2()
+        Try
+            Dim id As Integer = -9
+            Dim oRespuesta As ValriRia.clsRespuestaEstadisticas = Nothing
+            Dim oDatos As New ClassLibraryAlroza.EntidadesAlroza.clsDatosObtenerFacturasIM
+            With oDatos
+                .sClienteManager = Me.DataContext.CodigoIM
+                .org_ventas = Me.DataContext.organizacionIM
+                .sCanal = Me.DataContext.canalIM
+                .sSector = Me.DataContext.sectorIM
+                .dFechaInicio = Me.DataContext.FECHA_REC2_LOW
+                .dFechaFin = Me.DataContext.FECHA_REC2_HI
+                .sIP = comprobarip()
+                .sIdioma = "ES"
+            End With
+            AbrirVentanaEspera(Enumeraciones.eServicios.eGalleRenBuscarEstadisticas, Aplicacion.Resources.Strings.ventana_espera_esperar, _
+                               id, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, oRespuesta, oDatos)
+            AbrirVentanaEspera(Enumeraciones.eServicios.eGalleRenBuscarEstadisticasServicio, Aplicacion.Resources.Strings.ventana_espera_esperar, _
+                               id, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, EstadisticasServicio, oDatos)
+
+            ' Grid: the level tree of the consumption, shown at level 1.
+            PreparaLLista(oRespuesta.LISTACONSUMOS, oLListaPreparada)
+            PresentaNivel1()
+
+            ' Line charts: the progressive and the single-vision families of the consumption, and
+            ' every supplement family.
+            Dim oTitulos As List(Of String) = Nothing
+            Me.DataContext.ListaListasGraficosProgresivos = PintaLineas(oRespuesta.LISTACONSUMOS, "PROGRES", barChartProgresivos, stkProgresivos, AddressOf ClicaCBXProgres, oTitulos)
+            Me.DataContext.titulosProgresivos = oTitulos
+            Me.DataContext.ListaListasGraficosMonofocales = PintaLineas(oRespuesta.LISTACONSUMOS, "MONOFOC", barChartMonofocales, stkMonofocales, AddressOf ClicaCBXMonos, oTitulos)
+            Me.DataContext.titulosMonofocales = oTitulos
+            Me.DataContext.ListaListasGraficosSuplementos = PintaLineas(oRespuesta.LISTASUPLEMENTOS, "", barChartSuplementos, stkSuplementos, AddressOf ClicaCBXSuplem, oTitulos)
+            Me.DataContext.titulosSuplementos = oTitulos
+            Dim oTotal As Object = Nothing
+            buscaValoresLineaSuplementos("", oTotal, oRespuesta.LISTACONSUMOS, 1, "")
+            Me.DataContext.ListaValoresLinea = oTotal
+
+            ' Pies: pieces per level-1 family and the share of each order mode.
+            Dim oFamilias As New List(Of KeyValuePair(Of String, Double))
+            For Each oGrupo In oRespuesta.LISTACONSUMOS.GroupBy(Function(f) quitaParentesis("" & f.IM_NIVEL1))
+                oFamilias.Add(New KeyValuePair(Of String, Double)(oGrupo.Key, oGrupo.Sum(Function(f) Val("0" & f.PZA_MES))))
+            Next
+            PintaTarta(pieChart, oFamilias)
+            Dim oModos As New List(Of KeyValuePair(Of String, Double))
+            If oRespuesta.LISTAMODOPEDIDO IsNot Nothing Then
+                For Each oModo In oRespuesta.LISTAMODOPEDIDO
+                    oModos.Add(New KeyValuePair(Of String, Double)(oModo.BSARK, Val(oModo.PORCENTAJE)))
+                Next
+            End If
+            PintaTarta(pieChartPedidos, oModos)
+            txt_devoluciones.Text = Aplicacion.Resources.Strings.devoluciones & ": " & oRespuesta.DEVOLUCIONES
+
+            ' Service: orders served from stock and from the laboratory, in time and late.
+            Dim oServicio = If(EstadisticasServicio.LISTASERVICIO, New ValriRia.cls_ZES_STATISTICS_SERV() {})
+            Dim dCumplePack As Double = oServicio.Sum(Function(f) Val("0" & f.CUMPLE_PACK))
+            Dim dDemorasPack As Double = oServicio.Sum(Function(f) Val("0" & f.DEMORAS_PACK))
+            Dim dCumpleLab As Double = oServicio.Sum(Function(f) Val("0" & f.CUMPLE_LAB))
+            Dim dDemorasLab As Double = oServicio.Sum(Function(f) Val("0" & f.DEMORAS_LAB))
+            txt_pedido_stock.Text = Aplicacion.Resources.Strings.stock & ": " & oServicio.Sum(Function(f) Val("0" & f.SERVICIO_PACK))
+            txt_en_plazo_stock.Text = "En plazo: " & dCumplePack
+            txt_con_demora_stock.Text = "Con demora: " & dDemorasPack
+            txt_pedidos_lab.Text = "Laboratorio: " & oServicio.Sum(Function(f) Val("0" & f.SERVICIO_LAB))
+            txt_en_plazo_lab.Text = "En plazo: " & dCumpleLab
+            txt_con_demora_lab.Text = "Con demora: " & dDemorasLab
+            PintaTarta(pieChartStock, New List(Of KeyValuePair(Of String, Double)) From {
+                New KeyValuePair(Of String, Double)("En plazo", dCumplePack), New KeyValuePair(Of String, Double)("Con demora", dDemorasPack)})
+            PintaTarta(pieChartLab, New List(Of KeyValuePair(Of String, Double)) From {
+                New KeyValuePair(Of String, Double)("En plazo", dCumpleLab), New KeyValuePair(Of String, Double)("Con demora", dDemorasLab)})
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+    End Sub
+    ''' <summary>
+    ''' One line series, each with a checkbox that shows or hides it, per level-2 and level-3 group
+    ''' of the level-1 families whose description contains sFamilia (every family when empty).
+    ''' Returns the lists drawn and their titles.
+    ''' </summary>
+    Private Function PintaLineas(oLista() As cls_ZES_STATISTICS_BILL, sFamilia As String, oChart As Chart, oStk As StackPanel, oClick As RoutedEventHandler, ByRef oTitulos As List(Of String)) As List(Of List(Of KeyValuePair(Of String, Short)))
+        Dim oListas As New List(Of List(Of KeyValuePair(Of String, Short)))
+        oTitulos = New List(Of String)
+        oChart.Series.Clear()
+        oStk.Children.Clear()
+        If oLista Is Nothing Then Return oListas
+        ' fesResum reads the month points from LISTACONSUMOS, so this list stands there.
+        Dim oRespuesta As New ValriRia.clsRespuestaEstadisticas With {.LISTACONSUMOS = oLista}
+        For Each sFamilia1 As String In oLista.Where(Function(f) quitaParentesis("" & f.IM_NIVEL1).ToUpper.Contains(sFamilia)).Select(Function(f) Left(f.IM_NIVEL1, 3)).Distinct.ToList
+            fesResum(oLista, oRespuesta, "", Nothing, sFamilia1, "", "", Nothing, oListas, oTitulos)
+        Next
+        For i As Integer = 0 To oListas.Count - 1
+            Dim oSerie As New LineSeries
+            oSerie.Title = oTitulos(i)
+            oSerie.DependentValuePath = "Value"
+            oSerie.IndependentValuePath = "Key"
+            oSerie.ItemsSource = oListas(i)
+            oSerie.DataPointStyle = CreaToolTipLinea(oSerie, i)
+            oChart.Series.Add(oSerie)
+            Dim ocbx As New CheckBox With {.Content = oTitulos(i), .IsChecked = True, .Foreground = retornaColor(i)}
+            AddHandler ocbx.Click, oClick
+            oStk.Children.Add(ocbx)
+        Next
+        Return oListas
+    End Function
+    Private Sub PintaTarta(oChart As Chart, oValores As List(Of KeyValuePair(Of String, Double)))
+        oChart.Series.Clear()
+        Dim oSerie As New PieSeries
+        oSerie.DependentValuePath = "Value"
+        oSerie.IndependentValuePath = "Key"
+        oSerie.ItemsSource = oValores
+        oChart.Series.Add(oSerie)
     End Sub
     Private Sub PresentaNivel1()
         PresentaNivel("1")
@@ -652,7 +767,7 @@ Partial Public Class Estadisticas
     ''' level, because each change starts a new series. familia_2 and familia_3 are ByVal, so the
     ''' caller's values stay untouched.
     ''' </summary>
-    Private Function fesResum(oListaCONSUMOS, oRespuesta, AnyMes As String, oKVP2, familia_1 As String, familia_2 As String, familia_3 As String, oLista, ByRef oListaListas, ByRef oListaTitulos) As Boolean
+    Private Function fesResum(oListaCONSUMOS As Object, oRespuesta As Object, AnyMes As String, oKVP2 As Object, familia_1 As String, familia_2 As String, familia_3 As String, oLista As Object, ByRef oListaListas As Object, ByRef oListaTitulos As Object) As Boolean
         Dim fila1
         For Each fila1 In oListaCONSUMOS
             If Left(fila1.IM_NIVEL1, 3) <> familia_1 Then

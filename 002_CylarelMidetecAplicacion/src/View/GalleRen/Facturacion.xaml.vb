@@ -227,7 +227,7 @@ Namespace View.GalleRen
             If Result <> "OK" Then
                 If Me.DataContext.abiertoLogin = False Then
                     Dim pos As Integer
-                    Dim vistaavion As VistaPrincipal = Me.DataContext.view
+                    Dim vistaavion As n = Me.DataContext.view
                     ' The current tab index is passed along with the switch to login.
                     pos = vistaavion.MainTab.SelectedIndex()
                     Me.DataContext.ChangeWorkFlowlogin(0, pos)

@@ -89,7 +89,7 @@ Namespace View.GalleRen
             sRta = oWS.MantenerSesionActiva_IP_IM(DataContext.CodigoIM, Modulos.Utilidades.comprobarip())
             If sRta <> "OK" Then
                 If DataContext.abiertoLogin = False Then
-                    Dim view As Ventanamain = DataContext.view
+                    Dim view As n = DataContext.view
                     Dim tabActual As Integer = view.MainTab.SelectedIndex()
                     DataContext.ChangeWorkFlowlogin(Constantes.Modulos.GalleRen, tabActual)
                 End If

@@ -94,7 +94,10 @@ Namespace View.Inicio
             Dim mdLocator As ModelLocator
             If ModelLocator.GetInstance.Cliente.TIPO = "0" Then
                 Try
-
+                    ' Search errors are ignored so the home screen still loads.
+                    Utilidades.BuscamosPedidos()
+                    ' The search replaces PedidosListaInicio, so the recent-orders grid reads it again.
+                    DataContext.OnPropertyChanged("Model")
                 Catch ex As Exception
                 End Try
             End If
@@ -102,7 +105,7 @@ Namespace View.Inicio
             ' ShowDialog blocks Loaded until the pop-up is closed. noticiaEmergente is not cleared
             ' here, so the pop-up appears on every visible Loaded while it is set.
             If ModelLocator.GetInstance().AreaVenta.noticiaEmergente IsNot Nothing Then
-                Dim noticia As ValuePair
+                Dim noticia As ClassLibraryAlroza.EntidadesAlroza.ValuePair
                 noticia = ModelLocator.GetInstance().AreaVenta.noticiaEmergente
                 Dim nepv As New NoticiaEmergenteView
                 nepv.txtTituloNoticia.Text = noticia.id
@@ -391,6 +394,16 @@ Namespace View.Inicio
 
         End Sub
 
+
+        ''' <summary>
+        ''' Every banner change navigates the frame again. Dropping the back entry keeps the
+        ''' journal from growing while the session lasts.
+        ''' </summary>
+        Private Sub inicio_LoadCompleted(ByVal sender As Object, ByVal e As System.Windows.Navigation.NavigationEventArgs)
+            If inicio22.NavigationService IsNot Nothing AndAlso inicio22.CanGoBack Then
+                inicio22.NavigationService.RemoveBackEntry()
+            End If
+        End Sub
 
         Private Sub inicio_Loaded(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
             ' This runs the first banner scan at once, on the UI thread, instead of waiting a full

@@ -498,7 +498,7 @@ Namespace View.LorsaRex
                 Dim ThreadVentanaEspera As New System.Threading.Thread(AddressOf CreaVentanaEspera)
                 Try
                     With ThreadVentanaEspera
-                        .SetApartmentState(Threading.ApartmentState.STA)
+                        .SetApartmentState(System.Threading.ApartmentState.STA)
                         .IsBackground = True
                         .Start()
                     End With
@@ -569,8 +569,8 @@ Namespace View.LorsaRex
             End If
         End Sub
         Private Sub CreaVentanaEspera()
-            Threading.Thread.CurrentThread.CurrentCulture = ModelLocator.GetInstance.ci
-            Threading.Thread.CurrentThread.CurrentUICulture = ModelLocator.GetInstance.ci
+            System.Threading.Thread.CurrentThread.CurrentCulture = ModelLocator.GetInstance.ci
+            System.Threading.Thread.CurrentThread.CurrentUICulture = ModelLocator.GetInstance.ci
 
             Try
                 Dim sTextoEspera As String = Aplicacion.Resources.Strings.aviso_espera

@@ -393,7 +393,7 @@ Namespace View.LorsaRex
             ' Clients whose JERARQUIA_L is CYSABEX send a one-byte zero array instead of the logo.
             ' For the others, a failed read of logoOptica.jpg ends the send with no message here.
             If (ModelLocator.GetInstance.AreaVenta.datosCliente.JERARQUIA_L <> "CYSABEX") Then
-                Dim oResultado As New clsRespuesta
+                Dim oResultado As New Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza.clsRespuesta
                 oResultado = Modulos.Utilidades.LeeFichero(sDirectorio2, sFicheroACargar, imagenLogoSByte)
                 If oResultado.iRetorno <> 0 Then
                     Return
@@ -406,10 +406,10 @@ Namespace View.LorsaRex
             ' The wait dialog runs on its own STA thread because WPF windows need STA and this
             ' thread stays blocked in the web call below. As a background thread it cannot keep
             ' the process alive.
-            Dim thr As New Threading.Thread(AddressOf CreaVentanaEspera)
+            Dim thr As New System.Threading.Thread(AddressOf CreaVentanaEspera)
             Try
 
-                thr.SetApartmentState(Threading.ApartmentState.STA)
+                thr.SetApartmentState(System.Threading.ApartmentState.STA)
                 thr.IsBackground = True
                 thr.Start()
             Catch ex As Exception
@@ -633,10 +633,10 @@ Namespace View.LorsaRex
                 Modulos.Utilidades.GuardaValorEnConfig("UltimaCarpetaMedicare", sDirecotioImagenes)
 
 
-                Dim thr As New Threading.Thread(AddressOf CreaVentanaEspera)
+                Dim thr As New System.Threading.Thread(AddressOf CreaVentanaEspera)
                 Try
 
-                    thr.SetApartmentState(Threading.ApartmentState.STA)
+                    thr.SetApartmentState(System.Threading.ApartmentState.STA)
                     thr.IsBackground = True
                     thr.Start()
                 Catch ex As Exception

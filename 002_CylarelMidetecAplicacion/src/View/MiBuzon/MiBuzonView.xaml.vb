@@ -33,13 +33,13 @@ Partial Public Class MiBuzonView
         Dim iRes As Integer
         Dim csError As String = ""
         Try
-            Modulos.Utilidades.AbrirVentanaEspera(150, Resources.Strings.ventana_espera_guardar_configuracion, iRes, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
+            Modulos.Utilidades.AbrirVentanaEspera(150, Aplicacion.Resources.Strings.ventana_espera_guardar_configuracion, iRes, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
 
             ' Any nonzero result counts as failure. Only zero shows the success message.
             If iRes <> 0 Then
-                MsgBox(Resources.Strings.error_guardando_datos_configuracion, MsgBoxStyle.Exclamation, Resources.Strings.alroza)
+                MsgBox(Aplicacion.Resources.Strings.error_guardando_datos_configuracion, MsgBoxStyle.Exclamation, Aplicacion.Resources.Strings.alroza)
             Else
-                MsgBox(Resources.Strings.configuracion_guardada_correctamente, MsgBoxStyle.Information, Resources.Strings.alroza)
+                MsgBox(Aplicacion.Resources.Strings.configuracion_guardada_correctamente, MsgBoxStyle.Information, Aplicacion.Resources.Strings.alroza)
             End If
         Catch ex As Exception
             ' The error is logged under "GuardarConfiguracion" and then rethrown, so the click

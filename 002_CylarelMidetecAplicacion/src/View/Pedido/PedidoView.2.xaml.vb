@@ -118,7 +118,7 @@ Partial Public Class PedidoView
                 Utilidades.AdjudicaEstilGuiaPromos()
                 Utilidades.CreaColorSegundaRecetaActivat()
 
-                DataContext.TextoChkSoloPromos = Resources.Strings.primera_pareja
+                DataContext.TextoChkSoloPromos = My.Resources.Strings.primera_pareja
                 DataContext.ReCalculaListaLentes("D")
                 DataContext.ReCalculaListaLentes("I")
                 ModelLocator.GetInstance.pedido = DataContext.pedido

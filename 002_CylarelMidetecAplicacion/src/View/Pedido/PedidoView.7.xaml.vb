@@ -178,22 +178,6 @@ Namespace View.Pedido
 
 #End Region
 
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Public Sub InitializeComponent()
-            If _contentLoaded Then
-                Return
-            End If
-            _contentLoaded = True
-            Dim oUri As New System.Uri("/Alroza;component/view/pedido/pedidoview.xaml", System.UriKind.Relative)
-            System.Windows.Application.LoadComponent(Me, oUri)
-        End Sub
-
-        <System.Diagnostics.DebuggerNonUserCode()>
-        Friend Function _CreateDelegate(delegateType As System.Type, handler As String) As System.Delegate
-            ' Binds a handler to this instance by method name.
-            Return System.Delegate.CreateDelegate(delegateType, Me, handler)
-        End Function
-
     End Class
 
 End Namespace

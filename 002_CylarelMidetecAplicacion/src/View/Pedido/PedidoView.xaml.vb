@@ -32,52 +32,6 @@ Namespace View.Pedido
 Partial Public Class PedidoView
     Inherits System.Windows.Controls.UserControl
 
-    Friend WithEvents contenedor As System.Windows.Controls.Canvas
-    Friend WithEvents tabNavegacion As System.Windows.Controls.TabControl
-    Friend WithEvents ftab As System.Windows.Controls.TabItem
-    Friend WithEvents frmDatosBasicos As Cylarel.Midetec.Aplicacion.View.Pedido.DatosBasicos.DatosBasicosView
-    Friend WithEvents tabFormasyEspesores As System.Windows.Controls.TabItem
-    Friend WithEvents frmFormasyEspesores As Cylarel.Midetec.Aplicacion.View.Pedido.FormasEspesores.FormasEspesoresView
-    Friend WithEvents TabBlankRange As System.Windows.Controls.TabItem
-    Friend WithEvents tabClipsSegundaGafa As System.Windows.Controls.TabItem
-    Friend WithEvents frmClipsSegundaGafa As Cylarel.Midetec.Aplicacion.View.Pedido.FormasEspesores.ClipsSegundaGafaView
-    Friend WithEvents stkBotons As System.Windows.Controls.StackPanel
-    Friend WithEvents NumStepper_para_estilo As Cylarel.Midetec.Aplicacion.Componentes.NumericStepper
-    Friend WithEvents NumStepper_para_estilo_Error As Cylarel.Midetec.Aplicacion.Componentes.NumericStepperError
-    Friend WithEvents TXT_para_estilo As System.Windows.Controls.TextBox
-    Friend WithEvents TXT_para_estilo_Error As System.Windows.Controls.TextBox
-    Friend WithEvents ComboBox_para_estilo As System.Windows.Controls.ComboBox
-    Friend WithEvents ComboBox_para_estilo_Error As System.Windows.Controls.ComboBox
-    Friend WithEvents AutoComboBox_para_estilo As System.Windows.Controls.ComboBox
-    Friend WithEvents AutoComboBox_para_estilo_Error As System.Windows.Controls.ComboBox
-    Friend WithEvents stkPedidoRapido As System.Windows.Controls.StackPanel
-    Friend WithEvents rdbPedidoRapido As System.Windows.Controls.RadioButton
-    Friend WithEvents rdbPedidoClasico As System.Windows.Controls.RadioButton
-    Friend WithEvents btnInfoPedidoRapido As System.Windows.Controls.Button
-    Friend WithEvents stckCesta As System.Windows.Controls.StackPanel
-    Friend WithEvents btnEditarCesta As System.Windows.Controls.Button
-    Friend WithEvents btnVerCesta As System.Windows.Controls.Button
-    Friend WithEvents btnAnadirCesta As System.Windows.Controls.Button
-    Friend WithEvents btnEnviarRapido As System.Windows.Controls.Button
-    Friend WithEvents stkEnviarPedido As System.Windows.Controls.StackPanel
-    Friend WithEvents btnEnviar As System.Windows.Controls.Button
-    Friend WithEvents btnAnadirEncargo As System.Windows.Controls.Button
-    Friend WithEvents btnEnviarRevision As System.Windows.Controls.Button
-    Friend WithEvents btnGuardarReceta As System.Windows.Controls.Button
-    Friend WithEvents btnImprimir As System.Windows.Controls.Button
-    Friend WithEvents btnCancelar As System.Windows.Controls.Button
-    Friend WithEvents btnVolver As System.Windows.Controls.Button
-    Friend WithEvents btnDuplicar As System.Windows.Controls.Button
-    Friend WithEvents btnImpresion As System.Windows.Controls.Button
-    Friend WithEvents viewCesta As System.Windows.Controls.Expander
-    Friend WithEvents txtAceptaciónCondiciones As System.Windows.Controls.TextBlock
-    Friend WithEvents dtgCestaPedidos As Microsoft.Windows.Controls.DataGrid
-    Friend WithEvents rodagira As Microsoft.Windows.Controls.DataGridTemplateColumn
-    Friend WithEvents ColumnaInformacion As Microsoft.Windows.Controls.DataGridTemplateColumn
-    Friend WithEvents ColumnaPapelera As Microsoft.Windows.Controls.DataGridTemplateColumn
-    Friend WithEvents ColumnaRecalcular As Microsoft.Windows.Controls.DataGridTemplateColumn
-    Friend WithEvents viewAlert As System.Windows.Controls.Expander
-    Friend WithEvents btnVerCesta2 As System.Windows.Controls.Button
 
     ''' <summary>
     ''' Sends the order only when it has no order number yet. Error marking and the reward step

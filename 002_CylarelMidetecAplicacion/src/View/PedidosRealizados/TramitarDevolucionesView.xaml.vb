@@ -22,6 +22,8 @@ Namespace View.PedidosRealizados
         Private Sub TramitarDevolucionesView_Loaded(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
             ' The argument is True only while the grid has no rows.
             Utilidades.IniciamosDevolucionesListaBusqueda(dtgBuscarPedidos.Items.Count <= 0)
+            ' The basket may have been replaced since the grid last read it.
+            If DataContext IsNot Nothing Then DataContext.OnPropertyChanged("Model")
 
             ' Customer types "1" and "2" may not delete returns, so the bin column is hidden for
             ' them.
@@ -188,8 +190,8 @@ Namespace View.PedidosRealizados
                     .Close()
                 End With
                 oPopUpMsg = Nothing
-                ' The grid is refreshed only when something was actually removed.
-                dtgBuscarPedidos.Items.Refresh()
+                ' The basket is a new list now: the grid, bound through Model, reads it again.
+                DataContext.OnPropertyChanged("Model")
             End If
 
         End Function

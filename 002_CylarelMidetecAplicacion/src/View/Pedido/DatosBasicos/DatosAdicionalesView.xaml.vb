@@ -208,9 +208,9 @@ Public Class DatosAdicionalesView
             ' The configuration writes decimals with "."; it is swapped for the current culture's
             ' separator before parsing. Example: under a culture with a comma separator, "0.25"
             ' becomes "0,25" and parses to 0.25. A missing or non-numeric value throws here.
-            .MinValue = Decimal.Parse(caracteristicas.VALOR_DESDE.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
-            .MaxValue = Decimal.Parse(caracteristicas.VALOR_HASTA.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
-            .StepValue = Decimal.Parse(caracteristicas.STEP.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+            .MinValue = Decimal.Parse(caracteristicas.VALOR_DESDE.Replace(".", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+            .MaxValue = Decimal.Parse(caracteristicas.VALOR_HASTA.Replace(".", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
+            .StepValue = Decimal.Parse(caracteristicas.STEP.Replace(".", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator))
             .Margin = New Thickness(0, 0, 0, 4)
             .VerticalAlignment = Windows.VerticalAlignment.Center
             .sNombreVariable = caracteristicas.NOM_PARAM

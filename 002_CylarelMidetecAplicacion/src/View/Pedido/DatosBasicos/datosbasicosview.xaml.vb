@@ -143,6 +143,25 @@ Partial Public Class DatosBasicosView
         AddHandler datosbasicos3.LoadCompleted, AddressOf datosbasicos3_LoadCompleted
     End Sub
 
+    ''' <summary>
+    ''' Each banner rotation navigates its frame again; the pages already shown are dropped from
+    ''' the frame's history.
+    ''' </summary>
+    Private Sub datosbasicos1_LoadCompleted(ByVal sender As Object, ByVal e As System.Windows.Navigation.NavigationEventArgs)
+        QuitaHistorial(datosbasicos1)
+    End Sub
+    Private Sub datosbasicos2_LoadCompleted(ByVal sender As Object, ByVal e As System.Windows.Navigation.NavigationEventArgs)
+        QuitaHistorial(datosbasicos2)
+    End Sub
+    Private Sub datosbasicos3_LoadCompleted(ByVal sender As Object, ByVal e As System.Windows.Navigation.NavigationEventArgs)
+        QuitaHistorial(datosbasicos3)
+    End Sub
+    Private Sub QuitaHistorial(ByVal oFrame As Frame)
+        While oFrame.CanGoBack
+            oFrame.RemoveBackEntry()
+        End While
+    End Sub
+
     Private Sub DatosBasicosView_Loaded(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles MyBase.Loaded
 
         If ModelLocator.GetInstance.AreaVenta.datosCliente.ORGANIZACION_VENTAS = "0804" Then

@@ -62,7 +62,7 @@ Public Class EntraDestinatarioRapidoView
                                                   Utilidades.TokenRegistro(CDate(Me.DataContext.dHoraRegistroEntradaPantallaRealizarPedido)),
                                             "REALIZAR PEDIDO", CDate(Me.DataContext.dHoraInicioRegistro), Now,
                                             "ENVIAR PEDIDO REVISION PASO1", "Paso1View.xaml.vb", "", "", "",
-                                            CABFRM_ORIGEN_DATOS, PRECALIBRADO, FOCO_MATERIAL, sMensError, Me.DataContext.Pedido.VBELN, "", IIf(Me.DataContext.Pedido.CABIN.OBSERV.Contains("==REPOSICION COLOR=="), "==REPOSICION COLOR==", ""))
+                                            CABFRM_ORIGEN_DATOS, PRECALIBRADO, FOCO_MATERIAL, sMensError, Me.DataContext.Pedido.VBELN, IIf(Me.DataContext.Pedido.CABIN.OBSERV.Contains("==REPOSICION COLOR=="), "==REPOSICION COLOR==", ""))
                 End If
 
                 ' Cleared only after logging succeeds; if anything above throws, the next Loaded

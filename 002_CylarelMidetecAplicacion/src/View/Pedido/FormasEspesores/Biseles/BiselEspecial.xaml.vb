@@ -177,11 +177,11 @@ Public Class BiselEspecial
     Private Sub Guardar_click()
         If String.IsNullOrEmpty(DataContext.Pedido.BISEL_ESPECIAL.NOMBRE) Then
             Dim popup As New Comun.PopUpInputBox
-            popup.txtAyudaEntrar.Text = Resources.Strings.debes_dar_nombre_a_bisel
-            popup.txtPideEntrar.Text = Resources.Strings.nombre
+            popup.txtAyudaEntrar.Text = My.Resources.Strings.debes_dar_nombre_a_bisel
+            popup.txtPideEntrar.Text = My.Resources.Strings.nombre
             popup.ShowDialog()
             If String.IsNullOrEmpty(popup.txtAEntrar.Text) Then
-                MsgBox(Resources.Strings.nombre_no_puede_estar_vacio)
+                MsgBox(My.Resources.Strings.nombre_no_puede_estar_vacio)
                 Exit Sub
             End If
         End If
@@ -190,18 +190,18 @@ Public Class BiselEspecial
 
     Private Sub GuardarComo_click()
         Dim popup As New Comun.PopUpInputBox
-        popup.txtAyudaEntrar.Text = Resources.Strings.nombre_nuevo_bisel
-        popup.txtPideEntrar.Text = Resources.Strings.nombre
+        popup.txtAyudaEntrar.Text = My.Resources.Strings.nombre_nuevo_bisel
+        popup.txtPideEntrar.Text = My.Resources.Strings.nombre
         popup.ShowDialog()
         If String.IsNullOrEmpty(popup.txtAEntrar.Text) Then
-            MsgBox(Resources.Strings.nombre_no_puede_estar_vacio)
+            MsgBox(My.Resources.Strings.nombre_no_puede_estar_vacio)
             Exit Sub
         End If
         Me.DialogResult = True
     End Sub
     Private Sub Eliminar_click()
         Dim respuesta As MsgBoxResult
-        respuesta = MsgBox(Resources.Strings.aviso_estas_seguro_eliminar_bisel)
+        respuesta = MsgBox(My.Resources.Strings.aviso_estas_seguro_eliminar_bisel)
         ' Yes and Ok both count as confirmation, whichever button style the prompt uses.
         If respuesta = MsgBoxResult.Yes Or respuesta = MsgBoxResult.Ok Then
             Me.DialogResult = True

@@ -20,7 +20,7 @@ Namespace View.Pedido.FormasEspesores.Formas
 
         End Sub
         Private Sub btnDefinirMonturaBasica_click()
-            Dim pop As New View.PopUpMonturaBasica
+            Dim pop As New View.Pedido.FormasEspesores.Formas.PopUpMonturaBasica
 
             ' The popup shares this view's DataContext, so its edits change the same order data.
             pop.DataContext = Me.DataContext

@@ -68,7 +68,7 @@ Partial Public Class FormaRemotas
 
     Private Sub ImportarFichero(sender As Object, e As RoutedEventArgs)
         ' Import always uses the first tracer, with no choice offered.
-        Dim trazador As DTO.INFO_AGENTESTRAZADOR = DAO.TrazadorDAO.getPrimerTrazador
+        Dim trazador As INFO_AGENTESTRAZADOR = DAO.TrazadorDAO.getPrimerTrazador
         Dim lecturas As New List(Of ClassLibraryAlroza.EntidadesAlroza.clsLecturasTrazador)
         Dim msgError As String = ""
         Dim tiempoEntrada As DateTime = Now
@@ -79,7 +79,7 @@ Partial Public Class FormaRemotas
         If (Not String.IsNullOrEmpty(trazador.DIRECCION)) Then
             resultado = Servicios.ServicioAgenteTrazador.ImportarFormaDesdeFichero(trazador, lecturas, "", msgError)
         Else
-            MsgBox(Resources.Strings.error_conexion_agente_trazador)
+            MsgBox(My.Resources.Strings.error_conexion_agente_trazador)
         End If
         If (resultado = Modulos.Enumeraciones.eErrores.enumOK) Then
             ' An OK result can still carry a message, and then nothing is loaded.
@@ -87,7 +87,7 @@ Partial Public Class FormaRemotas
                 MsgBox(msgError)
             Else
                 If (lecturas.Count = 0) Then
-                    MsgBox(Resources.Strings.aviso_lecturas_no_cargadas)
+                    MsgBox(My.Resources.Strings.aviso_lecturas_no_cargadas)
                 Else
                     Dim forma As String = ""
                     forma = lecturas(0).JOB
@@ -96,7 +96,7 @@ Partial Public Class FormaRemotas
                     End If
                     Me.DataContext.recuperarLecturas(lecturas)
                     Me.txtFormaElegida.Text = forma
-                    MsgBox(Resources.Strings.aviso_lectura_importada.Replace("{0}", forma))
+                    MsgBox(My.Resources.Strings.aviso_lectura_importada.Replace("{0}", forma))
                 End If
             End If
         End If
@@ -109,7 +109,7 @@ Partial Public Class FormaRemotas
 
     End Sub
     Private Sub CargarUltimaLectura(sender As Object, e As RoutedEventArgs)
-        Dim trazador As DTO.INFO_AGENTESTRAZADOR = DAO.TrazadorDAO.getPrimerTrazador
+        Dim trazador As INFO_AGENTESTRAZADOR = DAO.TrazadorDAO.getPrimerTrazador
         Dim lecturas As New List(Of ClassLibraryAlroza.EntidadesAlroza.clsLecturasTrazador)
         Dim msgError As String = ""
         Dim tiempoEntrada As DateTime = Now
@@ -138,14 +138,14 @@ Partial Public Class FormaRemotas
         If (Not String.IsNullOrEmpty(trazador.DIRECCION)) Then
             resultado = Servicios.ServicioAgenteTrazador.CargarUltimaLectura(trazador, lecturas)
         Else
-            MsgBox(Resources.Strings.error_conexion_agente_trazador)
+            MsgBox(My.Resources.Strings.error_conexion_agente_trazador)
         End If
         If (resultado = Modulos.Enumeraciones.eErrores.enumOK) Then
             If (Not String.IsNullOrEmpty(msgError)) Then
                 MsgBox(msgError)
             Else
                 If (lecturas.Count = 0) Then
-                    MsgBox(Resources.Strings.aviso_lecturas_no_cargadas)
+                    MsgBox(My.Resources.Strings.aviso_lecturas_no_cargadas)
                 Else
                     Me.DataContext.recuperarLecturas(lecturas)
                     Dim forma As String = ""
@@ -155,7 +155,7 @@ Partial Public Class FormaRemotas
                     End If
                     Me.txtFormaElegida.Text = forma
                     Dim msg As String = ""
-                    msg = Resources.Strings.aviso_lectura_cargada.Replace("{0}", forma)
+                    msg = My.Resources.Strings.aviso_lectura_cargada.Replace("{0}", forma)
                     Dim numTrazadores As Integer = 0
                     ' Any failure here only leaves the tracer details out of the message.
                     Try
@@ -163,7 +163,7 @@ Partial Public Class FormaRemotas
                         If (numTrazadores > 1) Then
                             ' The tracer name and address are added only with several tracers, so
                             ' the user knows which one was read.
-                            msg = msg & vbCr & vbCr & " (" & Resources.Strings.trazador.ToUpper & ": " & trazador.NOMBRE_TRAZADOR & ", " & trazador.DIRECCION & ")"
+                            msg = msg & vbCr & vbCr & " (" & My.Resources.Strings.trazador.ToUpper & ": " & trazador.NOMBRE_TRAZADOR & ", " & trazador.DIRECCION & ")"
                         End If
                     Catch ex As Exception
                     End Try
@@ -191,6 +191,31 @@ Partial Public Class FormaRemotas
 
     End Sub
 
+
+    ''' <summary>
+    ''' btnAnadirMontura: picks the frame that goes with the remote tracing (PopUpBRSegundaGafa);
+    ''' on Continuar it becomes the order's MonturaAdicional.
+    ''' </summary>
+    Public Sub AbrirVentanaSegundaGafa()
+        Dim oPopUp As New PopUpBRSegundaGafa
+        oPopUp.DataContext = Me.DataContext
+        oPopUp.Owner = Window.GetWindow(Me)
+        If oPopUp.ShowDialog() = True AndAlso oPopUp.MonturaElegida IsNot Nothing Then
+            With Me.DataContext.pedido.MonturaAdicional
+                .MARCA = oPopUp.MonturaElegida.MARCA
+                .MODELO = oPopUp.MonturaElegida.MODELO
+                .CALIBRE = oPopUp.MonturaElegida.CALIBRE
+                .COLOR_TXT = oPopUp.MonturaElegida.COLOR
+                .PUENTE = oPopUp.MonturaElegida.PUENTE
+                .EAN11 = oPopUp.txtSegundaGafaEAN11.Text
+            End With
+            txtMonturaSeleccionada.Text = oPopUp.MonturaElegida.MARCA & " " & oPopUp.MonturaElegida.MODELO
+            btnEstado.IsEnabled = True
+        End If
+    End Sub
+    Private Sub AbrirVentanaSegundaGafa(sender As Object, e As RoutedEventArgs)
+        AbrirVentanaSegundaGafa()
+    End Sub
 
     Private Sub btnEstado_ToolTipOpening(sender As Object, e As System.Windows.Controls.ToolTipEventArgs)
     End Sub

@@ -47,6 +47,17 @@ Partial Public Class ObtenerFormasScannerView
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Runs the scanner program, which saves its image to _imagenScaneada, and analyses that
+    ''' image. Returns -3 when no image was saved (the scan was cancelled), 0 otherwise.
+    ''' </summary>
+    Public Function commitScann() As Integer
+        selectScan()
+        If Not File.Exists(_imagenScaneada) Then Return -3
+        obtenerFormaDesdeImagen(_imagenScaneada)
+        Return 0
+    End Function
+
     Public Sub reProcessImage()
 
     End Sub

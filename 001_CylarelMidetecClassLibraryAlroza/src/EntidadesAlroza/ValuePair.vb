@@ -1,0 +1,40 @@
+Namespace EntidadesAlroza
+Public Class ValuePair
+
+    Private _id As String
+    Public Property id() As String
+        Get
+            Return _id
+        End Get
+        Set(ByVal value As String)
+            _id = value
+        End Set
+    End Property
+    Private _name As String
+    Public Property name() As String
+        Get
+            Return _name
+        End Get
+        Set(ByVal value As String)
+            _name = value
+        End Set
+    End Property
+    Private _oObjetoACargar As Object
+    Public Property oObjetoACargar() As Object
+        Get
+            Return _oObjetoACargar
+        End Get
+        Set(ByVal value As Object)
+            _oObjetoACargar = value
+        End Set
+    End Property
+    Public Sub New()
+    End Sub
+
+    Public Sub New(ByVal id As String, ByVal name As String)
+        _id = id
+        _name = name
+    End Sub
+
+End Class
+End Namespace

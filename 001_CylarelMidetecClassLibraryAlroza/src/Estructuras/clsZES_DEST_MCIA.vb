@@ -1,0 +1,42 @@
+Namespace Estructuras
+Public Class clsZES_DEST_MCIA
+
+    Private _CLIENTE As String
+    Public Property CLIENTE() As String
+        Get
+            Return _CLIENTE
+        End Get
+        Set(ByVal value As String)
+            _CLIENTE = value
+        End Set
+    End Property
+    Private _NOMBRE As String
+    Public Property NOMBRE() As String
+        Get
+            Return _NOMBRE
+        End Get
+        Set(ByVal value As String)
+            _NOMBRE = value
+        End Set
+    End Property
+    Private _CIUDAD As String
+    Public Property CIUDAD() As String
+        Get
+            Return _CIUDAD
+        End Get
+        Set(ByVal value As String)
+            _CIUDAD = value
+        End Set
+    End Property
+    Private _BUSCA_WEB As String
+    Public Property BUSCA_WEB() As String
+        Get
+            Return _BUSCA_WEB
+        End Get
+        Set(ByVal value As String)
+            _BUSCA_WEB = value
+        End Set
+    End Property
+
+End Class
+End Namespace

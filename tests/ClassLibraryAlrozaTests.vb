@@ -1,0 +1,126 @@
+Imports System.ComponentModel
+Imports NUnit.Framework
+Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
+Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
+
+''' <summary>
+''' The rules of the class library (part 001): customer padding, SAP dates, the resets, the signed
+''' prescription text and the order's views of its lists.
+''' </summary>
+<TestFixture>
+Public Class ClassLibraryAlrozaTests
+
+    <TestCase("12345", "0000012345")>
+    <TestCase("123456789012", "3456789012")>
+    <TestCase("12A", "000000012A")>
+    <TestCase("0", "0")>
+    <TestCase("-5", "-5")>
+    <TestCase("ABC", "ABC")>
+    <TestCase("", "")>
+    Public Sub CLIENTESAP_RellenaADiezDigitosSoloLosNumerosPositivos(ByVal sCliente As String, ByVal sEsperado As String)
+        Assert.AreEqual(sEsperado, New clsOferta With {.CLIENTE = sCliente}.CLIENTESAP)
+        Assert.AreEqual(sEsperado, New clsMonturasLista With {.CLIENTE = sCliente}.CLIENTESAP)
+        Assert.AreEqual(sEsperado, New clsListaZGAFAS With {.CLIENTE = sCliente}.CLIENTESAP)
+    End Sub
+
+    <Test>
+    Public Sub FechasSAP_CadaFormaReescribeLaOtra()
+        Dim oOferta As New clsOferta
+        oOferta.FECHA_OFT = New Date(2024, 3, 7, 15, 30, 0)
+        Assert.AreEqual("20240307", oOferta.FECHA_OFT_SAP)
+
+        oOferta.FECHA_NVA_SAP = "20231231"
+        Assert.AreEqual(New Date(2023, 12, 31), oOferta.FECHA_NVA)
+
+        oOferta.FECHA_NVA_SAP = ""
+        Assert.AreEqual(Date.MinValue, oOferta.FECHA_NVA)
+
+        Assert.Throws(Of ArgumentOutOfRangeException)(Sub() oOferta.FECHA_OFT_SAP = "2024")
+    End Sub
+
+    <Test>
+    Public Sub Oferta_INIT_RestableceAreaDeVentaClienteFechasYRetorno()
+        Dim oOferta As New clsOferta With {.ORG_VENTA = "0100", .CANAL_DIST = "01", .SECTOR = "01", .CLIENTE = "123",
+                                           .TIPO_MONTURA = "M", .TIPO_LLAMADA = "5", .FECHA_OFT_SAP = "20240101"}
+        Dim oRetorno As clsBAPIRET1 = oOferta.oRETURN
+        oRetorno.TYPE = "E"
+        oRetorno.MESSAGE = "error"
+        oOferta.listOFT_LENTES.Add(New clsZOFT_INET_LENTES)
+
+        oOferta.Oferta_INIT()
+
+        Assert.AreEqual("0803", oOferta.ORG_VENTA)
+        Assert.AreEqual("06", oOferta.CANAL_DIST)
+        Assert.AreEqual("03", oOferta.SECTOR)
+        Assert.AreEqual("", oOferta.TIPO_MONTURA)
+        Assert.AreEqual("", oOferta.TIPO_LLAMADA)
+        Assert.AreEqual("", oOferta.CLIENTESAP)
+        ' The text forms are cleared last, so both dates end as String_a_Fecha("").
+        Assert.AreEqual("", oOferta.FECHA_OFT_SAP)
+        Assert.AreEqual(Date.MinValue, oOferta.FECHA_OFT)
+        Assert.AreEqual(Date.MinValue, oOferta.FECHA_NVA)
+        Assert.AreSame(oRetorno, oOferta.oRETURN)
+        Assert.AreEqual("", oRetorno.TYPE)
+        Assert.AreEqual("", oRetorno.MESSAGE)
+        Assert.AreEqual(1, oOferta.listOFT_LENTES.Count)
+    End Sub
+
+    <Test>
+    Public Sub MARCAS_INIT_VaciaTextosYPoneLaClaveACero()
+        Dim oMarca As New clsZES_INET_MARCAS With {.MARCA = "M", .MODELO = "X", .CALIBRE = "52", .PUENTE = "18", .TIPO_MONTURA = "C",
+                                                   .BISEL = "B", .ORIENTACION = "O", .CLAVEMONTURA = 7, .ANCHURABOX = "50", .ALTURABOX = "40",
+                                                   .FLAG_RDMSP = "X", .FLAG_RDMTP = "X", .FLAG_RDMIF = "X", .FLAG_COMPLETO = "X"}
+        oMarca.MARCAS_INIT()
+
+        For Each sValor As String In {oMarca.MARCA, oMarca.MODELO, oMarca.CALIBRE, oMarca.PUENTE, oMarca.TIPO_MONTURA, oMarca.BISEL,
+                                      oMarca.ORIENTACION, oMarca.ANCHURABOX, oMarca.ALTURABOX, oMarca.FLAG_RDMSP, oMarca.FLAG_RDMTP,
+                                      oMarca.FLAG_RDMIF, oMarca.FLAG_COMPLETO}
+            Assert.AreEqual("", sValor)
+        Next
+        Assert.AreEqual(0, oMarca.CLAVEMONTURA)
+    End Sub
+
+    <Test>
+    Public Sub ESFERA_CON_SIGNO_SeparaSignoYValor()
+        Dim oOjo As New clsZES_OJO_INPUT
+        oOjo.ESFERA_CON_SIGNO = "-1.25"
+        Assert.AreEqual("-", oOjo.SIGNO_ESF)
+        Assert.AreEqual("1.25", oOjo.ESFERA)
+
+        oOjo.CILINDRO_CON_SIGNO = "2.00"
+        Assert.AreEqual("+", oOjo.SIGNO_CIL)
+        Assert.AreEqual("+2.00", oOjo.CILINDRO_CON_SIGNO)
+
+        oOjo.ESFERA_CON_SIGNO = ""
+        Assert.AreEqual("", oOjo.SIGNO_ESF)
+        Assert.AreEqual("", oOjo.ESFERA_CON_SIGNO)
+    End Sub
+
+    <Test>
+    Public Sub Pedido_SigueASusListasYAvisaDeLosCambiosDeLosOjos()
+        Dim oPedido As New clsPedido
+        Dim lCambios As New List(Of String)
+        AddHandler oPedido.datosOjoInCambiados, Sub(sender As clsZES_OJO_INPUT, e As PropertyChangedEventArgs) lCambios.Add(sender.ZOJO & e.PropertyName)
+
+        oPedido.ojoInDerecho.ADICION = "2.00"
+        Assert.AreEqual({"DADICION"}, lCambios.ToArray)
+
+        ' A list taken from elsewhere (a saved prescription) becomes the order's eyes.
+        Dim oViejoDerecho As clsZES_OJO_INPUT = oPedido.ojoInDerecho
+        Dim oNuevoDerecho As New clsZES_OJO_INPUT With {.ZOJO = "D"}
+        oPedido.listOJOIN = New List(Of clsZES_OJO_INPUT) From {New clsZES_OJO_INPUT With {.ZOJO = "I"}, oNuevoDerecho}
+        Assert.AreSame(oNuevoDerecho, oPedido.ojoInDerecho)
+        oNuevoDerecho.ESFERA_CON_SIGNO = "-1.00"
+        oViejoDerecho.ADICION = "1.00"
+        Assert.AreEqual({"DADICION", "DESFERA_CON_SIGNO"}, lCambios.ToArray)
+
+        oPedido.listFORMAS.Add(New clsZFORMAS With {.LENTE = "D", .TIPOPUNTOS = "R", .PUNTOS = "0A0B"})
+        oPedido.listFORMAS.Add(New clsZFORMAS With {.LENTE = "I", .TIPOPUNTOS = "S", .PUNTOS = "0C0D"})
+        oPedido.ojoOutDerecho.F1 = "1.5"
+        oPedido.preparaFormas()
+        Assert.AreEqual("0A0B", oPedido.FormaROD)
+        Assert.AreEqual("0C0D", oPedido.FormaSOI)
+        Assert.AreEqual("1.5", oPedido.F1OD)
+    End Sub
+
+End Class

@@ -1,0 +1,128 @@
+Imports NUnit.Framework
+Imports System.IO
+Imports Cylarel.Midetec.Aplicacion.MediatorLib
+Imports Cylarel.Midetec.Aplicacion.Modulos
+Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
+Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
+
+''' <summary>
+''' The application core: the mediator that carries messages between view models, and the
+''' Utilidades rules that touch no WPF type.
+''' </summary>
+<TestFixture()> Public Class CoreTests
+
+    ''' <summary>
+    ''' Stands for a view model: a sink per message, recording what reaches it.
+    ''' </summary>
+    Public Class Colega
+        Public Recibidos As New List(Of String)
+
+        <MediatorMessageSink("ChangeWorkFlow", ParameterType:=GetType(Integer))>
+        Public Sub ChangeWorkFlow(ByVal pWorkFlow As Integer)
+            Recibidos.Add("ChangeWorkFlow " & pWorkFlow)
+        End Sub
+
+        <MediatorMessageSink("BorraPedidoEnCesta", ParameterType:=GetType(String))>
+        Public Sub borraPedidoEnCesta(ByVal TOKEN As String)
+            Recibidos.Add("BorraPedidoEnCesta " & TOKEN)
+        End Sub
+    End Class
+
+    <Test()> Public Sub Mediator_entrega_cada_mensaje_a_su_receptor()
+        Dim mediador As New Mediator
+        Dim vista As New Colega
+        mediador.Register(vista)
+
+        mediador.NotifyColleagues(Of String)("BorraPedidoEnCesta", "T1")
+        ' A message nobody registered is dropped.
+        mediador.NotifyColleagues("RecargaListas", 0)
+
+        Assert.AreEqual({"BorraPedidoEnCesta T1"}, vista.Recibidos.ToArray())
+    End Sub
+
+    <Test()> Public Sub Mediator_guarda_un_solo_receptor_por_mensaje()
+        ' The main window and the MediCare view models all register "ChangeWorkFlow": the last one
+        ' registered receives it.
+        Dim mediador As New Mediator
+        Dim primera As New Colega
+        Dim segunda As New Colega
+        mediador.Register(primera)
+        mediador.Register(segunda)
+
+        mediador.NotifyColleagues("ChangeWorkFlow", 3)
+
+        Assert.IsEmpty(primera.Recibidos)
+        Assert.AreEqual({"ChangeWorkFlow 3"}, segunda.Recibidos.ToArray())
+    End Sub
+
+    <Test()> Public Sub Mediator_entrega_un_enumerado_a_un_receptor_entero()
+        ' The order screen sends WorkItemName.frmListaPedidos to the Integer sink ChangeWorkFlow.
+        Dim mediador As New Mediator
+        Dim vista As New Colega
+        mediador.Register(vista)
+
+        mediador.NotifyColleagues("ChangeWorkFlow", ClassLibraryAlroza.WorkItemName.frmListaPedidos)
+
+        Assert.AreEqual({"ChangeWorkFlow " & CInt(ClassLibraryAlroza.WorkItemName.frmListaPedidos)}, vista.Recibidos.ToArray())
+    End Sub
+
+    <Test()> Public Sub Fechas_de_SAP()
+        Dim fecha As New Date(2023, 11, 5)
+        Assert.AreEqual("20231105", Utilidades.Fecha_a_String(fecha))
+        Assert.AreEqual(fecha, Utilidades.String_a_Fecha("20231105"))
+        Assert.AreEqual(Date.MinValue, Utilidades.String_a_Fecha(""))
+        Assert.AreEqual(New TimeSpan(14, 30, 0), Utilidades.String_a_Hora("14:30").TimeOfDay)
+
+        Dim sep As String = Globalization.DateTimeFormatInfo.CurrentInfo.DateSeparator
+        Assert.AreEqual("05" & sep & "11" & sep & "2023", Utilidades.GetFechaDDMMAAAA("20231105"))
+        ' Dates before 2000 (and empty ones) are shown blank.
+        Assert.AreEqual("", Utilidades.GetFechaDDMMAAAA("19991231"))
+    End Sub
+
+    <Test()> Public Sub Errores_de_SAP()
+        Assert.IsTrue(Utilidades.EsErrorSAP(Enumeraciones.eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_PeriodoValidezExcedidoUsuarioInternet))
+        ' Code 20 asks for a new password and is not an error.
+        Assert.IsFalse(Utilidades.EsErrorSAP(Enumeraciones.eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_DebeReiniciarContraseña))
+        Assert.AreEqual("Error en SAP", Utilidades.GetMensajeErrorSAP(Enumeraciones.eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_PeriodoValidezExcedidoUsuarioInternet))
+    End Sub
+
+    <Test()> Public Sub GZip_de_la_imagen_escaneada()
+        Dim origen As String = Path.GetTempFileName()
+        Dim comprimido As String = origen & ".gzip"
+        Dim salida As String = origen & ".jpg"
+        Dim datos(9999) As Byte
+        For i As Integer = 0 To datos.Length - 1
+            datos(i) = CByte(i Mod 7)
+        Next
+        File.WriteAllBytes(origen, datos)
+
+        Assert.IsTrue(Utilidades.ComprimeImagen(origen, comprimido))
+        Assert.Less(New FileInfo(comprimido).Length, datos.Length)
+        Assert.IsTrue(Utilidades.DescomprimeImagen(comprimido, salida))
+        Assert.AreEqual(datos, File.ReadAllBytes(salida))
+    End Sub
+
+    <Test()> Public Sub DeepCopy_da_una_copia_independiente()
+        Dim original As New clsZRUTAPEDIDOS With {.REF_PEDIDO = "R1", .LENTE = "D", .ANO = 2023}
+
+        Dim copia As clsZRUTAPEDIDOS = Utilidades.deepCopy(original)
+        copia.REF_PEDIDO = "R2"
+
+        Assert.AreEqual("R1", original.REF_PEDIDO)
+        Assert.AreEqual("D", copia.LENTE)
+        Assert.AreEqual(2023, copia.ANO)
+    End Sub
+
+    <Test()> Public Sub Cesta_de_pedidos_se_guarda_y_se_recupera()
+        Dim cesta As New List(Of clsPedidoEnCesta)
+        cesta.Add(New clsPedidoEnCesta With {.TOKEN = "T1", .DescripcionOD = "Lente OD"})
+        cesta.Add(New clsPedidoEnCesta With {.TOKEN = "T2"})
+
+        Dim texto As String = Utilidades.SerializaListaPedidosCesta(cesta)
+        Dim recuperada As List(Of clsPedidoEnCesta) = Utilidades.DesSerializaListaPedidosCesta(texto)
+
+        Assert.AreEqual({"T1", "T2"}, recuperada.Select(Function(p) p.TOKEN).ToArray())
+        Assert.AreEqual("Lente OD", recuperada(0).DescripcionOD)
+    End Sub
+
+End Class

@@ -1,0 +1,188 @@
+Imports NUnit.Framework
+Imports System.IO
+Imports System.Net
+Imports System.Reflection
+Imports Cylarel.Midetec.Aplicacion.Modulos
+Imports Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones
+Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
+Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
+Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
+
+''' <summary>
+''' My orders and returns as the screens reach them: the wait-window codes run ServicioPedidos
+''' against the stand-in lab server (stubs/LabServer), started here on free ports and given two
+''' placed orders of client 10001; and the returns basket the request dialog saves and the main
+''' window reads back.
+''' </summary>
+<TestFixture()> Public Class DevolucionesTests
+
+    Private Const CLIENTE As String = "10001"
+    Private Const PEDIDO_ANULAR As String = "0039000001"
+    Private Const PEDIDO_DEVOLVER As String = "0039000002"
+
+    Private sConfig As String
+    Private oDominio As AppDomain
+
+    ''' <summary>The screens' calls, made in a domain whose configuration points at the server.</summary>
+    Public Class Llamadas
+        Inherits ServiciosTests.LlamadasServicio
+
+        ''' <summary>The session of client 10001, as the sign-in leaves it.</summary>
+        Public Sub New()
+            With Model.ModelLocator.GetInstance()
+                .Cliente = New clsCliente With {.CLIENTE = CLIENTE}
+                .AreaVenta = New clsClienteAreaVenta With {.ORG_VENTA = "1000", .CANAL_DIST = "10", .SECTOR = "00"}
+            End With
+        End Sub
+
+        Private Function Codigo(ByVal oServicios As ServiciosVentanaEspera) As Integer
+            oServicios.Ejecutar()
+            Return oServicios.CODIGO_RETORNO
+        End Function
+
+        ''' <summary>"Buscar" of my orders (code 11): the order numbers listed.</summary>
+        Public Function BuscarPedidos() As String()
+            Utilidades.IniciamosPedidosListaBusqueda(True)
+            Assert.AreEqual(0, Codigo(New ServiciosVentanaEspera(eServicios.ePedidosBusqueda)))
+            Return Model.ModelLocator.GetInstance().PedidosListaBusqueda.listLISTAPEDIDOS.Select(Function(p) p.PEDIDO).ToArray()
+        End Function
+
+        ''' <summary>The bin of my orders: anulability (code 18), then the cancellation (code 17).</summary>
+        Public Function AnularPedido(ByVal sPedido As String) As Integer
+            Dim oConsulta As New ServiciosVentanaEspera(eServicios.ePedidosConsultaAnulabilidad, Pedido:=New clsPedido With {.VBELN = sPedido, .CLIENTE = CLIENTE})
+            Assert.AreEqual(0, Codigo(oConsulta))
+            ' The wait window hands the answered order back to the screen.
+            Dim oPedido As clsPedido = oConsulta.PEDIDO_CARGADO
+            Assert.IsTrue(oPedido.BORRABLE)
+            Dim oFila As New clsZLISTPEDIDOS With {.PEDIDO = sPedido, .KUNNR = CLIENTE}
+            Return Codigo(New ServiciosVentanaEspera(eServicios.ePedidosBorrar, Pedido:=oPedido, oLista:=New List(Of clsZLISTPEDIDOS) From {oFila}))
+        End Function
+
+        ''' <summary>One basket row submitted (code 210): the return offer number.</summary>
+        Public Function CrearDevolucion(ByVal sPedido As String) As String
+            Dim oDevolucion As New clsDevolucion With {.CLIENTE = CLIENTE, .NUMPEDIDO = sPedido, .LENTES = "D", .MOTIVO = "DGA", .OBSERVACIONES = "", .OFERTADEVOLUCION = "", .FECHACLIENTE = Today}
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.eDevolucionesCrear, oObjetoGenerico1:=oDevolucion)
+            Assert.AreEqual(0, Codigo(oServicios), oServicios.MENSAJE_ERROR)
+            Return oDevolucion.OFERTADEVOLUCION
+        End Function
+
+        ''' <summary>The returns search (code 211): the return offer numbers listed.</summary>
+        Public Function BuscarDevoluciones() As String()
+            Utilidades.IniciamosDevolucionesListaBusqueda(True)
+            Assert.AreEqual(0, Codigo(New ServiciosVentanaEspera(eServicios.eDevolucionesBuscar)))
+            Return Model.ModelLocator.GetInstance().DevolucionesListaBusqueda.listDEVOLUCIONES.Select(Function(d) d.OFEDEV).ToArray()
+        End Function
+
+        ''' <summary>Cancelling a listed return (code 212).</summary>
+        Public Function BorrarDevolucion(ByVal sOferta As String) As Integer
+            Return Codigo(New ServiciosVentanaEspera(eServicios.eDevolucionesBorrar, CodigoClienteSAP:=CLIENTE, otrosDatos:=sOferta))
+        End Function
+    End Class
+
+    Private Shared Function PuertoLibre() As Integer
+        Dim oLibre As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        oLibre.Start()
+        Dim iPuerto As Integer = CType(oLibre.LocalEndpoint, IPEndPoint).Port
+        oLibre.Stop()
+        Return iPuerto
+    End Function
+
+    <OneTimeSetUp()> Public Sub Arrancar()
+        Dim sBase As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim iAsmx As Integer = PuertoLibre(), iWcf As Integer = PuertoLibre()
+        Dim oServidor As Assembly = Assembly.LoadFrom(Path.Combine(sBase, "LabServer.exe"))
+        Dim aArgs As String() = {"--asmx", iAsmx.ToString, "--wcf", iWcf.ToString, "--tcp", PuertoLibre().ToString, "--seed", Path.Combine(sBase, "seed.xml")}
+        Dim oHilo As New Threading.Thread(Sub() oServidor.EntryPoint.Invoke(Nothing, New Object() {aArgs})) With {.IsBackground = True}
+        oHilo.Start()
+
+        ' Two orders of the client as the order service keeps them: one placed today, which the lab
+        ' still lets cancel, and one placed yesterday.
+        Dim tStore As Type = oServidor.GetType("LabServer.Store")
+        Dim oPedidos = CType(tStore.GetField("Orders").GetValue(Nothing), List(Of clsPedido))
+        Dim oFechas = CType(tStore.GetField("OrderDates").GetValue(Nothing), Dictionary(Of clsPedido, Date))
+        For Each sPedido As String In {PEDIDO_ANULAR, PEDIDO_DEVOLVER}
+            Dim oPedido As New clsPedido With {.VBELN = sPedido, .CLIENTE = CLIENTE, .YEAR = Today.Year, .REF_PEDIDO = sPedido.TrimStart("0"c), .MODO_FUNCIONAM = "L"}
+            oPedidos.Add(oPedido)
+            oFechas(oPedido) = If(sPedido = PEDIDO_ANULAR, Now, Now.AddDays(-1))
+        Next
+
+        Dim sWcf As String = "http://127.0.0.1:" & iWcf & "/"
+        sConfig = Path.Combine(Path.GetTempPath(), "DevolucionesTests" & iWcf & ".config")
+        File.WriteAllText(sConfig,
+            "<configuration><appSettings>" &
+            "<add key=""UrlWsAlrozaSOAP"" value=""http://127.0.0.1:" & iAsmx & "/WSAlrozaSOAP.asmx"" />" &
+            "<add key=""ServicioTimeout"" value=""1"" /><add key=""CarpetaDatos"" value=""User"" /><add key=""EntornoAppConfig"" value=""PRUEBAS"" />" &
+            "</appSettings><system.serviceModel><client>" &
+            String.Concat({"BorrarPedido", "BuscarAnulPedido", "BuscarPedido"}.Select(Function(s) "<endpoint address=""" & sWcf & "ServRef" & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
+            "</client></system.serviceModel></configuration>")
+
+        ' The server is up once its port answers.
+        For i As Integer = 1 To 50
+            Try
+                Using oSocket As New Sockets.TcpClient("127.0.0.1", iWcf)
+                End Using
+                Exit For
+            Catch ex As Sockets.SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+    End Sub
+
+    <OneTimeTearDown()> Public Sub Parar()
+        File.Delete(sConfig)
+    End Sub
+
+    ''' <summary>
+    ''' A fresh domain for each step: under Mono the first ASMX proxy of a domain leaves it without its
+    ''' WCF endpoints (see ServiciosTests.LlamadasServicio), so the ASMX search and the WCF calls
+    ''' run in domains of their own.
+    ''' </summary>
+    Private Function Nuevas(ByVal bAsmx As Boolean) As Llamadas
+        Descargar()
+        oDominio = AppDomain.CreateDomain("Devoluciones", Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = sConfig})
+        Dim oLlamadas = CType(oDominio.CreateInstanceAndUnwrap(GetType(Llamadas).Assembly.FullName, GetType(Llamadas).FullName), Llamadas)
+        If bAsmx Then oLlamadas.ConservarAppSettings() Else oLlamadas.PrepararContratosWcf()
+        Return oLlamadas
+    End Function
+
+    <TearDown()> Public Sub Descargar()
+        If oDominio IsNot Nothing Then AppDomain.Unload(oDominio)
+        oDominio = Nothing
+    End Sub
+
+    <Test()> Public Sub Pedido_anulado_sale_de_mis_pedidos()
+        Assert.That(Nuevas(True).BuscarPedidos(), Has.Member(PEDIDO_ANULAR))
+        Assert.AreEqual(0, Nuevas(False).AnularPedido(PEDIDO_ANULAR))
+        Assert.That(Nuevas(True).BuscarPedidos(), Has.No.Member(PEDIDO_ANULAR))
+    End Sub
+
+    <Test()> Public Sub Devolucion_se_crea_se_busca_y_se_anula()
+        Dim oLlamadas As Llamadas = Nuevas(False)
+        Dim sOferta As String = oLlamadas.CrearDevolucion(PEDIDO_DEVOLVER)
+        Assert.IsNotEmpty(sOferta)
+        Assert.That(oLlamadas.BuscarDevoluciones(), Has.Member(sOferta))
+        Assert.AreEqual(0, oLlamadas.BorrarDevolucion(sOferta))
+        Assert.That(oLlamadas.BuscarDevoluciones(), Has.No.Member(sOferta))
+        ' A second cancellation of the same return is refused.
+        Assert.AreNotEqual(0, oLlamadas.BorrarDevolucion(sOferta))
+    End Sub
+
+    <Test()> Public Sub Cesta_de_devoluciones_se_guarda_y_se_recupera()
+        With Model.ModelLocator.GetInstance()
+            Dim oCliente As clsCliente = .Cliente, oCesta As List(Of clsZES_IT_LIST_DEVOL) = .listaDevolucionesCesta
+            .Cliente = New clsCliente With {.CLIENTE = "CestaTest"}
+            .listaDevolucionesCesta = New List(Of clsZES_IT_LIST_DEVOL) From {
+                New clsZES_IT_LIST_DEVOL With {.VBELN = PEDIDO_DEVOLVER, .OJO = "OD", .MOTDEV = "DGA", .SELECCION = True}}
+            Utilidades.PersistenciaCestaDevoluciones()
+            .listaDevolucionesCesta = New List(Of clsZES_IT_LIST_DEVOL)
+            Utilidades.recuperaPersistenciaCestaDevoluciones()
+            Assert.AreEqual(1, .listaDevolucionesCesta.Count)
+            Assert.AreEqual(PEDIDO_DEVOLVER, .listaDevolucionesCesta(0).VBELN)
+            Assert.AreEqual("DGA", .listaDevolucionesCesta(0).MOTDEV)
+            Assert.IsTrue(.listaDevolucionesCesta(0).SELECCION)
+            .Cliente = oCliente
+            .listaDevolucionesCesta = oCesta
+        End With
+    End Sub
+
+End Class

@@ -1,0 +1,107 @@
+Imports NUnit.Framework
+Imports System.IO
+Imports System.Net
+Imports Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones
+Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
+
+''' <summary>
+''' MedCare cases against the lab server stand-in (stubs/LabServer): an optician's case goes up
+''' through the proxy call NuevoCaso makes, the case search (wait-window code 171) finds it and the
+''' delete (code 172) removes it. Each fixture starts its own server on free loopback ports.
+''' </summary>
+<TestFixture()> Public Class MedCareTests
+
+    Private Const OPTICO As String = "10001"
+    Private Const OPTICO_SAP As String = "0000010001"
+
+    Private oServidor As Process
+    Private oDominio As AppDomain
+    Private sConfig As String
+
+    Public Class LlamadasCasos
+        Inherits MarshalByRefObject
+
+        ''' <summary>The session as Login leaves it, and the configuration kept past the first ASMX proxy under Mono.</summary>
+        Public Sub Iniciar()
+            With Model.ModelLocator.GetInstance()
+                .Cliente = New ClassLibraryAlroza.EntidadesAlroza.clsCliente
+                .Cliente.CLIENTE = OPTICO
+            End With
+            Dim oAjustes As New Specialized.NameValueCollection(System.Configuration.ConfigurationManager.AppSettings)
+            Dim oProxy As New ValriRia.Service1
+            For Each sClave As String In oAjustes.AllKeys
+                If System.Configuration.ConfigurationManager.AppSettings(sClave) Is Nothing Then System.Configuration.ConfigurationManager.AppSettings(sClave) = oAjustes(sClave)
+            Next
+        End Sub
+
+        ''' <summary>What NuevoCaso's Aceptar sends: the case translated to the web service's record, the gzip and the logo.</summary>
+        Public Function CrearCaso(ByVal sPaciente As String) As String
+            Dim oMiCaso As New ClassLibraryAlroza.EntidadesAlroza.clsCASOMedCare
+            oMiCaso.sCODIGO_PACIENTE = sPaciente
+            oMiCaso.sEdad = "60"
+            Dim oCaso As New ValriRia.cls_ZES_FO_EXPED, oCasoNuevo As New ValriRia.cls_ZES_FO_EXPED
+            Modulos.Utilidades.TraduceCasoAZES_FO_EXPED(oMiCaso, oCaso)
+            Dim oWS As New ValriRia.Service1 With {.Url = System.Configuration.ConfigurationManager.AppSettings("URLWebServiceBRIDAVIA")}
+            Dim sRet As String = oWS.CrearNuevoCasoLorsaRex(OPTICO, oCaso, "122", "ES", oCasoNuevo, New Byte() {31, 139}, "", New Byte() {0})
+            Return sRet & "|" & oCasoNuevo.NUM_EXP
+        End Function
+
+        ''' <summary>The case numbers the search of one wait-window code finds, after its return code.</summary>
+        Public Function BuscarCasos(ByVal iCodigo As Integer) As String()
+            Dim oServicios As New ServiciosVentanaEspera(iCodigo, CodigoClienteSAP:=OPTICO_SAP, oObjetoGenerico1:=New ValriRia.clsListaCasos)
+            oServicios.Ejecutar()
+            Dim oLista As ValriRia.clsListaCasos = oServicios.OBJETO_GENERICO1
+            Return {CStr(oServicios.CODIGO_RETORNO)}.Concat(If(oLista.listaCasos, {}).Select(Function(c) c.NUM_EXP)).ToArray()
+        End Function
+
+        Public Function BorrarCaso(ByVal sNumExp As String) As Integer
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.eCasosBorrar, CodigoClienteSAP:=OPTICO_SAP, oObjetoGenerico1:=New ValriRia.cls_ZES_FO_EXPED With {.NUM_EXP = sNumExp})
+            oServicios.Ejecutar()
+            Return oServicios.CODIGO_RETORNO
+        End Function
+    End Class
+
+    Private Shared Function PuertoLibre() As Integer
+        Dim oLibre As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        oLibre.Start()
+        Dim iPuerto As Integer = CType(oLibre.LocalEndpoint, IPEndPoint).Port
+        oLibre.Stop()
+        Return iPuerto
+    End Function
+
+    <OneTimeSetUp()> Public Sub Arrancar()
+        Dim sServidor As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "stubs", "LabServer", "bin", "Debug", "net48", "LabServer.exe"))
+        Dim iPuerto As Integer = PuertoLibre()
+        Dim sArgs As String = "--asmx " & iPuerto & " --wcf " & PuertoLibre() & " --tcp " & PuertoLibre()
+        Dim bMono As Boolean = Environment.OSVersion.Platform = PlatformID.Unix
+        oServidor = Process.Start(New ProcessStartInfo(If(bMono, "mono", sServidor), If(bMono, """" & sServidor & """ ", "") & sArgs) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        oServidor.StandardOutput.ReadLine()
+
+        sConfig = Path.Combine(Path.GetTempPath(), "MedCareTests" & iPuerto & ".config")
+        File.WriteAllText(sConfig, "<configuration><appSettings><add key=""URLWebServiceBRIDAVIA"" value=""http://127.0.0.1:" & iPuerto & "/ValriRia.asmx"" />" &
+                                   "<add key=""ServicioTimeout"" value=""1"" /><add key=""CarpetaDatos"" value=""User"" /></appSettings></configuration>")
+        oDominio = AppDomain.CreateDomain("MedCare", Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = sConfig})
+    End Sub
+
+    <OneTimeTearDown()> Public Sub Parar()
+        AppDomain.Unload(oDominio)
+        oServidor.Kill()
+        File.Delete(sConfig)
+    End Sub
+
+    <Test()> Public Sub Caso_creado_aparece_en_la_busqueda_y_se_borra()
+        Dim oLlamadas = CType(oDominio.CreateInstanceAndUnwrap(GetType(LlamadasCasos).Assembly.FullName, GetType(LlamadasCasos).FullName), LlamadasCasos)
+        oLlamadas.Iniciar()
+        Dim aCreado As String() = oLlamadas.CrearCaso("PAC-1").Split("|"c)
+        Assert.AreEqual("", aCreado(0))
+        Assert.Greater(Val(aCreado(1)), 0)
+
+        Dim aEncontrados As String() = oLlamadas.BuscarCasos(eServicios.eCasosBusqueda)
+        Assert.AreEqual(CStr(eErrores.enumOK), aEncontrados(0))
+        Assert.That(aEncontrados.Skip(1), Has.Member(aCreado(1)))
+
+        Assert.AreEqual(CInt(eErrores.enumOK), oLlamadas.BorrarCaso(aCreado(1)))
+        Assert.That(oLlamadas.BuscarCasos(eServicios.eCasosBusqueda).Skip(1), Has.No.Member(aCreado(1)))
+    End Sub
+
+End Class
