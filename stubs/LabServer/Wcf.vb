@@ -363,8 +363,11 @@ Module Wcf
         p.listCABOUT = New List(Of clsZES_CAB_OUTPUT) From {New clsZES_CAB_OUTPUT With {
             .VKORG = p.VKORG, .VTWEG = p.VTWEG, .SPART = p.SPART, .VBELN = p.VBELN, .ZFECHA_GRA = Today, .ZHORA_GRA = Now.ToString("HH:mm:ss"),
             .FECHA_SAL = Today.AddDays(2), .HORA_SAL = "18:00:00", .ESTADO = If(p.VBELN = "", "Pendiente de revisión", "Grabado")}}
-        Orders.Add(Clone(p))
-        OrderDates(Orders.Last()) = Now
+        ' A validation ("V") only checks the order: nothing is kept.
+        If p.MODO_FUNCIONAM <> "V" Then
+            Orders.Add(Clone(p))
+            OrderDates(Orders.Last()) = Now
+        End If
         Return r.Reply(0, "oClaseBAPI", p, "MensajeErrorSAP", "")
     End Function
 
