@@ -582,8 +582,7 @@ Public Class ViewModelConfiguracion
         End Get
         Set(ByVal value As String)
             _diametro = value
-            ' The notification name is written in lowercase while the property is named Diametro.
-            OnPropertyChanged("diametro")
+            OnPropertyChanged("Diametro")
         End Set
     End Property
 

@@ -28,7 +28,20 @@ Partial Public Class ViewModelPedido
 #Region "Properties"
 
 
+    ''' <summary>
+    ''' The additional-data rows of the chosen lenses; both grids of DatosAdicionalesView take it as
+    ''' DataContext and rebuild their rows when it is replaced.
+    ''' </summary>
+    Private _datosAdicionales As List(Of OFT_LENDAT)
     Public Property DatosAdicionales As List(Of OFT_LENDAT)
+        Get
+            Return _datosAdicionales
+        End Get
+        Set(ByVal value As List(Of OFT_LENDAT))
+            _datosAdicionales = value
+            OnPropertyChanged("DatosAdicionales")
+        End Set
+    End Property
 
 
 

@@ -201,8 +201,7 @@ Namespace ViewModel
                 pedido.CABIN.REF_CLIENT = Model.Ref_Original & "." & Model.iNumeroPedidoSecuencial.ToString
             End If
 
-            ' The dialog opens with step "E". If the dialog leaves the step unchanged, confirming
-            ' it sends the order.
+            ' Step "E" until the dialog's options (SE1) set the step they show; confirming runs it.
             Model.PasoSegundaReceta = "E"
             ' Cleared so that the check after the dialog reflects only the step run in this pass.
             Model.bBorrarPedido = False

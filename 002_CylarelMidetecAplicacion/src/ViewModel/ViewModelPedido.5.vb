@@ -247,7 +247,7 @@ Partial Public Class ViewModelPedido
                         msjColor &= oRet.MESSAGE & ControlChars.Cr
 
 
-                        If bOculto Then
+                        If Not bOculto Then
                             enviarView.Paso1.txtAvisoErrores.Visibility = Windows.Visibility.Visible
                         End If
                     End If

@@ -22,6 +22,7 @@ Public Class ReposicionStocksView
         InitializeComponent()
         Dim VMP As New ViewModelPedido
         VMP.pedido.ojoInDerecho.SOLO_STOCK = "X"
+        VMP.lenteStock = New clsLenteStock
         Me.DataContext = VMP
         ' Agregue cualquier inicialización después de la llamada a InitializeComponent().
 

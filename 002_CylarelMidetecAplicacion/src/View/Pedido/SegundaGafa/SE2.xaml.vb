@@ -32,5 +32,16 @@ Public Class SE2
         End If
         
     End Sub
+
+    ''' <summary>
+    ''' The checked option is the prescription the next order starts from ("M" same, "L" distance,
+    ''' "C" near, "D" a different one); ViewModelMainView reads it when the order screen reloads.
+    ''' </summary>
+    Private Sub rdbGraduacion_Checked(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles rdbMismaGraduacion.Checked, rdbGraduacionLejos.Checked, rdbGraduacionCerca.Checked, rdbGraduacionDiferente.Checked
+        If sender Is rdbMismaGraduacion Then ModelLocator.GetInstance().PasoSegundaReceta = "M"
+        If sender Is rdbGraduacionLejos Then ModelLocator.GetInstance().PasoSegundaReceta = "L"
+        If sender Is rdbGraduacionCerca Then ModelLocator.GetInstance().PasoSegundaReceta = "C"
+        If sender Is rdbGraduacionDiferente Then ModelLocator.GetInstance().PasoSegundaReceta = "D"
+    End Sub
 End Class
 End Namespace

@@ -184,8 +184,9 @@ Public Class BiselEspecial
                 MsgBox(My.Resources.Strings.nombre_no_puede_estar_vacio)
                 Exit Sub
             End If
+            DataContext.Pedido.BISEL_ESPECIAL.NOMBRE = popup.txtAEntrar.Text
         End If
-        Me.DialogResult = True
+        Aceptar_click()
     End Sub
 
     Private Sub GuardarComo_click()
@@ -197,14 +198,15 @@ Public Class BiselEspecial
             MsgBox(My.Resources.Strings.nombre_no_puede_estar_vacio)
             Exit Sub
         End If
-        Me.DialogResult = True
+        DataContext.Pedido.BISEL_ESPECIAL.NOMBRE = popup.txtAEntrar.Text
+        Aceptar_click()
     End Sub
     Private Sub Eliminar_click()
         Dim respuesta As MsgBoxResult
         respuesta = MsgBox(My.Resources.Strings.aviso_estas_seguro_eliminar_bisel)
         ' Yes and Ok both count as confirmation, whichever button style the prompt uses.
         If respuesta = MsgBoxResult.Yes Or respuesta = MsgBoxResult.Ok Then
-            Me.DialogResult = True
+            Salir_click()
         End If
 
     End Sub
