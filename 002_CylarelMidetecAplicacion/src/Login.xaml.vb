@@ -1631,7 +1631,7 @@ salegit:
             Return
         End If
 
-        Me.sParametroLenguaje = "es-ES"
+        Me.sParametroLenguaje = "" & GetQueryStringParameters().Item("idioma")
         If String.IsNullOrEmpty(GetQueryStringParameters().Item("idioma")) Then
             Me.sParametroLenguaje = "es-ES"
         End If

@@ -873,7 +873,7 @@ Public Class MainView
                         .ListaPromos.Clear()
                     End If
                     If .ListaPromosPremios IsNot Nothing Then
-                        .ListaPromos.Clear()
+                        .ListaPromosPremios.Clear()
                     End If
                     If .ListaTodasLasPromos IsNot Nothing Then
                         .ListaTodasLasPromos.Clear()

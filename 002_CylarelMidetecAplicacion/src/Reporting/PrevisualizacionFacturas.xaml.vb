@@ -6,7 +6,7 @@ Imports Microsoft.Reporting.WinForms
 Namespace Reporting
 ''' <summary>
 ''' Preview window for the invoice list report. TipoReport picks the title, the date range and the
-''' rows, and only facturacionRec2 fills any of them.
+''' rows, and only eListaFacturas fills any of them.
 ''' </summary>
 Public Class PrevisualizacionFacturas
     Private TIPO_REPORT As Integer

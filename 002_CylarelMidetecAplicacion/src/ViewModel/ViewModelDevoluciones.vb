@@ -359,8 +359,9 @@ Public Class ViewModelDevoluciones
 
 
                 If lError = 0 Then
+                    ' A search that finds nothing shows an empty grid, not the previous results.
+                    _listaCompleta = New List(Of clsZES_IT_LIST_DEVOL)
                     If Me.Model.DevolucionesListaBusqueda.listDEVOLUCIONES.Count <> 0 Then
-                        _listaCompleta = New List(Of clsZES_IT_LIST_DEVOL)
                         Dim lActEstado As New List(Of ValuePair)
                         InformarEstados(lActEstado)
 

@@ -553,7 +553,7 @@ Namespace ViewModel
             Set(ByVal value As String)
 
                 Me._FiltroProductoPuntos = value
-                Me.OnPropertyChanged("_FiltroProductoPuntos")
+                Me.OnPropertyChanged("FiltroProductoPuntos")
             End Set
         End Property
 
@@ -564,6 +564,32 @@ Namespace ViewModel
             Set(ByVal value As String)
                 Me._FiltroDescripcionPuntos = value
                 Me.OnPropertyChanged("FiltroDescripcionPuntos")
+            End Set
+        End Property
+
+        ''' <summary>
+        ''' The client chosen in the Bonos screen: the chart's and the points' client combos both
+        ''' bind to it, so the points are looked up for the client the chart shows.
+        ''' </summary>
+        Private _ClienteSeleccionado As Cylarel.Midetec.Aplicacion.ValriRia.clsSolicitante
+        Public Property ClienteSeleccionado() As Cylarel.Midetec.Aplicacion.ValriRia.clsSolicitante
+            Get
+                Return Me._ClienteSeleccionado
+            End Get
+            Set(ByVal value As Cylarel.Midetec.Aplicacion.ValriRia.clsSolicitante)
+                Me._ClienteSeleccionado = value
+                Me.OnPropertyChanged("ClienteSeleccionado")
+            End Set
+        End Property
+
+        Private _BonoSeleccionado As Cylarel.Midetec.Aplicacion.ValriRia.clsBonoCli
+        Public Property BonoSeleccionado() As Cylarel.Midetec.Aplicacion.ValriRia.clsBonoCli
+            Get
+                Return Me._BonoSeleccionado
+            End Get
+            Set(ByVal value As Cylarel.Midetec.Aplicacion.ValriRia.clsBonoCli)
+                Me._BonoSeleccionado = value
+                Me.OnPropertyChanged("BonoSeleccionado")
             End Set
         End Property
 

@@ -100,6 +100,7 @@ Public Class Configuracion
             If Model.ModelLocator.GetInstance.AreaVenta.ORG_VENTA = "3303" Then
                 hyperlink_Brararen.Visibility = System.Windows.Visibility.Collapsed
             End If
+            hyperlink_FAP.Visibility = VisibilityFAP()
 
         Catch ex As Exception
 
@@ -129,7 +130,7 @@ Public Class Configuracion
         CheckEspesor_Inicial(txtEspesorBordePropio, txtEspesorBordeCYLAREL, ToolTipBORDE)
 
         If rdbAlturaAro.IsChecked = False And rdbAlturaBoxing.IsChecked = False Then
-            rdbAlturaAro.IsChecked = True
+            rdbAlturaAro.Command.Execute(rdbAlturaAro.CommandParameter)
         End If
 
         ' Nothing is tested first so the later comparisons never see it. A missing, empty or
@@ -143,11 +144,11 @@ Public Class Configuracion
         End If
 
         If rdbJerga.IsChecked = False And rdbNombreComercial.IsChecked = False Then
-            rdbNombreComercial.IsChecked = True
+            rdbNombreComercial.Command.Execute(rdbNombreComercial.CommandParameter)
         End If
 
         If rdbPrecalibradoCotasActivado.IsChecked = False And rdbPrecalibradoCotasDesactivado.IsChecked = False Then
-            rdbPrecalibradoCotasDesactivado.IsChecked = True
+            rdbPrecalibradoCotasDesactivado.Command.Execute(rdbPrecalibradoCotasDesactivado.CommandParameter)
         End If
 
         ' The baseline is taken after the defaults above are applied, so defaults filled in on
@@ -316,10 +317,10 @@ Public Class Configuracion
                 txtEspesorBordePropio.Text = txtEspesorBordeCYLAREL.Text.Trim
             End If
 
-            rdbAlturaAro.IsChecked = True
+            rdbAlturaAro.Command.Execute(rdbAlturaAro.CommandParameter)
             numDias.Value = 2
-            rdbNombreComercial.IsChecked = True
-            rdbPrecalibradoCotasDesactivado.IsChecked = True
+            rdbNombreComercial.Command.Execute(rdbNombreComercial.CommandParameter)
+            rdbPrecalibradoCotasDesactivado.Command.Execute(rdbPrecalibradoCotasDesactivado.CommandParameter)
 
         Catch ex As Exception
             MsgBox(ex.ToString, MsgBoxStyle.Exclamation)

@@ -27,7 +27,7 @@ Partial Public Class ModFamilias
             oFamilia.name = Me.txtDescripcion.Text
             Dim dr() As Data.DataRow
             Dim index As Integer
-            dr = Me.DataContext.dtFamilias.Select("id_cliente=" & Model.ModelLocator.GetInstance.Cliente.CODIGO_CLIENTE_FFS & " AND id_fabricante='" & Me.cmbFabricante.SelectedItem.id & "'" & " AND id_familia='" & Me.cmbFamilia.SelectedItem.id & "'")
+            dr = Me.DataContext.dtFamilias.Select("id_cliente=" & Model.ModelLocator.GetInstance().DatosConfig.CUSTOMERNO & " AND id_fabricante='" & Me.cmbFabricante.SelectedItem.id & "'" & " AND id_familia='" & Me.cmbFamilia.SelectedItem.id & "'")
             Dim coma As String = System.Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator
 
             ' If no row matches, dr(0) throws and the Catch block shows the error, so nothing is

@@ -147,6 +147,8 @@ Partial Public Class jobs_omain
 
         ModelLocator.GetInstance.dFecFinal = Format(Now, "yyyy-MM-dd")
         ModelLocator.GetInstance.dFecHasta = ""
+        datepFechaIntervaloDesde.SelectedDate = ModelLocator.GetInstance.dFecInicial
+        datepFechaIntervaloHasta.SelectedDate = ModelLocator.GetInstance.dFecFinal
 
 
     End Sub

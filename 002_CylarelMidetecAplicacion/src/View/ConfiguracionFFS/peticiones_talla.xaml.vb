@@ -68,6 +68,14 @@ Public Class peticiones_talla
         End Set
     End Property
 
+    ''' <summary>
+    ''' Picking a Fecha day sets Hasta to that day and Desde to seven days earlier, as in jobs_omain.
+    ''' </summary>
+    Private Sub datepFechaRango_SelectedDateChanged(ByVal sender As System.Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles datepFechaRango.SelectedDateChanged
+        datepFechaIntervaloHasta.SelectedDate = datepFechaRango.SelectedDate
+        datepFechaIntervaloDesde.SelectedDate = CDate(datepFechaRango.SelectedDate).AddDays(-7)
+    End Sub
+
     Private Sub BuscaListaPeticionesFFSCommand()
         ' Starts at -10, so anything other than an explicit 0 from the wait window goes to the
         ' no-data branch.

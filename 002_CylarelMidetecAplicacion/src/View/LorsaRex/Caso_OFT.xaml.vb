@@ -206,6 +206,7 @@ Namespace View.LorsaRex
                     Dim miCasoVacio As New Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza.clsCASOMedCare()
                     Me.DataContext.miCaso = Nothing
                     Me.DataContext.miCaso = miCaso
+                    cargaControlesValoracion(miCaso)
                     For Each objImagen As Object In Me.DataContext.ListaImagenes
                         If TypeOf objImagen Is Image Then
                         Else

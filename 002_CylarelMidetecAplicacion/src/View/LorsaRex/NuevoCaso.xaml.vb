@@ -1133,7 +1133,7 @@ Namespace View.LorsaRex
                 Try
                     Dim myProcess3 As New Process()
 
-                    myProcess3.StartInfo.FileName = Cylarel.Midetec.Aplicacion.Modulos.Utilidades.FolderAlroza() & "\Temp\" & DataContext.micaso.scodigo_expediente & ".pdf"
+                    myProcess3.StartInfo.FileName = sNuevo
                     myProcess3.Start()
                     GC.Collect(100)
                 Catch ex As Exception
