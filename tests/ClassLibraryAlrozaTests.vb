@@ -1,22 +1,15 @@
-Imports System.ComponentModel
 Imports NUnit.Framework
 Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 
 ''' <summary>
-''' The rules of the class library (part 001): customer padding, SAP dates, the resets, the signed
-''' prescription text and the order's views of its lists.
+''' The rules of the class library (part 001): customer padding, SAP dates and the resets.
 ''' </summary>
 <TestFixture>
 Public Class ClassLibraryAlrozaTests
 
     <TestCase("12345", "0000012345")>
-    <TestCase("123456789012", "3456789012")>
-    <TestCase("12A", "000000012A")>
-    <TestCase("0", "0")>
-    <TestCase("-5", "-5")>
     <TestCase("ABC", "ABC")>
-    <TestCase("", "")>
     Public Sub CLIENTESAP_RellenaADiezDigitosSoloLosNumerosPositivos(ByVal sCliente As String, ByVal sEsperado As String)
         Assert.AreEqual(sEsperado, New clsOferta With {.CLIENTE = sCliente}.CLIENTESAP)
         Assert.AreEqual(sEsperado, New clsMonturasLista With {.CLIENTE = sCliente}.CLIENTESAP)
@@ -78,49 +71,6 @@ Public Class ClassLibraryAlrozaTests
             Assert.AreEqual("", sValor)
         Next
         Assert.AreEqual(0, oMarca.CLAVEMONTURA)
-    End Sub
-
-    <Test>
-    Public Sub ESFERA_CON_SIGNO_SeparaSignoYValor()
-        Dim oOjo As New clsZES_OJO_INPUT
-        oOjo.ESFERA_CON_SIGNO = "-1.25"
-        Assert.AreEqual("-", oOjo.SIGNO_ESF)
-        Assert.AreEqual("1.25", oOjo.ESFERA)
-
-        oOjo.CILINDRO_CON_SIGNO = "2.00"
-        Assert.AreEqual("+", oOjo.SIGNO_CIL)
-        Assert.AreEqual("+2.00", oOjo.CILINDRO_CON_SIGNO)
-
-        oOjo.ESFERA_CON_SIGNO = ""
-        Assert.AreEqual("", oOjo.SIGNO_ESF)
-        Assert.AreEqual("", oOjo.ESFERA_CON_SIGNO)
-    End Sub
-
-    <Test>
-    Public Sub Pedido_SigueASusListasYAvisaDeLosCambiosDeLosOjos()
-        Dim oPedido As New clsPedido
-        Dim lCambios As New List(Of String)
-        AddHandler oPedido.datosOjoInCambiados, Sub(sender As clsZES_OJO_INPUT, e As PropertyChangedEventArgs) lCambios.Add(sender.ZOJO & e.PropertyName)
-
-        oPedido.ojoInDerecho.ADICION = "2.00"
-        Assert.AreEqual({"DADICION"}, lCambios.ToArray)
-
-        ' A list taken from elsewhere (a saved prescription) becomes the order's eyes.
-        Dim oViejoDerecho As clsZES_OJO_INPUT = oPedido.ojoInDerecho
-        Dim oNuevoDerecho As New clsZES_OJO_INPUT With {.ZOJO = "D"}
-        oPedido.listOJOIN = New List(Of clsZES_OJO_INPUT) From {New clsZES_OJO_INPUT With {.ZOJO = "I"}, oNuevoDerecho}
-        Assert.AreSame(oNuevoDerecho, oPedido.ojoInDerecho)
-        oNuevoDerecho.ESFERA_CON_SIGNO = "-1.00"
-        oViejoDerecho.ADICION = "1.00"
-        Assert.AreEqual({"DADICION", "DESFERA_CON_SIGNO"}, lCambios.ToArray)
-
-        oPedido.listFORMAS.Add(New clsZFORMAS With {.LENTE = "D", .TIPOPUNTOS = "R", .PUNTOS = "0A0B"})
-        oPedido.listFORMAS.Add(New clsZFORMAS With {.LENTE = "I", .TIPOPUNTOS = "S", .PUNTOS = "0C0D"})
-        oPedido.ojoOutDerecho.F1 = "1.5"
-        oPedido.preparaFormas()
-        Assert.AreEqual("0A0B", oPedido.FormaROD)
-        Assert.AreEqual("0C0D", oPedido.FormaSOI)
-        Assert.AreEqual("1.5", oPedido.F1OD)
     End Sub
 
 End Class

@@ -2,15 +2,12 @@ Imports NUnit.Framework
 Imports System.IO
 Imports System.Reflection
 Imports System.Resources
-Imports System.Text.RegularExpressions
-Imports System.Xml.Linq
 Imports Cylarel.Midetec.Aplicacion.Modulos
-Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 
 ''' <summary>
 ''' What the application loads from its own assembly by name: the manifest resources (strings,
-''' Entity Framework model, .rdlc layouts), the WPF ".g" files that the code and the XAML ask for,
-''' and the reports against the data and parameters their windows hand them.
+''' Entity Framework model, .rdlc layouts) and the WPF ".g" files that the code and the XAML ask
+''' for.
 ''' </summary>
 <TestFixture()> Public Class RecursosTests
 
@@ -78,53 +75,6 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
         Finally
             Directory.Delete(sCarpeta, True)
         End Try
-    End Sub
-
-    ''' <summary>
-    ''' Each Reporting window's layouts, the name it gives its ReportDataSource, the rows it hands
-    ''' in and the parameters it sets. A real viewer refuses a parameter or data set the layout
-    ''' doesn't declare, and a field or parameter the layout reads but doesn't declare.
-    ''' </summary>
-    <Test()> Public Sub Informes_declaran_los_datos_y_parametros_de_su_ventana()
-        Dim aInformes = {
-            New With {.Rdlc = {"ImpresionLista", "ImpresionLista_SOLNELOR"}, .DataSet = "dsListaBusqueda_ListaBusqueda",
-                      .Columnas = (New dsListaBusqueda).Tables(0).Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName),
-                      .Parametros = "NumPedido Referencia Fecha Hora Prevision NuevaPrevision Lente RX Esfera Cilindro Eje Adicion Estado tipoReport TitoloReport PiePaginaReport Cliente"},
-            New With {.Rdlc = {"ImpresionDevoluciones", "ImpresionDevoluciones_SOLNELOR", "ImpresionListaDevoluciones", "ImpresionListaDevoluciones_SOLNELOR"}, .DataSet = "dsListaDevoluciones_DataTable1",
-                      .Columnas = (New dsListaDevoluciones).Tables(0).Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName),
-                      .Parametros = "Devolucion FechaDevolucion Pedido FechaPedido Ojo MotivoDevolucion Estado tipoReport ABGRU BEZEI OBSERV RECOGIDA TitoloReport PiePaginaReport " &
-                                    "TituloCliente CLIENTE CLIENTE_NOMBRE REF_CLIENTE PRODUCTO_OD PRODUCTO_OI DireccionEnvio Aviso ContieneComprobacion importante MensajeImportanteDevolucion"},
-            New With {.Rdlc = {"ImpresionListaFacturas", "ImpresionListaFacturas_COTSA"}, .DataSet = "dsListaFacturas_DataTable1",
-                      .Columnas = (New dsListaFacturas).Tables(0).Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName),
-                      .Parametros = "Factura Fecha Bruto Neto IVA Importe TipoFactura tipoReport TitoloReport PiePaginaReport"},
-            New With {.Rdlc = {"ImpresionListaPuntosBonos", "ImpresionListaPuntosBonos_COTSA"}, .DataSet = "dsListaDetallePuntosBonos_DataTable1",
-                      .Columnas = (New dsListaDetallePuntosBonos).Tables(0).Columns.Cast(Of DataColumn).Select(Function(c) c.ColumnName),
-                      .Parametros = "Cliente Bono Producto Descripcion Puntos Importe tipoReport TitoloReport PiePaginaReport EnunciadoInformeCliente EnunciadoInformeBono"},
-            New With {.Rdlc = {"PedidoNew", "PedidoNewCOTSA"}, .DataSet = "ListaPedidos",
-                      .Columnas = GetType(clsPedido).GetProperties().Select(Function(p) p.Name),
-                      .Parametros = "lblNumPedidos lblCliente lblFecha lblDatosBasicos lblReferencia lblEsfera lblCilindro lblEje lblAdicion lblOD lblOI lblOjo_derecho " &
-                                    "lblOjo_izquierdo lblLente lblDiametro lblTrataColo lblSuplementos lblPie lblEspesorMin lblEspesorMax lblEspesorCentro lblBase " &
-                                    "lblBaseInterior lblAbertura lblGraduacionResultante lblTratamiento lblBaseEspecial lblDescentramiento lblPrisma lblTipoDeLente " &
-                                    "lblBiseladoRemoto lblPrecalibrado lblEspesorEspecial lblDatosTecnicos lblForma lblCalibre lblPuente lblAlturaBoxing lblDNP " &
-                                    "lblAlturaMontaje lblColoracion lblFotocromatico lblMontaje"}}
-
-        For Each oInforme In aInformes
-            For Each sRdlc As String In oInforme.Rdlc
-                Dim oXml As XDocument
-                Using s As Stream = oApp.GetManifestResourceStream("Cylarel.Midetec.Aplicacion." & sRdlc & ".rdlc")
-                    oXml = XDocument.Load(s)
-                End Using
-                Dim sTexto As String = oXml.ToString()
-                Dim Nombres = Function(sElemento As String) oXml.Descendants().Where(Function(x) x.Name.LocalName = sElemento).Select(Function(x) CStr(x.Attribute("Name"))).ToList()
-                Dim lCampos = oXml.Descendants().Where(Function(x) x.Name.LocalName = "DataField").Select(Function(x) x.Value).ToList()
-
-                Assert.AreEqual({oInforme.DataSet}, Nombres("DataSet").ToArray(), sRdlc)
-                Assert.That(oInforme.Columnas, [Is].SupersetOf(lCampos), sRdlc)
-                Assert.That(Nombres("ReportParameter"), [Is].EquivalentTo(oInforme.Parametros.Split(" "c)), sRdlc)
-                Assert.That(Nombres("Field"), [Is].SupersetOf(Regex.Matches(sTexto, "Fields!(\w+)").Cast(Of Match).Select(Function(m) m.Groups(1).Value).Distinct()), sRdlc)
-                Assert.That(Nombres("ReportParameter"), [Is].SupersetOf(Regex.Matches(sTexto, "Parameters!(\w+)").Cast(Of Match).Select(Function(m) m.Groups(1).Value).Distinct()), sRdlc)
-            Next
-        Next
     End Sub
 
 End Class

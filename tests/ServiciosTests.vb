@@ -7,8 +7,8 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
 
 ''' <summary>
 ''' The service layer as the screens reach it: a wait-window code runs its Servicios function,
-''' which calls its proxy over HTTP (the sign-in through the ASMX proxy, the password change through
-''' the WCF client). A listener on a free loopback port stands for the lab's server and answers
+''' which calls its proxy over HTTP (here the password change through the WCF client; the sign-in
+''' through the ASMX proxy is driven against the stand-in lab server in LabServerTests). A listener on a free loopback port stands for the lab's server and answers
 ''' from the password it receives. Each call runs in an application domain whose configuration
 ''' points the proxies at that port.
 ''' </summary>
@@ -21,7 +21,6 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
     Private oServidor As HttpListener
     Private oDominio As AppDomain
     Private sConfig As String
-    Private ReadOnly oPeticiones As New List(Of String)
 
     ''' <summary>
     ''' Runs a wait-window code in the configured domain, with the session's client and password
@@ -123,8 +122,8 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
     End Sub
 
     ''' <summary>
-    ''' Answers autenticarAlroza and IwcfCambiarPassword.Execute: 0 for the right password, the
-    ''' SAP code 503 (wrong password) otherwise.
+    ''' Answers IwcfCambiarPassword.Execute: 0 for the right password, the SAP code 503 (wrong
+    ''' password) otherwise.
     ''' </summary>
     Private Sub Atender(ByVal oResultado As IAsyncResult)
         Dim oContexto As HttpListenerContext
@@ -134,41 +133,14 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
         Catch ex As Exception
             Return
         End Try
-        Dim sAccion As String = ("" & oContexto.Request.Headers("SOAPAction")).Trim(""""c)
         Dim oCuerpo As XElement = XDocument.Load(oContexto.Request.InputStream).Root.Element(XName.Get("Body", SOAP)).Elements().First()
-        SyncLock oPeticiones
-            oPeticiones.Add(sAccion & " " & oCuerpo.Value)
-        End SyncLock
         Dim bBuena As Boolean = oCuerpo.Element(TEMPURI + "sPasswordSAP").Value = CLAVE_BUENA
-        Dim sRespuesta As String
-        If sAccion = "http://tempuri.org/autenticarAlroza" Then
-            sRespuesta = "<autenticarAlrozaResponse xmlns=""http://tempuri.org/""><autenticarAlrozaResult>" & If(bBuena, 0, -1) &
-                "</autenticarAlrozaResult><tipo>0</tipo><CodigoRetorno>" & If(bBuena, 0, 503) &
-                "</CodigoRetorno><MensajeErrorSAP /><PedidoRapido>false</PedidoRapido></autenticarAlrozaResponse>"
-        Else
-            sRespuesta = "<ExecuteResponse xmlns=""http://tempuri.org/""><ExecuteResult>" & If(bBuena, 0, -1) &
-                "</ExecuteResult><CodigoRetorno>" & If(bBuena, 0, 503) & "</CodigoRetorno><MensajeErrorSAP /></ExecuteResponse>"
-        End If
+        Dim sRespuesta As String = "<ExecuteResponse xmlns=""http://tempuri.org/""><ExecuteResult>" & If(bBuena, 0, -1) &
+            "</ExecuteResult><CodigoRetorno>" & If(bBuena, 0, 503) & "</CodigoRetorno><MensajeErrorSAP /></ExecuteResponse>"
         Dim aBytes As Byte() = Text.Encoding.UTF8.GetBytes("<s:Envelope xmlns:s=""" & SOAP & """><s:Body>" & sRespuesta & "</s:Body></s:Envelope>")
         oContexto.Response.ContentType = "text/xml; charset=utf-8"
         oContexto.Response.OutputStream.Write(aBytes, 0, aBytes.Length)
         oContexto.Response.Close()
-    End Sub
-
-    <Test()> Public Sub Login_por_la_ventana_de_espera_llega_al_servicio_ASMX()
-        Dim oLlamadas As LlamadasServicio = Llamadas()
-        oLlamadas.ConservarAppSettings()
-        Assert.AreEqual(0, oLlamadas.Ejecutar(eServicios.eLogin, "1234", CLAVE_BUENA, ""))
-        SyncLock oPeticiones
-            Assert.That(oPeticiones, Has.Some.StartsWith("http://tempuri.org/autenticarAlroza 1234" & CLAVE_BUENA))
-        End SyncLock
-    End Sub
-
-    <Test()> Public Sub Login_con_clave_incorrecta_devuelve_el_codigo_SAP()
-        ' The service answers with its error, so the screen gets the SAP code, not enumERROR.
-        Dim oLlamadas As LlamadasServicio = Llamadas()
-        oLlamadas.ConservarAppSettings()
-        Assert.AreEqual(CInt(eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_ClaveAccesoIncorrecta), oLlamadas.Ejecutar(eServicios.eLogin, "1234", "otra", ""))
     End Sub
 
     <Test()> Public Sub Cambio_de_clave_por_la_ventana_de_espera_llega_al_servicio_WCF()

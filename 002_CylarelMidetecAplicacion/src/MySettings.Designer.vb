@@ -110,7 +110,7 @@ Partial Friend NotInheritable Class MySettings
 
     <Global.System.Configuration.ApplicationScopedSettingAttribute(), _
      Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
-     Global.System.Configuration.DefaultSettingValueAttribute("http://127.0.0.1:8731/WSDataFeedLocal.asmx"), _
+     Global.System.Configuration.DefaultSettingValueAttribute("http://localhost:8700/DataFeed.asmx"), _
      Global.System.Configuration.SpecialSettingAttribute(Global.System.Configuration.SpecialSetting.WebServiceUrl)> _
     Public ReadOnly Property Alroza_WSDataFeedLocal_ServiceDataFeed() As String
         Get

@@ -6,11 +6,9 @@ Namespace AttachedCommandBehavior
     Public Class SimpleCommand
         Implements ICommand
 
-        Public Property CanExecuteDelegate As Predicate(Of Object)
         Public Property ExecuteDelegate As Action(Of Object)
 
         Public Function CanExecute(parameter As Object) As Boolean Implements ICommand.CanExecute
-            If CanExecuteDelegate IsNot Nothing Then Return CanExecuteDelegate.Invoke(parameter)
             Return True
         End Function
 

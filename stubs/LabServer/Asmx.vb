@@ -599,8 +599,9 @@ Module Asmx
     End Function
 
     Public Function ValriRia_ObtienePlantillaLorsaRex(r As Req) As XElement
-        Return r.Reply("", "oListaFicheros", Arr("clsFicheroFactura", {Fichero("plantilla_lorsarex.pdf",
-            {"Informe de cribado de retinografía", "Paciente:", "Hallazgos OD:", "Hallazgos OI:", "Recomendaciones:"})}))
+        Dim plantilla As XElement = Seed.Element("PlantillaLorsaRex")
+        Return r.Reply("", "oListaFicheros", Arr("clsFicheroFactura", {Fichero(CStr(plantilla.Attribute("Nombre")),
+            plantilla.Elements("Linea").Select(Function(l) l.Value))}))
     End Function
 
     Public Function ValriRia_ObtieneDiagnosticoLorsaRex(r As Req) As XElement

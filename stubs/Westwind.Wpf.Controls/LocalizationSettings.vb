@@ -1,5 +1,5 @@
 ' Stand-in for Westwind.Wpf.Controls (no registry serves it): the localization settings the application
-' starts with, the assembly and ResourceManager of its strings and the culture they are read in.
+' starts with, the culture its strings are read in.
 Imports System.Globalization
 Imports System.Reflection
 Imports System.Resources
@@ -11,13 +11,9 @@ Namespace Westwind.Wpf.Controls
 
         Public Shared ReadOnly Property Current As New LocalizationSettings
 
-        Public ReadOnly Property ResourceAssembly As Assembly
-        Public ReadOnly Property ResourceManager As ResourceManager
         Public Property CurrentCulture As CultureInfo = Thread.CurrentThread.CurrentUICulture
 
         Public Shared Sub Initialize(resourceAssembly As Assembly, resourceManager As ResourceManager)
-            Current._ResourceAssembly = resourceAssembly
-            Current._ResourceManager = resourceManager
             Current.CurrentCulture = Thread.CurrentThread.CurrentUICulture
         End Sub
     End Class
