@@ -199,6 +199,8 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Dim oLlamadas As Llamadas = Nuevas(True)
         Assert.AreEqual(0, oLlamadas.Ejecutar(eServicios.eLogin, CLIENTE, "1234", ""))
         Assert.AreEqual(CInt(eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_ClaveAccesoIncorrecta), oLlamadas.Ejecutar(eServicios.eLogin, CLIENTE, "4321", ""))
+        ' A blocked account stays blocked with its right password.
+        Assert.AreEqual(CInt(eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_UsuarioInternetBloqueado), oLlamadas.Ejecutar(eServicios.eLogin, "10003", "zzzz", ""))
     End Sub
 
     <Test()> Public Sub Oferta_descargada_queda_en_la_base_de_datos_local()
