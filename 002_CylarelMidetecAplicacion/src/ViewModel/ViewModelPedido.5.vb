@@ -340,7 +340,21 @@ Partial Public Class ViewModelPedido
 
                 If Not bOculto Then enviarView.DataContext.dHoraRegistroEntradaPantallaRealizarPedido = dHoraRegistroEntradaPantallaRealizarPedido
 
-                If Not bOculto Then resultaDialogo = enviarView.ShowDialog()
+                If Not bOculto And bEnvioRapido Then
+                    ' Quick send: Validar only closes the dialog, so the definitive send and the
+                    ' close that EnviarPedidoView's Aceptar and Cerrar run are run here.
+                    Dim vRapido As New View.Pedido.EnviarPedido.EntraDestinatarioRapidoView With {.DataContext = vmEnvPedidoPant, .Owner = ParentWindow}
+                    ' ZR/539 and ZR/341 above disable the send dialog's BotonValidar; the quick one follows.
+                    vRapido.BotonValidar.IsEnabled = enviarView.BotonValidar.IsEnabled
+                    resultaDialogo = vRapido.ShowDialog()
+                    If resultaDialogo Then
+                        vmEnvPedidoPant.dHoraInicioRegistro = Now
+                        vmEnvPedidoPant.enviarPedido()
+                        vmEnvPedidoPant.cerrarVentanaCommand.Execute(vRapido)
+                    End If
+                ElseIf Not bOculto Then
+                    resultaDialogo = enviarView.ShowDialog()
+                End If
 
                 Modulos.LogAlroza.EscribirEventLog("Hora fin envio a SAP paso1,2 (ref:'" & oPedido.CABIN.REF_CLIENT & "'): " & Now.ToString, "EnviarPedido")
 

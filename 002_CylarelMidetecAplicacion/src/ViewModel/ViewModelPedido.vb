@@ -695,7 +695,8 @@ Partial Public Class ViewModelPedido
     ''' Step 1 of a send: the checks, then SAP validates the order (MODO_FUNCIONAM "V") and
     ''' cargaPaso1 shows the result in the send dialog, where Aceptar sends it. When
     ''' AnadirPedidoACesta asked for it, the order goes to the basket and is validated there in the
-    ''' background instead. sModo "A" sends it for review (provisional) from the dialog.
+    ''' background instead. sModo "A" sends it for review (provisional) from the dialog; sModo "R"
+    ''' (quick send) asks only for recipient and remarks before the definitive send.
     ''' </summary>
     Public Sub enviarPedido(ByVal sModo As Object)
         Dim bACesta As Boolean = AnadirACesta
@@ -712,8 +713,16 @@ Partial Public Class ViewModelPedido
         End If
         Dim resultado As Enumeraciones.eErrores = Servicios.ServicioPedidos.EnviarPedido(pedido)
         If "" & sModo = "A" Then pedido.MODO_FUNCIONAM = "A"
+        bEnvioRapido = ("" & sModo = "R")
         cargaPaso1(pedido, resultado, Nothing, sEspPrevioOD, sEspPrevioOI)
+        bEnvioRapido = False
     End Sub
+
+    ''' <summary>
+    ''' True while cargaPaso1 runs for btnEnviarRapido: EntraDestinatarioRapidoView then stands in
+    ''' for the send dialog.
+    ''' </summary>
+    Private bEnvioRapido As Boolean
 
     Private Function canEnviarPedido() As Boolean
         Return canSendPedido()
