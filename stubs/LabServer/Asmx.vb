@@ -850,10 +850,18 @@ Module Asmx
     ''' <summary>The client's invoices as credit movements; conHistorico adds the paid ones (all of the seed's are).</summary>
     Public Function WSAlrozaFFSR_ConsultaCredito(r As Req) As XElement
         Dim t As New DataTable("Credito")
+        t.Columns.Add("bonus_restantes") : t.Columns.Add("bonus_local") : t.Columns.Add("bonus_clicks") : t.Columns.Add("bonus_clicks_local")
         t.Columns.Add("factura") : t.Columns.Add("fecha") : t.Columns.Add("importe")
+        ' The balance comes first: the seed's prepaid jobs less the orders the client has placed.
+        Dim c As Client = FindClient(r.S("userAlroza"))
+        Dim credito As XElement = If(c Is Nothing, Nothing, c.Seed.Element("Credito"))
+        If credito IsNot Nothing Then
+            Dim hechos As Integer = Orders.Where(Function(o) Same(o.CLIENTE, c.Code) AndAlso o.VBELN <> "").Count()
+            t.Rows.Add(CInt(credito.Attribute("Bonus")) - hechos, CStr(credito.Attribute("Local")), CStr(credito.Attribute("Clicks")), CStr(credito.Attribute("ClicksLocal")))
+        End If
         If r.B("conHistorico") Then
             For Each f As XElement In GalleRen("clsFactura", ScopeOf(r.S("userAlroza"), Nothing))
-                t.Rows.Add(CStr(f.Element("FACTURA")), CStr(f.Element("FECHA_FACTURA")), CStr(f.Element("IMPORTE")))
+                t.Rows.Add(Nothing, Nothing, Nothing, Nothing, CStr(f.Element("FACTURA")), CStr(f.Element("FECHA_FACTURA")), CStr(f.Element("IMPORTE")))
             Next
         End If
         Return FfsReply(r, InSet(t))
