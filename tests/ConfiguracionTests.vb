@@ -14,7 +14,6 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 ''' </summary>
 <TestFixture()> Public Class ConfiguracionTests
 
-    Private Const SOAP As String = "http://schemas.xmlsoap.org/soap/envelope/"
     Private Shared ReadOnly WSFF As XNamespace = "http://services.example/WSFF/"
 
     Private oServidor As HttpListener
@@ -31,13 +30,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 
         Public Function Ejecutar(ByVal iCodigo As Integer, ByVal sCliente As String, ByVal sCadena As String) As String()
             Model.ModelLocator.GetInstance().Cliente = New clsCliente With {.CLIENTE = sCliente}
-            ' Under Mono the first ASMX proxy swaps the configuration for one without the domain's
-            ' appSettings: they are put back, as ServiciosTests does.
-            Dim oAjustes As New Specialized.NameValueCollection(System.Configuration.ConfigurationManager.AppSettings)
-            Dim oProxy As New WSAlrozaFFSR.ServiceAlrozaFFS
-            For Each sClave As String In oAjustes.AllKeys
-                If System.Configuration.ConfigurationManager.AppSettings(sClave) Is Nothing Then System.Configuration.ConfigurationManager.AppSettings(sClave) = oAjustes(sClave)
-            Next
+            Pruebas.ConservarAppSettings()
             Dim oConsulta As New clsConsultaTablasFFS With {.sCadena = sCadena}
             Dim oServicios As New ServiciosVentanaEspera(iCodigo, oConsultaTablaFFS:=oConsulta)
             oServicios.Ejecutar()
@@ -46,14 +39,8 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
     End Class
 
     <OneTimeSetUp()> Public Sub Arrancar()
-        Dim oLibre As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        oLibre.Start()
-        Dim iPuerto As Integer = CType(oLibre.LocalEndpoint, IPEndPoint).Port
-        oLibre.Stop()
-        oServidor = New HttpListener
-        oServidor.Prefixes.Add("http://127.0.0.1:" & iPuerto & "/")
-        oServidor.Start()
-        oServidor.BeginGetContext(AddressOf Atender, Nothing)
+        Dim iPuerto As Integer
+        oServidor = EscucharSoap(AddressOf Responder, iPuerto)
         sConfig = Path.Combine(Path.GetTempPath(), "ConfiguracionTests" & iPuerto & ".config")
         File.WriteAllText(sConfig,
             "<configuration><appSettings>" &
@@ -72,22 +59,13 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
     End Sub
 
     Private Function Llamadas() As LlamadasFFS
-        oDominio = AppDomain.CreateDomain("FFS", Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = sConfig})
-        Return CType(oDominio.CreateInstanceAndUnwrap(GetType(LlamadasFFS).Assembly.FullName, GetType(LlamadasFFS).FullName), LlamadasFFS)
+        Return EnDominio(Of LlamadasFFS)("FFS", sConfig, oDominio)
     End Function
 
     ''' <summary>
     ''' Answers ActualizaOMAPersonalizada (keeps sOMA for the user) and ConsultaConfig (returns it).
     ''' </summary>
-    Private Sub Atender(ByVal oResultado As IAsyncResult)
-        Dim oContexto As HttpListenerContext
-        Try
-            oContexto = oServidor.EndGetContext(oResultado)
-            oServidor.BeginGetContext(AddressOf Atender, Nothing)
-        Catch ex As Exception
-            Return
-        End Try
-        Dim oCuerpo As XElement = XDocument.Load(oContexto.Request.InputStream).Root.Element(XName.Get("Body", SOAP)).Elements().First()
+    Private Function Responder(ByVal oCuerpo As XElement) As XElement
         Dim sUsuario As String = oCuerpo.Element(WSFF + "userAlroza").Value
         Dim oRespuesta As New XElement(WSFF + (oCuerpo.Name.LocalName & "Response"))
         SyncLock oOMAs
@@ -101,11 +79,8 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
                                New XElement(WSFF + "MENSAJE_ERROR", ""), New XElement(WSFF + "resultSerialized", sOMA))
             End If
         End SyncLock
-        Dim aBytes As Byte() = Text.Encoding.UTF8.GetBytes(New XElement(XName.Get("Envelope", SOAP), New XElement(XName.Get("Body", SOAP), oRespuesta)).ToString())
-        oContexto.Response.ContentType = "text/xml; charset=utf-8"
-        oContexto.Response.OutputStream.Write(aBytes, 0, aBytes.Length)
-        oContexto.Response.Close()
-    End Sub
+        Return oRespuesta
+    End Function
 
     <Test()> Public Sub Las_etiquetas_OMA_del_taller_se_guardan_y_se_recuperan()
         Dim oLlamadas As LlamadasFFS = Llamadas()

@@ -79,14 +79,6 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         End Function
     End Class
 
-    Private Shared Function PuertoLibre() As Integer
-        Dim oLibre As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        oLibre.Start()
-        Dim iPuerto As Integer = CType(oLibre.LocalEndpoint, IPEndPoint).Port
-        oLibre.Stop()
-        Return iPuerto
-    End Function
-
     <OneTimeSetUp()> Public Sub Arrancar()
         Dim sBase As String = AppDomain.CurrentDomain.BaseDirectory
         Dim iAsmx As Integer = PuertoLibre(), iWcf As Integer = PuertoLibre()
@@ -139,8 +131,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
     ''' </summary>
     Private Function Nuevas(ByVal bAsmx As Boolean) As Llamadas
         Descargar()
-        oDominio = AppDomain.CreateDomain("Devoluciones", Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = sConfig})
-        Dim oLlamadas = CType(oDominio.CreateInstanceAndUnwrap(GetType(Llamadas).Assembly.FullName, GetType(Llamadas).FullName), Llamadas)
+        Dim oLlamadas = EnDominio(Of Llamadas)("Devoluciones", sConfig, oDominio)
         If bAsmx Then oLlamadas.ConservarAppSettings() Else oLlamadas.PrepararContratosWcf()
         Return oLlamadas
     End Function

@@ -29,13 +29,7 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
         Inherits MarshalByRefObject
 
         Public Sub New()
-            ' Under Mono the first ASMX proxy swaps the configuration system for the web one, which
-            ' lacks the domain's appSettings: they go back into the collection it keeps.
-            Dim oAjustes As New Specialized.NameValueCollection(System.Configuration.ConfigurationManager.AppSettings)
-            Dim oProxy As New ValriRia.Service1
-            For Each sClave As String In oAjustes.AllKeys
-                If System.Configuration.ConfigurationManager.AppSettings(sClave) Is Nothing Then System.Configuration.ConfigurationManager.AppSettings(sClave) = oAjustes(sClave)
-            Next
+            Pruebas.ConservarAppSettings()
             Model.ModelLocator.GetInstance().Cliente = New ClassLibraryAlroza.EntidadesAlroza.clsCliente With {.CLIENTE = "GEST1"}
         End Sub
 
@@ -69,14 +63,8 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
     End Class
 
     <OneTimeSetUp()> Public Sub Arrancar()
-        Dim oLibre As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        oLibre.Start()
-        Dim iPuerto As Integer = CType(oLibre.LocalEndpoint, IPEndPoint).Port
-        oLibre.Stop()
-        oServidor = New HttpListener
-        oServidor.Prefixes.Add("http://127.0.0.1:" & iPuerto & "/")
-        oServidor.Start()
-        oServidor.BeginGetContext(AddressOf Atender, Nothing)
+        Dim iPuerto As Integer
+        oServidor = EscucharSoap(AddressOf Responder, iPuerto)
 
         sConfig = Path.Combine(Path.GetTempPath(), "GalleRenTests" & iPuerto & ".config")
         File.WriteAllText(sConfig,
@@ -92,8 +80,7 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
     End Sub
 
     Private Function Llamadas() As LlamadasGalleRen
-        oDominio = AppDomain.CreateDomain("GalleRen", Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = sConfig})
-        Return CType(oDominio.CreateInstanceAndUnwrap(GetType(LlamadasGalleRen).Assembly.FullName, GetType(LlamadasGalleRen).FullName), LlamadasGalleRen)
+        Return EnDominio(Of LlamadasGalleRen)("GalleRen", sConfig, oDominio)
     End Function
 
     <TearDown()> Public Sub Descargar()
@@ -105,15 +92,7 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
     ''' the invoice asked for, with a fault for invoice "FALLO"; one consumption row for the first
     ''' and one for the last month sent; one points row for the manager and voucher sent.
     ''' </summary>
-    Private Sub Atender(ByVal oResultado As IAsyncResult)
-        Dim oContexto As HttpListenerContext
-        Try
-            oContexto = oServidor.EndGetContext(oResultado)
-            oServidor.BeginGetContext(AddressOf Atender, Nothing)
-        Catch ex As Exception
-            Return
-        End Try
-        Dim oOperacion As XElement = XDocument.Load(oContexto.Request.InputStream).Root.Element(XName.Get("Body", SOAP)).Elements().First()
+    Private Function Responder(ByVal oOperacion As XElement) As XElement
         Dim ns As XNamespace = oOperacion.Name.Namespace
         Dim Valor = Function(sNombre As String) oOperacion.Element(ns + sNombre).Value
         Dim Fila = Function(sTipo As XName, aCampos As String()) New XElement(sTipo,
@@ -122,8 +101,7 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
         Select Case oOperacion.Name.LocalName
             Case "BuscarListaFacturas"
                 If Valor("factura") = "FALLO" Then
-                    Responder(oContexto, 500, New XElement(XName.Get("Fault", SOAP), New XElement("faultcode", "soap:Server"), New XElement("faultstring", "SAP")))
-                    Return
+                    Return New XElement(XName.Get("Fault", SOAP), New XElement("faultcode", "soap:Server"), New XElement("faultstring", "SAP"))
                 End If
                 For Each sTipo As String In If(Valor("tipo_factura") = "T", {"C", "A"}, {Valor("tipo_factura")})
                     oResultadoOp.Add(Fila(ns + "clsFactura", {"FACTURA", Valor("factura") & sTipo, "TIPO_FACTURA", sTipo}))
@@ -136,16 +114,8 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
                 oResultadoOp.Add(New XElement(VALRIRIA + "listaRespuestaDetallePuntosBonos",
                     Fila(VALRIRIA + "clsDetallePuntosBono", {"BONO", Valor("bono"), "PUNTOS", "30", "CLIENTE", Valor("cliente_manager")})))
         End Select
-        Responder(oContexto, 200, New XElement(ns + (oOperacion.Name.LocalName & "Response"), oResultadoOp))
-    End Sub
-
-    Private Shared Sub Responder(ByVal oContexto As HttpListenerContext, ByVal iEstado As Integer, ByVal oCuerpo As XElement)
-        Dim aBytes As Byte() = Text.Encoding.UTF8.GetBytes(New XElement(XName.Get("Envelope", SOAP), New XElement(XName.Get("Body", SOAP), oCuerpo)).ToString())
-        oContexto.Response.StatusCode = iEstado
-        oContexto.Response.ContentType = "text/xml; charset=utf-8"
-        oContexto.Response.OutputStream.Write(aBytes, 0, aBytes.Length)
-        oContexto.Response.Close()
-    End Sub
+        Return New XElement(ns + (oOperacion.Name.LocalName & "Response"), oResultadoOp)
+    End Function
 
     <Test()> Public Sub Busqueda_de_facturas_por_la_ventana_de_espera_devuelve_las_facturas()
         Assert.AreEqual(CInt(eErrores.enumOK) & ":F1C/C,F1A/A", Llamadas().BuscarFacturas("F1"))

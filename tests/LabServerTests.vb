@@ -1,6 +1,5 @@
 Imports NUnit.Framework
 Imports System.IO
-Imports System.Net
 Imports System.Xml.Linq
 Imports Cylarel.Midetec.Aplicacion.Modulos
 Imports Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones
@@ -131,23 +130,9 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         End Function
     End Class
 
-    Private Shared Function PuertoLibre() As Integer
-        Dim oLibre As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        oLibre.Start()
-        Dim iPuerto As Integer = CType(oLibre.LocalEndpoint, IPEndPoint).Port
-        oLibre.Stop()
-        Return iPuerto
-    End Function
-
     <OneTimeSetUp()> Public Sub Arrancar()
-        Dim sBase As String = AppDomain.CurrentDomain.BaseDirectory
         Dim iAsmx As Integer = PuertoLibre(), iWcf As Integer = PuertoLibre()
-        Dim sServidor As String = Path.Combine(sBase, "LabServer.exe")
-        Dim sArgs As String = "--asmx " & iAsmx & " --wcf " & iWcf & " --tcp " & PuertoLibre() & " --seed """ & Path.Combine(sBase, "seed.xml") & """"
-        Dim bMono As Boolean = Environment.OSVersion.Platform = PlatformID.Unix
-        oServidor = Process.Start(New ProcessStartInfo(If(bMono, "mono", sServidor), If(bMono, """" & sServidor & """ ", "") & sArgs) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        ' The server says where it listens once it does.
-        oServidor.StandardOutput.ReadLine()
+        oServidor = ArrancarLabServer(iAsmx, iWcf, PuertoLibre())
 
         ' The local database goes to the user's data folder, which under Mono follows XDG_CONFIG_HOME.
         sXdg = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
@@ -184,8 +169,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
     ''' </summary>
     Private Function Nuevas(ByVal bAsmx As Boolean) As Llamadas
         Descargar()
-        oDominio = AppDomain.CreateDomain("LabServer", Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = sConfig})
-        Dim oLlamadas = CType(oDominio.CreateInstanceAndUnwrap(GetType(Llamadas).Assembly.FullName, GetType(Llamadas).FullName), Llamadas)
+        Dim oLlamadas = EnDominio(Of Llamadas)("LabServer", sConfig, oDominio)
         If bAsmx Then oLlamadas.ConservarAppSettings() Else oLlamadas.PrepararContratosWcf()
         Return oLlamadas
     End Function

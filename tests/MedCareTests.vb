@@ -1,6 +1,5 @@
 Imports NUnit.Framework
 Imports System.IO
-Imports System.Net
 Imports Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones
 Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
 
@@ -27,11 +26,7 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
                 .Cliente = New ClassLibraryAlroza.EntidadesAlroza.clsCliente
                 .Cliente.CLIENTE = OPTICO
             End With
-            Dim oAjustes As New Specialized.NameValueCollection(System.Configuration.ConfigurationManager.AppSettings)
-            Dim oProxy As New ValriRia.Service1
-            For Each sClave As String In oAjustes.AllKeys
-                If System.Configuration.ConfigurationManager.AppSettings(sClave) Is Nothing Then System.Configuration.ConfigurationManager.AppSettings(sClave) = oAjustes(sClave)
-            Next
+            Pruebas.ConservarAppSettings()
         End Sub
 
         ''' <summary>What NuevoCaso's Aceptar sends: the case translated to the web service's record, the gzip and the logo.</summary>
@@ -61,21 +56,9 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
         End Function
     End Class
 
-    Private Shared Function PuertoLibre() As Integer
-        Dim oLibre As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        oLibre.Start()
-        Dim iPuerto As Integer = CType(oLibre.LocalEndpoint, IPEndPoint).Port
-        oLibre.Stop()
-        Return iPuerto
-    End Function
-
     <OneTimeSetUp()> Public Sub Arrancar()
-        Dim sServidor As String = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "stubs", "LabServer", "bin", "Debug", "net48", "LabServer.exe"))
         Dim iPuerto As Integer = PuertoLibre()
-        Dim sArgs As String = "--asmx " & iPuerto & " --wcf " & PuertoLibre() & " --tcp " & PuertoLibre()
-        Dim bMono As Boolean = Environment.OSVersion.Platform = PlatformID.Unix
-        oServidor = Process.Start(New ProcessStartInfo(If(bMono, "mono", sServidor), If(bMono, """" & sServidor & """ ", "") & sArgs) With {.UseShellExecute = False, .RedirectStandardOutput = True})
-        oServidor.StandardOutput.ReadLine()
+        oServidor = ArrancarLabServer(iPuerto, PuertoLibre(), PuertoLibre())
 
         sConfig = Path.Combine(Path.GetTempPath(), "MedCareTests" & iPuerto & ".config")
         File.WriteAllText(sConfig, "<configuration><appSettings><add key=""URLWebServiceBRIDAVIA"" value=""http://127.0.0.1:" & iPuerto & "/ValriRia.asmx"" />" &

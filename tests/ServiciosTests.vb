@@ -15,7 +15,6 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
 <TestFixture()> Public Class ServiciosTests
 
     Private Const CLAVE_BUENA As String = "clave-buena"
-    Private Const SOAP As String = "http://schemas.xmlsoap.org/soap/envelope/"
     Private Shared ReadOnly TEMPURI As XNamespace = "http://tempuri.org/"
 
     Private oServidor As HttpListener
@@ -40,17 +39,9 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
             Return oServicios.CODIGO_RETORNO
         End Function
 
-        ''' <summary>
-        ''' Under Mono, in a domain with a configuration file of its own, the first ASMX proxy swaps
-        ''' the configuration system for the web one, which lacks the domain's appSettings (and its
-        ''' WCF endpoints): the settings go back into the collection it keeps. .NET keeps them.
-        ''' </summary>
+        ''' <summary>Pruebas.ConservarAppSettings in this domain.</summary>
         Public Sub ConservarAppSettings()
-            Dim oAjustes As New Specialized.NameValueCollection(System.Configuration.ConfigurationManager.AppSettings)
-            Dim oProxy As New WSAlrozaSOAP.Service1
-            For Each sClave As String In oAjustes.AllKeys
-                If System.Configuration.ConfigurationManager.AppSettings(sClave) Is Nothing Then System.Configuration.ConfigurationManager.AppSettings(sClave) = oAjustes(sClave)
-            Next
+            Pruebas.ConservarAppSettings()
         End Sub
 
         ''' <summary>
@@ -84,14 +75,8 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
     End Class
 
     <OneTimeSetUp()> Public Sub Arrancar()
-        Dim oLibre As New Sockets.TcpListener(IPAddress.Loopback, 0)
-        oLibre.Start()
-        Dim iPuerto As Integer = CType(oLibre.LocalEndpoint, IPEndPoint).Port
-        oLibre.Stop()
-        oServidor = New HttpListener
-        oServidor.Prefixes.Add("http://127.0.0.1:" & iPuerto & "/")
-        oServidor.Start()
-        oServidor.BeginGetContext(AddressOf Atender, Nothing)
+        Dim iPuerto As Integer
+        oServidor = EscucharSoap(AddressOf Responder, iPuerto)
 
         Dim sUrl As String = "http://127.0.0.1:" & iPuerto & "/"
         sConfig = Path.Combine(Path.GetTempPath(), "ServiciosTests" & iPuerto & ".config")
@@ -113,8 +98,7 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
     ''' Each test gets a domain of its own, so that its session and configuration start afresh.
     ''' </summary>
     Private Function Llamadas() As LlamadasServicio
-        oDominio = AppDomain.CreateDomain("Servicios", Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = sConfig})
-        Return CType(oDominio.CreateInstanceAndUnwrap(GetType(LlamadasServicio).Assembly.FullName, GetType(LlamadasServicio).FullName), LlamadasServicio)
+        Return EnDominio(Of LlamadasServicio)("Servicios", sConfig, oDominio)
     End Function
 
     <TearDown()> Public Sub Descargar()
@@ -125,23 +109,11 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
     ''' Answers IwcfCambiarPassword.Execute: 0 for the right password, the SAP code 503 (wrong
     ''' password) otherwise.
     ''' </summary>
-    Private Sub Atender(ByVal oResultado As IAsyncResult)
-        Dim oContexto As HttpListenerContext
-        Try
-            oContexto = oServidor.EndGetContext(oResultado)
-            oServidor.BeginGetContext(AddressOf Atender, Nothing)
-        Catch ex As Exception
-            Return
-        End Try
-        Dim oCuerpo As XElement = XDocument.Load(oContexto.Request.InputStream).Root.Element(XName.Get("Body", SOAP)).Elements().First()
+    Private Function Responder(ByVal oCuerpo As XElement) As XElement
         Dim bBuena As Boolean = oCuerpo.Element(TEMPURI + "sPasswordSAP").Value = CLAVE_BUENA
-        Dim sRespuesta As String = "<ExecuteResponse xmlns=""http://tempuri.org/""><ExecuteResult>" & If(bBuena, 0, -1) &
-            "</ExecuteResult><CodigoRetorno>" & If(bBuena, 0, 503) & "</CodigoRetorno><MensajeErrorSAP /></ExecuteResponse>"
-        Dim aBytes As Byte() = Text.Encoding.UTF8.GetBytes("<s:Envelope xmlns:s=""" & SOAP & """><s:Body>" & sRespuesta & "</s:Body></s:Envelope>")
-        oContexto.Response.ContentType = "text/xml; charset=utf-8"
-        oContexto.Response.OutputStream.Write(aBytes, 0, aBytes.Length)
-        oContexto.Response.Close()
-    End Sub
+        Return New XElement(TEMPURI + "ExecuteResponse", New XElement(TEMPURI + "ExecuteResult", If(bBuena, 0, -1)),
+                            New XElement(TEMPURI + "CodigoRetorno", If(bBuena, 0, 503)), New XElement(TEMPURI + "MensajeErrorSAP"))
+    End Function
 
     <Test()> Public Sub Cambio_de_clave_por_la_ventana_de_espera_llega_al_servicio_WCF()
         Dim oLlamadas As LlamadasServicio = Llamadas()

@@ -1,0 +1,85 @@
+Imports System.IO
+Imports System.Net
+Imports System.Xml.Linq
+
+''' <summary>
+''' What the service tests share: a free loopback port, the stand-in lab server as a process, an
+''' application domain with a configuration of its own, and Mono's lost appSettings put back.
+''' </summary>
+Friend Module Pruebas
+
+    Function PuertoLibre() As Integer
+        Dim oLibre As New Sockets.TcpListener(IPAddress.Loopback, 0)
+        oLibre.Start()
+        Dim iPuerto As Integer = CType(oLibre.LocalEndpoint, IPEndPoint).Port
+        oLibre.Stop()
+        Return iPuerto
+    End Function
+
+    Private Const SOAP As String = "http://schemas.xmlsoap.org/soap/envelope/"
+
+    ''' <summary>
+    ''' A SOAP 1.1 listener on a free loopback port (returned in iPuerto) standing for a lab's
+    ''' service: each request's operation element goes to responder, and what it gives back goes
+    ''' out in an envelope, with status 500 when it is a Fault.
+    ''' </summary>
+    Function EscucharSoap(ByVal responder As Func(Of XElement, XElement), ByRef iPuerto As Integer) As HttpListener
+        iPuerto = PuertoLibre()
+        Dim oServidor As New HttpListener
+        oServidor.Prefixes.Add("http://127.0.0.1:" & iPuerto & "/")
+        oServidor.Start()
+        Dim Atender As AsyncCallback = Nothing
+        Atender = Sub(oResultado As IAsyncResult)
+                      Dim oContexto As HttpListenerContext
+                      Try
+                          oContexto = oServidor.EndGetContext(oResultado)
+                          oServidor.BeginGetContext(Atender, Nothing)
+                      Catch ex As Exception
+                          Return
+                      End Try
+                      Dim oRespuesta As XElement = responder(XDocument.Load(oContexto.Request.InputStream).Root.Element(XName.Get("Body", SOAP)).Elements().First())
+                      Dim aBytes As Byte() = Text.Encoding.UTF8.GetBytes(New XElement(XName.Get("Envelope", SOAP), New XElement(XName.Get("Body", SOAP), oRespuesta)).ToString())
+                      oContexto.Response.StatusCode = If(oRespuesta.Name = XName.Get("Fault", SOAP), 500, 200)
+                      oContexto.Response.ContentType = "text/xml; charset=utf-8"
+                      oContexto.Response.OutputStream.Write(aBytes, 0, aBytes.Length)
+                      oContexto.Response.Close()
+                  End Sub
+        oServidor.BeginGetContext(Atender, Nothing)
+        Return oServidor
+    End Function
+
+    ''' <summary>
+    ''' Starts stubs/LabServer (copied beside the tests) on the given ports with the seed beside it,
+    ''' and returns once it says where it listens.
+    ''' </summary>
+    Function ArrancarLabServer(ByVal iAsmx As Integer, ByVal iWcf As Integer, ByVal iTcp As Integer) As Process
+        Dim sBase As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim sServidor As String = Path.Combine(sBase, "LabServer.exe")
+        Dim sArgs As String = "--asmx " & iAsmx & " --wcf " & iWcf & " --tcp " & iTcp & " --seed """ & Path.Combine(sBase, "seed.xml") & """"
+        Dim bMono As Boolean = Environment.OSVersion.Platform = PlatformID.Unix
+        Dim oServidor As Process = Process.Start(New ProcessStartInfo(If(bMono, "mono", sServidor), If(bMono, """" & sServidor & """ ", "") & sArgs) With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        oServidor.StandardOutput.ReadLine()
+        Return oServidor
+    End Function
+
+    ''' <summary>A new domain reading sConfig, and T made in it.</summary>
+    Function EnDominio(Of T As MarshalByRefObject)(ByVal sNombre As String, ByVal sConfig As String, ByRef oDominio As AppDomain) As T
+        oDominio = AppDomain.CreateDomain(sNombre, Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = sConfig})
+        Return CType(oDominio.CreateInstanceAndUnwrap(GetType(T).Assembly.FullName, GetType(T).FullName), T)
+    End Function
+
+    ''' <summary>
+    ''' Under Mono, in a domain with a configuration file of its own, the first ASMX proxy swaps
+    ''' the configuration system for the web one, which lacks the domain's appSettings (and its
+    ''' WCF endpoints): the settings go back into the collection it keeps. .NET keeps them. Runs in
+    ''' the domain that calls it.
+    ''' </summary>
+    Sub ConservarAppSettings()
+        Dim oAjustes As New Specialized.NameValueCollection(System.Configuration.ConfigurationManager.AppSettings)
+        Dim oProxy As New WSAlrozaSOAP.Service1
+        For Each sClave As String In oAjustes.AllKeys
+            If System.Configuration.ConfigurationManager.AppSettings(sClave) Is Nothing Then System.Configuration.ConfigurationManager.AppSettings(sClave) = oAjustes(sClave)
+        Next
+    End Sub
+
+End Module
