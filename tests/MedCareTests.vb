@@ -54,6 +54,17 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
             oServicios.Ejecutar()
             Return oServicios.CODIGO_RETORNO
         End Function
+
+        ''' <summary>The ophthalmologist's sign-in (code 180) as Login runs it: the code and the VALTELOR mark it leaves in the session.</summary>
+        Public Function EntrarOftalmologo(ByVal sCliente As String, ByVal sClave As String) As String
+            With Model.ModelLocator.GetInstance().Cliente
+                .CLIENTE = sCliente
+                .PASSWORD = sClave
+            End With
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.eLoginOFT)
+            oServicios.Ejecutar()
+            Return oServicios.CODIGO_RETORNO & "|" & Model.ModelLocator.GetInstance().Cliente.EsVALTELOR
+        End Function
     End Class
 
     <OneTimeSetUp()> Public Sub Arrancar()
@@ -72,9 +83,14 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
         File.Delete(sConfig)
     End Sub
 
-    <Test()> Public Sub Caso_creado_aparece_en_la_busqueda_y_se_borra()
+    Private Function Llamadas() As LlamadasCasos
         Dim oLlamadas = CType(oDominio.CreateInstanceAndUnwrap(GetType(LlamadasCasos).Assembly.FullName, GetType(LlamadasCasos).FullName), LlamadasCasos)
         oLlamadas.Iniciar()
+        Return oLlamadas
+    End Function
+
+    <Test()> Public Sub Caso_creado_aparece_en_la_busqueda_y_se_borra()
+        Dim oLlamadas As LlamadasCasos = Llamadas()
         Dim aCreado As String() = oLlamadas.CrearCaso("PAC-1").Split("|"c)
         Assert.AreEqual("", aCreado(0))
         Assert.Greater(Val(aCreado(1)), 0)
@@ -85,6 +101,11 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
 
         Assert.AreEqual(CInt(eErrores.enumOK), oLlamadas.BorrarCaso(aCreado(1)))
         Assert.That(oLlamadas.BuscarCasos(eServicios.eCasosBusqueda).Skip(1), Has.No.Member(aCreado(1)))
+    End Sub
+
+    ''' <summary>Caso_OFT, VerificaDiagnostico and ImprimirPedido take the VALTELOR screens, checks and report on "S" alone.</summary>
+    <Test()> Public Sub Oftalmologo_VALTELOR_entra_marcado_S()
+        Assert.AreEqual("0|S", Llamadas().EntrarOftalmologo("30001", "retina"))
     End Sub
 
 End Class

@@ -141,7 +141,7 @@ Module Asmx
 
         Return Rec("CLIENTE", c.Code, "NOMBRE", c.Name, "ORGANIZACION_VENTAS", c.AreaVenta.ORG_VENTA, "CANAL_DISTRIBUCION", c.AreaVenta.CANAL_DIST,
                    "SECTOR", c.AreaVenta.SECTOR, "TIPO", c.Tipo.ToString(), "sMensajeSAP", "", "iRetorno", 0, "SMAIL", c.Email,
-                   "SMAILING", c.Datos.MAILING, "EsVALTELOR", If(c.Flag("EsVALTELOR"), "X", ""))
+                   "SMAILING", c.Datos.MAILING, "EsVALTELOR", If(c.Flag("EsVALTELOR"), "S", ""))
     End Function
 
     Public Function ValriRia_autenticar_IP(r As Req) As XElement
