@@ -41,9 +41,13 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
             Return sRet & "|" & oCasoNuevo.NUM_EXP
         End Function
 
-        ''' <summary>The case numbers the search of one wait-window code finds, after its return code.</summary>
-        Public Function BuscarCasos(ByVal iCodigo As Integer) As String()
-            Dim oServicios As New ServiciosVentanaEspera(iCodigo, CodigoClienteSAP:=OPTICO_SAP, oObjetoGenerico1:=New ValriRia.clsListaCasos)
+        ''' <summary>
+        ''' The case numbers the search of one wait-window code finds, after its return code; filters
+        ''' as ViewModelCasos.BuscarPedidos sets them (the number padded to 10 digits, the dates).
+        ''' </summary>
+        Public Function BuscarCasos(ByVal iCodigo As Integer, Optional ByVal sNumero As String = "", Optional ByVal dDesde As Date = Nothing) As String()
+            Dim oFiltro As New ValriRia.clsListaCasos With {.sNumExp = If(sNumero = "", "", sNumero.PadLeft(10, "0"c)), .dFEC_DES = dDesde, .dFEC_HAS = dDesde}
+            Dim oServicios As New ServiciosVentanaEspera(iCodigo, CodigoClienteSAP:=OPTICO_SAP, oObjetoGenerico1:=oFiltro)
             oServicios.Ejecutar()
             Dim oLista As ValriRia.clsListaCasos = oServicios.OBJETO_GENERICO1
             Return {CStr(oServicios.CODIGO_RETORNO)}.Concat(If(oLista.listaCasos, {}).Select(Function(c) c.NUM_EXP)).ToArray()
@@ -53,6 +57,14 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
             Dim oServicios As New ServiciosVentanaEspera(eServicios.eCasosBorrar, CodigoClienteSAP:=OPTICO_SAP, oObjetoGenerico1:=New ValriRia.cls_ZES_FO_EXPED With {.NUM_EXP = sNumExp})
             oServicios.Ejecutar()
             Return oServicios.CODIGO_RETORNO
+        End Function
+
+        ''' <summary>What the ophthalmologist's CargaCaso ("M", "F") and the optician's FinalizarCaso ("M", "O") send: the case number alone.</summary>
+        Public Function TomarYDescargarCaso(ByVal sNumExp As String) As Integer
+            Dim oCaso As New ValriRia.cls_ZES_FO_EXPED With {.NUM_EXP = sNumExp}
+            Dim oWS As New ValriRia.Service1 With {.Url = System.Configuration.ConfigurationManager.AppSettings("URLWebServiceBRIDAVIA")}
+            oWS.ModificaCasoLorsaRex(OPTICO, oCaso, "M", "F", "122", "ES")
+            Return Servicios.ServicioPedidos.FinalizarCaso(OPTICO_SAP, oCaso)
         End Function
 
         ''' <summary>The ophthalmologist's sign-in (code 180) as Login runs it: the code and the VALTELOR mark it leaves in the session.</summary>
@@ -101,6 +113,20 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
 
         Assert.AreEqual(CInt(eErrores.enumOK), oLlamadas.BorrarCaso(aCreado(1)))
         Assert.That(oLlamadas.BuscarCasos(eServicios.eCasosBusqueda).Skip(1), Has.No.Member(aCreado(1)))
+    End Sub
+
+    <Test()> Public Sub Busqueda_por_numero_rellenado_encuentra_el_caso()
+        Dim oLlamadas As LlamadasCasos = Llamadas()
+        Dim sNumero As String = oLlamadas.CrearCaso("PAC-2").Split("|"c)(1)
+        Assert.AreEqual({CStr(eErrores.enumOK), sNumero}, oLlamadas.BuscarCasos(eServicios.eCasosBusqueda, sNumero))
+    End Sub
+
+    ''' <summary>Opening the case and downloading its diagnosis keep it whole: a search bounded to its day still finds it.</summary>
+    <Test()> Public Sub Caso_abierto_y_descargado_sigue_en_la_busqueda_por_fechas()
+        Dim oLlamadas As LlamadasCasos = Llamadas()
+        Dim sNumero As String = oLlamadas.CrearCaso("PAC-3").Split("|"c)(1)
+        Assert.AreEqual(CInt(eErrores.enumOK), oLlamadas.TomarYDescargarCaso(sNumero))
+        Assert.That(oLlamadas.BuscarCasos(eServicios.eCasosBusqueda, dDesde:=Today).Skip(1), Has.Member(sNumero))
     End Sub
 
     ''' <summary>Caso_OFT, VerificaDiagnostico and ImprimirPedido take the VALTELOR screens, checks and report on "S" alone.</summary>

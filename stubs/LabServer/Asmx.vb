@@ -527,7 +527,7 @@ Module Asmx
             Dim alta As Date = CDate(e.Element("FEC_ALTA"))
             Return mine AndAlso alta >= desde.Date AndAlso alta <= hasta AndAlso
                 (String.IsNullOrEmpty(CStr(f.Element("sEstado"))) OrElse CStr(f.Element("sEstado")) = "T" OrElse CStr(e.Element("ESTADO_EXP")) = CStr(f.Element("sEstado"))) AndAlso
-                (String.IsNullOrEmpty(CStr(f.Element("sNumExp"))) OrElse CStr(e.Element("NUM_EXP")) = CStr(f.Element("sNumExp"))) AndAlso
+                (String.IsNullOrEmpty(CStr(f.Element("sNumExp"))) OrElse Same(CStr(e.Element("NUM_EXP")), CStr(f.Element("sNumExp")))) AndAlso
                 (String.IsNullOrEmpty(CStr(f.Element("sReferencia"))) OrElse CStr(e.Element("REFERENCIA_OPT")) = CStr(f.Element("sReferencia")))
         End Function).ToList()
         f.SetElementValue("listaCasos", Nothing)
@@ -535,16 +535,17 @@ Module Asmx
         Return r.Reply("", "oListaCasos", f)
     End Function
 
-    ''' <summary>sTipoTratamiento "B" deletes the case; "M" takes the fields of oCasoIN.</summary>
+    ''' <summary>
+    ''' sTipoTratamiento "B" deletes the case; "M" notes, in the same state, that the ophthalmologist
+    ''' took it (sTipoPeticion "F") or the optician downloaded it ("O"). oCasoIN names the case.
+    ''' </summary>
     Public Function ValriRia_ModificaCasoLorsaRex(r As Req) As XElement
         Dim c As Caso = CaseOf(r, "oCasoIN")
         If c Is Nothing Then Return r.Reply("ERROR")
         If r.S("sTipoTratamiento") = "B" Then
             Cases.Remove(c)
         Else
-            For Each e As XElement In r.Record("oCasoIN").Elements()
-                c.Exp.SetElementValue(e.Name, e.Value)
-            Next
+            SetState(c, CStr(c.Exp.Element("ESTADO_EXP")), If(r.S("sTipoPeticion") = "F", "Tomado por el oftalmólogo", "Descargado por el óptico"))
         End If
         Return r.Reply("")
     End Function
