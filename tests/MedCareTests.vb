@@ -67,6 +67,20 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
             Return Servicios.ServicioPedidos.FinalizarCaso(OPTICO_SAP, oCaso)
         End Function
 
+        ''' <summary>
+        ''' ImprimirPedido's template download into a folder (the ophthalmologist's), then the font
+        ''' as RellenaInformePDF opens it from there: its PostScript name.
+        ''' </summary>
+        Public Function FuenteDelInforme(ByVal sCarpeta As String) As String
+            Dim oWS As New ValriRia.Service1 With {.Url = System.Configuration.ConfigurationManager.AppSettings("URLWebServiceBRIDAVIA")}
+            Dim plantillapdf() As ValriRia.clsFicheroFactura = Nothing
+            oWS.ObtienePlantillaLorsaRex("0000030001", "122", "ES", plantillapdf)
+            For Each oFichero In plantillapdf
+                File.WriteAllBytes(sCarpeta & "\" & oFichero.Mensaje, oFichero.contenido)
+            Next
+            Return iTextSharp.text.pdf.BaseFont.CreateFont(sCarpeta & "\DIN-Regular.otf", iTextSharp.text.pdf.BaseFont.CP1252, iTextSharp.text.pdf.BaseFont.EMBEDDED, True).PostscriptFontName
+        End Function
+
         ''' <summary>The ophthalmologist's sign-in (code 180) as Login runs it: the code and the VALTELOR mark it leaves in the session.</summary>
         Public Function EntrarOftalmologo(ByVal sCliente As String, ByVal sClave As String) As String
             With Model.ModelLocator.GetInstance().Cliente
@@ -127,6 +141,17 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
         Dim sNumero As String = oLlamadas.CrearCaso("PAC-3").Split("|"c)(1)
         Assert.AreEqual(CInt(eErrores.enumOK), oLlamadas.TomarYDescargarCaso(sNumero))
         Assert.That(oLlamadas.BuscarCasos(eServicios.eCasosBusqueda, dDesde:=Today).Skip(1), Has.Member(sNumero))
+    End Sub
+
+    ''' <summary>"Valorar y firmar" fills and signs the report in DIN-Regular.otf, which nothing but the template download puts in its folder.</summary>
+    <Test()> Public Sub Descarga_de_plantillas_da_la_fuente_del_informe()
+        Dim sCarpeta As String = Path.Combine(Path.GetTempPath(), "MedCareFuente" & Process.GetCurrentProcess().Id)
+        Directory.CreateDirectory(sCarpeta)
+        Try
+            Assert.AreEqual("Cantarell-Regular", Llamadas().FuenteDelInforme(sCarpeta))
+        Finally
+            Directory.Delete(sCarpeta, True)
+        End Try
     End Sub
 
     ''' <summary>Caso_OFT, VerificaDiagnostico and ImprimirPedido take the VALTELOR screens, checks and report on "S" alone.</summary>

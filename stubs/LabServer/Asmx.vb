@@ -599,10 +599,11 @@ Module Asmx
         Return r.Reply("OK", "oRespuesta", Respuesta("0", ""))
     End Function
 
+    ''' <summary>What ImprimirPedido writes into its folder before the report's fill: the seed's file (the font) under the name the fill opens.</summary>
     Public Function ValriRia_ObtienePlantillaLorsaRex(r As Req) As XElement
         Dim plantilla As XElement = Seed.Element("PlantillaLorsaRex")
-        Return r.Reply("", "oListaFicheros", Arr("clsFicheroFactura", {Fichero(CStr(plantilla.Attribute("Nombre")),
-            plantilla.Elements("Linea").Select(Function(l) l.Value))}))
+        Dim contenido As Byte() = IO.File.ReadAllBytes(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, CStr(plantilla.Attribute("Fichero"))))
+        Return r.Reply("", "oListaFicheros", Arr("clsFicheroFactura", {Rec("contenido", contenido, "sRetorno", "OK", "Mensaje", CStr(plantilla.Attribute("Nombre")))}))
     End Function
 
     Public Function ValriRia_ObtieneDiagnosticoLorsaRex(r As Req) As XElement
