@@ -92,7 +92,7 @@ Public Class ModelLocator
 #End Region
 
 #Region "Pedido"
-    Public Property pedido As clsPedido
+    Public Property pedido As New clsPedido
     Public Property pedidoAComparar As clsPedido
     Public Property listaPedidosCesta As New List(Of clsPedidoEnCesta)
     Public Property listaHilosPedidosCesta As New List(Of ValuePair)

@@ -442,6 +442,7 @@ Partial Public Class ViewModelPedido
         dHoraRegistroEntradaPantallaRealizarPedido = Now
         PedidoRapidoClasico = ConfiguracionDAO.GetPEDIDORAPIDO()
         nuevoPedido()
+        Model.pedido = pedido
     End Sub
 
     ''' <summary>
