@@ -12,7 +12,7 @@ Namespace EntidadesAlroza
 Public Class clsPedido
     Inherits Bindable
 
-    Private _EDITABLE As Boolean
+    Private _EDITABLE As Boolean = True
     Public Property EDITABLE() As Boolean
         Get
             Return _EDITABLE
@@ -32,7 +32,7 @@ Public Class clsPedido
             OnPropertyChanged("FORMAS_EDITABLE")
         End Set
     End Property
-    Private _MARCASEGUNDAGAFA As String
+    Private _MARCASEGUNDAGAFA As String = ""
     Public Property MARCASEGUNDAGAFA() As String
         Get
             Return _MARCASEGUNDAGAFA
@@ -42,7 +42,7 @@ Public Class clsPedido
             OnPropertyChanged("MARCASEGUNDAGAFA")
         End Set
     End Property
-    Private _CLIENTE As String
+    Private _CLIENTE As String = ""
     Public Property CLIENTE() As String
         Get
             Return _CLIENTE
@@ -52,7 +52,7 @@ Public Class clsPedido
             OnPropertyChanged("CLIENTE")
         End Set
     End Property
-    Private _NUM_REC As String
+    Private _NUM_REC As String = ""
     Public Property NUM_REC() As String
         Get
             Return _NUM_REC
@@ -62,7 +62,7 @@ Public Class clsPedido
             OnPropertyChanged("NUM_REC")
         End Set
     End Property
-    Private _RECETA As String
+    Private _RECETA As String = ""
     Public Property RECETA() As String
         Get
             Return _RECETA
@@ -72,7 +72,7 @@ Public Class clsPedido
             OnPropertyChanged("RECETA")
         End Set
     End Property
-    Private _MODO_FUNCIONAM As String
+    Private _MODO_FUNCIONAM As String = ""
     Public Property MODO_FUNCIONAM() As String
         Get
             Return _MODO_FUNCIONAM
@@ -82,7 +82,7 @@ Public Class clsPedido
             OnPropertyChanged("MODO_FUNCIONAM")
         End Set
     End Property
-    Private _VBELN As String
+    Private _VBELN As String = ""
     Public Property VBELN() As String
         Get
             Return _VBELN
@@ -92,7 +92,7 @@ Public Class clsPedido
             OnPropertyChanged("VBELN")
         End Set
     End Property
-    Private _LLAMADA As String
+    Private _LLAMADA As String = ""
     Public Property LLAMADA() As String
         Get
             Return _LLAMADA
@@ -102,7 +102,7 @@ Public Class clsPedido
             OnPropertyChanged("LLAMADA")
         End Set
     End Property
-    Private _VKORG As String
+    Private _VKORG As String = ""
     Public Property VKORG() As String
         Get
             Return _VKORG
@@ -112,7 +112,7 @@ Public Class clsPedido
             OnPropertyChanged("VKORG")
         End Set
     End Property
-    Private _VTWEG As String
+    Private _VTWEG As String = ""
     Public Property VTWEG() As String
         Get
             Return _VTWEG
@@ -122,7 +122,7 @@ Public Class clsPedido
             OnPropertyChanged("VTWEG")
         End Set
     End Property
-    Private _SPART As String
+    Private _SPART As String = ""
     Public Property SPART() As String
         Get
             Return _SPART
@@ -142,7 +142,7 @@ Public Class clsPedido
             OnPropertyChanged("YEAR")
         End Set
     End Property
-    Private _REF_PEDIDO As String
+    Private _REF_PEDIDO As String = ""
     Public Property REF_PEDIDO() As String
         Get
             Return _REF_PEDIDO
@@ -268,7 +268,7 @@ Public Class clsPedido
             OnPropertyChanged("listTRETURN")
         End Set
     End Property
-    Private _SOLICITANTE As String
+    Private _SOLICITANTE As String = ""
     Public Property SOLICITANTE() As String
         Get
             Return _SOLICITANTE
@@ -288,7 +288,7 @@ Public Class clsPedido
             OnPropertyChanged("BORRABLE")
         End Set
     End Property
-    Private _VBOXOriginal As String
+    Private _VBOXOriginal As String = ""
     Public Property VBOXOriginal() As String
         Get
             Return _VBOXOriginal
@@ -298,7 +298,7 @@ Public Class clsPedido
             OnPropertyChanged("VBOXOriginal")
         End Set
     End Property
-    Private _HBOXOriginal As String
+    Private _HBOXOriginal As String = ""
     Public Property HBOXOriginal() As String
         Get
             Return _HBOXOriginal
@@ -318,47 +318,51 @@ Public Class clsPedido
             OnPropertyChanged("listDATOSRETORNO")
         End Set
     End Property
-    Private _FOTOCROMICO As String
+    ''' <summary>
+    ''' FOTOCROMICO, COLORACION, COLOR and TONO are the eyes' own fields, shared by the pair: read
+    ''' from the right eye and written to both, so each eye's change event follows.
+    ''' </summary>
     Public Property FOTOCROMICO() As String
         Get
-            Return _FOTOCROMICO
+            Return ojoInDerecho.FOTOCROMICO
         End Get
         Set(ByVal value As String)
-            _FOTOCROMICO = value
+            ojoInDerecho.FOTOCROMICO = value
+            ojoInIzquierdo.FOTOCROMICO = value
             OnPropertyChanged("FOTOCROMICO")
         End Set
     End Property
-    Private _COLORACION As String
     Public Property COLORACION() As String
         Get
-            Return _COLORACION
+            Return ojoInDerecho.COLORACION
         End Get
         Set(ByVal value As String)
-            _COLORACION = value
+            ojoInDerecho.COLORACION = value
+            ojoInIzquierdo.COLORACION = value
             OnPropertyChanged("COLORACION")
         End Set
     End Property
-    Private _COLOR As String
     Public Property COLOR() As String
         Get
-            Return _COLOR
+            Return ojoInDerecho.COLOR
         End Get
         Set(ByVal value As String)
-            _COLOR = value
+            ojoInDerecho.COLOR = value
+            ojoInIzquierdo.COLOR = value
             OnPropertyChanged("COLOR")
         End Set
     End Property
-    Private _TONO As String
     Public Property TONO() As String
         Get
-            Return _TONO
+            Return ojoInDerecho.TONO
         End Get
         Set(ByVal value As String)
-            _TONO = value
+            ojoInDerecho.TONO = value
+            ojoInIzquierdo.TONO = value
             OnPropertyChanged("TONO")
         End Set
     End Property
-    Private _PRECALIBRADO As String
+    Private _PRECALIBRADO As String = ""
     Public Property PRECALIBRADO() As String
         Get
             Return _PRECALIBRADO
@@ -488,7 +492,7 @@ Public Class clsPedido
             OnPropertyChanged("bVieneDeJalmeNia")
         End Set
     End Property
-    Private _F1OD As String
+    Private _F1OD As String = ""
     Public Property F1OD() As String
         Get
             Return _F1OD
@@ -498,7 +502,7 @@ Public Class clsPedido
             OnPropertyChanged("F1OD")
         End Set
     End Property
-    Private _F2OD As String
+    Private _F2OD As String = ""
     Public Property F2OD() As String
         Get
             Return _F2OD
@@ -508,7 +512,7 @@ Public Class clsPedido
             OnPropertyChanged("F2OD")
         End Set
     End Property
-    Private _F1OI As String
+    Private _F1OI As String = ""
     Public Property F1OI() As String
         Get
             Return _F1OI
@@ -518,7 +522,7 @@ Public Class clsPedido
             OnPropertyChanged("F1OI")
         End Set
     End Property
-    Private _F2OI As String
+    Private _F2OI As String = ""
     Public Property F2OI() As String
         Get
             Return _F2OI
@@ -528,7 +532,7 @@ Public Class clsPedido
             OnPropertyChanged("F2OI")
         End Set
     End Property
-    Private _FormaSOD As String
+    Private _FormaSOD As String = ""
     Public Property FormaSOD() As String
         Get
             Return _FormaSOD
@@ -538,7 +542,7 @@ Public Class clsPedido
             OnPropertyChanged("FormaSOD")
         End Set
     End Property
-    Private _FormaSOI As String
+    Private _FormaSOI As String = ""
     Public Property FormaSOI() As String
         Get
             Return _FormaSOI
@@ -548,7 +552,7 @@ Public Class clsPedido
             OnPropertyChanged("FormaSOI")
         End Set
     End Property
-    Private _FormaROD As String
+    Private _FormaROD As String = ""
     Public Property FormaROD() As String
         Get
             Return _FormaROD
@@ -558,7 +562,7 @@ Public Class clsPedido
             OnPropertyChanged("FormaROD")
         End Set
     End Property
-    Private _FormaROI As String
+    Private _FormaROI As String = ""
     Public Property FormaROI() As String
         Get
             Return _FormaROI
@@ -568,7 +572,7 @@ Public Class clsPedido
             OnPropertyChanged("FormaROI")
         End Set
     End Property
-    Private _FormaEOD As String
+    Private _FormaEOD As String = ""
     Public Property FormaEOD() As String
         Get
             Return _FormaEOD
@@ -578,7 +582,7 @@ Public Class clsPedido
             OnPropertyChanged("FormaEOD")
         End Set
     End Property
-    Private _FormaEOI As String
+    Private _FormaEOI As String = ""
     Public Property FormaEOI() As String
         Get
             Return _FormaEOI
@@ -588,7 +592,7 @@ Public Class clsPedido
             OnPropertyChanged("FormaEOI")
         End Set
     End Property
-    Private _FormaMOD As String
+    Private _FormaMOD As String = ""
     Public Property FormaMOD() As String
         Get
             Return _FormaMOD
@@ -598,7 +602,7 @@ Public Class clsPedido
             OnPropertyChanged("FormaMOD")
         End Set
     End Property
-    Private _FormaMOI As String
+    Private _FormaMOI As String = ""
     Public Property FormaMOI() As String
         Get
             Return _FormaMOI
@@ -608,7 +612,7 @@ Public Class clsPedido
             OnPropertyChanged("FormaMOI")
         End Set
     End Property
-    Private _FormaNOD As String
+    Private _FormaNOD As String = ""
     Public Property FormaNOD() As String
         Get
             Return _FormaNOD
@@ -618,7 +622,7 @@ Public Class clsPedido
             OnPropertyChanged("FormaNOD")
         End Set
     End Property
-    Private _FormaNOI As String
+    Private _FormaNOI As String = ""
     Public Property FormaNOI() As String
         Get
             Return _FormaNOI
@@ -628,7 +632,7 @@ Public Class clsPedido
             OnPropertyChanged("FormaNOI")
         End Set
     End Property
-    Private _imageBuffer As String
+    Private _imageBuffer As String = ""
     Public Property imageBuffer() As String
         Get
             Return _imageBuffer
@@ -638,7 +642,7 @@ Public Class clsPedido
             OnPropertyChanged("imageBuffer")
         End Set
     End Property
-    Private _TOKEN As String
+    Private _TOKEN As String = ""
     Public Property TOKEN() As String
         Get
             Return _TOKEN
@@ -698,7 +702,7 @@ Public Class clsPedido
             OnPropertyChanged("condicionesMontajeAceptadas")
         End Set
     End Property
-    Private _DEBE_RECALCULAR_POR_PROMOCION As String
+    Private _DEBE_RECALCULAR_POR_PROMOCION As String = ""
     Public Property DEBE_RECALCULAR_POR_PROMOCION() As String
         Get
             Return _DEBE_RECALCULAR_POR_PROMOCION
@@ -738,7 +742,7 @@ Public Class clsPedido
             OnPropertyChanged("listPREMIOS_CONSEGUIDOS")
         End Set
     End Property
-    Private _numPedidoRecogidaDestinatario As String
+    Private _numPedidoRecogidaDestinatario As String = ""
     Public Property numPedidoRecogidaDestinatario() As String
         Get
             Return _numPedidoRecogidaDestinatario
@@ -768,7 +772,7 @@ Public Class clsPedido
             OnPropertyChanged("paso1_bMuestraMensaje")
         End Set
     End Property
-    Private _paso1_sMensajeAMostrar As String
+    Private _paso1_sMensajeAMostrar As String = ""
     Public Property paso1_sMensajeAMostrar() As String
         Get
             Return _paso1_sMensajeAMostrar
@@ -788,7 +792,7 @@ Public Class clsPedido
             OnPropertyChanged("EDITAR_GRADUACION")
         End Set
     End Property
-    Private _OpcionTonoColor As String
+    Private _OpcionTonoColor As String = ""
     Public Property OpcionTonoColor() As String
         Get
             Return _OpcionTonoColor
@@ -798,7 +802,7 @@ Public Class clsPedido
             OnPropertyChanged("OpcionTonoColor")
         End Set
     End Property
-    Private _OpcionAlturaGradal As String
+    Private _OpcionAlturaGradal As String = ""
     Public Property OpcionAlturaGradal() As String
         Get
             Return _OpcionAlturaGradal
@@ -818,7 +822,7 @@ Public Class clsPedido
             OnPropertyChanged("BISEL_ESPECIAL")
         End Set
     End Property
-    Private _numPedidoRecogidaSolicitante As String
+    Private _numPedidoRecogidaSolicitante As String = ""
     Public Property numPedidoRecogidaSolicitante() As String
         Get
             Return _numPedidoRecogidaSolicitante

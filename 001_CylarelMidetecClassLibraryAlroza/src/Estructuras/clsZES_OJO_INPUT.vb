@@ -2,7 +2,7 @@ Namespace Estructuras
 Public Class clsZES_OJO_INPUT
     Inherits Bindable
 
-    Private _ZOJO As String
+    Private _ZOJO As String = ""
     Public Property ZOJO() As String
         Get
             Return _ZOJO
@@ -12,7 +12,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("ZOJO")
         End Set
     End Property
-    Private _JER_EDI_INET As String
+    Private _JER_EDI_INET As String = ""
     Public Property JER_EDI_INET() As String
         Get
             Return _JER_EDI_INET
@@ -22,7 +22,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("JER_EDI_INET")
         End Set
     End Property
-    Private _DIAMETRO As String
+    Private _DIAMETRO As String = ""
     Public Property DIAMETRO() As String
         Get
             Return _DIAMETRO
@@ -32,7 +32,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("DIAMETRO")
         End Set
     End Property
-    Private _SIGNO_ESF As String
+    Private _SIGNO_ESF As String = ""
     Public Property SIGNO_ESF() As String
         Get
             Return _SIGNO_ESF
@@ -42,7 +42,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("SIGNO_ESF")
         End Set
     End Property
-    Private _ESFERA As String
+    Private _ESFERA As String = ""
     Public Property ESFERA() As String
         Get
             Return _ESFERA
@@ -52,7 +52,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("ESFERA")
         End Set
     End Property
-    Private _SIGNO_CIL As String
+    Private _SIGNO_CIL As String = ""
     Public Property SIGNO_CIL() As String
         Get
             Return _SIGNO_CIL
@@ -62,7 +62,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("SIGNO_CIL")
         End Set
     End Property
-    Private _CILINDRO As String
+    Private _CILINDRO As String = ""
     Public Property CILINDRO() As String
         Get
             Return _CILINDRO
@@ -72,7 +72,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("CILINDRO")
         End Set
     End Property
-    Private _EJE As String
+    Private _EJE As String = ""
     Public Property EJE() As String
         Get
             Return _EJE
@@ -82,7 +82,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("EJE")
         End Set
     End Property
-    Private _ADICION As String
+    Private _ADICION As String = ""
     Public Property ADICION() As String
         Get
             Return _ADICION
@@ -92,7 +92,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("ADICION")
         End Set
     End Property
-    Private _SOLO_INFOR As String
+    Private _SOLO_INFOR As String = ""
     Public Property SOLO_INFOR() As String
         Get
             Return _SOLO_INFOR
@@ -102,7 +102,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("SOLO_INFOR")
         End Set
     End Property
-    Private _SOLO_STOCK As String
+    Private _SOLO_STOCK As String = ""
     Public Property SOLO_STOCK() As String
         Get
             Return _SOLO_STOCK
@@ -112,7 +112,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("SOLO_STOCK")
         End Set
     End Property
-    Private _FOTOCROMICO As String
+    Private _FOTOCROMICO As String = ""
     Public Property FOTOCROMICO() As String
         Get
             Return _FOTOCROMICO
@@ -122,7 +122,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("FOTOCROMICO")
         End Set
     End Property
-    Private _FOCO_MATERIAL As String
+    Private _FOCO_MATERIAL As String = ""
     Public Property FOCO_MATERIAL() As String
         Get
             Return _FOCO_MATERIAL
@@ -132,7 +132,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("FOCO_MATERIAL")
         End Set
     End Property
-    Private _IND_REF As String
+    Private _IND_REF As String = ""
     Public Property IND_REF() As String
         Get
             Return _IND_REF
@@ -142,7 +142,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("IND_REF")
         End Set
     End Property
-    Private _COLORACION As String
+    Private _COLORACION As String = ""
     Public Property COLORACION() As String
         Get
             Return _COLORACION
@@ -152,7 +152,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("COLORACION")
         End Set
     End Property
-    Private _COLOR As String
+    Private _COLOR As String = ""
     Public Property COLOR() As String
         Get
             Return _COLOR
@@ -162,7 +162,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("COLOR")
         End Set
     End Property
-    Private _TONO As String
+    Private _TONO As String = ""
     Public Property TONO() As String
         Get
             Return _TONO
@@ -172,7 +172,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("TONO")
         End Set
     End Property
-    Private _TRATAM1 As String
+    Private _TRATAM1 As String = ""
     Public Property TRATAM1() As String
         Get
             Return _TRATAM1
@@ -182,7 +182,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("TRATAM1")
         End Set
     End Property
-    Private _TRATAM2 As String
+    Private _TRATAM2 As String = ""
     Public Property TRATAM2() As String
         Get
             Return _TRATAM2
@@ -192,7 +192,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("TRATAM2")
         End Set
     End Property
-    Private _ALT_ARO As String
+    Private _ALT_ARO As String = ""
     Public Property ALT_ARO() As String
         Get
             Return _ALT_ARO
@@ -202,7 +202,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("ALT_ARO")
         End Set
     End Property
-    Private _DIST_NP As String
+    Private _DIST_NP As String = ""
     Public Property DIST_NP() As String
         Get
             Return _DIST_NP
@@ -212,7 +212,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("DIST_NP")
         End Set
     End Property
-    Private _GARANTIA_NOM As String
+    Private _GARANTIA_NOM As String = ""
     Public Property GARANTIA_NOM() As String
         Get
             Return _GARANTIA_NOM
@@ -222,7 +222,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("GARANTIA_NOM")
         End Set
     End Property
-    Private _GARANTIA_1AP As String
+    Private _GARANTIA_1AP As String = ""
     Public Property GARANTIA_1AP() As String
         Get
             Return _GARANTIA_1AP
@@ -232,7 +232,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("GARANTIA_1AP")
         End Set
     End Property
-    Private _VMAP As String
+    Private _VMAP As String = ""
     Public Property VMAP() As String
         Get
             Return _VMAP
@@ -242,7 +242,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("VMAP")
         End Set
     End Property
-    Private _INICIALES As String
+    Private _INICIALES As String = ""
     Public Property INICIALES() As String
         Get
             Return _INICIALES
@@ -252,7 +252,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("INICIALES")
         End Set
     End Property
-    Private _FFW_MIN As String
+    Private _FFW_MIN As String = ""
     Public Property FFW_MIN() As String
         Get
             Return _FFW_MIN
@@ -262,7 +262,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("FFW_MIN")
         End Set
     End Property
-    Private _FFW_MAX As String
+    Private _FFW_MAX As String = ""
     Public Property FFW_MAX() As String
         Get
             Return _FFW_MAX
@@ -272,7 +272,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("FFW_MAX")
         End Set
     End Property
-    Private _GRAD_ENVOLV As String
+    Private _GRAD_ENVOLV As String = ""
     Public Property GRAD_ENVOLV() As String
         Get
             Return _GRAD_ENVOLV
@@ -282,7 +282,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("GRAD_ENVOLV")
         End Set
     End Property
-    Private _GRAD_PANTOS As String
+    Private _GRAD_PANTOS As String = ""
     Public Property GRAD_PANTOS() As String
         Get
             Return _GRAD_PANTOS
@@ -292,7 +292,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("GRAD_PANTOS")
         End Set
     End Property
-    Private _DIST_VERT As String
+    Private _DIST_VERT As String = ""
     Public Property DIST_VERT() As String
         Get
             Return _DIST_VERT
@@ -302,7 +302,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("DIST_VERT")
         End Set
     End Property
-    Private _DIST_TRAB As String
+    Private _DIST_TRAB As String = ""
     Public Property DIST_TRAB() As String
         Get
             Return _DIST_TRAB
@@ -312,7 +312,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("DIST_TRAB")
         End Set
     End Property
-    Private _COTA_DESN As String
+    Private _COTA_DESN As String = ""
     Public Property COTA_DESN() As String
         Get
             Return _COTA_DESN
@@ -322,7 +322,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("COTA_DESN")
         End Set
     End Property
-    Private _BASE_PR1 As String
+    Private _BASE_PR1 As String = ""
     Public Property BASE_PR1() As String
         Get
             Return _BASE_PR1
@@ -332,7 +332,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("BASE_PR1")
         End Set
     End Property
-    Private _DIOP_PR1 As String
+    Private _DIOP_PR1 As String = ""
     Public Property DIOP_PR1() As String
         Get
             Return _DIOP_PR1
@@ -342,7 +342,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("DIOP_PR1")
         End Set
     End Property
-    Private _GRAD_PR1 As String
+    Private _GRAD_PR1 As String = ""
     Public Property GRAD_PR1() As String
         Get
             Return _GRAD_PR1
@@ -352,7 +352,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("GRAD_PR1")
         End Set
     End Property
-    Private _BASE_PR2 As String
+    Private _BASE_PR2 As String = ""
     Public Property BASE_PR2() As String
         Get
             Return _BASE_PR2
@@ -362,7 +362,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("BASE_PR2")
         End Set
     End Property
-    Private _DIOP_PR2 As String
+    Private _DIOP_PR2 As String = ""
     Public Property DIOP_PR2() As String
         Get
             Return _DIOP_PR2
@@ -372,7 +372,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("DIOP_PR2")
         End Set
     End Property
-    Private _GRAD_PR2 As String
+    Private _GRAD_PR2 As String = ""
     Public Property GRAD_PR2() As String
         Get
             Return _GRAD_PR2
@@ -382,7 +382,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("GRAD_PR2")
         End Set
     End Property
-    Private _PRECALIBRADO As String
+    Private _PRECALIBRADO As String = ""
     Public Property PRECALIBRADO() As String
         Get
             Return _PRECALIBRADO
@@ -392,7 +392,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("PRECALIBRADO")
         End Set
     End Property
-    Private _ESP_BORDE As String
+    Private _ESP_BORDE As String = ""
     Public Property ESP_BORDE() As String
         Get
             Return _ESP_BORDE
@@ -402,7 +402,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("ESP_BORDE")
         End Set
     End Property
-    Private _ESP_CENTRO As String
+    Private _ESP_CENTRO As String = ""
     Public Property ESP_CENTRO() As String
         Get
             Return _ESP_CENTRO
@@ -412,7 +412,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("ESP_CENTRO")
         End Set
     End Property
-    Private _CALIBRE As String
+    Private _CALIBRE As String = ""
     Public Property CALIBRE() As String
         Get
             Return _CALIBRE
@@ -422,7 +422,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("CALIBRE")
         End Set
     End Property
-    Private _PUENTE As String
+    Private _PUENTE As String = ""
     Public Property PUENTE() As String
         Get
             Return _PUENTE
@@ -432,7 +432,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("PUENTE")
         End Set
     End Property
-    Private _PUENTEORIG As String
+    Private _PUENTEORIG As String = ""
     Public Property PUENTEORIG() As String
         Get
             Return _PUENTEORIG
@@ -442,7 +442,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("PUENTEORIG")
         End Set
     End Property
-    Private _INSET0 As String
+    Private _INSET0 As String = ""
     Public Property INSET0() As String
         Get
             Return _INSET0
@@ -452,7 +452,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("INSET0")
         End Set
     End Property
-    Private _ALT_PAS As String
+    Private _ALT_PAS As String = ""
     Public Property ALT_PAS() As String
         Get
             Return _ALT_PAS
@@ -462,7 +462,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("ALT_PAS")
         End Set
     End Property
-    Private _ST_FFS_FRNT As String
+    Private _ST_FFS_FRNT As String = ""
     Public Property ST_FFS_FRNT() As String
         Get
             Return _ST_FFS_FRNT
@@ -472,7 +472,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("ST_FFS_FRNT")
         End Set
     End Property
-    Private _ST_FFS_DIA As String
+    Private _ST_FFS_DIA As String = ""
     Public Property ST_FFS_DIA() As String
         Get
             Return _ST_FFS_DIA
@@ -482,7 +482,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("ST_FFS_DIA")
         End Set
     End Property
-    Private _ST_FFS_BCTHK As String
+    Private _ST_FFS_BCTHK As String = ""
     Public Property ST_FFS_BCTHK() As String
         Get
             Return _ST_FFS_BCTHK
@@ -492,7 +492,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("ST_FFS_BCTHK")
         End Set
     End Property
-    Private _ST_FFS_BACK As String
+    Private _ST_FFS_BACK As String = ""
     Public Property ST_FFS_BACK() As String
         Get
             Return _ST_FFS_BACK
@@ -502,7 +502,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("ST_FFS_BACK")
         End Set
     End Property
-    Private _ST_FFS As String
+    Private _ST_FFS As String = ""
     Public Property ST_FFS() As String
         Get
             Return _ST_FFS
@@ -512,7 +512,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("ST_FFS")
         End Set
     End Property
-    Private _ST_FFS_FABRICANTE As String
+    Private _ST_FFS_FABRICANTE As String = ""
     Public Property ST_FFS_FABRICANTE() As String
         Get
             Return _ST_FFS_FABRICANTE
@@ -522,7 +522,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("ST_FFS_FABRICANTE")
         End Set
     End Property
-    Private _ST_FFS_DESCRIPCION As String
+    Private _ST_FFS_DESCRIPCION As String = ""
     Public Property ST_FFS_DESCRIPCION() As String
         Get
             Return _ST_FFS_DESCRIPCION
@@ -532,7 +532,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("ST_FFS_DESCRIPCION")
         End Set
     End Property
-    Private _MT_FFS As String
+    Private _MT_FFS As String = ""
     Public Property MT_FFS() As String
         Get
             Return _MT_FFS
@@ -542,7 +542,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("MT_FFS")
         End Set
     End Property
-    Private _BASE_AD As String
+    Private _BASE_AD As String = ""
     Public Property BASE_AD() As String
         Get
             Return _BASE_AD
@@ -552,7 +552,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("BASE_AD")
         End Set
     End Property
-    Private _RAWMATERIAL As String
+    Private _RAWMATERIAL As String = ""
     Public Property RAWMATERIAL() As String
         Get
             Return _RAWMATERIAL
@@ -562,7 +562,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("RAWMATERIAL")
         End Set
     End Property
-    Private _BASE As String
+    Private _BASE As String = ""
     Public Property BASE() As String
         Get
             Return _BASE
@@ -572,7 +572,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("BASE")
         End Set
     End Property
-    Private _CVITA As String
+    Private _CVITA As String = ""
     Public Property CVITA() As String
         Get
             Return _CVITA
@@ -582,7 +582,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("CVITA")
         End Set
     End Property
-    Private _ISOTIPO As String
+    Private _ISOTIPO As String = ""
     Public Property ISOTIPO() As String
         Get
             Return _ISOTIPO
@@ -592,7 +592,7 @@ Public Class clsZES_OJO_INPUT
             OnPropertyChanged("ISOTIPO")
         End Set
     End Property
-    Private _CALURA As String
+    Private _CALURA As String = ""
     Public Property CALURA() As String
         Get
             Return _CALURA
