@@ -75,7 +75,7 @@ Partial Public Class ViewModelPedido
         iEnvio = ServicioPedidos.EnviarPedido(Parametros(0))
 
         oPasoEnviarPedido = Nothing
-        cargaPaso1(Parametros(0), 0, oPasoEnviarPedido, Parametros(0).ojoinderecho.esp_borde, Parametros(0).ojoinizquierdo.esp_borde)
+        cargaPaso1(Parametros(0), 0, oPasoEnviarPedido, Parametros(0).ojoinderecho.esp_borde, Parametros(0).ojoinizquierdo.esp_borde, True)
 
         Try
             ' A pending change on either eye adds the warning to both listTRETURN and the message
