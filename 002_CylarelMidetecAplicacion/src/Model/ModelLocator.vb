@@ -94,7 +94,20 @@ Public Class ModelLocator
 #Region "Pedido"
     Public Property pedido As New clsPedido
     Public Property pedidoAComparar As clsPedido
-    Public Property listaPedidosCesta As New List(Of clsPedidoEnCesta)
+    Private _listaPedidosCesta As New List(Of clsPedidoEnCesta)
+    ''' <summary>
+    ''' The basket. Its code replaces the list rather than changing it, so the basket grid
+    ''' (dtgCestaPedidos) follows each new list.
+    ''' </summary>
+    Public Property listaPedidosCesta As List(Of clsPedidoEnCesta)
+        Get
+            Return _listaPedidosCesta
+        End Get
+        Set(ByVal value As List(Of clsPedidoEnCesta))
+            _listaPedidosCesta = value
+            OnPropertyChanged("listaPedidosCesta")
+        End Set
+    End Property
     Public Property listaHilosPedidosCesta As New List(Of ValuePair)
     Public Property listaLentesStock As New List(Of clsLenteStock)
     Public Property oTablaFormatoErrores As DataTable
