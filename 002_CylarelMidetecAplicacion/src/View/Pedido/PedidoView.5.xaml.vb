@@ -19,6 +19,9 @@ Partial Public Class PedidoView
             Me.DataContext.pedidorapidoclasico = "C"
         Else
             Me.stkPedidoRapido.Visibility = Windows.Visibility.Visible
+            ' The saved choice checks its radio; the classic one's Checked shows the basket buttons.
+            Me.rdbPedidoClasico.IsChecked = (Me.DataContext.pedidorapidoclasico = "C")
+            Me.rdbPedidoRapido.IsChecked = Not Me.rdbPedidoClasico.IsChecked
         End If
 
 
@@ -26,6 +29,7 @@ Partial Public Class PedidoView
         If Me.DataContext.pedidorapidoclasico = "C" Then
             Me.stkEnviarPedido.Visibility = Windows.Visibility.Visible
             Me.btnEnviarRapido.Visibility = Windows.Visibility.Hidden
+            Me.stckCesta.Visibility = Windows.Visibility.Visible
         Else
             Me.stkEnviarPedido.Visibility = Windows.Visibility.Hidden
             Me.btnEnviarRapido.Visibility = Windows.Visibility.Visible

@@ -142,7 +142,8 @@ Namespace View.Pedido
 #Region "Pedido Rapido"
         ''' <summary>
         ''' Only the classic radio's Checked and Unchecked drive the layout and the saved setting
-        ''' ("C" or "R"). The quick-order handlers are empty.
+        ''' ("C" or "R"), which the view model keeps for the next load. The quick-order handlers are
+        ''' empty.
         ''' </summary>
         Private Sub rdbPedidoClasico_Checked(sender As System.Object, e As System.Windows.RoutedEventArgs) Handles rdbPedidoClasico.Checked
 
@@ -153,6 +154,7 @@ Namespace View.Pedido
 
             ''guardar valor radio pedido rapido en CONFIGURAICON
             ConfiguracionDAO.updatePEDIDORAPIDO("C")
+            Me.DataContext.PedidoRapidoClasico = "C"
 
         End Sub
 
@@ -166,6 +168,7 @@ Namespace View.Pedido
 
             ''guardar valor radio pedido rapido en CONFIGURAICON
             ConfiguracionDAO.updatePEDIDORAPIDO("R")
+            Me.DataContext.PedidoRapidoClasico = "R"
 
         End Sub
 
