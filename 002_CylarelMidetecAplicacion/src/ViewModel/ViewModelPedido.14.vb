@@ -18,6 +18,11 @@ Partial Public Class ViewModelPedido
 
     Private _pedidoComparar As ClassLibraryAlroza.EntidadesAlroza.clsPedido
     Private _pedido As ClassLibraryAlroza.EntidadesAlroza.clsPedido
+    ''' <summary>
+    ''' True once nuevoPedido has run: from then on each order set here gets this screen's change
+    ''' handlers. Helper instances that only borrow an order (New(String)) attach none.
+    ''' </summary>
+    Private bHandlersPedido As Boolean
 
     Private _igualOjos As Boolean
     Private _igualSuplementos As Boolean
@@ -232,6 +237,17 @@ Partial Public Class ViewModelPedido
             Return _pedido
         End Get
         Set(value As ClassLibraryAlroza.EntidadesAlroza.clsPedido)
+            ' A replaced order (the lab's reply to a send, a loaded order) hands its handlers on.
+            If bHandlersPedido AndAlso value IsNot Nothing AndAlso value IsNot _pedido Then
+                If _pedido IsNot Nothing Then
+                    RemoveHandler _pedido.datosOjoInCambiados, AddressOf OjoInChange
+                    RemoveHandler _pedido.datosCabFrmCambiados, AddressOf CabFrmChange
+                    RemoveHandler _pedido.datosCabINCambiados, AddressOf OnDatosCabINCambiados
+                End If
+                AddHandler value.datosOjoInCambiados, AddressOf OjoInChange
+                AddHandler value.datosCabFrmCambiados, AddressOf CabFrmChange
+                AddHandler value.datosCabINCambiados, AddressOf OnDatosCabINCambiados
+            End If
             _pedido = value
             OnPropertyChanged("pedido")
         End Set

@@ -484,13 +484,11 @@ Partial Public Class ViewModelPedido
             End Try
         End If
         thListas.Start()
+        ' The setter attaches the change handlers to the new order object, so later edits reach them.
+        bHandlersPedido = True
         pedido = New EntidadesAlroza.clsPedido
         pedido.CABIN.TIPO_POS_USO = Me.Model.DatosConfig.CONFIGURACION.TIPO_POS_USO
         pedido.CABFRM.TIPO_ALTURA = Me.Model.DatosConfig.DETALLES.TIPO_ALT
-        ' Handlers are attached to the new order object, so later edits reach the change handlers.
-        AddHandler pedido.datosOjoInCambiados, AddressOf OjoInChange
-        AddHandler pedido.datosCabFrmCambiados, AddressOf CabFrmChange
-        AddHandler pedido.datosCabINCambiados, AddressOf OnDatosCabINCambiados
 
         showSmallPromo = False
         showLargePromo = True

@@ -995,9 +995,6 @@ Partial Public Class ViewModelPedido
         cargandoPedido = True
         Try
             pedido = pedidoToLoad
-            AddHandler pedido.datosOjoInCambiados, AddressOf OjoInChange
-            AddHandler pedido.datosCabFrmCambiados, AddressOf CabFrmChange
-            AddHandler pedido.datosCabINCambiados, AddressOf OnDatosCabINCambiados
             filterFotrocromaticos()
             filterColoraciones()
             filterColores()
