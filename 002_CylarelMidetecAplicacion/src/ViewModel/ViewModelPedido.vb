@@ -1005,7 +1005,10 @@ Partial Public Class ViewModelPedido
                 filterTratamientos(ojo)
                 filterLentes(ojo)
                 filterDiametros(ojo)
+                filterSuplementos(ojo)
             Next
+            ' Merges both eyes' additional data.
+            filterDatosAdicionales()
             filterBases()
             enableBloques()
         Finally
