@@ -442,6 +442,7 @@ Partial Public Class ViewModelPedido
         dHoraRegistroEntradaPantallaRealizarPedido = Now
         PedidoRapidoClasico = ConfiguracionDAO.GetPEDIDORAPIDO()
         nuevoPedido()
+        Model.pedido = pedido
     End Sub
 
     ''' <summary>
@@ -994,9 +995,6 @@ Partial Public Class ViewModelPedido
         cargandoPedido = True
         Try
             pedido = pedidoToLoad
-            AddHandler pedido.datosOjoInCambiados, AddressOf OjoInChange
-            AddHandler pedido.datosCabFrmCambiados, AddressOf CabFrmChange
-            AddHandler pedido.datosCabINCambiados, AddressOf OnDatosCabINCambiados
             filterFotrocromaticos()
             filterColoraciones()
             filterColores()
@@ -1007,7 +1005,10 @@ Partial Public Class ViewModelPedido
                 filterTratamientos(ojo)
                 filterLentes(ojo)
                 filterDiametros(ojo)
+                filterSuplementos(ojo)
             Next
+            ' Merges both eyes' additional data.
+            filterDatosAdicionales()
             filterBases()
             enableBloques()
         Finally
