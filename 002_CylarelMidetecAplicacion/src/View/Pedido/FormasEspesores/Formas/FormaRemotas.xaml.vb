@@ -18,10 +18,9 @@ Partial Public Class FormaRemotas
         Dim tiempoEntrada As DateTime = Now
 
 
-        ' The parent must be a StackPanel, or this cast throws. The parent's DataContext supplies
-        ' the screen entry time used to build the usage-log token.
-        Dim padre As StackPanel = Me.Parent
-        Dim dc As Object = padre.DataContext
+        ' The order's view model (inherited DataContext) supplies the screen entry time used to
+        ' build the usage-log token.
+        Dim dc As Object = Me.DataContext
 
 
         Dim forma As String
@@ -72,8 +71,7 @@ Partial Public Class FormaRemotas
         Dim lecturas As New List(Of ClassLibraryAlroza.EntidadesAlroza.clsLecturasTrazador)
         Dim msgError As String = ""
         Dim tiempoEntrada As DateTime = Now
-        Dim padre As StackPanel = Me.Parent
-        Dim dc As Object = padre.DataContext
+        Dim dc As Object = Me.DataContext
         ' Starts as an error, so the loading branch is skipped when the tracer has no address.
         Dim resultado As Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones.eErrores = Modulos.Enumeraciones.eErrores.enumERROR
         If (Not String.IsNullOrEmpty(trazador.DIRECCION)) Then
@@ -113,8 +111,7 @@ Partial Public Class FormaRemotas
         Dim lecturas As New List(Of ClassLibraryAlroza.EntidadesAlroza.clsLecturasTrazador)
         Dim msgError As String = ""
         Dim tiempoEntrada As DateTime = Now
-        Dim padre As StackPanel = Me.Parent
-        Dim dc As Object = padre.DataContext
+        Dim dc As Object = Me.DataContext
 
         'Elegir trazador de destino
         If (DAO.TrazadorDAO.getTrazadores.Count > 1) Then
