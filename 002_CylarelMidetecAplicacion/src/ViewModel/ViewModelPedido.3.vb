@@ -15,6 +15,7 @@ Partial Public Class ViewModelPedido
     Private AnadirACesta As Boolean
 #End Region
 #Region "Metodos"
+    <MediatorLib.MediatorMessageSink("EnviarReceta")>
     Private Sub EnviarReceta()
         Try
             Dim ListRecetas As New clsRecetasLista
@@ -75,6 +76,7 @@ Partial Public Class ViewModelPedido
         recetasbusqueda.fBuscarRecetas()
     End Sub
 
+    <MediatorLib.MediatorMessageSink("BorrarReceta")>
     Private Sub BorrarReceta()
 
         Dim eError As eErrores = eErrores.enumNULO

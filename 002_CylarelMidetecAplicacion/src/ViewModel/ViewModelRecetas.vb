@@ -8,12 +8,13 @@ Namespace ViewModel
 ''' The saved prescriptions: the Recetas guardadas tab (RecetasView) and the send dialog
 ''' (EnvioRecetasView). The list lives in Model.RecetasListaBusqueda, so any instance's search,
 ''' such as the one ViewModelPedido runs after saving, sending or deleting, refreshes what the tab
-''' shows. Sending and deleting the ticked ones are ViewModelPedido's commands.
+''' shows. Sending and deleting the ticked ones are ViewModelPedido's, reached through the Mediator.
 ''' </summary>
 Public Class ViewModelRecetas
     Inherits ViewModelBase
 
     Private _buscarCommand As Commands.RelayCommand
+    Private _recetasCommand As Commands.RelayCommand
 
     Public Sub New()
         ' The first search of the session starts from the last seven days.
@@ -45,6 +46,22 @@ Public Class ViewModelRecetas
     End Property
 
     ''' <summary>
+    ''' Enviar and Borrar of the tab: the parameter names ViewModelPedido's sink, "EnviarReceta"
+    ''' (which searches again itself) or "BorrarReceta", acting on the ticked rows.
+    ''' </summary>
+    Public ReadOnly Property recetasCommand As System.Windows.Input.ICommand
+        Get
+            If _recetasCommand Is Nothing Then _recetasCommand = New Commands.RelayCommand(AddressOf EnviarOBorrarRecetas)
+            Return _recetasCommand
+        End Get
+    End Property
+
+    Private Sub EnviarOBorrarRecetas(ByVal mensaje As Object)
+        Mediator.NotifyColleagues(CStr(mensaje), Nothing)
+        If CStr(mensaje) = "BorrarReceta" Then fBuscarRecetas() Else OnPropertyChanged("listRECETAS")
+    End Sub
+
+    ''' <summary>
     ''' Searches the customer's prescriptions with the current criteria behind the wait window
     ''' (code 21, ServicioRecetas.ObtenerListaRecetas).
     ''' </summary>
@@ -60,7 +77,8 @@ Public Class ViewModelRecetas
     End Sub
 
     ''' <summary>
-    ''' Opens a saved prescription as an editable order in the Realizar pedido tab.
+    ''' Opens a saved prescription as an editable order in the Realizar pedido tab, its row ticked
+    ''' so that sending or deleting from the tab, or the order's confirmed send, takes it.
     ''' </summary>
     Public Sub AbrirReceta(ByVal fila As clsZSS_RCTA_HD)
         Dim receta As New clsReceta
@@ -72,7 +90,9 @@ Public Class ViewModelRecetas
         End Try
         Dim pedido As clsPedido = Utilidades.recetaToPedido(receta)
         pedido.bVieneDeReceta = True
+        fila.Seleccionado = True
         Mediator.NotifyColleagues("RecargaPantallaPedido", 0)
+        Model.pedido = pedido
         Mediator.NotifyColleagues("GetPedido", pedido)
         Mediator.NotifyColleagues("ChangeWorkFlow", CInt(VistasWF.REALIZARPEDIDO))
     End Sub
