@@ -41,6 +41,9 @@ Public Class FormaSegundaGafa
             End If
             cmbSegundaGafaMarca.IsEnabled = True
         End If
+        ' The second pair's clip-ons have their own tab (MainWorkFlow 3) while the source is "G".
+        Dim wnd As MainView = TryCast(Window.GetWindow(Me), MainView)
+        If wnd IsNot Nothing Then wnd.viewPedido.tabClipsSegundaGafa.Visibility = If(pedido.CABFRM.ORIGEN_DATOS = "G", Visibility.Visible, Visibility.Collapsed)
 
         If pedido.bEsMaxima Then
 
