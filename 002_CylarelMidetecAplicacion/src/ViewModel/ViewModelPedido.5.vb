@@ -490,8 +490,15 @@ Partial Public Class ViewModelPedido
                     End If
                 End If
             Else
+                ' ALROZAFFS has no send window: the validated order is placed here (mode "L") and
+                ' the work ticket is asked for under the number the lab gives it.
+                oPedido.MODO_FUNCIONAM = "L"
+                If Servicios.ServicioPedidos.EnviarPedido(oPedido) <> Modulos.Enumeraciones.eErrores.enumOK Then
+                    MsgBox(Strings.error_envio_pedido_paso2_1 & ControlChars.Cr & Strings.error_envio_pedido_paso2_2 & ControlChars.Cr & Strings.error_envio_pedido_paso2_3, MsgBoxStyle.OkOnly)
+                    Return False
+                End If
                 Try
-                    Dim sNumPedido As String = errores
+                    Dim sNumPedido As String = oPedido.VBELN
                     Dim wsSpyca As New SpycaWS.SpycaWS
                     Dim sUrlSpyca As String = ""
                     Try
@@ -516,7 +523,7 @@ Partial Public Class ViewModelPedido
 
                 End Try
                 Mediator.NotifyColleagues(Of Integer)("RecargaPantallaPedido", 0)
-                MsgBox("Order successfuly sent: " & ControlChars.Cr & errores)
+                MsgBox("Order successfuly sent: " & ControlChars.Cr & oPedido.VBELN)
             End If
 
             ' Runs after every successful return code, confirmed or cancelled; failures are
