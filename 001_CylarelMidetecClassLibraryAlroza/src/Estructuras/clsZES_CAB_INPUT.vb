@@ -233,5 +233,26 @@ Public Class clsZES_CAB_INPUT
         End Set
     End Property
 
+    ' A product change that step 1 offers for a promotion, per eye: the lens (JER_EDI_CAMB_O*)
+    ' and its promotion, codes, price and points; FLAG_CAMB_PROMO_O* "S" when the customer takes it.
+    Public Property JER_EDI_CAMB_OD As String
+    Public Property JER_EDI_CAMB_OI As String
+    Public Property JER_EXT_CAMB_OD As String
+    Public Property JER_EXT_CAMB_OI As String
+    Public Property JER_INT_CAMB_OD As String
+    Public Property JER_INT_CAMB_OI As String
+    Public Property MVGR5_CAMB_OD As String
+    Public Property MVGR5_CAMB_OI As String
+    Public Property PNETO_CAMB_OD As String
+    Public Property PNETO_CAMB_OI As String
+    Public Property PROMO_CAMB_OD As String
+    Public Property PROMO_CAMB_OI As String
+    Public Property PUNTOS_MENOS_OD As String
+    Public Property PUNTOS_MENOS_OI As String
+    Public Property BONO_ORIG_OD As String
+    Public Property BONO_ORIG_OI As String
+    Public Property FLAG_CAMB_PROMO_OD As String
+    Public Property FLAG_CAMB_PROMO_OI As String
+
 End Class
 End Namespace

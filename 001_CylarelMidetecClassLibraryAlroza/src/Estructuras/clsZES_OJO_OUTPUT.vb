@@ -212,6 +212,8 @@ Public Class clsZES_OJO_OUTPUT
             OnPropertyChanged("ANGULO")
         End Set
     End Property
+    ''' <summary>Where the gifts of a product change offered for a promotion are shown.</summary>
+    Public Property URL_CAMB As String
     Public Sub New()
     End Sub
 

@@ -328,6 +328,20 @@ Partial Public Class ViewModelPedido
                 vmEnvPedidoPant.CondicionesAceptadas = oPedido.condicionesMontajeAceptadas
                 vmEnvPedidoPant.LecturasTrazador = _lecturasTrazador
 
+                ' Step 1 may offer another product for a promotion (JER_EDI_CAMB_O*): accepting it
+                ' flags the eyes it applies to for the send, and a basket order is recalculated ("R").
+                If Not bOculto AndAlso (Not String.IsNullOrEmpty(oPedido.CABIN.JER_EDI_CAMB_OD) Or Not String.IsNullOrEmpty(oPedido.CABIN.JER_EDI_CAMB_OI)) Then
+                    Dim vCambio As New View.Pedido.EnviarPedido.CambioProductoView With {.DataContext = vmEnvPedidoPant, .Owner = ParentWindow}
+                    vCambio.DescripcionCambioOD.Text = "" & oPedido.CABIN.JER_EDI_CAMB_OD & " " & oPedido.CABIN.PROMO_CAMB_OD
+                    vCambio.DescripcionCambioOI.Text = "" & oPedido.CABIN.JER_EDI_CAMB_OI & " " & oPedido.CABIN.PROMO_CAMB_OI
+                    vCambio.ShowDialog()
+                    If vCambio.AceptaCambios Then
+                        If Not String.IsNullOrEmpty(oPedido.CABIN.JER_EDI_CAMB_OD) Then oPedido.CABIN.FLAG_CAMB_PROMO_OD = "S"
+                        If Not String.IsNullOrEmpty(oPedido.CABIN.JER_EDI_CAMB_OI) Then oPedido.CABIN.FLAG_CAMB_PROMO_OI = "S"
+                        oPedido.DEBE_RECALCULAR_POR_PROMOCION = "R"
+                    End If
+                End If
+
                 If Not bOculto Then enviarView.DataContext = vmEnvPedidoPant
 
                 If Not bOculto Then enviarView.Owner = ParentWindow
