@@ -205,8 +205,9 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
     End Sub
 
     <Test()> Public Sub Paso_1_con_una_lente_fuera_de_la_oferta_devuelve_el_error_SAP_con_su_campo()
-        ' The lab's "E" message comes back on the order with the OMA label that marks the lens field.
-        Assert.AreEqual({CStr(CInt(eErrores.enumERROR)), "", "E LNAM"}, Nuevas(False).EnviarPedido("V", "XX99"))
+        ' The lab answers, and its "E" message comes back on the order, as cargaPaso1 reads it, with
+        ' the OMA label that marks the lens field.
+        Assert.AreEqual({"0", "", "E LNAM"}, Nuevas(False).EnviarPedido("V", "XX99"))
     End Sub
 
     <Test()> Public Sub Receta_se_guarda_se_busca_y_se_borra()

@@ -868,22 +868,34 @@ Module Asmx
     End Function
 
     ''' <summary>
-    ''' Candidate front bases for the order sent (serialized as XmlSerializer writes clsPedido): the
-    ''' blank nearest Vogel's rule for the stronger eye and its neighbours, as the blanks table names them.
+    ''' The client's stored blanks (ActualizaST) for the order sent (serialized as XmlSerializer
+    ''' writes clsPedido), with the columns the order screen reads: Priority ranks them by how far
+    ''' their front base (dioptres) is from Vogel's rule for the stronger eye, and baseoptima is "S"
+    ''' on the nearest.
     ''' </summary>
     Public Function WSAlrozaFFSR_AlrozaCalculoBases(r As Req) As XElement
-        Dim bases As New DataTable("Bases"), blank As New DataTable("BlankRange")
-        bases.Columns.Add("alroza_semiterminados-frnt")
+        Dim bases As DataTable = FfsTable(r, "Semiterminados"), blank As New DataTable("BlankRange")
+        bases.TableName = "Bases"
+        For Each col As String In {"alroza_semiterminados-frnt", "alroza_semiterminados-dia", "alroza_semiterminados-bcthk", "alroza_semiterminados-back", "alroza_semiterminados-Cantidad",
+                                   "alroza_st_fabricante-desc_Fabricante", "alroza_st_familias-descripcion", "baseoptima", "Priority"}
+            If Not bases.Columns.Contains(col) Then bases.Columns.Add(col, If(col = "Priority", GetType(Integer), GetType(String)))
+        Next
         Dim p As clsPedido = Nothing
         Try
             p = CType(New Xml.Serialization.XmlSerializer(GetType(clsPedido)).Deserialize(New IO.StringReader(r.S("resultSerialized"))), clsPedido)
         Catch ex As Exception
         End Try
-        If p Is Nothing Then Return FfsReply(r, Nothing, "resultSerialized", r.S("resultSerialized"), "dtBases", bases, "dtDatosBlankRange", blank)
+        If p Is Nothing Then
+            bases.Clear()
+            Return FfsReply(r, Nothing, "resultSerialized", r.S("resultSerialized"), "dtBases", bases, "dtDatosBlankRange", blank)
+        End If
         Dim se As Double = p.listOJOIN.Where(Function(o) o.JER_EDI_INET <> "").Select(Function(o) Val(o.ESFERA) * If(o.SIGNO_ESF = "-", -1, 1)).DefaultIfEmpty(0).Max()
         Dim ideal As Double = Math.Max(0.5, Math.Round(If(se >= 0, se + 6, se / 2 + 6)))
-        For Each b As Double In {ideal - 1, ideal, ideal + 1}.Where(Function(x) x > 0)
-            bases.Rows.Add(b.ToString("0.00", Globalization.CultureInfo.InvariantCulture))
+        Dim distancia = Function(b As DataRow) Math.Abs(Val(b("alroza_semiterminados-frnt") & "") - ideal)
+        Dim orden As List(Of DataRow) = bases.Rows.Cast(Of DataRow).OrderBy(distancia).ToList()
+        For i As Integer = 0 To orden.Count - 1
+            orden(i)("Priority") = i + 1
+            orden(i)("baseoptima") = If(distancia(orden(i)) = distancia(orden(0)), "S", "N")
         Next
         Return FfsReply(r, Nothing, "resultSerialized", r.S("resultSerialized"), "dtBases", bases, "dtDatosBlankRange", blank)
     End Function

@@ -349,11 +349,12 @@ Module Wcf
     ''' <summary>
     ''' Mode "L" places the order, which gets an order number (VBELN); any other mode ("A") leaves
     ''' it as a request for the lab to review, with a call number (LLAMADA) and no VBELN. Both are
-    ''' kept, with an internal reference (REF_PEDIDO, YEAR), and listed afterwards.
+    ''' kept, with an internal reference (REF_PEDIDO, YEAR), and listed afterwards. An order that
+    ''' fails the check comes back answered (0) with its "E" messages and no number, as SAP does.
     ''' </summary>
     Public Function IwcfEnviarPedido_Execute(r As Req) As XElement
         Dim p As clsPedido = r.O(Of clsPedido)("oClaseBAPI")
-        If Not Calcular(p) Then Return r.Reply(KO, "oClaseBAPI", p, "MensajeErrorSAP", p.cRETURN.MESSAGE)
+        If Not Calcular(p) Then Return r.Reply(0, "oClaseBAPI", p, "MensajeErrorSAP", p.cRETURN.MESSAGE)
         If String.IsNullOrEmpty(p.CLIENTE) Then p.CLIENTE = p.listCABIN(0).KUNNR
         p.YEAR = Now.Year
         p.REF_PEDIDO = Number("REF_PEDIDO", 1000000)
@@ -707,9 +708,15 @@ Module Wcf
         Return r.Reply(0, "oClaseBAPI", Promos().ToArray(), "ExportReturnMessage", "")
     End Function
 
+    ''' <summary>
+    ''' A promotion with its products; "TOT", the value the program sends, asks for every promotion
+    ''' in force (ESTADO "V" and today within its dates) under a header named TOT.
+    ''' </summary>
     Public Function IwcfInfoBonos_ExecuteObtenerDetallePromosNew(r As Req) As XElement
-        Dim promo As clsZUNL_PROM_PROMO = Promos().FirstOrDefault(Function(p) p.PROMO = r.S("Promo"))
-        Dim prods As List(Of clsZES_PROM_PROD) = Items(Of clsZES_PROM_PROD)(Seed.Element("Promos")).Where(Function(p) p.PROMO = r.S("Promo")).ToList()
+        Dim tot As Boolean = r.S("Promo") = "TOT"
+        Dim elegidas As List(Of clsZUNL_PROM_PROMO) = Promos().Where(Function(p) If(tot, p.ESTADO = "V" AndAlso p.FECHA_INI <= Today AndAlso Today <= p.FECHA_FIN, p.PROMO = r.S("Promo"))).ToList()
+        Dim promo As clsZUNL_PROM_PROMO = If(tot, New clsZUNL_PROM_PROMO With {.PROMO = "TOT"}, elegidas.FirstOrDefault())
+        Dim prods As List(Of clsZES_PROM_PROD) = Items(Of clsZES_PROM_PROD)(Seed.Element("Promos")).Where(Function(p) elegidas.Any(Function(e) e.PROMO = p.PROMO)).ToList()
         If promo Is Nothing Then Return r.Reply(KO, "oClaseBAPI", New clsZUNL_PROM_PROMO, "DatosGeneradores", New clsZES_PROM_PROD() {},
                                                 "DatosPremios", New clsZES_PROM_PROD() {}, "ExportReturnMessage", "Promoción inexistente")
         ' EFECTO "G" marks the products that generate the promotion, the others are its prizes.

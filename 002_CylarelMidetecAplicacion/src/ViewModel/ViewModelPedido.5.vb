@@ -507,7 +507,7 @@ Partial Public Class ViewModelPedido
                 ' ALROZAFFS has no send window: the validated order is placed here (mode "L") and
                 ' the work ticket is asked for under the number the lab gives it.
                 oPedido.MODO_FUNCIONAM = "L"
-                If Servicios.ServicioPedidos.EnviarPedido(oPedido) <> Modulos.Enumeraciones.eErrores.enumOK Then
+                If Servicios.ServicioPedidos.EnviarPedido(oPedido) <> Modulos.Enumeraciones.eErrores.enumOK OrElse String.IsNullOrEmpty(oPedido.VBELN) Then
                     MsgBox(Strings.error_envio_pedido_paso2_1 & ControlChars.Cr & Strings.error_envio_pedido_paso2_2 & ControlChars.Cr & Strings.error_envio_pedido_paso2_3, MsgBoxStyle.OkOnly)
                     Return False
                 End If

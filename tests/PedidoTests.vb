@@ -1,0 +1,137 @@
+Imports NUnit.Framework
+Imports System.IO
+Imports System.Xml.Linq
+Imports Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones
+Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
+Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
+Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
+
+''' <summary>
+''' Placing an order, against the stand-in lab server started here: sending saved prescriptions,
+''' the free-form blanks for the base and the promotions in force, each through the wait-window
+''' code or the proxy call its screen makes, as client 10001.
+''' </summary>
+<TestFixture()> Public Class PedidoTests
+
+    Private oServidor As Process
+    Private oDominio As AppDomain
+    Private sConfig As String
+
+    Public Class Llamadas
+        Inherits LabServerTests.Llamadas
+
+        Private ReadOnly oModelo As Model.ModelLocator = Model.ModelLocator.GetInstance()
+
+        ''' <summary>EnviarReceta: the ticked row of the search sent as an order (code 24).</summary>
+        Public Function EnviarReceta(ByVal sReferencia As String) As Integer
+            Dim oBusqueda As clsRecetasLista = oModelo.RecetasListaBusqueda
+            Dim oLista As New clsRecetasLista With {.CANAL_DIST = oBusqueda.CANAL_DIST, .CLIENTE = oBusqueda.CLIENTE, .ORG_VENTA = oBusqueda.ORG_VENTA, .SECTOR = oBusqueda.SECTOR}
+            oLista.listRECETAS = oBusqueda.listRECETAS.Where(Function(r) r.REF_CLIENT = sReferencia).ToList()
+            oLista.listRECETAS.ForEach(Sub(r) r.KUNWE = "10001")
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.eRecetasEnvio, ListaRecetas:=oLista)
+            oServicios.Ejecutar()
+            Return oServicios.CODIGO_RETORNO
+        End Function
+
+        ''' <summary>
+        ''' The blanks saved from the free-form configuration (code 123), then the bases of an order
+        ''' of sphere sEsfera (code 140): the row BuscaBaseAutomatica takes, with the columns it reads.
+        ''' </summary>
+        Public Function BaseOptima(ByVal aFrentes As String(), ByVal sEsfera As String) As String()
+            Dim tBlanks As New DataTable("Semiterminados")
+            For Each sColumna As String In {"alroza_semiterminados-frnt", "alroza_semiterminados-dia", "alroza_semiterminados-bcthk", "alroza_semiterminados-back",
+                                            "alroza_st_fabricante-desc_Fabricante", "alroza_st_familias-descripcion"}
+                tBlanks.Columns.Add(sColumna)
+            Next
+            For Each sFrente As String In aFrentes
+                tBlanks.Rows.Add(sFrente, "70", "8.5", "4.00", "Fabricante " & sFrente, "Familia " & sFrente)
+            Next
+            Assert.AreEqual(0, Ffs(eServicios.eGuardaDatosSemiterminados, New clsConsultaTablasFFS With {.oDataTable = tBlanks}, Nothing).CODIGO_RETORNO)
+            Dim oPedido As New clsPedido With {.CLIENTE = "10001"}
+            With oPedido.ojoInDerecho
+                .JER_EDI_INET = "SV15" : .SIGNO_ESF = "+" : .ESFERA = sEsfera
+            End With
+            Dim oBases As New clsConsultaTablasFFS
+            Assert.AreEqual(0, Ffs(eServicios.eConsultaBasesFFS, oBases, oPedido).CODIGO_RETORNO)
+            Dim oFila As DataRow = oBases.oDataTable.Select("baseoptima='S'", "Priority ASC")(0)
+            Return {"frnt", "dia", "bcthk", "back"}.Select(Function(c) CStr(oFila("alroza_semiterminados-" & c))).
+                Concat({CStr(oFila("alroza_st_fabricante-desc_Fabricante")), CStr(oFila("alroza_st_familias-descripcion"))}).ToArray()
+        End Function
+
+        Private Function Ffs(ByVal iCodigo As Integer, ByVal oConsulta As clsConsultaTablasFFS, ByVal oPedido As clsPedido) As ServiciosVentanaEspera
+            Dim oServicios As New ServiciosVentanaEspera(iCodigo, Pedido:=oPedido, oConsultaTablaFFS:=oConsulta)
+            oServicios.Ejecutar()
+            Return oServicios
+        End Function
+
+        ''' <summary>The promotions' detail as Utilidades asks for it ("TOT"): generating lenses, then prizes.</summary>
+        Public Function PromocionesEnVigor() As String()
+            Dim oPromo As New clsZUNL_PROM_PROMO, aGeneradores As clsZES_PROM_PROD() = Nothing, aPremios As clsZES_PROM_PROD() = Nothing, sMensaje As String = ""
+            Dim oCliente As New ServRefInfoBonos.IwcfInfoBonosClient
+            Assert.AreEqual(0, oCliente.ExecuteObtenerDetallePromosNew(oPromo, aGeneradores, aPremios, "TOT", "0000010001", "1000", "10", "00", sMensaje))
+            oCliente.Close()
+            Return aGeneradores.Select(Function(p) "G " & p.PROMO & " " & p.JERGA_EDI).Concat(aPremios.Select(Function(p) "P " & p.PROMO & " " & p.JERGA_EDI)).ToArray()
+        End Function
+    End Class
+
+    <OneTimeSetUp()> Public Sub Arrancar()
+        Dim iAsmx As Integer = PuertoLibre(), iWcf As Integer = PuertoLibre()
+        oServidor = ArrancarLabServer(iAsmx, iWcf, PuertoLibre())
+        Dim sWcf As String = "http://127.0.0.1:" & iWcf & "/ServRef"
+        sConfig = Path.Combine(Path.GetTempPath(), "PedidoTests" & iWcf & ".config")
+        File.WriteAllText(sConfig,
+            "<configuration><appSettings>" &
+            "<add key=""UrlWsAlrozaSOAP"" value=""http://127.0.0.1:" & iAsmx & "/WSAlrozaSOAP.asmx"" />" &
+            "<add key=""URLWebServiceFreeFormSolutions"" value=""http://127.0.0.1:" & iAsmx & "/WSAlrozaFFSR.asmx"" />" &
+            "<add key=""ServicioTimeout"" value=""1"" /><add key=""CarpetaDatos"" value=""User"" />" &
+            "</appSettings><system.serviceModel><client>" &
+            String.Concat({"GuardarReceta", "BuscarRecetas", "EnviarPedidoReceta", "InfoBonos"}.Select(
+                Function(s) "<endpoint address=""" & sWcf & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
+            "</client></system.serviceModel></configuration>")
+    End Sub
+
+    <OneTimeTearDown()> Public Sub Parar()
+        oServidor.Kill()
+        File.Delete(sConfig)
+    End Sub
+
+    ''' <summary>A fresh domain for each step, as in LabServerTests (Mono: ASMX and WCF apart).</summary>
+    Private Function Nuevas(ByVal bAsmx As Boolean) As Llamadas
+        Descargar()
+        Dim oLlamadas = EnDominio(Of Llamadas)("Pedido", sConfig, oDominio)
+        If bAsmx Then oLlamadas.ConservarAppSettings() Else oLlamadas.PrepararContratosWcf()
+        Return oLlamadas
+    End Function
+
+    <TearDown()> Public Sub Descargar()
+        If oDominio IsNot Nothing Then AppDomain.Unload(oDominio)
+        oDominio = Nothing
+    End Sub
+
+    <Test()> Public Sub Receta_marcada_se_envia_y_pasa_a_mis_pedidos()
+        Dim oLlamadas As Llamadas = Nuevas(False)
+        Assert.AreEqual(0, oLlamadas.GuardarReceta("REC-ENVIO"))
+        Assert.That(oLlamadas.BuscarRecetas(), Has.Member("REC-ENVIO"))
+        Dim aAntes As String() = Nuevas(True).BuscarPedidos()
+        oLlamadas = Nuevas(False)
+        oLlamadas.BuscarRecetas()
+        Assert.AreEqual(0, oLlamadas.EnviarReceta("REC-ENVIO"))
+        Assert.That(oLlamadas.BuscarRecetas(), Has.No.Member("REC-ENVIO"))
+        Assert.AreEqual(aAntes.Length + 1, Nuevas(True).BuscarPedidos().Length)
+    End Sub
+
+    <Test()> Public Sub Base_optima_es_el_semiterminado_mas_cercano_con_sus_datos()
+        ' Sphere +2.00: Vogel's rule gives a front base of 8.
+        Assert.AreEqual({"7.00", "70", "8.5", "4.00", "Fabricante 7.00", "Familia 7.00"}, Nuevas(True).BaseOptima({"4.00", "5.50", "7.00", "10.00"}, "2.00"))
+    End Sub
+
+    <Test()> Public Sub Promociones_TOT_son_todas_las_que_estan_en_vigor()
+        Dim oSemilla As XElement = XDocument.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed.xml")).Root.Element("Promos")
+        Dim aVigentes As String() = oSemilla.Elements("clsZUNL_PROM_PROMO").Where(Function(p) p.Element("ESTADO").Value = "V" AndAlso CDate(p.Element("FECHA_FIN").Value) >= Today).Select(Function(p) p.Element("PROMO").Value).ToArray()
+        Dim aEsperado As String() = oSemilla.Elements("clsZES_PROM_PROD").Where(Function(p) aVigentes.Contains(p.Element("PROMO").Value)).
+            OrderBy(Function(p) If(p.Element("EFECTO").Value = "G", 0, 1)).Select(Function(p) If(p.Element("EFECTO").Value = "G", "G ", "P ") & p.Element("PROMO").Value & " " & p.Element("JERGA_EDI").Value).ToArray()
+        Assert.IsNotEmpty(aEsperado)
+        Assert.AreEqual(aEsperado, Nuevas(False).PromocionesEnVigor())
+    End Sub
+
+End Class
