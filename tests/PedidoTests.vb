@@ -1,5 +1,6 @@
 Imports NUnit.Framework
 Imports System.IO
+Imports System.IO.Compression
 Imports System.Xml.Linq
 Imports Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones
 Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
@@ -8,8 +9,9 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 
 ''' <summary>
 ''' Placing an order, against the stand-in lab server started here: sending saved prescriptions,
-''' the free-form blanks for the base and the promotions in force, each through the wait-window
-''' code or the proxy call its screen makes, as client 10001.
+''' the free-form blanks for the base, the promotions in force, and the scanner's image turned
+''' into a frame shape, each through the wait-window code or the proxy call its screen makes, as
+''' client 10001.
 ''' </summary>
 <TestFixture()> Public Class PedidoTests
 
@@ -72,6 +74,27 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             oCliente.Close()
             Return aGeneradores.Select(Function(p) "G " & p.PROMO & " " & p.JERGA_EDI).Concat(aPremios.Select(Function(p) "P " & p.PROMO & " " & p.JERGA_EDI)).ToArray()
         End Function
+
+        ''' <summary>
+        ''' ViewModelFormasScanner's call (code 70): the image gzip'd as ObtenerFormasScannerView sends
+        ''' it. Gives the code, the image back (gunzipped) and the shape's XML.
+        ''' </summary>
+        Public Function FormaDesdeImagen(ByVal aImagen As Byte(), ByRef aDevuelta As Byte(), ByRef sForma As String) As Integer
+            Dim oComprimida As New MemoryStream
+            Using oGzip As New GZipStream(oComprimida, CompressionMode.Compress, True)
+                oGzip.Write(aImagen, 0, aImagen.Length)
+            End Using
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.eGetFormaFromImagen, imagenAProcesar:=Convert.ToBase64String(oComprimida.ToArray()),
+                                                         otrosDatos:="<DatosAdicionales><PosicionLente>R</PosicionLente></DatosAdicionales>")
+            oServicios.Ejecutar()
+            Dim oPlano As New MemoryStream
+            Using oGzip As New GZipStream(New MemoryStream(Convert.FromBase64String(oServicios.IMAGEN_PROCESADA)), CompressionMode.Decompress)
+                oGzip.CopyTo(oPlano)
+            End Using
+            aDevuelta = oPlano.ToArray()
+            sForma = oServicios.OTROS_DATOS
+            Return oServicios.CODIGO_RETORNO
+        End Function
     End Class
 
     <OneTimeSetUp()> Public Sub Arrancar()
@@ -85,7 +108,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             "<add key=""URLWebServiceFreeFormSolutions"" value=""http://127.0.0.1:" & iAsmx & "/WSAlrozaFFSR.asmx"" />" &
             "<add key=""ServicioTimeout"" value=""1"" /><add key=""CarpetaDatos"" value=""User"" />" &
             "</appSettings><system.serviceModel><client>" &
-            String.Concat({"GuardarReceta", "BuscarRecetas", "EnviarPedidoReceta", "InfoBonos"}.Select(
+            String.Concat({"GuardarReceta", "BuscarRecetas", "EnviarPedidoReceta", "InfoBonos", "ZaldaNix"}.Select(
                 Function(s) "<endpoint address=""" & sWcf & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
             "</client></system.serviceModel></configuration>")
     End Sub
@@ -132,6 +155,38 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             OrderBy(Function(p) If(p.Element("EFECTO").Value = "G", 0, 1)).Select(Function(p) If(p.Element("EFECTO").Value = "G", "G ", "P ") & p.Element("PROMO").Value & " " & p.Element("JERGA_EDI").Value).ToArray()
         Assert.IsNotEmpty(aEsperado)
         Assert.AreEqual(aEsperado, Nuevas(False).PromocionesEnVigor())
+    End Sub
+
+    <Test()> Public Sub Imagen_escaneada_da_la_forma_de_la_montura_en_mm()
+        ' A dark ellipse of 200 by 120 pixels at 100 dpi, as a 24-bit BMP: 50.8 by 30.48 mm.
+        Const ANCHO As Integer = 300, ALTO As Integer = 200
+        Dim aPixeles(ANCHO * ALTO * 3 - 1) As Byte
+        For y As Integer = 0 To ALTO - 1
+            For x As Integer = 0 To ANCHO - 1
+                Dim bOscuro As Boolean = ((x - 150) / 100) ^ 2 + ((y - 100) / 60) ^ 2 <= 1
+                For c As Integer = 0 To 2
+                    aPixeles((y * ANCHO + x) * 3 + c) = If(bOscuro, CByte(20), CByte(240))
+                Next
+            Next
+        Next
+        Dim oBmp As New MemoryStream
+        Dim oEscritor As New BinaryWriter(oBmp)
+        oEscritor.Write(Text.Encoding.ASCII.GetBytes("BM")) : oEscritor.Write(54 + aPixeles.Length) : oEscritor.Write(0) : oEscritor.Write(54)
+        oEscritor.Write(40) : oEscritor.Write(ANCHO) : oEscritor.Write(ALTO) : oEscritor.Write(CShort(1)) : oEscritor.Write(CShort(24))
+        oEscritor.Write(0) : oEscritor.Write(aPixeles.Length) : oEscritor.Write(3937) : oEscritor.Write(3937) : oEscritor.Write(0) : oEscritor.Write(0)
+        oEscritor.Write(aPixeles)
+
+        Dim aDevuelta As Byte() = Nothing, sForma As String = Nothing
+        Assert.AreEqual(0, Nuevas(False).FormaDesdeImagen(oBmp.ToArray(), aDevuelta, sForma))
+        Assert.AreEqual("BM", Text.Encoding.ASCII.GetString(aDevuelta, 0, 2))
+        Dim oForma As XElement = XElement.Parse(sForma)
+        Assert.AreEqual("EXITO", oForma.Element("DatosProceso").Element("Resultado").Value)
+        Assert.AreEqual("R", oForma.Element("DatosAdicionales").Element("PosicionLente").Value)
+        Dim aRadios As Double() = oForma.Element("Muestras").Elements("M").Select(Function(m) Val(m.Element("Radio").Value)).ToArray()
+        Assert.AreEqual(600, aRadios.Length)
+        ' 0° and 180° reach the long axis, 90° and 270° the short one.
+        Assert.That({aRadios(0), aRadios(300)}, Has.All.EqualTo(25.4).Within(0.3))
+        Assert.That({aRadios(150), aRadios(450)}, Has.All.EqualTo(15.24).Within(0.3))
     End Sub
 
 End Class

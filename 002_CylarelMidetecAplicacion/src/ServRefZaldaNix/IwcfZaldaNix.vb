@@ -30,5 +30,12 @@ Namespace ServRefZaldaNix
         
         <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IwcfZaldaNix/GetSaturacionBlancos", ReplyAction:="http://tempuri.org/IwcfZaldaNix/GetSaturacionBlancosResponse")> _
         Function GetSaturacionBlancos() As Integer
+
+        ''' <summary>
+        ''' The scanner's image (base64) to a frame shape: returns the image analysed, base64 of a
+        ''' gzip'd BMP; datosAdicionales goes with it and comes back as the shape's XML.
+        ''' </summary>
+        <System.ServiceModel.OperationContractAttribute(Action:="http://tempuri.org/IwcfZaldaNix/GetFormaFromImagen", ReplyAction:="http://tempuri.org/IwcfZaldaNix/GetFormaFromImagenResponse")> _
+        Function GetFormaFromImagen(ByVal imagen As String, ByRef datosAdicionales As String) As String
     End Interface
 End Namespace

@@ -57,5 +57,9 @@ Namespace ServRefZaldaNix
         Public Function GetSaturacionBlancos() As Integer Implements Cylarel.Midetec.Aplicacion.ServRefZaldaNix.IwcfZaldaNix.GetSaturacionBlancos
             Return MyBase.Channel.GetSaturacionBlancos
         End Function
+
+        Public Function GetFormaFromImagen(ByVal imagen As String, ByRef datosAdicionales As String) As String Implements Cylarel.Midetec.Aplicacion.ServRefZaldaNix.IwcfZaldaNix.GetFormaFromImagen
+            Return MyBase.Channel.GetFormaFromImagen(imagen, datosAdicionales)
+        End Function
     End Class
 End Namespace

@@ -95,6 +95,30 @@ Module ServicioZaldaNix
         Return Resultado
     End Function
 
+    ''' <summary>
+    ''' Code 70: the scanner's image or shape file (base64) to a frame shape. datosAdicionales goes
+    ''' with it and comes back as the shape's XML; imagenProcesada takes the image back, base64 of a
+    ''' gzip'd BMP.
+    ''' </summary>
+    Public Function GetFormaFromImagen(ByVal imagen As String, ByRef datosAdicionales As String, ByRef imagenProcesada As String) As Enumeraciones.eErrores
+        InstalaProxy(False, Nothing, Nothing)
+        Dim ClienteWCF As New IwcfZaldaNixClient
+        Dim Resultado As Enumeraciones.eErrores = Enumeraciones.eErrores.enumERROR
+
+        Try
+            ConfiguracionServicio(ClienteWCF)
+
+            imagenProcesada = ClienteWCF.GetFormaFromImagen(imagen, datosAdicionales)
+            Resultado = Enumeraciones.eErrores.enumOK
+            ClienteWCF.Close()
+        Catch ex As Exception
+            ClienteWCF.Abort()
+            LogAlroza.EscribirEventLog(ex.ToString, "ZaldaNix.GetFormaFromImagen")
+        End Try
+        ClienteWCF = Nothing
+
+        Return Resultado
+    End Function
 
 End Module
 End Namespace

@@ -15,7 +15,7 @@ Namespace View.ProgressBar
 Public Class ServiciosVentanaEspera
 
     Private ReadOnly iCodigoServicio As Integer
-    Private ReadOnly sID_job, sCodigoClienteSAP, sClaveActual, sNuevaClave, sEAN11 As String
+    Private ReadOnly sID_job, sCodigoClienteSAP, sClaveActual, sNuevaClave, sEAN11, sImagenAProcesar As String
     Private ReadOnly oLista As List(Of clsZLISTPEDIDOS)
     ' The worker thread does not take the caller's culture, and the services read texts and dates
     ' in it.
@@ -47,8 +47,7 @@ Public Class ServiciosVentanaEspera
 
     ''' <summary>
     ''' The arguments of AbrirVentanaEspera in its order, without the description. The mail
-    ''' arguments serve code 7; imagenAProcesar is taken for that order, and no code that a caller
-    ''' passes uses it.
+    ''' arguments serve code 7; imagenAProcesar (base64) serves code 70.
     ''' </summary>
     Public Sub New(ByVal CodigoServicio As Integer,
                    Optional ByVal Oferta As clsOferta = Nothing,
@@ -85,6 +84,7 @@ Public Class ServiciosVentanaEspera
         sClaveActual = ClaveActual
         sNuevaClave = NuevaClave
         Me.sEAN11 = sEAN11
+        sImagenAProcesar = imagenAProcesar
         Me.oLista = oLista
         sCopiaCorreo = CopiaCorreo : sAsuntoCorreo = AsuntoCorreo : sMensajeCorreo = MensajeCorreo
         OFERTA_ACTUALIZADA = Oferta
@@ -212,6 +212,9 @@ Public Class ServiciosVentanaEspera
                     CODIGO_RETORNO = ServicioFormas.GuardarForma(FORMA_GUARDADA, MENSAJE_ERROR)
                 Case eServicios.eFormasBorrar
                     CODIGO_RETORNO = ServicioFormas.BorrarForma(FORMA_GUARDADA, MENSAJE_ERROR)
+                Case eServicios.eGetFormaFromImagen
+                    ' The shape's XML comes back in OTROS_DATOS and the image, gzip'd, in IMAGEN_PROCESADA.
+                    CODIGO_RETORNO = ServicioZaldaNix.GetFormaFromImagen(sImagenAProcesar, OTROS_DATOS, IMAGEN_PROCESADA)
 
                 Case eServicios.eVerificaConexionTrazador
                     CODIGO_RETORNO = ServicioAgenteTrazador.VerificarConexion(TRAZADOR_CONECTADO)
