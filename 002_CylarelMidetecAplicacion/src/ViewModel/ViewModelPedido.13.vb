@@ -511,6 +511,7 @@ Namespace ViewModel
             Me.pedido.EDITABLE = True
             Me.pedido.FORMAS_EDITABLE = True
             vieneDeDuplicar = True
+            bPedidoEsCopiado = True
             Me.Model.VieneDeDuplicar = True
             listaFormas = New List(Of ClassLibraryAlroza.Estructuras.clsZFORMAS)
             listaFormas = pedido.listFORMAS
