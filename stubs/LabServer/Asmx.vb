@@ -695,8 +695,8 @@ Module Asmx
 #Region "WSAlrozaFFSR: the FreeForm workshop's tables"
 
     ' The workshop's configuration tables (rings, macros, laser marks, thickness limits, blanks,
-    ' families, manufacturers, screens) are the client's own: each Actualiza* keeps the table it is
-    ' sent and the matching Consulta* hands it back, empty the first time. Every answer carries
+    ' families, manufacturers, screens) are the client's own: each Consulta* hands back the table,
+    ' at first as seed.xml gives it, and each Actualiza* merges in the changes it is sent. Every answer carries
     ' CODIGO_RETORNO 0 and MENSAJE_ERROR "" unless the user is unknown.
 
     Private ReadOnly FfsTables As New Dictionary(Of String, DataTable)
@@ -711,25 +711,69 @@ Module Asmx
         Return r.Reply(parts.ToArray())
     End Function
 
-    ''' <summary>The client's stored table of a kind, or an empty one of that name.</summary>
+    ''' <summary>The client's stored table of a kind, at first the one seed.xml gives it, or an empty one of that name.</summary>
     Private Function FfsTable(r As Req, kind As String) As DataTable
         Dim t As DataTable = Nothing
-        If FfsTables.TryGetValue(r.S("userAlroza") & "|" & kind, t) Then Return t.Copy()
-        Return New DataTable(kind)
+        If Not FfsTables.TryGetValue(r.S("userAlroza") & "|" & kind, t) Then t = FfsSeeded(FindClient(r.S("userAlroza")), kind)
+        If t Is Nothing Then Return New DataTable(kind)
+        FfsTables(r.S("userAlroza") & "|" & kind) = t
+        Return t.Copy()
     End Function
 
+    ''' <summary>
+    ''' A kind's table as seed.xml's FfsTabla describes it (columns, key, Allows), with the rows
+    ''' of the client (Fila Cliente) and those of every client (Fila without Cliente).
+    ''' </summary>
+    Private Function FfsSeeded(c As Client, kind As String) As DataTable
+        Dim s As XElement = Seed.Elements("FfsTabla").FirstOrDefault(Function(e) CStr(e.Attribute("Nombre")).Split(" "c).Contains(kind))
+        If s Is Nothing OrElse c Is Nothing Then Return Nothing
+        Dim t As New DataTable(kind) With {.Locale = Globalization.CultureInfo.InvariantCulture}
+        For Each col As XElement In s.Elements("Columna")
+            t.Columns.Add(CStr(col.Attribute("Nombre")), Type.GetType(If(CStr(col.Attribute("Tipo")), "System.String")))
+        Next
+        t.PrimaryKey = CStr(s.Attribute("Clave")).Split(" "c).Select(Function(n) t.Columns(n)).ToArray()
+        t.ExtendedProperties("Allows") = CStr(s.Attribute("Allows"))
+        For Each f As XElement In s.Elements("Fila").Where(Function(x) x.Attribute("Cliente") Is Nothing OrElse Same(CStr(x.Attribute("Cliente")), c.Code))
+            t.Rows.Add(t.Columns.Cast(Of DataColumn).Select(Function(col) If(CObj(CStr(f.Attribute(col.ColumnName))), DBNull.Value)).ToArray())
+        Next
+        t.AcceptChanges()
+        Return t
+    End Function
+
+    ''' <summary>
+    ''' A save sends GetChanges() of the table shown: each row changed or deleted there is found
+    ''' here by its original key (every column where the table has no key), a new one is added.
+    ''' No table (nothing changed) changes nothing.
+    ''' </summary>
     Private Function FfsStore(r As Req, kind As String, param As String) As XElement
         If FindClient(r.S("userAlroza")) Is Nothing Then Return FfsReply(r, Nothing)
-        Dim t As DataTable = If(r.O(Of DataTable)(param), New DataTable(kind))
-
+        Dim changes As DataTable = r.O(Of DataTable)(param)
+        If changes Is Nothing OrElse changes.Rows.Count = 0 Then Return FfsReply(r, Nothing)
+        Dim t As DataTable = FfsTable(r, kind)
+        If t.Columns.Count = 0 Then t = changes.Clone()
+        Dim key As DataColumn() = If(t.PrimaryKey.Length > 0, t.PrimaryKey, t.Columns.Cast(Of DataColumn).ToArray())
+        For Each row As DataRow In changes.Rows
+            Dim stored As DataRow = If(row.RowState = DataRowState.Added, Nothing,
+                t.Select().FirstOrDefault(Function(x) key.All(Function(k) (x(k) & "") = (row(k.ColumnName, DataRowVersion.Original) & ""))))
+            If row.RowState = DataRowState.Deleted Then
+                stored?.Delete()
+                Continue For
+            End If
+            Dim added As Boolean = stored Is Nothing
+            If added Then stored = t.NewRow()
+            For Each col As DataColumn In t.Columns.Cast(Of DataColumn).Where(Function(x) changes.Columns.Contains(x.ColumnName))
+                stored(col) = row(col.ColumnName)
+            Next
+            If added Then t.Rows.Add(stored)
+        Next
         t.AcceptChanges()
         FfsTables(r.S("userAlroza") & "|" & kind) = t
         Return FfsReply(r, Nothing)
     End Function
 
-    ''' <summary>A table's rows whose column (when the table has it) holds the value asked for, if any.</summary>
+    ''' <summary>A table's rows whose column (when the table has it) holds the value asked for, if any (a negative id asks for none).</summary>
     Private Function Filtered(t As DataTable, column As String, value As String) As DataTable
-        If String.IsNullOrEmpty(value) OrElse value = "0" OrElse Not t.Columns.Contains(column) Then Return t
+        If String.IsNullOrEmpty(value) OrElse value = "0" OrElse Val(value) < 0 OrElse Not t.Columns.Contains(column) Then Return t
         Dim f As DataTable = t.Clone()
         For Each row As DataRow In t.Rows.Cast(Of DataRow).Where(Function(x) (x(column) & "") = value)
             f.ImportRow(row)
@@ -785,7 +829,7 @@ Module Asmx
         Return FfsStore(r, "Semiterminados", "dtSemiterminados")
     End Function
     Public Function WSAlrozaFFSR_ConsultaListaFamiliasST(r As Req) As XElement
-        Return FfsReply(r, InSet(FfsTable(r, "ST_FAMILIAS"), FfsTable(r, "ST_FABRICANTES")))
+        Return FfsReply(r, InSet(FfsTable(r, "ST_FAMILIAS"), FfsTable(r, "ST_FABRICANTES"), FfsTable(r, "IndiceNormalizado")))
     End Function
     Public Function WSAlrozaFFSR_ActualizaFamiliaST(r As Req) As XElement
         Return FfsStore(r, "ST_FAMILIAS", "dtSTFamilia")
