@@ -192,4 +192,21 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Assert.AreEqual(New Date(2024, 3, 1), CDate(dt.Rows(0)("alroza_semiterminados-FechaModificacion")))
     End Sub
 
+    <Test()> Public Sub Un_semiterminado_borrado_y_guardado_sale_de_la_base_local()
+        Dim dtBlancos As New DataTable
+        dtBlancos.Columns.Add("alroza_semiterminados-opc", GetType(String))
+        dtBlancos.Columns.Add("alroza_semiterminados-id_cliente", GetType(Integer))
+        dtBlancos.Rows.Add("B1", 7)
+        dtBlancos.Rows.Add("B2", 7)
+        _bd.Actualizar_SEMITERMINADOS(dtBlancos)
+        dtBlancos.AcceptChanges()
+        ' The change set Guardar sent (123), with B1 deleted.
+        dtBlancos.Rows(0).Delete()
+        _bd.Actualizar_SEMITERMINADOS(dtBlancos.GetChanges())
+        Dim dt As DataTable = _bd.ObtieneTablaSemiterminados()
+        _bd.Cerrar()
+
+        Assert.AreEqual({"B2"}, Columna(dt, "alroza_semiterminados-opc"))
+    End Sub
+
 End Class

@@ -497,7 +497,8 @@ Namespace Model
         End Sub
 
         ''' <summary>
-        ''' Writes each row of the service's table over the row with the same key. A column maps
+        ''' Writes each row of the service's table over the row with the same key, and deletes the
+        ''' row of each key a change set marks deleted. A column maps
         ''' when its name, less sPrefijo, is a column of the table; columns of other tables
         ''' ("alroza_st_familias-..." in a blank's row) are left out.
         ''' </summary>
@@ -522,8 +523,14 @@ Namespace Model
             Using oTransaccion As SQLiteTransaction = _oConexion.BeginTransaction()
                 Dim oInsercion As SQLiteCommand = Comando("INSERT OR REPLACE INTO """ & sTabla & """ (""" & String.Join(""", """, lDestino) & """) VALUES (" &
                                                         String.Join(", ", lDestino.Select(Function(c, i) "@p" & i)) & ")", lDestino.Select(Function(c) CObj(Nothing)).ToArray())
+                Dim lClave As List(Of Integer) = ObtieneTabla(Comando("SELECT name FROM pragma_table_info(@p0) WHERE pk > 0", sTabla)).Rows.Cast(Of DataRow).
+                    Select(Function(f) lDestino.FindIndex(Function(d) String.Equals(d, CStr(f(0)), StringComparison.OrdinalIgnoreCase))).ToList()
                 For Each oFila As DataRow In oDatos.Rows
-                    If oFila.RowState = DataRowState.Deleted Then Continue For
+                    If oFila.RowState = DataRowState.Deleted Then
+                        Comando("DELETE FROM """ & sTabla & """ WHERE " & String.Join(" AND ", lClave.Select(Function(iCol, i) """" & lDestino(iCol) & """ = @p" & i)),
+                                lClave.Select(Function(iCol) ValorColumna(oFila(lOrigen(iCol), DataRowVersion.Original), dColumnas(lDestino(iCol)))).ToArray()).ExecuteNonQuery()
+                        Continue For
+                    End If
                     For i As Integer = 0 To lOrigen.Count - 1
                         oInsercion.Parameters(i).Value = ValorColumna(oFila(lOrigen(i)), dColumnas(lDestino(i)))
                     Next

@@ -70,7 +70,7 @@ Public Class ModFabricantes
         Dim dtModified As DataTable
         Dim cCliente = ModelLocator.GetInstance().Cliente.CODIGO_CLIENTE_FFS
 
-        ' GetChanges holds only rows added or modified since the table was last accepted, so only
+        ' GetChanges holds only rows added, modified or deleted since the table was last accepted, so only
         ' those are sent to the service.
         dtModified = DataContext.dtFabricantes.GetChanges()
 
@@ -81,6 +81,8 @@ Public Class ModFabricantes
             Utilidades.AbrirVentanaEspera(130, Global.Cylarel.Midetec.Aplicacion.Resources.Strings.ventana_espera_guardar_datos, resultado, mensaje, , , , , , , , , , , , Nothing, , , , , , , , , , , , , consultaTablasFFS, Nothing)
 
             If resultado = 0 Then
+                ' The manufacturers deleted here leave the local database too.
+                Utilidades.BBDD.Actualizar_ST_FABRICANTES(dtModified)
                 ' Reload the lists after a successful save and before closing, so callers see the
                 ' saved names.
                 DataContext.BuscaFamiliasIFabricantes()
@@ -151,7 +153,7 @@ Public Class ModFabricantes
         fila = DataContext.dtFabricantes.Select("id_fabricante='" & id & "' AND desc_fabricante='" & Replace(desc, "'", "''") & "'")
 
         If (fila.Count > 0) Then
-            DataContext.dtFabricantes.Rows.Remove(fila(0))
+            fila(0).Delete()
             DataContext.oListaFabricantes.remove(fabricante)
             cmbFabricante.Items.Refresh()
             txtID.Text = ""

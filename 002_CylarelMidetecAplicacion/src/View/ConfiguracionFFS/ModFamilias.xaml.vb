@@ -79,6 +79,8 @@ Partial Public Class ModFamilias
             ' iRes starts at -10, so the save counts as failed unless the waiting window sets it
             ' to 0; only then is the data reloaded and the dialog closed.
             If (iRes = 0) Then
+                ' The families deleted here leave the local database too.
+                Modulos.Utilidades.BBDD.Actualizar_ST_FAMILIAS(dtModificacjions)
                 Me.DataContext.BuscaFamiliasIFabricantes()
                 Me.DialogResult = True
                 Me.Close()
@@ -144,7 +146,7 @@ Partial Public Class ModFamilias
         dr = Me.DataContext.dtFamilias.Select("id_familia='" & index & "' AND descripcion='" & Replace(Familia, "'", "''") & "'")
         If dr.Count > 0 Then
 
-            Me.DataContext.dtFamilias.Rows.Remove(dr(0))
+            dr(0).Delete()
             Me.DataContext.oListaFamilias.remove(oFamilia)
             Me.cmbFamilia.Items.Refresh()
             Me.txtID.Text = ""
@@ -217,7 +219,7 @@ Partial Public Class ModFamilias
         vp.id = ""
         vp.name = Strings.selecciona
         ListaFamilia.Add(vp)
-        For Each dr As DataRow In Me.DataContext.dtFamilias.Rows
+        For Each dr As DataRow In Me.DataContext.dtFamilias.Select()
             ' An idFabrica of 0, including a non-numeric id that Val turns into 0, lists the
             ' families of every manufacturer.
             If (dr("id_fabricante") <> idFabrica And idFabrica <> 0) Then

@@ -724,6 +724,8 @@ Public Class semiterminados
                 ' The table is reloaded only after a successful save. On failure the edits stay
                 ' pending in the grid and can be saved again.
                 If iRet = 0 Then
+                    ' The blanks deleted here leave the local database too.
+                    BBDD.Actualizar_SEMITERMINADOS(oDatatableCambios)
                     ' Reloading from the last modification date fetches only what changed on the
                     ' server. Everything else comes from the local database.
                     oObjetoConsulta.FechaModificacion = OfertaDAO.FechaUltimaModificacionST
