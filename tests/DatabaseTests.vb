@@ -173,8 +173,14 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         dtBlancos.Columns.Add("alroza_semiterminados-FechaModificacion", GetType(Date))
         ' A column of the joined family, as the screen's table carries it: not the blank's.
         dtBlancos.Columns.Add("alroza_st_familias-descripcion", GetType(String))
-        dtBlancos.Rows.Add("B1", 7, 3, 9, 4, New Date(2024, 3, 1), "otra")
+        dtBlancos.Columns.Add("alroza_semiterminados-rawmaterial_id", GetType(String))
+        dtBlancos.Rows.Add("B1", 7, 3, 9, 4, New Date(2024, 3, 1), "otra", "P1")
+        ' The raw materials as the panel stores them from the offer.
+        Dim dtMateriales As New DataTable
+        dtMateriales.Columns.Add("RAWMATERIAL_ID") : dtMateriales.Columns.Add("DESCRIPCION")
+        dtMateriales.Rows.Add("P1", "Progresiva orgánica")
 
+        _bd.Actualizar_RAW_MATERIAL(dtMateriales)
         _bd.Actualizar_ST_FAMILIAS(dtFamilias)
         _bd.Actualizar_ST_FABRICANTES(dtFabricantes)
         _bd.Actualizar_IndiceNormalizado(dtIndices)
@@ -190,6 +196,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Assert.AreEqual("Fabricante 9", dt.Rows(0)("alroza_st_fabricante-desc_Fabricante"))
         Assert.AreEqual(1.5, CDbl(dt.Rows(0)("Calculado-Indice_Nominal")))
         Assert.AreEqual(New Date(2024, 3, 1), CDate(dt.Rows(0)("alroza_semiterminados-FechaModificacion")))
+        Assert.AreEqual("Progresiva orgánica", dt.Rows(0)("alroza_cliente_rawmaterial-descripcion"))
     End Sub
 
     <Test()> Public Sub Un_semiterminado_borrado_y_guardado_sale_de_la_base_local()

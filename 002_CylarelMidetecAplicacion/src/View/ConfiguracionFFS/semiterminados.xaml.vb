@@ -479,7 +479,13 @@ Public Class semiterminados
         ' whatever the lists hold.
         Try
             Me.DataContext.BuscaFamiliasIFabricantes()
-            Me.DataContext.oListaRawMateriales = OfertaDAO.getRawMaterialesList()
+            Dim lRawMateriales As List(Of ValuePair) = OfertaDAO.getRawMaterialesList()
+            Me.DataContext.oListaRawMateriales = lRawMateriales
+            ' The blanks' list joins RAW_MATERIAL for each material's description.
+            Dim dtRawMateriales As New DataTable
+            dtRawMateriales.Columns.Add("RAWMATERIAL_ID") : dtRawMateriales.Columns.Add("DESCRIPCION")
+            lRawMateriales.ForEach(Sub(m) dtRawMateriales.Rows.Add(m.id, m.name))
+            BBDD.Actualizar_RAW_MATERIAL(dtRawMateriales)
         Catch ex As Exception
         End Try
 
