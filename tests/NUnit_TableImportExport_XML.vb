@@ -1,7 +1,7 @@
 Imports NUnit.Framework
 
 ''' <summary>
-''' Round-trip test: 1500 rows with 5 string and 5 Int32 columns are exported to XML, imported into
+''' Round-trip test: 1500 rows with 5 string and 5 Int32 columns, one Int32 cell empty, are exported to XML, imported into
 ''' a fresh empty table, and compared cell by cell.
 ''' </summary>
 <TestFixture()> Public Class NUnit_TableImportExport_XML
@@ -60,6 +60,11 @@ Imports NUnit.Framework
                 Assert.AreEqual(getContenido_String(i, j), dt.Rows(i - 1).Item(j - 1))
             Next
             For j = 6 To 10
+                ' The one empty cell (fillTable) comes back empty.
+                If i = NUMERO_DE_FILAS AndAlso j = 10 Then
+                    Assert.AreEqual(DBNull.Value, dt.Rows(i - 1).Item(j - 1))
+                    Continue For
+                End If
                 Assert.IsNotEmpty(dt.Rows(i - 1).Item(j - 1))
                 ' Integer cells come back as text and are converted to Int32 by the column type,
                 ' so equality here shows the conversion was exact.
@@ -116,6 +121,8 @@ Imports NUnit.Framework
 
             dt.Rows.Add(newRow)
         Next
+        ' One empty Int32 cell, which the export writes as an empty content.
+        dt.Rows(NUMERO_DE_FILAS - 1)(9) = DBNull.Value
 
     End Sub
 

@@ -216,9 +216,10 @@ Public Class TableImporExport_XML
                         ' from the XML keep their default value.
                         If referenceTable.Columns.IndexOf(sEtiquetaNombre) >= 0 Then
                             bContenidoCorrecto = True
-                            ' The text is converted to the column's type. A value that does not
-                            ' convert throws and ends the whole import.
-                            dr.Item(sEtiquetaNombre) = sEtiquetaContenido
+                            ' The text is converted to the column's type; an empty cell of a
+                            ' column that is not text (DBNull on export) is DBNull again. A value
+                            ' that does not convert throws and ends the whole import.
+                            dr.Item(sEtiquetaNombre) = If(sEtiquetaContenido = "" AndAlso referenceTable.Columns(sEtiquetaNombre).DataType IsNot GetType(String), DBNull.Value, CObj(sEtiquetaContenido))
                         End If
 
                     End If
