@@ -116,6 +116,11 @@ Module Wcf
         If c Is Nothing Then Return r.Reply(KO, "oClaseBAPI", d, "MensajeErrorSAP", "Cliente inexistente")
         c.Datos.NEW_MAIL = d.NEW_MAIL
         c.Datos.MAILING = d.MAILING
+        c.Datos.MAIL_REPARTO = d.MAIL_REPARTO
+        c.Datos.MAIL_CURSO = d.MAIL_CURSO
+        c.Datos.email_1 = d.email_1
+        c.Datos.email_2 = d.email_2
+        c.Datos.email_3 = d.email_3
         Return r.Reply(0, "oClaseBAPI", d, "MensajeErrorSAP", "")
     End Function
 
