@@ -479,7 +479,13 @@ Public Class semiterminados
         ' whatever the lists hold.
         Try
             Me.DataContext.BuscaFamiliasIFabricantes()
-            Me.DataContext.oListaRawMateriales = OfertaDAO.getRawMaterialesList()
+            Dim lRawMateriales As List(Of ValuePair) = OfertaDAO.getRawMaterialesList()
+            Me.DataContext.oListaRawMateriales = lRawMateriales
+            ' The blanks' list joins RAW_MATERIAL for each material's description.
+            Dim dtRawMateriales As New DataTable
+            dtRawMateriales.Columns.Add("RAWMATERIAL_ID") : dtRawMateriales.Columns.Add("DESCRIPCION")
+            lRawMateriales.ForEach(Sub(m) dtRawMateriales.Rows.Add(m.id, m.name))
+            BBDD.Actualizar_RAW_MATERIAL(dtRawMateriales)
         Catch ex As Exception
         End Try
 
@@ -724,6 +730,8 @@ Public Class semiterminados
                 ' The table is reloaded only after a successful save. On failure the edits stay
                 ' pending in the grid and can be saved again.
                 If iRet = 0 Then
+                    ' The blanks deleted here leave the local database too.
+                    BBDD.Actualizar_SEMITERMINADOS(oDatatableCambios)
                     ' Reloading from the last modification date fetches only what changed on the
                     ' server. Everything else comes from the local database.
                     oObjetoConsulta.FechaModificacion = OfertaDAO.FechaUltimaModificacionST
