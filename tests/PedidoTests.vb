@@ -36,19 +36,10 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         End Function
 
         ''' <summary>
-        ''' The blanks saved from the free-form configuration (code 123), then the bases of an order
-        ''' of sphere sEsfera (code 140): the row BuscaBaseAutomatica takes, with the columns it reads.
+        ''' The bases of an order of sphere sEsfera (code 140) from the client's stored blanks: the
+        ''' row BuscaBaseAutomatica takes, with the columns it reads.
         ''' </summary>
-        Public Function BaseOptima(ByVal aFrentes As String(), ByVal sEsfera As String) As String()
-            Dim tBlanks As New DataTable("Semiterminados")
-            For Each sColumna As String In {"alroza_semiterminados-frnt", "alroza_semiterminados-dia", "alroza_semiterminados-bcthk", "alroza_semiterminados-back",
-                                            "alroza_st_fabricante-desc_Fabricante", "alroza_st_familias-descripcion"}
-                tBlanks.Columns.Add(sColumna)
-            Next
-            For Each sFrente As String In aFrentes
-                tBlanks.Rows.Add(sFrente, "70", "8.5", "4.00", "Fabricante " & sFrente, "Familia " & sFrente)
-            Next
-            Assert.AreEqual(0, Ffs(eServicios.eGuardaDatosSemiterminados, New clsConsultaTablasFFS With {.oDataTable = tBlanks}, Nothing).CODIGO_RETORNO)
+        Public Function BaseOptima(ByVal sEsfera As String) As String()
             Dim oPedido As New clsPedido With {.CLIENTE = "10001"}
             With oPedido.ojoInDerecho
                 .JER_EDI_INET = "SV15" : .SIGNO_ESF = "+" : .ESFERA = sEsfera
@@ -56,7 +47,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             Dim oBases As New clsConsultaTablasFFS
             Assert.AreEqual(0, Ffs(eServicios.eConsultaBasesFFS, oBases, oPedido).CODIGO_RETORNO)
             Dim oFila As DataRow = oBases.oDataTable.Select("baseoptima='S'", "Priority ASC")(0)
-            Return {"frnt", "dia", "bcthk", "back"}.Select(Function(c) CStr(oFila("alroza_semiterminados-" & c))).
+            Return {"frnt", "dia", "bcthk", "back"}.Select(Function(c) Val(oFila("alroza_semiterminados-" & c)).ToString(Globalization.CultureInfo.InvariantCulture)).
                 Concat({CStr(oFila("alroza_st_fabricante-desc_Fabricante")), CStr(oFila("alroza_st_familias-descripcion"))}).ToArray()
         End Function
 
@@ -144,8 +135,8 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
     End Sub
 
     <Test()> Public Sub Base_optima_es_el_semiterminado_mas_cercano_con_sus_datos()
-        ' Sphere +2.00: Vogel's rule gives a front base of 8.
-        Assert.AreEqual({"7.00", "70", "8.5", "4.00", "Fabricante 7.00", "Familia 7.00"}, Nuevas(True).BaseOptima({"4.00", "5.50", "7.00", "10.00"}, "2.00"))
+        ' Sphere +2.00: Vogel's rule gives a front base of 8; of client 10001's seeded blanks (4.50, 6.50, 4.00) 6.50 is nearest.
+        Assert.AreEqual({"6.5", "70", "7", "6.5", "Lentes Norte", "Orgánico 1.5"}, Nuevas(True).BaseOptima("2.00"))
     End Sub
 
     <Test()> Public Sub Promociones_TOT_son_todas_las_que_estan_en_vigor()

@@ -926,6 +926,11 @@ Module Asmx
                                    "alroza_st_fabricante-desc_Fabricante", "alroza_st_familias-descripcion", "baseoptima", "Priority"}
             If Not bases.Columns.Contains(col) Then bases.Columns.Add(col, If(col = "Priority", GetType(Integer), GetType(String)))
         Next
+        ' The maker and family descriptions are the blank's own, as the configuration stores it.
+        For Each b As DataRow In bases.Rows
+            If IsDBNull(b("alroza_st_fabricante-desc_Fabricante")) AndAlso bases.Columns.Contains("alroza_semiterminados-fabricante") Then b("alroza_st_fabricante-desc_Fabricante") = b("alroza_semiterminados-fabricante")
+            If IsDBNull(b("alroza_st_familias-descripcion")) AndAlso bases.Columns.Contains("alroza_semiterminados-descripcion") Then b("alroza_st_familias-descripcion") = b("alroza_semiterminados-descripcion")
+        Next
         Dim p As clsPedido = Nothing
         Try
             p = CType(New Xml.Serialization.XmlSerializer(GetType(clsPedido)).Deserialize(New IO.StringReader(r.S("resultSerialized"))), clsPedido)
