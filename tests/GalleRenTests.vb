@@ -1,137 +1,198 @@
 Imports NUnit.Framework
 Imports System.IO
-Imports System.Net
-Imports System.Xml.Linq
+Imports Cylarel.Midetec.Aplicacion.Modulos
 Imports Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones
 Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
+Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 
 ''' <summary>
-''' The GalleRen portal's service calls as its screens make them: the invoice search and the points
-''' detail through their wait-window codes, the statistics through ServicioGalleRen, each over the
-''' ValriRia proxy to a listener on a free loopback port that stands for the portal and answers with
-''' the values it was sent. Each call runs in an application domain whose configuration points
-''' URLWebServiceBRIDAVIA at that port.
+''' The GalleRen portal against the stand-in lab server (stubs/LabServer), started here on free
+''' loopback ports: the manager 20001 signs in as LoginGalleRenControl does, each screen keeps the
+''' session alive, the log-out closes it; the invoice search, the pending consumption, the
+''' statistics and the points detail go through their wait-window codes. Client 10001, one of his
+''' customers, has placed two orders this month: a stock single-vision lens and a laboratory
+''' progressive one, both with anti-reflective treatment.
 ''' </summary>
 <TestFixture()> Public Class GalleRenTests
 
-    Private Const SOAP As String = "http://schemas.xmlsoap.org/soap/envelope/"
-    Private Shared ReadOnly VALRIRIA As XNamespace = "http://VALRIRIA.es/"
+    Private Const GESTOR As String = "20001"
 
-    Private oServidor As HttpListener
+    Private oServidor As Process
     Private oDominio As AppDomain
-    Private sConfig As String
+    Private sConfig, sConfigSinServidor As String
+    Private aPedidos As String()
 
-    ''' <summary>
-    ''' Runs the calls inside the configured domain, as the signed-in manager "GEST1" of sales
-    ''' organisation 0803, and hands back what came back as text.
-    ''' </summary>
+    ''' <summary>The portal's calls, in a domain whose configuration points at the server, with client 10001's session for his orders.</summary>
     Public Class LlamadasGalleRen
-        Inherits MarshalByRefObject
+        Inherits DevolucionesTests.Llamadas
 
-        Public Sub New()
-            Pruebas.ConservarAppSettings()
-            Model.ModelLocator.GetInstance().Cliente = New ClassLibraryAlroza.EntidadesAlroza.clsCliente With {.CLIENTE = "GEST1"}
-        End Sub
-
-        Private Function Datos(ByVal sFactura As String) As ClassLibraryAlroza.EntidadesAlroza.clsDatosObtenerFacturasIM
-            Return New ClassLibraryAlroza.EntidadesAlroza.clsDatosObtenerFacturasIM With {
-                .sClienteManager = "GEST1", .sSolicitante = "", .org_ventas = "0803", .sCanal = "10", .sSector = "00",
-                .dFechaInicio = New Date(2026, 3, 15), .dFechaFin = New Date(2026, 5, 31), .sTipoFactura = "T",
-                .sAlbaran = "", .sPedido = "", .sReferencia = "", .sFactura = sFactura, .sIP = "127.0.0.1"}
+        Private Function Datos(ByVal sTipoFactura As String, ByVal dDesde As Date, ByVal dHasta As Date) As clsDatosObtenerFacturasIM
+            Return New clsDatosObtenerFacturasIM With {
+                .sClienteManager = GESTOR, .sSolicitante = "", .org_ventas = "1000", .sCanal = "10", .sSector = "00",
+                .dFechaInicio = dDesde, .dFechaFin = dHasta, .sTipoFactura = sTipoFactura,
+                .sAlbaran = "", .sPedido = "", .sReferencia = "", .sFactura = "", .sIP = Utilidades.comprobarip()}
         End Function
 
-        Public Function BuscarFacturas(ByVal sFactura As String) As String
-            Dim oServicios As New ServiciosVentanaEspera(eServicios.eGalleRenBuscarFacturas, oObjetoGenerico2:=Datos(sFactura))
+        Private Function Portal() As ValriRia.Service1
+            Return New ValriRia.Service1 With {.Url = System.Configuration.ConfigurationManager.AppSettings("URLWebServiceBRIDAVIA")}
+        End Function
+
+        ''' <summary>An order of one right lens with its treatment, as the order screen sends it: its number.</summary>
+        Public Function EnviarPedido(ByVal sLente As String, ByVal sTratamiento As String) As String
+            Dim oPedido As New clsPedido With {.CLIENTE = "10001", .MODO_FUNCIONAM = "L"}
+            oPedido.CABIN.KUNNR = Model.ModelLocator.GetInstance().Cliente.CLIENTESAP
+            With oPedido.ojoInDerecho
+                .JER_EDI_INET = sLente : .TRATAM1 = sTratamiento : .SIGNO_ESF = "-" : .ESFERA = "1.00"
+            End With
+            Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.EnviarPedido(oPedido))
+            Return oPedido.VBELN
+        End Function
+
+        ''' <summary>LoginGalleRenControl.IniciarSesion's call (WCF, type "V"): the result and the sales organisation returned.</summary>
+        Public Function IniciarSesion(ByVal sCodigo As String, ByVal sClave As String) As String
+            Dim oDatosCliente As New ClassLibraryAlroza.clsDatosCliente With {.CLIENTE = sCodigo.Trim.ToUpper, .PASSWORD = sClave.Trim}
+            Dim sMensaje As String = ""
+            Dim oServicio As New ServRefAutenticacion.IwcfAutenticacionClient
+            Utilidades.ConfiguracionServicio(oServicio)
+            Dim rw As Integer = oServicio.executeChequeaPasswordIM(sMensaje, oDatosCliente, Utilidades.comprobarip, String.Empty, String.Empty, String.Empty, "V")
+            oServicio.Close()
+            Return rw & ":" & oDatosCliente.ORGANIZACION_VENTAS
+        End Function
+
+        ''' <summary>The keep-alive every screen's Loaded makes, or the log-out of ViewModelGalleRen.LogOutDesdeFuera.</summary>
+        Public Function Sesion(ByVal bLogout As Boolean) As String
+            If bLogout Then Return Portal().LogoutIM(GESTOR, Utilidades.comprobarip(), "ES")
+            Return Portal().MantenerSesionActiva_IP_IM(GESTOR, Utilidades.comprobarip())
+        End Function
+
+        ''' <summary>"Buscar" of Facturacion (code 200) over November and December 2024: each invoice with its type.</summary>
+        Public Function BuscarFacturas(ByVal sTipoFactura As String) As String
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.eGalleRenBuscarFacturas, oObjetoGenerico2:=Datos(sTipoFactura, New Date(2024, 11, 1), New Date(2024, 12, 31)))
             oServicios.Ejecutar()
             Dim aFacturas = CType(oServicios.OBJETO_GENERICO1, ValriRia.clsFactura())
             If aFacturas Is Nothing Then Return oServicios.CODIGO_RETORNO & ":"
             Return oServicios.CODIGO_RETORNO & ":" & String.Join(",", aFacturas.Select(Function(f) f.FACTURA & "/" & f.TIPO_FACTURA))
         End Function
 
-        Public Function BuscarEstadisticas() As String
-            Dim oRespuesta As ValriRia.clsRespuestaEstadisticas = Nothing
-            Dim iCodigo As Integer = Servicios.ServicioGalleRen.BuscarEstadisticas(oRespuesta, Datos(""))
-            Return iCodigo & ":" & String.Join(",", oRespuesta.LISTACONSUMOS.Select(Function(c) c.ANY_CNS & "-" & c.MES_CNS & "=" & c.PZA_MES))
+        ''' <summary>
+        ''' "Calcular consumo" (code 201): the figure shown, the delivery notes listed, then the
+        ''' printout of the first as btnImprimeAlbaran asks for it (its answer and customer).
+        ''' </summary>
+        Public Function CalcularConsumo() As String()
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.eGalleRenCalcularConsumo, oObjetoGenerico2:=Datos("", Today, Today))
+            oServicios.Ejecutar()
+            Dim oRespuesta = CType(oServicios.OBJETO_GENERICO1, ValriRia.respuestaListaFacturas)
+            Dim sCliente As String = ""
+            Dim oAlbaran = Portal().RecuperarAlbaran(oRespuesta.listaFacturas(0).FACTURA, GESTOR, sCliente, "YOUR_WS_USER", "YOUR_WS_PASSWORD", Utilidades.comprobarip, "ES")
+            Return {oRespuesta.Respuesta.sRetorno}.Concat(oRespuesta.listaFacturas.Select(Function(f) f.FACTURA)).Concat({oAlbaran.sRetorno & "/" & sCliente}).ToArray()
         End Function
 
+        ''' <summary>
+        ''' The statistics of this month as buscarEstadisticas2 asks for them: the consumption and
+        ''' supplement rows (code 202) as levels=pieces, then the service figures (code 203) as
+        ''' orders/on time/late from stock and from the laboratory.
+        ''' </summary>
+        Public Function BuscarEstadisticas() As String()
+            Dim oDatos As clsDatosObtenerFacturasIM = Datos("", Today, Today)
+            Dim oConsumo As New ServiciosVentanaEspera(eServicios.eGalleRenBuscarEstadisticas, oObjetoGenerico2:=oDatos)
+            oConsumo.Ejecutar()
+            Dim oServicio As New ServiciosVentanaEspera(eServicios.eGalleRenBuscarEstadisticasServicio, oObjetoGenerico2:=oDatos)
+            oServicio.Ejecutar()
+            Dim oEstadisticas = CType(oConsumo.OBJETO_GENERICO1, ValriRia.clsRespuestaEstadisticas)
+            Dim oMes As ValriRia.cls_ZES_STATISTICS_SERV = CType(oServicio.OBJETO_GENERICO1, ValriRia.clsRespuestaEstadisticaServicio).LISTASERVICIO.Single()
+            Return oEstadisticas.LISTACONSUMOS.Concat(oEstadisticas.LISTASUPLEMENTOS).Select(Function(f) f.IM_NIVEL1 & " / " & f.IM_NIVEL2 & "=" & f.PZA_MES).Concat(
+                {String.Join("/", oMes.SERVICIO_PACK, oMes.CUMPLE_PACK, oMes.DEMORAS_PACK, oMes.SERVICIO_LAB, oMes.CUMPLE_LAB, oMes.DEMORAS_LAB)}).ToArray()
+        End Function
+
+        ''' <summary>The points detail of one voucher (code 205): customer/voucher/points of each row.</summary>
         Public Function BuscarPuntos(ByVal sBono As String) As String
-            Dim oServicios As New ServiciosVentanaEspera(eServicios.eGalleRenBuscarDetallesPuntosBonos, oObjetoGenerico1:=New ValriRia.respuestaListaDetallePuntosBonos, oObjetoGenerico2:=Datos(sBono))
+            Dim oDatos As clsDatosObtenerFacturasIM = Datos("", Today, Today)
+            oDatos.sFactura = sBono
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.eGalleRenBuscarDetallesPuntosBonos, oObjetoGenerico1:=New ValriRia.respuestaListaDetallePuntosBonos, oObjetoGenerico2:=oDatos)
             oServicios.Ejecutar()
             Dim oRespuesta = CType(oServicios.OBJETO_GENERICO1, ValriRia.respuestaListaDetallePuntosBonos)
             Return oServicios.CODIGO_RETORNO & ":" & String.Join(",", oRespuesta.listaRespuestaDetallePuntosBonos.Select(Function(p) p.CLIENTE & "/" & p.BONO & "/" & p.PUNTOS))
         End Function
     End Class
 
-    <OneTimeSetUp()> Public Sub Arrancar()
-        Dim iPuerto As Integer
-        oServidor = EscucharSoap(AddressOf Responder, iPuerto)
-
-        sConfig = Path.Combine(Path.GetTempPath(), "GalleRenTests" & iPuerto & ".config")
-        File.WriteAllText(sConfig,
+    Private Function Configuracion(ByVal iAsmx As Integer, ByVal iWcf As Integer) As String
+        Dim sFichero As String = Path.Combine(Path.GetTempPath(), "GalleRenTests" & iAsmx & ".config")
+        File.WriteAllText(sFichero,
             "<configuration><appSettings>" &
-            "<add key=""URLWebServiceBRIDAVIA"" value=""http://127.0.0.1:" & iPuerto & "/ValriRia.asmx"" />" &
-            "<add key=""CarpetaDatos"" value=""User"" /><add key=""EntornoAppConfig"" value=""PRUEBAS"" />" &
-            "</appSettings></configuration>")
+            "<add key=""URLWebServiceBRIDAVIA"" value=""http://127.0.0.1:" & iAsmx & "/ValriRia.asmx"" />" &
+            "<add key=""ServicioTimeout"" value=""1"" /><add key=""CarpetaDatos"" value=""User"" /><add key=""EntornoAppConfig"" value=""PRUEBAS"" />" &
+            "</appSettings><system.serviceModel><client>" &
+            String.Concat({"Autenticacion", "EnviarPedido"}.Select(Function(s) "<endpoint address=""http://127.0.0.1:" & iWcf & "/ServRef" & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
+            "</client></system.serviceModel></configuration>")
+        Return sFichero
+    End Function
+
+    <OneTimeSetUp()> Public Sub Arrancar()
+        Dim iAsmx As Integer = PuertoLibre(), iWcf As Integer = PuertoLibre()
+        oServidor = ArrancarLabServer(iAsmx, iWcf, PuertoLibre())
+        sConfig = Configuracion(iAsmx, iWcf)
+        ' The same portal on a port where nothing listens.
+        sConfigSinServidor = Configuracion(PuertoLibre(), iWcf)
+
+        Dim oLlamadas As LlamadasGalleRen = Nuevas(False)
+        aPedidos = {oLlamadas.EnviarPedido("SV15", "AR"), oLlamadas.EnviarPedido("PR15", "AR")}
+        Descargar()
     End Sub
 
     <OneTimeTearDown()> Public Sub Parar()
-        oServidor.Close()
+        oServidor.Kill()
         File.Delete(sConfig)
-    End Sub
-
-    Private Function Llamadas() As LlamadasGalleRen
-        Return EnDominio(Of LlamadasGalleRen)("GalleRen", sConfig, oDominio)
-    End Function
-
-    <TearDown()> Public Sub Descargar()
-        AppDomain.Unload(oDominio)
+        File.Delete(sConfigSinServidor)
     End Sub
 
     ''' <summary>
-    ''' The portal: an invoice per type asked for ("T" gives a charge and a credit) numbered after
-    ''' the invoice asked for, with a fault for invoice "FALLO"; one consumption row for the first
-    ''' and one for the last month sent; one points row for the manager and voucher sent.
+    ''' A fresh domain for each step, its WCF contracts at hand or its configuration kept for the
+    ''' ASMX proxy: under Mono the first ASMX proxy of a domain leaves it without its WCF endpoints
+    ''' (see ServiciosTests.LlamadasServicio).
     ''' </summary>
-    Private Function Responder(ByVal oOperacion As XElement) As XElement
-        Dim ns As XNamespace = oOperacion.Name.Namespace
-        Dim Valor = Function(sNombre As String) oOperacion.Element(ns + sNombre).Value
-        Dim Fila = Function(sTipo As XName, aCampos As String()) New XElement(sTipo,
-            Enumerable.Range(0, aCampos.Length \ 2).Select(Function(i) New XElement(VALRIRIA + aCampos(2 * i), aCampos(2 * i + 1))))
-        Dim oResultadoOp As XElement = New XElement(ns + (oOperacion.Name.LocalName & "Result"))
-        Select Case oOperacion.Name.LocalName
-            Case "BuscarListaFacturas"
-                If Valor("factura") = "FALLO" Then
-                    Return New XElement(XName.Get("Fault", SOAP), New XElement("faultcode", "soap:Server"), New XElement("faultstring", "SAP"))
-                End If
-                For Each sTipo As String In If(Valor("tipo_factura") = "T", {"C", "A"}, {Valor("tipo_factura")})
-                    oResultadoOp.Add(Fila(ns + "clsFactura", {"FACTURA", Valor("factura") & sTipo, "TIPO_FACTURA", sTipo}))
-                Next
-            Case "BuscarEstadisticasConsumos"
-                oResultadoOp.Add(New XElement(VALRIRIA + "LISTACONSUMOS",
-                    Fila(VALRIRIA + "cls_ZES_STATISTICS_BILL", {"PZA_MES", "1", "MES_CNS", Valor("mes_inicial"), "ANY_CNS", Valor("anyo_inicial")}),
-                    Fila(VALRIRIA + "cls_ZES_STATISTICS_BILL", {"PZA_MES", "2", "MES_CNS", Valor("mes_final"), "ANY_CNS", Valor("anyo_final")})))
-            Case "BuscarListaDetallePuntosBonos"
-                oResultadoOp.Add(New XElement(VALRIRIA + "listaRespuestaDetallePuntosBonos",
-                    Fila(VALRIRIA + "clsDetallePuntosBono", {"BONO", Valor("bono"), "PUNTOS", "30", "CLIENTE", Valor("cliente_manager")})))
-        End Select
-        Return New XElement(ns + (oOperacion.Name.LocalName & "Response"), oResultadoOp)
+    Private Function Nuevas(ByVal bAsmx As Boolean, Optional ByVal sFichero As String = Nothing) As LlamadasGalleRen
+        Descargar()
+        Dim oLlamadas = EnDominio(Of LlamadasGalleRen)("GalleRen", If(sFichero, sConfig), oDominio)
+        If bAsmx Then oLlamadas.ConservarAppSettings() Else oLlamadas.PrepararContratosWcf()
+        Return oLlamadas
     End Function
 
-    <Test()> Public Sub Busqueda_de_facturas_por_la_ventana_de_espera_devuelve_las_facturas()
-        Assert.AreEqual(CInt(eErrores.enumOK) & ":F1C/C,F1A/A", Llamadas().BuscarFacturas("F1"))
+    <TearDown()> Public Sub Descargar()
+        If oDominio IsNot Nothing Then AppDomain.Unload(oDominio)
+        oDominio = Nothing
     End Sub
 
-    <Test()> Public Sub Busqueda_de_facturas_con_fallo_del_servicio_devuelve_excepcion_y_ninguna_lista()
-        Assert.AreEqual(CInt(eErrores.enumEXCEPCION) & ":", Llamadas().BuscarFacturas("FALLO"))
+    <Test()> Public Sub Entrada_al_portal_abre_la_sesion_que_mantienen_las_pantallas_y_cierra_el_logout()
+        Dim oLlamadas As LlamadasGalleRen = Nuevas(False)
+        Assert.AreEqual("-1:", oLlamadas.IniciarSesion(GESTOR, "otra"))
+        Assert.AreEqual("0:1000", oLlamadas.IniciarSesion(GESTOR, "gestor"))
+        oLlamadas.ConservarAppSettings()
+        Assert.AreEqual("OK", oLlamadas.Sesion(False))
+        Assert.AreEqual("OK", oLlamadas.Sesion(True))
+        ' Once closed, every screen sends the manager back to the sign-in.
+        Assert.AreEqual("KO", oLlamadas.Sesion(False))
     End Sub
 
-    <Test()> Public Sub Estadisticas_piden_meses_enteros_sin_ceros_delante()
-        ' 15 March to 31 May goes out as month 3 to month 5 of 2026.
-        Assert.AreEqual(CInt(eErrores.enumOK) & ":2026-3=1,2026-5=2", Llamadas().BuscarEstadisticas())
+    <Test()> Public Sub Busqueda_de_cargos_encuentra_los_cargos_de_los_clientes_del_gestor()
+        Assert.AreEqual(CInt(eErrores.enumOK) & ":F2024001/C,F2024002/C", Nuevas(True).BuscarFacturas("C"))
     End Sub
 
-    <Test()> Public Sub Detalle_de_puntos_por_la_ventana_de_espera_pide_el_bono_del_gestor()
-        Assert.AreEqual(CInt(eErrores.enumOK) & ":GEST1/B77/30", Llamadas().BuscarPuntos("B77"))
+    <Test()> Public Sub Busqueda_de_facturas_sin_servidor_devuelve_excepcion_y_ninguna_lista()
+        Assert.AreEqual(CInt(eErrores.enumEXCEPCION) & ":", Nuevas(True, sConfigSinServidor).BuscarFacturas("T"))
+    End Sub
+
+    <Test()> Public Sub Consumo_actual_es_el_importe_de_los_albaranes_pendientes_que_se_imprimen_por_su_numero()
+        ' Two lenses at the seed's 30.00, with 21 % VAT; the first delivery note goes to client 10001.
+        Assert.AreEqual({(2 * 30 * 1.21D).ToString("0.00")}.Concat(aPedidos).Concat({"OK/10001"}).ToArray(), Nuevas(True).CalcularConsumo())
+    End Sub
+
+    <Test()> Public Sub Estadisticas_por_familia_y_linea_con_tratamientos_y_servicio_de_stock_y_laboratorio()
+        Assert.AreEqual({"(M1) Monofocal orgánica / (M1.SV15) Monofocal 1.5=1", "(P1) Progresiva orgánica / (P1.PR15) Progresiva 1.5=1",
+                         "(TR) Tratamientos / (TR.AR) Antirreflejante=2", "1/1/0/1/1/0"}, Nuevas(True).BuscarEstadisticas())
+    End Sub
+
+    <Test()> Public Sub Detalle_de_puntos_por_la_ventana_de_espera_da_los_del_bono_pedido()
+        Assert.AreEqual(CInt(eErrores.enumOK) & ":10001/B1001/2,10001/B1001/1", Nuevas(True).BuscarPuntos("B1001"))
     End Sub
 
 End Class

@@ -10,7 +10,7 @@ Module Asmx
 
     ''' <summary>A session stays alive this long after the last call that used it.</summary>
     Private ReadOnly SessionTime As TimeSpan = TimeSpan.FromMinutes(30)
-    Private ReadOnly Sessions As New Dictionary(Of String, Date)
+    Public ReadOnly Sessions As New Dictionary(Of String, Date)
 
     Private Function Alive(key As String) As Boolean
         Dim t As Date
@@ -148,14 +148,6 @@ Module Asmx
         Dim c As Client = FindClient(r.S("Cliente"))
         Dim d As XElement = DatosCliente(c, r.S("password"))
         If CInt(d.Element("iRetorno")) = 0 Then Sessions(c.Code) = Now
-        Return r.Reply(d)
-    End Function
-
-    ''' <summary>The account manager's portal (GalleRen) keeps its own session per client and IP.</summary>
-    Public Function ValriRia_autenticar_GALLEREN_IP(r As Req) As XElement
-        Dim c As Client = FindClient(r.S("Cliente"))
-        Dim d As XElement = DatosCliente(c, r.S("password"))
-        If CInt(d.Element("iRetorno")) = 0 Then Sessions("IM|" & c.Code & "|" & r.S("sIP")) = Now
         Return r.Reply(d)
     End Function
 
@@ -371,21 +363,26 @@ Module Asmx
             Dim d As Date = Date.ParseExact(CStr(f.Element("FECHA_FACTURA")), "yyyyMMdd", Nothing)
             Return d >= desde.Date AndAlso d <= hasta.Date AndAlso
                 (String.IsNullOrEmpty(r.S("tipo_factura")) OrElse r.S("tipo_factura") = "T" OrElse CStr(f.Element("TIPO_FACTURA")) = r.S("tipo_factura")) AndAlso
-                (String.IsNullOrEmpty(r.S("factura")) OrElse CStr(f.Element("FACTURA")) = r.S("factura"))
+                (String.IsNullOrEmpty(r.S("factura")) OrElse CStr(f.Element("FACTURA")) = r.S("factura")) AndAlso
+                {"albaran", "referencia"}.All(Function(k) String.IsNullOrEmpty(r.S(k)) OrElse f.Elements(k.ToUpperInvariant()).Any(Function(e) Same(e.Value, r.S(k))))
         End Function)
         Return r.Reply(Arr("clsFactura", found))
     End Function
 
-    ''' <summary>Orders placed and not yet invoiced, priced at the seed's LensPrice per lens.</summary>
+    ''' <summary>
+    ''' Orders placed and not yet invoiced, priced at the seed's LensPrice per lens, each under its
+    ''' order number (its delivery note); sRetorno is their total amount.
+    ''' </summary>
     Public Function ValriRia_BuscarPendienteFacturar(r As Req) As XElement
         Dim scope As List(Of String) = ScopeOf(r.S("cliente_manager"), r.S("solicitante"))
         Dim price As Decimal = CDec(Val(CStr(Seed.Attribute("LensPrice"))))
-        Dim pending = Orders.Where(Function(p) p.VBELN <> "" AndAlso scope.Any(Function(s) Same(s, p.CLIENTE))).Select(Function(p)
+        Dim mine As List(Of clsPedido) = Orders.Where(Function(p) p.VBELN <> "" AndAlso scope.Any(Function(s) Same(s, p.CLIENTE))).ToList()
+        Dim pending = mine.Select(Function(p)
             Dim neto As Decimal = price * Lentes(p)
-            Return Rec("FACTURA", "", "TIPO_FACTURA", "P", "FECHA_FACTURA", OrderDates(p).ToString("yyyyMMdd"), "NETO", neto.ToString("0.00"),
+            Return Rec("FACTURA", p.VBELN, "TIPO_FACTURA", "P", "FECHA_FACTURA", OrderDates(p).ToString("yyyyMMdd"), "NETO", neto.ToString("0.00"),
                        "IVA", (neto * 0.21D).ToString("0.00"), "IMPORTE", (neto * 1.21D).ToString("0.00"), "BRUTO", neto.ToString("0.00"), "DTO", "0.00")
         End Function)
-        Return r.Reply(Rec("listaFacturas", Arr("clsFactura", pending), "Respuesta", Respuesta("0", "")))
+        Return r.Reply(Rec("listaFacturas", Arr("clsFactura", pending), "Respuesta", Respuesta((mine.Sum(Function(p) price * Lentes(p)) * 1.21D).ToString("0.00"), "")))
     End Function
 
     ''' <summary>A document as the portal hands it over: a one-page PDF of the lines given.</summary>
@@ -420,24 +417,53 @@ Module Asmx
         Return l
     End Function
 
-    ''' <summary>Lenses ordered per month by the manager's customers, how they were ordered, and returns.</summary>
+    ''' <summary>The description the offer gives a key of a class (FM, TR...), or the key itself.</summary>
+    Private Function Texto(clase As String, clave As String) As String
+        Dim k As clsZOFT_INET_CLAVES = Offer.listOFT_CLAVES.FirstOrDefault(Function(c) c.CLASE_CARACT = clase AndAlso c.CARACTERISTICA = clave)
+        Return If(k Is Nothing, clave, k.DESC_CARACT)
+    End Function
+
+    ''' <summary>
+    ''' The lenses the manager's customers ordered in the months asked, one row per month and lens of
+    ''' the offer, its levels "(code) text": the lens's family (FOCO_MATERIAL) and line (the lens).
+    ''' The supplements, one row per month and treatment ordered with a lens, under "(TR) Tratamientos".
+    ''' Rows come by levels, then month, as the screen groups them. Also how orders were placed, and returns.
+    ''' </summary>
     Public Function ValriRia_BuscarEstadisticasConsumos(r As Req) As XElement
         Dim scope As List(Of String) = ScopeOf(r.S("cliente_manager"), Nothing)
         Dim mine As List(Of clsPedido) = Orders.Where(Function(p) p.VBELN <> "" AndAlso scope.Any(Function(s) Same(s, p.CLIENTE))).ToList()
-        Dim consumos = Months(r).Select(Function(m) Rec("MES_CNS", m.Month.ToString("00"), "ANY_CNS", m.Year.ToString(),
-            "PZA_MES", mine.Where(Function(p) OrderDates(p).Year = m.Year AndAlso OrderDates(p).Month = m.Month).Sum(AddressOf Lentes).ToString()))
+        Dim meses As List(Of Date) = Months(r)
+        Dim ojos = (From p In mine Let m = New Date(OrderDates(p).Year, OrderDates(p).Month, 1) Where meses.Contains(m)
+                    From o In p.listOJOIN Let l = Offer.listOFT_LENTES.FirstOrDefault(Function(x) x.JER_EDI_NET = o.JER_EDI_INET) Where l IsNot Nothing
+                    Select m, l, o).ToList()
+        Dim filas = Function(t As IEnumerable(Of Tuple(Of String, String, Date))) Arr("cls_ZES_STATISTICS_BILL",
+            t.GroupBy(Function(x) x).OrderBy(Function(g) g.Key.Item1, StringComparer.Ordinal).ThenBy(Function(g) g.Key.Item2, StringComparer.Ordinal).ThenBy(Function(g) g.Key.Item3).
+            Select(Function(g) Rec("IM_NIVEL1", g.Key.Item1, "IM_NIVEL2", g.Key.Item2, "PZA_MES", g.Count().ToString(), "MES_CNS", g.Key.Item3.Month.ToString("00"), "ANY_CNS", g.Key.Item3.Year.ToString())))
+        Dim consumos = ojos.Select(Function(x) Tuple.Create("(" & x.l.FOCO_MATERIAL & ") " & Texto("FM", x.l.FOCO_MATERIAL), "(" & x.l.FOCO_MATERIAL & "." & x.l.JER_EDI_NET & ") " & x.l.DESC_EDI_NET, x.m))
+        Dim suplementos = ojos.SelectMany(Function(x) {x.o.TRATAM1, x.o.TRATAM2}.Where(Function(t) Not String.IsNullOrEmpty(t)).Select(Function(t) Tuple.Create("(TR) Tratamientos", "(TR." & t & ") " & Texto("TR", t), x.m)))
         Dim modos = mine.GroupBy(Function(p) p.MODO_FUNCIONAM).Select(Function(g) Rec("BSARK", g.Key, "PORCENTAJE", (100.0 * g.Count() / mine.Count).ToString("0")))
-        Return r.Reply(Rec("Respuesta", Respuesta("0", ""), "LISTACONSUMOS", Arr("cls_ZES_STATISTICS_BILL", consumos),
+        Return r.Reply(Rec("Respuesta", Respuesta("0", ""), "LISTACONSUMOS", filas(consumos), "LISTASUPLEMENTOS", filas(suplementos),
                            "LISTAMODOPEDIDO", Arr("cls_ZES_MODO_PEDIDO", modos), "DEVOLUCIONES", Returns.Where(Function(d) scope.Any(Function(s) Same(s, d.CLIENTE))).Count().ToString()))
     End Function
 
-    ''' <summary>Orders per month and how many left the lab by the date promised (the stand-in keeps every promise).</summary>
+    ''' <summary>
+    ''' Orders per month, served from stock (PACK: every lens a stock lens of the offer, SERVICIO P or
+    ''' PL) or by the laboratory (LAB), and of each how many leave the lab by the date promised
+    ''' (FECHA_SAL) and how many later: the stand-in lets an order go the day after it is placed.
+    ''' </summary>
     Public Function ValriRia_BuscarEstadisticasServicio(r As Req) As XElement
         Dim scope As List(Of String) = ScopeOf(r.S("cliente_manager"), Nothing)
+        Dim deStock = Function(p As clsPedido) p.listOJOIN.Where(Function(o) Not String.IsNullOrEmpty(o.JER_EDI_INET)).All(
+            Function(o) Offer.listOFT_LENTES.Any(Function(l) l.JER_EDI_NET = o.JER_EDI_INET AndAlso (l.SERVICIO = "P" OrElse l.SERVICIO = "PL")))
+        Dim tarde = Function(p As clsPedido) p.listCABOUT.Any(Function(c) OrderDates(p).Date.AddDays(1) > c.FECHA_SAL.Date)
         Dim servicio = Months(r).Select(Function(m)
-            Dim n As Integer = Orders.Where(Function(p) p.VBELN <> "" AndAlso scope.Any(Function(s) Same(s, p.CLIENTE)) AndAlso
-                                                   OrderDates(p).Year = m.Year AndAlso OrderDates(p).Month = m.Month).Count()
-            Return Rec("ANY_CNS", m.Year.ToString(), "MES_CNS", m.Month.ToString("00"), "SERVICIO_LAB", n.ToString(), "CUMPLE_LAB", n.ToString(), "DEMORAS_LAB", "0")
+            Dim campos As New List(Of Object) From {"ANY_CNS", m.Year.ToString(), "MES_CNS", m.Month.ToString("00")}
+            For Each g As String In {"PACK", "LAB"}
+                Dim n As List(Of clsPedido) = Orders.Where(Function(p) p.VBELN <> "" AndAlso scope.Any(Function(s) Same(s, p.CLIENTE)) AndAlso
+                                                               OrderDates(p).Year = m.Year AndAlso OrderDates(p).Month = m.Month AndAlso deStock(p) = (g = "PACK")).ToList()
+                campos.AddRange({"SERVICIO_" & g, n.Count.ToString(), "CUMPLE_" & g, n.Where(Function(p) Not tarde(p)).Count().ToString(), "DEMORAS_" & g, n.Where(tarde).Count().ToString()})
+            Next
+            Return Rec(campos.ToArray())
         End Function)
         Return r.Reply(Rec("Respuesta", Respuesta("0", ""), "LISTASERVICIO", Arr("cls_ZES_STATISTICS_SERV", servicio)))
     End Function

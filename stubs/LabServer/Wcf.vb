@@ -22,7 +22,10 @@ Module Wcf
         Return r.Reply(0, "CodigoRetorno", 0, "MensajeErrorSAP", "", "emailCliente", c.Email)
     End Function
 
-    ''' <summary>The GalleRen sign-in (sTipo "V"): checks the code and password in oDatosCliente and fills in the account.</summary>
+    ''' <summary>
+    ''' The GalleRen sign-in (sTipo "V"): checks the code and password in oDatosCliente, fills in the
+    ''' account and opens the portal's session per client and IP, which keep-alive and log-out check.
+    ''' </summary>
     Public Function IwcfAutenticacion_executeChequeaPasswordIM(r As Req) As XElement
         Dim d As clsDatosCliente = r.O(Of clsDatosCliente)("oDatosCliente")
         Dim c As Client = FindClient(d.CLIENTE)
@@ -35,6 +38,7 @@ Module Wcf
         d.SECTOR = c.AreaVenta.SECTOR
         d.SMAILING = c.Datos.MAILING
         d.sMensajeSAP = ""
+        Asmx.Sessions("IM|" & c.Code & "|" & r.S("sIP")) = Now
         Return r.Reply(0, "ExportReturnMessage", "", "oDatosCliente", d)
     End Function
 
