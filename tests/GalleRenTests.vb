@@ -104,6 +104,20 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
                 {String.Join("/", oMes.SERVICIO_PACK, oMes.CUMPLE_PACK, oMes.DEMORAS_PACK, oMes.SERVICIO_LAB, oMes.CUMPLE_LAB, oMes.DEMORAS_LAB)}).ToArray()
         End Function
 
+        ''' <summary>
+        ''' "Renovar bono" of Renovar_Bonos for a customer's voucher (the IP it sends aside), then the
+        ''' customer's vouchers as its customer combo reloads them: the new voucher, then the vouchers
+        ''' of the renewal combo (ListaBonosCliIM) and of the chart (ListaBonosIM).
+        ''' </summary>
+        Public Function RenovarBono(ByVal sCliente As String, ByVal sBono As String) As String()
+            Dim oRta = Portal().RenovarBonoCliente(GESTOR, "1000", "10", "00", sBono, Utilidades.comprobarip(), "ES", sCliente)
+            With Model.ModelLocator.GetInstance()
+                .CodigoIM = GESTOR
+                Utilidades.BuscaListaBonosCLiIM(sCliente)
+                Return {oRta.bonoRenovado.BONO, String.Join(",", .ListaBonosCliIM.Select(Function(b) b.BONO)), String.Join(",", .ListaBonosIM.Select(Function(b) b.BONO))}
+            End With
+        End Function
+
         ''' <summary>The points detail of one voucher (code 205): customer/voucher/points of each row.</summary>
         Public Function BuscarPuntos(ByVal sBono As String) As String
             Dim oDatos As clsDatosObtenerFacturasIM = Datos("", Today, Today)
@@ -189,6 +203,11 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
     <Test()> Public Sub Estadisticas_por_familia_y_linea_con_tratamientos_y_servicio_de_stock_y_laboratorio()
         Assert.AreEqual({"(M1) Monofocal orgánica / (M1.SV15) Monofocal 1.5=1", "(P1) Progresiva orgánica / (P1.PR15) Progresiva 1.5=1",
                          "(TR) Tratamientos / (TR.AR) Antirreflejante=2", "1/1/0/1/1/0"}, Nuevas(True).BuscarEstadisticas())
+    End Sub
+
+    <Test()> Public Sub Bono_renovado_sale_en_la_lista_de_renovacion_y_en_la_grafica()
+        Dim aRenovado As String() = Nuevas(True).RenovarBono("10001", "B1001")
+        Assert.AreEqual({"B1001," & aRenovado(0), "B1001," & aRenovado(0)}, aRenovado.Skip(1).ToArray())
     End Sub
 
     <Test()> Public Sub Detalle_de_puntos_por_la_ventana_de_espera_da_los_del_bono_pedido()

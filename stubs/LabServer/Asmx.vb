@@ -487,17 +487,26 @@ Module Asmx
         Return r.Reply(Bonos(ScopeOf(r.S("cliente_manager"), r.S("cliente"))))
     End Function
 
-    ''' <summary>Renews a voucher: a new one with the same pack, from today for a year, following the old.</summary>
+    ''' <summary>
+    ''' Renews a voucher: a new one with the same pack, from today for a year, following the old; it
+    ''' joins both the customer's vouchers (clsBono) and his vouchers to renew (clsBonoCli).
+    ''' </summary>
     Public Function ValriRia_RenovarBonoCliente(r As Req) As XElement
-        Dim old As XElement = GalleRen("clsBono", ScopeOf(r.S("cliente_manager"), r.S("cliente"))).FirstOrDefault(Function(b) CStr(b.Element("BONO")) = r.S("bono"))
+        Dim scope As List(Of String) = ScopeOf(r.S("cliente_manager"), r.S("cliente"))
+        Dim old As XElement = GalleRen("clsBono", scope).FirstOrDefault(Function(b) CStr(b.Element("BONO")) = r.S("bono"))
         If old Is Nothing Then Return r.Reply(Rec("bonoRenovado", Rec(), "Respuesta", Respuesta("4", "Bono inexistente"), "ESTADO", "E"))
-        Dim nuevo As New XElement(old)
         Dim n As String = Number("BONO", 100000)
-        For Each f As String In {"BONO", "FECINI", "FECFIN", "BONO_INI"}
-            nuevo.SetElementValue(f, Nothing)
+        For Each tipo As String In {"clsBono", "clsBonoCli"}
+            Dim viejo As XElement = GalleRen(tipo, scope).FirstOrDefault(Function(b) CStr(b.Element("BONO")) = r.S("bono"))
+            If viejo Is Nothing Then Continue For
+            Dim nuevo As New XElement(viejo)
+            For Each f As String In {"BONO", "FECINI", "FECFIN", "BONO_INI"}
+                nuevo.SetElementValue(f, Nothing)
+            Next
+            nuevo.Add(New XElement("BONO", n), New XElement("FECINI", Scalar(Today)), New XElement("FECFIN", Scalar(Today.AddYears(1))))
+            If tipo = "clsBono" Then nuevo.Add(New XElement("BONO_INI", r.S("bono")))
+            Seed.Element("GalleRen").Add(nuevo)
         Next
-        nuevo.Add(New XElement("BONO", n), New XElement("FECINI", Scalar(Today)), New XElement("FECFIN", Scalar(Today.AddYears(1))), New XElement("BONO_INI", r.S("bono")))
-        Seed.Element("GalleRen").Add(nuevo)
         Dim renovado As XElement = Rec("BONO", n, "ORG_VENTAS", r.S("org_ventas"), "CANAL", r.S("canal"), "SECTOR", r.S("sector"), "DESCRIP", CStr(old.Element("DESCRIPCION")),
                                        "PACK", CStr(old.Element("PACK")), "CLIENTE", CStr(old.Attribute("Cliente")), "FECINI", Today, "FECFIN", Today.AddYears(1), "BONO_ANT", r.S("bono"))
         Return r.Reply(Rec("bonoRenovado", renovado, "Respuesta", Respuesta("0", "Bono " & n), "ESTADO", "S"))

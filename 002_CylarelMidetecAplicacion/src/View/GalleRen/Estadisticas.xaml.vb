@@ -157,16 +157,9 @@ Partial Public Class Estadisticas
 
             ' Line charts: the progressive and the single-vision families of the consumption, and
             ' every supplement family.
-            Dim oTitulos As List(Of String) = Nothing
-            Me.DataContext.ListaListasGraficosProgresivos = PintaLineas(oRespuesta.LISTACONSUMOS, "PROGRES", barChartProgresivos, stkProgresivos, AddressOf ClicaCBXProgres, oTitulos)
-            Me.DataContext.titulosProgresivos = oTitulos
-            Me.DataContext.ListaListasGraficosMonofocales = PintaLineas(oRespuesta.LISTACONSUMOS, "MONOFOC", barChartMonofocales, stkMonofocales, AddressOf ClicaCBXMonos, oTitulos)
-            Me.DataContext.titulosMonofocales = oTitulos
-            Me.DataContext.ListaListasGraficosSuplementos = PintaLineas(oRespuesta.LISTASUPLEMENTOS, "", barChartSuplementos, stkSuplementos, AddressOf ClicaCBXSuplem, oTitulos)
-            Me.DataContext.titulosSuplementos = oTitulos
-            Dim oTotal As Object = Nothing
-            buscaValoresLineaSuplementos("", oTotal, oRespuesta.LISTACONSUMOS, 1, "")
-            Me.DataContext.ListaValoresLinea = oTotal
+            PintaLineas(oRespuesta.LISTACONSUMOS, "PROGRES", barChartProgresivos, stkProgresivos, AddressOf ClicaCBXProgres)
+            PintaLineas(oRespuesta.LISTACONSUMOS, "MONOFOC", barChartMonofocales, stkMonofocales, AddressOf ClicaCBXMonos)
+            PintaLineas(oRespuesta.LISTASUPLEMENTOS, "", barChartSuplementos, stkSuplementos, AddressOf ClicaCBXSuplem)
 
             ' Pies: pieces per level-1 family and the share of each order mode.
             Dim oFamilias As New List(Of KeyValuePair(Of String, Double))
@@ -206,14 +199,13 @@ Partial Public Class Estadisticas
     ''' <summary>
     ''' One line series, each with a checkbox that shows or hides it, per level-2 and level-3 group
     ''' of the level-1 families whose description contains sFamilia (every family when empty).
-    ''' Returns the lists drawn and their titles.
     ''' </summary>
-    Private Function PintaLineas(oLista() As cls_ZES_STATISTICS_BILL, sFamilia As String, oChart As Chart, oStk As StackPanel, oClick As RoutedEventHandler, ByRef oTitulos As List(Of String)) As List(Of List(Of KeyValuePair(Of String, Short)))
+    Private Sub PintaLineas(oLista() As cls_ZES_STATISTICS_BILL, sFamilia As String, oChart As Chart, oStk As StackPanel, oClick As RoutedEventHandler)
         Dim oListas As New List(Of List(Of KeyValuePair(Of String, Short)))
-        oTitulos = New List(Of String)
+        Dim oTitulos As New List(Of String)
         oChart.Series.Clear()
         oStk.Children.Clear()
-        If oLista Is Nothing Then Return oListas
+        If oLista Is Nothing Then Return
         ' fesResum reads the month points from LISTACONSUMOS, so this list stands there.
         Dim oRespuesta As New ValriRia.clsRespuestaEstadisticas With {.LISTACONSUMOS = oLista}
         For Each sFamilia1 As String In oLista.Where(Function(f) quitaParentesis("" & f.IM_NIVEL1).ToUpper.Contains(sFamilia)).Select(Function(f) Left(f.IM_NIVEL1, 3)).Distinct.ToList
@@ -231,8 +223,7 @@ Partial Public Class Estadisticas
             AddHandler ocbx.Click, oClick
             oStk.Children.Add(ocbx)
         Next
-        Return oListas
-    End Function
+    End Sub
     Private Sub PintaTarta(oChart As Chart, oValores As List(Of KeyValuePair(Of String, Double)))
         oChart.Series.Clear()
         Dim oSerie As New PieSeries
