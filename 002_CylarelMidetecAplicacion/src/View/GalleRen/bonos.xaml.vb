@@ -262,8 +262,10 @@ Partial Public Class Bonos
     Public Sub GuardarMailBonos()
         Try
             ' A failed call, including one made while oWS is Nothing, is caught and its message
-            ' shown. The checkbox state is sent as "S" or "N".
+            ' shown. The checkbox state is sent as "S" or "N", and once sent it is the stored choice
+            ' the checkbox shows.
             oWS.Recibir_mailings_renovacion_bono(Me.DataContext.CodigoIM, IIf(cbxGuardarOpcionMail.IsChecked, "S", "N"), Modulos.Utilidades.comprobarip(), "es-ES")
+            Me.DataContext.MailingIM = IIf(cbxGuardarOpcionMail.IsChecked, "S", "N")
             MsgBox("OK")
         Catch ex As Exception
             MsgBox(ex.Message)
