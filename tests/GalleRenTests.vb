@@ -9,7 +9,8 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 ''' The GalleRen portal against the stand-in lab server (stubs/LabServer), started here on free
 ''' loopback ports: the manager 20001 signs in as LoginGalleRenControl does, each screen keeps the
 ''' session alive, the log-out closes it; the invoice search, the pending consumption, the
-''' statistics and the points detail go through their wait-window codes. Client 10001, one of his
+''' statistics and the points detail go through their wait-window codes, a voucher is renewed as
+''' the Bonos screen does and its customer's vouchers reloaded. Client 10001, one of his
 ''' customers, has placed two orders this month: a stock single-vision lens and a laboratory
 ''' progressive one, both with anti-reflective treatment.
 ''' </summary>
