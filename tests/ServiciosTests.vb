@@ -1,25 +1,24 @@
 Imports NUnit.Framework
 Imports System.IO
 Imports System.Net
-Imports System.Xml.Linq
+Imports Cylarel.Midetec.Aplicacion.Modulos
 Imports Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones
 Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
+Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 
 ''' <summary>
 ''' The service layer as the screens reach it: a wait-window code runs its Servicios function,
-''' which calls its proxy over HTTP (here the password change through the WCF client; the sign-in
-''' through the ASMX proxy is driven against the stand-in lab server in LabServerTests). A listener on a free loopback port stands for the lab's server and answers
-''' from the password it receives. Each call runs in an application domain whose configuration
-''' points the proxies at that port.
+''' which calls its proxy over HTTP against the stand-in lab server (stubs/LabServer), started here
+''' on free loopback ports (the sign-in is driven in LabServerTests). Each call runs in an
+''' application domain that reads the application's own configuration with the lab server's ports
+''' moved to those.
 ''' </summary>
 <TestFixture()> Public Class ServiciosTests
 
-    Private Const CLAVE_BUENA As String = "clave-buena"
-    Private Shared ReadOnly TEMPURI As XNamespace = "http://tempuri.org/"
-
-    Private oServidor As HttpListener
+    Private oServidor As Process
     Private oDominio As AppDomain
     Private sConfig As String
+    Private iAsmx As Integer
 
     ''' <summary>
     ''' Runs a wait-window code in the configured domain, with the session's client and password
@@ -37,6 +36,44 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
             Dim oServicios As New ServiciosVentanaEspera(iCodigo, CodigoClienteSAP:=sCliente, ClaveActual:=sClave, NuevaClave:=sNuevaClave)
             oServicios.Ejecutar()
             Return oServicios.CODIGO_RETORNO
+        End Function
+
+        ''' <summary>The mail pop-up's send (code 7).</summary>
+        Public Function EnviarCorreo(ByVal sAsunto As String, ByVal sCuerpo As String) As Integer
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.eCorreo, CopiaCorreo:="optica.sol@example.com", AsuntoCorreo:=sAsunto, MensajeCorreo:=sCuerpo)
+            oServicios.Ejecutar()
+            Return oServicios.CODIGO_RETORNO
+        End Function
+
+        ''' <summary>
+        ''' The pickup terms accepted in the pickups tab (code 151) by client 10001 in its sales
+        ''' area: the code and the pickup flag of the client data the lab hands back.
+        ''' </summary>
+        Public Function AceptarCondicionesRecogida() As String()
+            With Model.ModelLocator.GetInstance()
+                .Cliente = New clsCliente With {.CLIENTE = "10001"}
+                .AreaVenta = New clsClienteAreaVenta With {.ORG_VENTA = "1000", .CANAL_DIST = "10", .SECTOR = "00"}
+                Dim oServicios As New ServiciosVentanaEspera(eServicios.eGuardarAceptarCondiciones)
+                oServicios.Ejecutar()
+                Return {CStr(oServicios.CODIGO_RETORNO), .DatosConfig.DETALLES.FLAG_RECOGIDA}
+            End With
+        End Function
+
+        ''' <summary>
+        ''' "Forgot my password" (code 220) when bTemporal, then the forced change as
+        ''' PopUpCambioContrasena sends it (code 6): the agent key its temptemp makes from the
+        ''' client code and the clock as the current password. The codes of both steps.
+        ''' </summary>
+        Public Function CambiarClaveConClaveDeAgente(ByVal sCliente As String, ByVal bTemporal As Boolean) As Integer()
+            Dim iTemporal As Integer = 0
+            If bTemporal Then
+                Dim oServicios As New ServiciosVentanaEspera(eServicios.eClientesCrearPwdTemporal, CodigoClienteSAP:=sCliente)
+                oServicios.Ejecutar()
+                iTemporal = oServicios.CODIGO_RETORNO
+            End If
+            Dim iSal As Integer = Math.Abs(CInt(Format(Now(), "HH")) - CInt(Format(DateAdd(DateInterval.Day, -1, Now()), "dd")) + CInt(Format(Now(), "MM")))
+            Dim sClave As String = "*" & sCliente.TrimStart("0"c).First() & sCliente.Last() & iSal
+            Return {iTemporal, Ejecutar(eServicios.eCambioPassword, sCliente.PadLeft(10, "0"c), sClave, "nueva" & sCliente)}
         End Function
 
         ''' <summary>Pruebas.ConservarAppSettings in this domain.</summary>
@@ -75,50 +112,54 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
     End Class
 
     <OneTimeSetUp()> Public Sub Arrancar()
-        Dim iPuerto As Integer
-        oServidor = EscucharSoap(AddressOf Responder, iPuerto)
-
-        Dim sUrl As String = "http://127.0.0.1:" & iPuerto & "/"
-        sConfig = Path.Combine(Path.GetTempPath(), "ServiciosTests" & iPuerto & ".config")
-        File.WriteAllText(sConfig,
-            "<configuration><appSettings>" &
-            "<add key=""UrlWsAlrozaSOAP"" value=""" & sUrl & "WSAlrozaSOAP.asmx"" />" &
-            "<add key=""ServicioTimeout"" value=""1"" /><add key=""CarpetaDatos"" value=""User"" />" &
-            "</appSettings><system.serviceModel><client>" &
-            "<endpoint address=""" & sUrl & "ServRefCambiarPassword"" binding=""basicHttpBinding"" contract=""ServRefCambiarPassword.IwcfCambiarPassword"" />" &
-            "</client></system.serviceModel></configuration>")
+        iAsmx = PuertoLibre()
+        Dim iWcf As Integer = PuertoLibre(), iTcp As Integer = PuertoLibre()
+        oServidor = ArrancarLabServer(iAsmx, iWcf, iTcp)
+        sConfig = Path.Combine(Path.GetTempPath(), "ServiciosTests" & iWcf & ".config")
+        File.WriteAllText(sConfig, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Alroza.exe.config")).
+            Replace("127.0.0.1:8731/", "127.0.0.1:" & iAsmx & "/").Replace("127.0.0.1:8732/", "127.0.0.1:" & iWcf & "/").Replace("127.0.0.1:8733/", "127.0.0.1:" & iTcp & "/"))
     End Sub
 
     <OneTimeTearDown()> Public Sub Parar()
-        oServidor.Close()
+        oServidor.Kill()
         File.Delete(sConfig)
     End Sub
 
     ''' <summary>
-    ''' Each test gets a domain of its own, so that its session and configuration start afresh.
+    ''' Each test gets a domain of its own, so that its session and configuration start afresh; its
+    ''' calls are WCF ones.
     ''' </summary>
     Private Function Llamadas() As LlamadasServicio
-        Return EnDominio(Of LlamadasServicio)("Servicios", sConfig, oDominio)
+        Dim oLlamadas As LlamadasServicio = EnDominio(Of LlamadasServicio)("Servicios", sConfig, oDominio)
+        oLlamadas.PrepararContratosWcf()
+        Return oLlamadas
     End Function
 
     <TearDown()> Public Sub Descargar()
-        AppDomain.Unload(oDominio)
+        If oDominio IsNot Nothing Then AppDomain.Unload(oDominio)
+        oDominio = Nothing
     End Sub
-
-    ''' <summary>
-    ''' Answers IwcfCambiarPassword.Execute: 0 for the right password, the SAP code 503 (wrong
-    ''' password) otherwise.
-    ''' </summary>
-    Private Function Responder(ByVal oCuerpo As XElement) As XElement
-        Dim bBuena As Boolean = oCuerpo.Element(TEMPURI + "sPasswordSAP").Value = CLAVE_BUENA
-        Return New XElement(TEMPURI + "ExecuteResponse", New XElement(TEMPURI + "ExecuteResult", If(bBuena, 0, -1)),
-                            New XElement(TEMPURI + "CodigoRetorno", If(bBuena, 0, 503)), New XElement(TEMPURI + "MensajeErrorSAP"))
-    End Function
 
     <Test()> Public Sub Cambio_de_clave_por_la_ventana_de_espera_llega_al_servicio_WCF()
         Dim oLlamadas As LlamadasServicio = Llamadas()
-        oLlamadas.PrepararContratosWcf()
-        Assert.AreEqual(0, oLlamadas.Ejecutar(eServicios.eCambioPassword, "1234", CLAVE_BUENA, "nueva"))
+        ' seed.xml: 10002/abcd. A wrong current password gets the lab's SAP code.
+        Assert.AreEqual(CInt(eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_ClaveAccesoIncorrecta), oLlamadas.Ejecutar(eServicios.eCambioPassword, "0000010002", "dcba", "nueva"))
+        Assert.AreEqual(0, oLlamadas.Ejecutar(eServicios.eCambioPassword, "0000010002", "abcd", "nueva"))
+    End Sub
+
+    <Test()> Public Sub Cambio_forzado_tras_una_clave_temporal_acepta_la_clave_de_agente()
+        Dim oLlamadas As LlamadasServicio = Llamadas()
+        ' Without a temporary password the agent key is a wrong password.
+        Assert.AreEqual({0, CInt(eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_ClaveAccesoIncorrecta)}, oLlamadas.CambiarClaveConClaveDeAgente("20001", False))
+        Assert.AreEqual({0, 0}, oLlamadas.CambiarClaveConClaveDeAgente("20001", True))
+    End Sub
+
+    <Test()> Public Sub Correo_de_sugerencias_llega_al_laboratorio()
+        Assert.AreEqual(0, Llamadas().EnviarCorreo("Sugerencias", "Más filtros en mis pedidos."))
+    End Sub
+
+    <Test()> Public Sub Condiciones_de_recogida_aceptadas_quedan_en_los_datos_del_cliente()
+        Assert.AreEqual({"0", "X"}, Llamadas().AceptarCondicionesRecogida())
     End Sub
 
 End Class

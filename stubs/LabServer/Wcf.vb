@@ -56,7 +56,7 @@ Module Wcf
         Dim code As Integer = 0
         If c Is Nothing Then
             code = 500
-        ElseIf c.Password <> r.S("sPasswordSAP") Then
+        ElseIf c.Password <> r.S("sPasswordSAP") AndAlso Not (c.MustReset AndAlso r.S("sPasswordSAP") = AgentKey(c.Code)) Then
             code = 503
         ElseIf String.IsNullOrEmpty(nueva) Then
             code = 505
@@ -67,6 +67,22 @@ Module Wcf
         c.Password = nueva
         c.MustReset = False
         Return r.Reply(0, "CodigoRetorno", 0, "MensajeErrorSAP", "")
+    End Function
+
+    ''' <summary>
+    ''' The agent key the forced password change sends as the current password after a temporary
+    ''' one: "*", the first and last digit of the client code without its leading zeros, and
+    ''' |hour - yesterday's day of the month + month| by this machine's clock.
+    ''' </summary>
+    Private Function AgentKey(code As String) As String
+        Dim n As String = code.TrimStart("0"c)
+        Return "*" & n.First() & n.Last() & Math.Abs(Now.Hour - Now.AddDays(-1).Day + Now.Month)
+    End Function
+
+    ''' <summary>A mail to the lab (access requests, suggestions): kept on the console, as the lab's mailbox would keep it.</summary>
+    Public Function IwcfEnvioCorreo_Execute(r As Req) As XElement
+        Console.WriteLine("Mail {0} (copy to {1}): {2}{3}{4}", Number("MAIL", 0), r.S("ConCopia"), r.S("Subject"), Environment.NewLine, r.S("Body"))
+        Return r.Reply(0)
     End Function
 
     Public Function IwcfGetCustomerList_Execute(r As Req) As XElement
