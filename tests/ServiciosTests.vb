@@ -154,6 +154,22 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
         Assert.AreEqual({0, 0}, oLlamadas.CambiarClaveConClaveDeAgente("20001", True))
     End Sub
 
+    ''' <summary>
+    ''' The terms of use CondicionesView2 downloads at sign-in (as UTF-8 text) and the documents the
+    ''' configuration tab and the main window open: every lab-server address of the texts, here on
+    ''' the test's port.
+    ''' </summary>
+    <Test()> Public Sub Condiciones_de_uso_y_documentos_de_los_textos_los_sirve_el_laboratorio()
+        Dim aDirecciones As String() = Resources.Strings.ResourceManager.GetResourceSet(Globalization.CultureInfo.InvariantCulture, True, True).
+            Cast(Of DictionaryEntry)().Select(Function(e) TryCast(e.Value, String)).Where(Function(s) s IsNot Nothing AndAlso s.StartsWith("http://127.0.0.1:8731/")).ToArray()
+        Assert.That(aDirecciones, Has.Member(Resources.Strings.url_condiciones_alroza_new).And.Member(Resources.Strings.url_condiciones_lorsarex_new))
+        Using oWeb As New WebClient
+            For Each sDireccion As String In aDirecciones
+                Assert.IsNotEmpty(Text.Encoding.UTF8.GetString(oWeb.DownloadData(sDireccion.Replace(":8731/", ":" & iAsmx & "/"))), sDireccion)
+            Next
+        End Using
+    End Sub
+
     <Test()> Public Sub Correo_de_sugerencias_llega_al_laboratorio()
         Assert.AreEqual(0, Llamadas().EnviarCorreo("Sugerencias", "Más filtros en mis pedidos."))
     End Sub

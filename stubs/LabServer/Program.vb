@@ -56,9 +56,12 @@ Module Program
         Try
             If ctx.Request.HttpMethod = "GET" Then
                 ' The application's update check reads the version the lab offers from <URLVersiones>/version.txt;
-                ' the web finder shows the logos LogoBuscadorWeb keeps under /logos/.
+                ' the web finder shows the logos LogoBuscadorWeb keeps under /logos/; the terms of use and
+                ' the documents the application's texts link to are the seed's Document entries under /docs/.
                 Dim urlPath As String = ctx.Request.Url.AbsolutePath, bytes As Byte() = Nothing
                 If urlPath.EndsWith("/version.txt", StringComparison.OrdinalIgnoreCase) Then bytes = Text.Encoding.UTF8.GetBytes(CStr(Store.Seed.Attribute("Version")))
+                Dim doc As XElement = Store.Seed.Elements("Document").FirstOrDefault(Function(d) "/docs/" & CStr(d.Attribute("Name")) = urlPath)
+                If doc IsNot Nothing Then bytes = Text.Encoding.UTF8.GetBytes(doc.Value) : ctx.Response.ContentType = "text/plain; charset=utf-8"
                 SyncLock Store.Gate
                     If urlPath.StartsWith("/logos/") Then Store.Logos.TryGetValue(urlPath.Substring(7), bytes)
                 End SyncLock
