@@ -76,6 +76,24 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
             Return {iTemporal, Ejecutar(eServicios.eCambioPassword, sCliente.PadLeft(10, "0"c), sClave, "nueva" & sCliente)}
         End Function
 
+        ''' <summary>
+        ''' The client's data as IniciamosAplicacion loads it (code 9), then its news as it reads them
+        ''' next (BuscaNoticiaEmergente): the code, the pop-up notice and each entry of Inicio's news
+        ''' panel, as title|text.
+        ''' </summary>
+        Public Function CargarDatosYNoticias(ByVal sCliente As String) As String()
+            With Model.ModelLocator.GetInstance()
+                .Cliente = New clsCliente With {.CLIENTE = sCliente}
+                .AreaVenta.CLIENTE = sCliente
+                .DatosConfig.CUSTOMERNO = sCliente
+                Dim oServicios As New ServiciosVentanaEspera(eServicios.eObtenerDatosClienteIntegrados)
+                oServicios.Ejecutar()
+                GetType(Utilidades).GetMethod("BuscaNoticiaEmergente", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing)
+                Dim oEmergente As ValuePair = .AreaVenta.noticiaEmergente
+                Return {CStr(oServicios.CODIGO_RETORNO), If(oEmergente Is Nothing, "", oEmergente.id & "|" & oEmergente.name)}.Concat(.AreaVenta.noticias.Select(Function(n) n.id & "|" & n.name)).ToArray()
+            End With
+        End Function
+
         ''' <summary>Pruebas.ConservarAppSettings in this domain.</summary>
         Public Sub ConservarAppSettings()
             Pruebas.ConservarAppSettings()
@@ -109,6 +127,23 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
                 CType(tConfig.GetField("cached_named_config_types", PRIVADO).GetValue(Nothing), IList).Add(oNombrado)
             Next
         End Sub
+
+        ''' <summary>
+        ''' For a function that calls both kinds of service (the client data of code 9): the
+        ''' contracts and the appSettings as for either alone, then the WCF client endpoints, which
+        ''' Mono's web configuration lacks as well, back in its client section on their bindings'
+        ''' defaults. .NET keeps them.
+        ''' </summary>
+        Public Sub PrepararAsmxYWcf()
+            Dim oClientes = CType(System.Configuration.ConfigurationManager.GetSection("system.serviceModel/client"), ServiceModel.Configuration.ClientSection)
+            PrepararContratosWcf()
+            ConservarAppSettings()
+            Dim oWeb = CType(System.Configuration.ConfigurationManager.GetSection("system.serviceModel/client"), ServiceModel.Configuration.ClientSection)
+            If oWeb Is oClientes Then Return
+            For Each e As ServiceModel.Configuration.ChannelEndpointElement In oClientes.Endpoints
+                oWeb.Endpoints.Add(New ServiceModel.Configuration.ChannelEndpointElement With {.Address = e.Address, .Contract = e.Contract, .Binding = e.Binding, .Name = e.Name})
+            Next
+        End Sub
     End Class
 
     <OneTimeSetUp()> Public Sub Arrancar()
@@ -126,12 +161,13 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
     End Sub
 
     ''' <summary>
-    ''' Each test gets a domain of its own, so that its session and configuration start afresh; its
-    ''' calls are WCF ones.
+    ''' Each test gets a domain of its own, so that its session and configuration start afresh,
+    ''' prepared for WCF calls or, with bAsmx, for ASMX ones too (see LlamadasServicio).
     ''' </summary>
-    Private Function Llamadas() As LlamadasServicio
+    Private Function Llamadas(Optional ByVal bAsmx As Boolean = False) As LlamadasServicio
+        Descargar()
         Dim oLlamadas As LlamadasServicio = EnDominio(Of LlamadasServicio)("Servicios", sConfig, oDominio)
-        oLlamadas.PrepararContratosWcf()
+        If bAsmx Then oLlamadas.PrepararAsmxYWcf() Else oLlamadas.PrepararContratosWcf()
         Return oLlamadas
     End Function
 
@@ -168,6 +204,17 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
                 Assert.IsNotEmpty(Text.Encoding.UTF8.GetString(oWeb.DownloadData(sDireccion.Replace(":8731/", ":" & iAsmx & "/"))), sDireccion)
             Next
         End Using
+    End Sub
+
+    <Test()> Public Sub Datos_del_cliente_traen_sus_noticias_con_su_texto()
+        ' 10001 has one news row, a pop-up one (seed.xml): the panel lists it, and both show its text.
+        Dim aNoticias As String() = Llamadas(True).CargarDatosYNoticias("10001")
+        Assert.AreEqual(3, aNoticias.Length)
+        Assert.AreEqual("0", aNoticias(0))
+        Assert.AreEqual(aNoticias(1), aNoticias(2))
+        Assert.IsNotEmpty(aNoticias(2).Split("|"c)(1).Trim())
+        ' An unknown client gets the lab's refusal, not an exception.
+        Assert.AreEqual(CStr(CInt(eErrores.enumERROR)), Llamadas(True).CargarDatosYNoticias("99999")(0))
     End Sub
 
     <Test()> Public Sub Correo_de_sugerencias_llega_al_laboratorio()

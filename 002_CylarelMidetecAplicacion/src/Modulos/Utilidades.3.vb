@@ -132,12 +132,12 @@ Partial Module Utilidades
 
     Private Sub BuscaNoticiaEmergente()
         Dim bHaSacado As Boolean = False
+        ' Inicio's news panel: one entry per news row, its title and its text.
+        Dim lNoticias As New List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair)
 
         If model.AreaVenta.listNOTICIAS IsNot Nothing Then
 
             For Each row As clsZNOTICIAS In model.AreaVenta.listNOTICIAS
-                If row.EMERGENTE = "" Then Continue For
-
                 Dim sTexto As String = ""
 
                 For Each oEvent As clsZTEXTONOTICIAS In model.AreaVenta.listTEXTONOTICIAS
@@ -146,6 +146,9 @@ Partial Module Utilidades
                         sTexto = sTexto & oEvent.TDLINE & " "
                     End If
                 Next
+                lNoticias.Add(New ClassLibraryAlroza.EntidadesAlroza.ValuePair(row.NOM_NEWS, sTexto))
+                If row.EMERGENTE = "" Then Continue For
+
                 If bHaSacado = False AndAlso Not (String.IsNullOrEmpty(row.NOM_NEWS) And String.IsNullOrEmpty(sTexto)) Then
                     Dim oPair As New ClassLibraryAlroza.EntidadesAlroza.ValuePair(row.NOM_NEWS, sTexto)
                     oPair.oObjetoACargar = row
@@ -157,6 +160,7 @@ Partial Module Utilidades
                 bHaSacado = True
             Next
         End If
+        model.AreaVenta.noticias = lNoticias
 
     End Sub
 

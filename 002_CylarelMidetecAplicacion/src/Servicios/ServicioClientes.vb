@@ -488,9 +488,8 @@ Module ServicioClientes
     ''' <summary>
     ''' Fetches the integrated client data through the SOAP service. It then turns the returned
     ''' proxy objects into the library's clsClienteAreaVenta and clsClienteDatos by an XML round
-    ''' trip. Only CLIENTE and CUSTOMERNO of the inputs are sent. When that gives no rwcfOK, the WCF
-    ''' service is asked with the whole objects. Exceptions in the nested blocks aren't logged, and
-    ''' the result depends on edo alone.
+    ''' trip. Only CLIENTE and CUSTOMERNO of the inputs are sent. Exceptions in the nested blocks
+    ''' aren't logged, and the result depends on edo alone.
     ''' </summary>
     Function getDatosClienteIntegrados(ByRef cClienteAreaVenta As clsClienteAreaVenta, ByRef cClienteDatosConfig As clsClienteDatos) As eErrores
         Utilidades.InstalaProxy(False, Nothing, Nothing)
@@ -572,11 +571,6 @@ Module ServicioClientes
 
             End Try
 
-            ' When the SOAP service gives no data, the WCF client configured above asks for it.
-            If edo <> eResultadoWCF.rwcfOK Then
-                edo = rep.Execute(cClienteAreaVenta, cClienteDatosConfig, MensajeErrorSAP)
-            End If
-            rep.Close()
 
             If edo <> eResultadoWCF.rwcfOK Then
                 LogAlroza.EscribirEventLog(Resources.Strings.error_no_se_han_obtenido_datos_configuracion_cliente, "ServicioClientes.getDatosClienteIntegrados")
