@@ -78,8 +78,8 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 
         ''' <summary>
         ''' The client's data as IniciamosAplicacion loads it (code 9), then its news as it reads them
-        ''' next (BuscaNoticiaEmergente): the code, the pop-up notice and each entry of Inicio's news
-        ''' panel, as title|text.
+        ''' next (BuscaNoticiaEmergente): the code, Inicio's banner link, the pop-up notice and each
+        ''' entry of Inicio's news panel, as title|text.
         ''' </summary>
         Public Function CargarDatosYNoticias(ByVal sCliente As String) As String()
             With Model.ModelLocator.GetInstance()
@@ -90,7 +90,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
                 oServicios.Ejecutar()
                 GetType(Utilidades).GetMethod("BuscaNoticiaEmergente", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing)
                 Dim oEmergente As ValuePair = .AreaVenta.noticiaEmergente
-                Return {CStr(oServicios.CODIGO_RETORNO), If(oEmergente Is Nothing, "", oEmergente.id & "|" & oEmergente.name)}.Concat(.AreaVenta.noticias.Select(Function(n) n.id & "|" & n.name)).ToArray()
+                Return {CStr(oServicios.CODIGO_RETORNO), .AreaVenta.LINKPROMO, If(oEmergente Is Nothing, "", oEmergente.id & "|" & oEmergente.name)}.Concat(.AreaVenta.noticias.Select(Function(n) n.id & "|" & n.name)).ToArray()
             End With
         End Function
 
@@ -206,13 +206,16 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
         End Using
     End Sub
 
-    <Test()> Public Sub Datos_del_cliente_traen_sus_noticias_con_su_texto()
+    <Test()> Public Sub Datos_del_cliente_traen_su_banner_y_sus_noticias_con_su_texto()
         ' 10001 has one news row, a pop-up one (seed.xml): the panel lists it, and both show its text.
         Dim aNoticias As String() = Llamadas(True).CargarDatosYNoticias("10001")
-        Assert.AreEqual(3, aNoticias.Length)
+        Assert.AreEqual(4, aNoticias.Length)
         Assert.AreEqual("0", aNoticias(0))
-        Assert.AreEqual(aNoticias(1), aNoticias(2))
-        Assert.IsNotEmpty(aNoticias(2).Split("|"c)(1).Trim())
+        Using oWeb As New WebClient
+            Assert.IsNotEmpty(oWeb.DownloadString(aNoticias(1).Replace(":8731/", ":" & iAsmx & "/")))
+        End Using
+        Assert.AreEqual(aNoticias(2), aNoticias(3))
+        Assert.IsNotEmpty(aNoticias(3).Split("|"c)(1).Trim())
         ' An unknown client gets the lab's refusal, not an exception.
         Assert.AreEqual(CStr(CInt(eErrores.enumERROR)), Llamadas(True).CargarDatosYNoticias("99999")(0))
     End Sub
