@@ -1,6 +1,7 @@
 Imports NUnit.Framework
 Imports System.IO
 Imports System.Net
+Imports System.Xml.Linq
 Imports Cylarel.Midetec.Aplicacion.Modulos
 Imports Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones
 Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
@@ -92,6 +93,18 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
                 Dim oEmergente As ValuePair = .AreaVenta.noticiaEmergente
                 Return {CStr(oServicios.CODIGO_RETORNO), .AreaVenta.LINKPROMO, If(oEmergente Is Nothing, "", oEmergente.id & "|" & oEmergente.name)}.Concat(.AreaVenta.noticias.Select(Function(n) n.id & "|" & n.name)).ToArray()
             End With
+        End Function
+
+        ''' <summary>
+        ''' The offer check ActualizarOfertaOFFLine makes every 15 minutes (code 3) for client 10001
+        ''' with a local offer of date dOferta: the code and the rows it brings.
+        ''' </summary>
+        Public Function ComprobarOferta(ByVal dOferta As Date) As Integer()
+            Model.ModelLocator.GetInstance().ci = Globalization.CultureInfo.CurrentCulture
+            Dim oOferta As New clsOferta With {.CLIENTE = "10001", .SECTOR = "00", .CANAL_DIST = "10", .ORG_VENTA = "1000", .TIPO_MONTURA = "", .FECHA_OFT = dOferta}
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.eActualizacionOferta_sinServicio, Oferta:=oOferta)
+            oServicios.Ejecutar()
+            Return {oServicios.CODIGO_RETORNO, oOferta.GetType().GetProperties().Where(Function(p) p.Name.StartsWith("listOFT_")).Sum(Function(p) CType(p.GetValue(oOferta), ICollection).Count)}
         End Function
 
         ''' <summary>Pruebas.ConservarAppSettings in this domain.</summary>
@@ -218,6 +231,14 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
         Assert.IsNotEmpty(aNoticias(3).Split("|"c)(1).Trim())
         ' An unknown client gets the lab's refusal, not an exception.
         Assert.AreEqual(CStr(CInt(eErrores.enumERROR)), Llamadas(True).CargarDatosYNoticias("99999")(0))
+    End Sub
+
+    <Test()> Public Sub Comprobacion_de_oferta_al_dia_no_trae_filas()
+        Dim dLaboratorio As Date = CDate(XDocument.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed.xml")).Root.Element("clsOferta").Element("FECHA_NVA").Value)
+        Dim oLlamadas As LlamadasServicio = Llamadas()
+        Assert.AreEqual({0, 0}, oLlamadas.ComprobarOferta(dLaboratorio))
+        ' A local offer a day older gets the lab's.
+        Assert.Greater(oLlamadas.ComprobarOferta(dLaboratorio.AddDays(-1))(1), 0)
     End Sub
 
     <Test()> Public Sub Correo_de_sugerencias_llega_al_laboratorio()

@@ -206,6 +206,9 @@ Module Wcf
             Return r.Reply(0, "oOferta", o)
         End If
         Dim rest As Boolean = tipo <> "TODO" AndAlso tipo <> "LENDIA" AndAlso tipo <> "LENTRA" AndAlso tipo <> "LENSUP"
+        ' "TODO" from a client whose offer is not older than the lab's gets the header without rows,
+        ' which its caller takes as nothing new (pages follow the counts of a header).
+        If tipo = "TODO" AndAlso o.FECHA_OFT >= Offer.FECHA_NVA Then tipo = "" : rest = False
         With o
             If tipo = "TODO" Then .listOFT_LENDIA = Offer.listOFT_LENDIA : .listOFT_LENTRA = Offer.listOFT_LENTRA
             If tipo = "LENDIA" Then .listOFT_LENDIA = Page(Offer.listOFT_LENDIA, tramo)
@@ -234,11 +237,21 @@ Module Wcf
 
     ''' <summary>Where each session of IwcfActualizarOferta is in the paged tables.</summary>
     Private ReadOnly Cursors As New Dictionary(Of String, Integer)
+    ''' <summary>Sessions whose client already has the lab's offer: their header and pages hold no rows.</summary>
+    Private ReadOnly UpToDate As New HashSet(Of String)
 
     Public Function IwcfActualizarOferta_Execute(r As Req) As XElement
         Dim h As clsOfertaCabecera = r.O(Of clsOfertaCabecera)("oClaseBAPI")
         If FindClient(h.CLIENTE) Is Nothing Then Return r.Reply(KO, "oClaseBAPI", h, "MensajeErrorSAP", "Cliente inexistente")
         FillHeader(h)
+        ' A client whose offer is not older than the lab's gets a header without rows, and empty
+        ' pages: nothing new.
+        UpToDate.Remove(r.Session)
+        If h.FECHA_OFT >= Offer.FECHA_NVA Then
+            UpToDate.Add(r.Session)
+            h.iLentes = 0 : h.iLengra = 0 : h.iLendia = 0 : h.iClaves = 0 : h.iLentra = 0 : h.iLensup = 0
+            h.iLendat = 0 : h.iTracab = 0 : h.iSplcab = 0 : h.iSpldat = 0 : h.iValfij = 0
+        End If
         For Each k As String In Cursors.Keys.Where(Function(x) x.StartsWith(r.Session & "|")).ToList()
             Cursors.Remove(k)
         Next
@@ -251,7 +264,7 @@ Module Wcf
         Dim at As Integer = 0
         Cursors.TryGetValue(key, at)
         Cursors(key) = at + PageSize
-        Return r.Reply(rows.Skip(at).Take(PageSize).ToList(), "Resultado", 0)
+        Return r.Reply(If(UpToDate.Contains(r.Session), New List(Of T), rows.Skip(at).Take(PageSize).ToList()), "Resultado", 0)
     End Function
 
     Public Function IwcfActualizarOferta_getlistOFT_LENTES(r As Req) As XElement
