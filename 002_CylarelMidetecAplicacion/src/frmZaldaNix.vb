@@ -95,6 +95,8 @@ Public Class frmZaldaNix
       Button1.Enabled = True
       Me.msgfilter = False
       Button1.Enabled = True
+      ' Disabled before Acquire; finEscaneo, which would enable it again, never runs after a failure.
+      Me.Enabled = True
     End Try
     Return l
   End Function

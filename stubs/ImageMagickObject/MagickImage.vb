@@ -1,5 +1,7 @@
-' Stand-in for the ImageMagick COM object (ProgId ImageMagickObject.MagickImage.1; there is no COM here):
-' CreateObject finds this class by its ProgId. Its convert does the options the scanner form passes with
+' Stand-in for the ImageMagick COM object (ProgId ImageMagickObject.MagickImage.1). Under Mono (no COM)
+' CreateObject finds this class by its ProgId in the application folder; .NET Framework looks the ProgId
+' up in the registry, so on Windows the class is registered once as a COM server:
+' regasm /codebase ImageMagickObject.dll. Its convert does the options the scanner form passes with
 ' System.Drawing, and writes the output in the format its extension names.
 Imports System.Drawing
 Imports System.Drawing.Drawing2D
@@ -11,7 +13,7 @@ Imports System.Runtime.InteropServices
 
 Namespace ImageMagickObject
 
-    <ProgId("ImageMagickObject.MagickImage.1")>
+    <ProgId("ImageMagickObject.MagickImage.1"), ComVisible(True)>
     Public Class MagickImage
 
         ''' <summary>
