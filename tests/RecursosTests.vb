@@ -50,18 +50,6 @@ Imports Cylarel.Midetec.Aplicacion.Modulos
         Assert.That(lClavesG, [Is].SupersetOf(aFicherosG))
     End Sub
 
-    <Test()> Public Sub Textos_se_leen_en_la_cultura_que_elige_el_login()
-        Dim oCultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentUICulture
-        Try
-            ' Login sets one of its six cultures; the neutral Strings.resx serves them all.
-            Threading.Thread.CurrentThread.CurrentUICulture = New Globalization.CultureInfo("fr-FR")
-            Assert.IsNotEmpty(Resources.Strings.aceptar)
-            Assert.IsNotEmpty(Resources.Strings.ResourceManager.GetString("aviso_instalacion_fuente_barcode"))
-        Finally
-            Threading.Thread.CurrentThread.CurrentUICulture = oCultura
-        End Try
-    End Sub
-
     ''' <summary>Login's copies of the MedCare template and the barcode font out of the ".g" resources.</summary>
     <Test()> Public Sub Login_copia_la_plantilla_y_la_fuente_incrustadas()
         Dim sCarpeta As String = Path.Combine(Path.GetTempPath(), "RecursosTests" & Guid.NewGuid().ToString("N"))

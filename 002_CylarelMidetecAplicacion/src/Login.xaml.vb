@@ -55,8 +55,8 @@ Partial Public Class Login
     Public Sub New()
 
         InitializeComponent()
-        ' The interface languages Strings.resx is translated into: the culture name and its own name
-        ' for it.
+        ' The interface cultures: the culture name and its own name for it. Only the neutral (Spanish)
+        ' Strings.resx exists, so a choice sets number and date formats while the texts stay Spanish.
         For Each sIdioma As String In {"es-ES", "fr-FR", "pt-PT", "en-GB", "en-US", "ru-RU"}
             cmbIdioma.Items.Add(New KeyValuePair(Of String, String)(sIdioma, New Globalization.CultureInfo(sIdioma).NativeName))
         Next
