@@ -60,7 +60,7 @@ Module Wcf
         Dim code As Integer = 0
         If c Is Nothing Then
             code = 500
-        ElseIf c.Password <> r.S("sPasswordSAP") Then
+        ElseIf c.Password <> r.S("sPasswordSAP") AndAlso Not (c.MustReset AndAlso r.S("sPasswordSAP") = AgentKey(c.Code)) Then
             code = 503
         ElseIf String.IsNullOrEmpty(nueva) Then
             code = 505
@@ -71,6 +71,22 @@ Module Wcf
         c.Password = nueva
         c.MustReset = False
         Return r.Reply(0, "CodigoRetorno", 0, "MensajeErrorSAP", "")
+    End Function
+
+    ''' <summary>
+    ''' The agent key the forced password change sends as the current password after a temporary
+    ''' one: "*", the first and last digit of the client code without its leading zeros, and
+    ''' |hour - yesterday's day of the month + month| by this machine's clock.
+    ''' </summary>
+    Private Function AgentKey(code As String) As String
+        Dim n As String = code.TrimStart("0"c)
+        Return "*" & n.First() & n.Last() & Math.Abs(Now.Hour - Now.AddDays(-1).Day + Now.Month)
+    End Function
+
+    ''' <summary>A mail to the lab (access requests, suggestions): kept on the console, as the lab's mailbox would keep it.</summary>
+    Public Function IwcfEnvioCorreo_Execute(r As Req) As XElement
+        Console.WriteLine("Mail {0} (copy to {1}): {2}{3}{4}", Number("MAIL", 0), r.S("ConCopia"), r.S("Subject"), Environment.NewLine, r.S("Body"))
+        Return r.Reply(0)
     End Function
 
     Public Function IwcfGetCustomerList_Execute(r As Req) As XElement
@@ -199,6 +215,9 @@ Module Wcf
             Return r.Reply(0, "oOferta", o)
         End If
         Dim rest As Boolean = tipo <> "TODO" AndAlso tipo <> "LENDIA" AndAlso tipo <> "LENTRA" AndAlso tipo <> "LENSUP"
+        ' "TODO" from a client whose offer is not older than the lab's gets the header without rows,
+        ' which its caller takes as nothing new (pages follow the counts of a header).
+        If tipo = "TODO" AndAlso o.FECHA_OFT >= Offer.FECHA_NVA Then tipo = "" : rest = False
         With o
             If tipo = "TODO" Then .listOFT_LENDIA = Offer.listOFT_LENDIA : .listOFT_LENTRA = Offer.listOFT_LENTRA
             If tipo = "LENDIA" Then .listOFT_LENDIA = Page(Offer.listOFT_LENDIA, tramo)
@@ -227,11 +246,21 @@ Module Wcf
 
     ''' <summary>Where each session of IwcfActualizarOferta is in the paged tables.</summary>
     Private ReadOnly Cursors As New Dictionary(Of String, Integer)
+    ''' <summary>Sessions whose client already has the lab's offer: their header and pages hold no rows.</summary>
+    Private ReadOnly UpToDate As New HashSet(Of String)
 
     Public Function IwcfActualizarOferta_Execute(r As Req) As XElement
         Dim h As clsOfertaCabecera = r.O(Of clsOfertaCabecera)("oClaseBAPI")
         If FindClient(h.CLIENTE) Is Nothing Then Return r.Reply(KO, "oClaseBAPI", h, "MensajeErrorSAP", "Cliente inexistente")
         FillHeader(h)
+        ' A client whose offer is not older than the lab's gets a header without rows, and empty
+        ' pages: nothing new.
+        UpToDate.Remove(r.Session)
+        If h.FECHA_OFT >= Offer.FECHA_NVA Then
+            UpToDate.Add(r.Session)
+            h.iLentes = 0 : h.iLengra = 0 : h.iLendia = 0 : h.iClaves = 0 : h.iLentra = 0 : h.iLensup = 0
+            h.iLendat = 0 : h.iTracab = 0 : h.iSplcab = 0 : h.iSpldat = 0 : h.iValfij = 0
+        End If
         For Each k As String In Cursors.Keys.Where(Function(x) x.StartsWith(r.Session & "|")).ToList()
             Cursors.Remove(k)
         Next
@@ -244,7 +273,7 @@ Module Wcf
         Dim at As Integer = 0
         Cursors.TryGetValue(key, at)
         Cursors(key) = at + PageSize
-        Return r.Reply(rows.Skip(at).Take(PageSize).ToList(), "Resultado", 0)
+        Return r.Reply(If(UpToDate.Contains(r.Session), New List(Of T), rows.Skip(at).Take(PageSize).ToList()), "Resultado", 0)
     End Function
 
     Public Function IwcfActualizarOferta_getlistOFT_LENTES(r As Req) As XElement
