@@ -1,6 +1,5 @@
 Imports System.IO
 Imports System.Net
-Imports System.Xml.Linq
 
 ''' <summary>
 ''' What the service tests share: a free loopback port, the stand-in lab server as a process, an
@@ -14,38 +13,6 @@ Friend Module Pruebas
         Dim iPuerto As Integer = CType(oLibre.LocalEndpoint, IPEndPoint).Port
         oLibre.Stop()
         Return iPuerto
-    End Function
-
-    Private Const SOAP As String = "http://schemas.xmlsoap.org/soap/envelope/"
-
-    ''' <summary>
-    ''' A SOAP 1.1 listener on a free loopback port (returned in iPuerto) standing for a lab's
-    ''' service: each request's operation element goes to responder, and what it gives back goes
-    ''' out in an envelope, with status 500 when it is a Fault.
-    ''' </summary>
-    Function EscucharSoap(ByVal responder As Func(Of XElement, XElement), ByRef iPuerto As Integer) As HttpListener
-        iPuerto = PuertoLibre()
-        Dim oServidor As New HttpListener
-        oServidor.Prefixes.Add("http://127.0.0.1:" & iPuerto & "/")
-        oServidor.Start()
-        Dim Atender As AsyncCallback = Nothing
-        Atender = Sub(oResultado As IAsyncResult)
-                      Dim oContexto As HttpListenerContext
-                      Try
-                          oContexto = oServidor.EndGetContext(oResultado)
-                          oServidor.BeginGetContext(Atender, Nothing)
-                      Catch ex As Exception
-                          Return
-                      End Try
-                      Dim oRespuesta As XElement = responder(XDocument.Load(oContexto.Request.InputStream).Root.Element(XName.Get("Body", SOAP)).Elements().First())
-                      Dim aBytes As Byte() = Text.Encoding.UTF8.GetBytes(New XElement(XName.Get("Envelope", SOAP), New XElement(XName.Get("Body", SOAP), oRespuesta)).ToString())
-                      oContexto.Response.StatusCode = If(oRespuesta.Name = XName.Get("Fault", SOAP), 500, 200)
-                      oContexto.Response.ContentType = "text/xml; charset=utf-8"
-                      oContexto.Response.OutputStream.Write(aBytes, 0, aBytes.Length)
-                      oContexto.Response.Close()
-                  End Sub
-        oServidor.BeginGetContext(Atender, Nothing)
-        Return oServidor
     End Function
 
     ''' <summary>
