@@ -10,15 +10,16 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 
 ''' <summary>
 ''' My orders and returns as the screens reach them: the wait-window codes run ServicioPedidos
-''' against the stand-in lab server (stubs/LabServer), started here on free ports and given two
-''' placed orders of client 10001; and the returns basket the request dialog saves and the main
-''' window reads back.
+''' against the stand-in lab server (stubs/LabServer), started here on free ports and given
+''' three placed orders of client 10001 and a request sent for review; and the returns basket
+''' the request dialog saves and the main window reads back.
 ''' </summary>
 <TestFixture()> Public Class DevolucionesTests
 
     Private Const CLIENTE As String = "10001"
     Private Const PEDIDO_ANULAR As String = "0039000001"
     Private Const PEDIDO_DEVOLVER As String = "0039000002"
+    Private Const PEDIDO_ANTIGUO As String = "0039000003"
 
     Private sConfig As String
     Private oDominio As AppDomain
@@ -40,11 +41,26 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             Return oServicios.CODIGO_RETORNO
         End Function
 
-        ''' <summary>"Buscar" of my orders (code 11): the order numbers listed.</summary>
-        Public Function BuscarPedidos() As String()
+        ''' <summary>
+        ''' "Buscar" of my orders as the screen runs it: the dates its pickers leave (the day it
+        ''' loaded; the single day dDesde; or, with that one cleared, dDesde to dHasta) and the other
+        ''' filters, FijarFechasBusqueda, then code 11. The order numbers listed.
+        ''' </summary>
+        Public Function BuscarPedidos(Optional ByVal dDesde As Date = Nothing, Optional ByVal dHasta As Date = Nothing, Optional ByVal sEsfera As String = "", Optional ByVal sEstado As String = "T") As String()
             Utilidades.IniciamosPedidosListaBusqueda(True)
+            With Model.ModelLocator.GetInstance().PedidosListaBusqueda
+                If dDesde <> Nothing Then .FECHA_REC1_HI = dDesde.ToString()
+                If dHasta <> Nothing Then .FECHA_REC1_HI = Nothing : .FECHA_REC2_LOW = dDesde.ToString() : .FECHA_REC2_HI = dHasta.ToString()
+                .esfera = sEsfera : .GRABADO = sEstado
+            End With
+            Assert.IsTrue(New ViewModel.ViewModelPedidos().FijarFechasBusqueda())
             Assert.AreEqual(0, Codigo(New ServiciosVentanaEspera(eServicios.ePedidosBusqueda)))
             Return Model.ModelLocator.GetInstance().PedidosListaBusqueda.listLISTAPEDIDOS.Select(Function(p) p.PEDIDO).ToArray()
+        End Function
+
+        ''' <summary>The requester of each order of the last search, as the grid shows it.</summary>
+        Public Function Solicitantes() As String()
+            Return Model.ModelLocator.GetInstance().PedidosListaBusqueda.listLISTAPEDIDOS.Select(Function(p) p.NOMBRE).ToArray()
         End Function
 
         ''' <summary>The bin of my orders: anulability (code 18), then the cancellation (code 17).</summary>
@@ -87,15 +103,21 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Dim oHilo As New Threading.Thread(Sub() oServidor.EntryPoint.Invoke(Nothing, New Object() {aArgs})) With {.IsBackground = True}
         oHilo.Start()
 
-        ' Two orders of the client as the order service keeps them: one placed today, which the lab
-        ' still lets cancel, and one placed yesterday.
+        ' The client's orders as the order service keeps them: one placed today, which the lab
+        ' still lets cancel, one placed yesterday with a monofocal lens per eye (the right one
+        ' treated), one placed ten days ago, and a request sent today for review.
         Dim tStore As Type = oServidor.GetType("LabServer.Store")
         Dim oPedidos = CType(tStore.GetField("Orders").GetValue(Nothing), List(Of clsPedido))
         Dim oFechas = CType(tStore.GetField("OrderDates").GetValue(Nothing), Dictionary(Of clsPedido, Date))
-        For Each sPedido As String In {PEDIDO_ANULAR, PEDIDO_DEVOLVER}
-            Dim oPedido As New clsPedido With {.VBELN = sPedido, .CLIENTE = CLIENTE, .YEAR = Today.Year, .REF_PEDIDO = sPedido.TrimStart("0"c), .MODO_FUNCIONAM = "L"}
+        For Each sPedido As String In {PEDIDO_ANULAR, PEDIDO_DEVOLVER, PEDIDO_ANTIGUO, ""}
+            Dim oPedido As New clsPedido With {.VBELN = sPedido, .CLIENTE = CLIENTE, .YEAR = Today.Year, .REF_PEDIDO = If(sPedido = "", "39000004", sPedido.TrimStart("0"c)), .MODO_FUNCIONAM = If(sPedido = "", "A", "L")}
+            If sPedido = PEDIDO_DEVOLVER Then
+                oPedido.listOJOIN = New List(Of clsZES_OJO_INPUT) From {
+                    New clsZES_OJO_INPUT With {.ZOJO = "D", .JER_EDI_INET = "SV15", .SIGNO_ESF = "-", .ESFERA = "2.00", .TRATAM1 = "AR"},
+                    New clsZES_OJO_INPUT With {.ZOJO = "I", .JER_EDI_INET = "SV15", .SIGNO_ESF = "-", .ESFERA = "1.50"}}
+            End If
             oPedidos.Add(oPedido)
-            oFechas(oPedido) = If(sPedido = PEDIDO_ANULAR, Now, Now.AddDays(-1))
+            oFechas(oPedido) = Now.AddDays(If(sPedido = PEDIDO_DEVOLVER, -1, If(sPedido = PEDIDO_ANTIGUO, -10, 0)))
         Next
 
         Dim sWcf As String = "http://127.0.0.1:" & iWcf & "/"
@@ -145,6 +167,24 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Assert.That(Nuevas(True).BuscarPedidos(), Has.Member(PEDIDO_ANULAR))
         Assert.AreEqual(0, Nuevas(False).AnularPedido(PEDIDO_ANULAR))
         Assert.That(Nuevas(True).BuscarPedidos(), Has.No.Member(PEDIDO_ANULAR))
+    End Sub
+
+    <Test()> Public Sub Mis_pedidos_se_buscan_por_las_fechas_de_la_pantalla()
+        ' As the screen loads: the week up to today. The names keep their accents.
+        Dim oLlamadas As Llamadas = Nuevas(True)
+        Assert.That(oLlamadas.BuscarPedidos(), Has.Member(PEDIDO_DEVOLVER).And.No.Member(PEDIDO_ANTIGUO))
+        Assert.That(oLlamadas.Solicitantes(), Has.All.EqualTo("Óptica Sol"))
+        ' A single day searches the week up to it; a range, every day in it.
+        Assert.AreEqual({PEDIDO_ANTIGUO}, oLlamadas.BuscarPedidos(Today.AddDays(-10)))
+        Assert.That(oLlamadas.BuscarPedidos(Today.AddDays(-12), Today), Has.Member(PEDIDO_ANTIGUO).And.Member(PEDIDO_DEVOLVER))
+    End Sub
+
+    <Test()> Public Sub Mis_pedidos_se_filtran_por_esfera_y_estado()
+        Dim oLlamadas As Llamadas = Nuevas(True)
+        Assert.AreEqual({PEDIDO_DEVOLVER}, oLlamadas.BuscarPedidos(sEsfera:="-2,00"))
+        ' The request sent for review has no order number yet.
+        Assert.AreEqual({""}, oLlamadas.BuscarPedidos(sEstado:="N"))
+        Assert.That(oLlamadas.BuscarPedidos(sEstado:="S"), Has.No.Member("").And.Member(PEDIDO_DEVOLVER))
     End Sub
 
     <Test()> Public Sub Devolucion_se_crea_se_busca_y_se_anula()

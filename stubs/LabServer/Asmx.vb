@@ -95,7 +95,12 @@ Module Asmx
         Return r.Reply(0, "cCAV", c.AreaVenta, "cCD", c.Datos, "MensajeErrorSAP", "")
     End Function
 
-    ''' <summary>The client's orders that match the filters of c, newest first.</summary>
+    ''' <summary>
+    ''' The client's orders that match the filters of c, newest first: received between
+    ''' FECHA_REC_LOW and FECHA_REC_HI, the range the search screen works out from its dates (the
+    ''' FECHA_REC1/FECHA_REC2 fields are the screen's own); GRABADO "S" keeps the placed orders,
+    ''' "N" those sent for review, "T" all.
+    ''' </summary>
     Public Function WSAlrozaSOAP_obtenerListaPedidos(r As Req) As XElement
         Dim l As clsPedidosLista = r.O(Of clsPedidosLista)("c")
         Dim c As Client = FindClient(l.KUNNR)
@@ -104,10 +109,14 @@ Module Asmx
             (l.TodosLosSolicitantes AndAlso c.Customers.Any(Function(cu) Same(cu.CLIENTE, p.CLIENTE))))
         l.listLISTAPEDIDOS = mine.Select(AddressOf Wcf.Row).Where(Function(x) _
             (String.IsNullOrEmpty(l.VBELN) OrElse Same(x.PEDIDO, l.VBELN)) AndAlso
+            (String.IsNullOrEmpty(l.ENTREGA) OrElse Same(x.ENTREGA, l.ENTREGA)) AndAlso
             (String.IsNullOrEmpty(l.REFCLI) OrElse (x.REF_CLIENTE & "").IndexOf(l.REFCLI, StringComparison.OrdinalIgnoreCase) >= 0) AndAlso
             (String.IsNullOrEmpty(l.PROD) OrElse x.PROD_OD = l.PROD OrElse x.PROD_OI = l.PROD) AndAlso
-            InRange(x.FECHA_REC, l.FECHA_REC_LOW, l.FECHA_REC_HI) AndAlso InRange(x.FECHA_REC, l.FECHA_REC1_LOW, l.FECHA_REC1_HI) AndAlso
-            InRange(x.FECHA_SAL, l.FECHA_REC2_LOW, l.FECHA_REC2_HI)).
+            Graduacion(l.esfera, x.Z_SIGNO_ES_OD & x.Z_ESFERA_OD, x.Z_SIGNO_ES_OI & x.Z_ESFERA_OI) AndAlso
+            Graduacion(l.cilindro, x.Z_SIGNO_CL_OD & x.Z_CILINDRO_OD, x.Z_SIGNO_CL_OI & x.Z_CILINDRO_OI) AndAlso
+            Graduacion(l.adicion, x.ZADICION_OD, x.ZADICION_OI) AndAlso
+            (String.IsNullOrEmpty(l.GRABADO) OrElse l.GRABADO = "T" OrElse (l.GRABADO = "S") = (x.PEDIDO <> "")) AndAlso
+            InRange(x.FECHA_REC, l.FECHA_REC_LOW, l.FECHA_REC_HI)).
             OrderByDescending(Function(x) x.FECHA_REC).Take(If(l.LASTN > 0, l.LASTN, Integer.MaxValue)).ToList()
         l.listLISTARUTAPEDIDOS = l.listLISTAPEDIDOS.SelectMany(Function(x) {
             New clsZRUTAPEDIDOS With {.REF_PEDIDO = x.REF_PEDIDO, .ANO = x.ANO, .LENTE = x.PROD_OD, .ESFERA = x.Z_ESFERA_OD, .CILINDRO = x.Z_CILINDRO_OD},
@@ -115,6 +124,12 @@ Module Asmx
             Where(Function(x) Not String.IsNullOrEmpty(x.LENTE)).ToList()
         l.oRETURN = New clsBAPIRET1 With {.TYPE = "S", .MESSAGE = l.listLISTAPEDIDOS.Count & " pedidos"}
         Return r.Reply(0, "c", l, "ExportReturnMessage", "")
+    End Function
+
+    ''' <summary>Whether a power typed in the search (comma or point) is one eye's, signed; an empty one matches all.</summary>
+    Private Function Graduacion(filtro As String, ParamArray ojos As String()) As Boolean
+        If String.IsNullOrWhiteSpace(filtro) Then Return True
+        Return ojos.Any(Function(o) o <> "" AndAlso Val(o.Replace(",", ".")) = Val(filtro.Replace(",", ".")))
     End Function
 
 #End Region

@@ -463,23 +463,51 @@ Module Wcf
         Return p.listOJOOUT.Where(Function(o) Not String.IsNullOrEmpty(o.JER_EDI_INET)).Count()
     End Function
 
-    ''' <summary>An order as a row of the order list.</summary>
+    ''' <summary>
+    ''' An order as a row of the order list. The requester and recipient are named from the seed's
+    ''' clients and destinations. Once the order leaves the lab (FECHA_SAL) it has its delivery,
+    ''' under the order number as RecuperarAlbaran names it, and the seed's carrier (Transporte)
+    ''' tracks it and delivers it DiasEnvio days later at HoraLlegada. Per eye, for the return
+    ''' dialog: the focus of the lens (first letter of its material key in the offer, M or P),
+    ''' whether it has a treatment or a tint, and the seed's warranty months (Garantias).
+    ''' </summary>
     Public Function Row(p As clsPedido) As clsZLISTPEDIDOS
         Dim od As clsZES_OJO_INPUT = p.listOJOIN.FirstOrDefault(Function(o) o.ZOJO = "D")
         Dim oi As clsZES_OJO_INPUT = p.listOJOIN.FirstOrDefault(Function(o) o.ZOJO = "I")
         Dim cab As clsZES_CAB_INPUT = p.listCABIN.FirstOrDefault()
         Dim outp As clsZES_CAB_OUTPUT = p.listCABOUT.FirstOrDefault()
+        Dim c As Client = FindClient(p.CLIENTE)
         Dim x As New clsZLISTPEDIDOS With {.PEDIDO = p.VBELN, .REF_PEDIDO = p.REF_PEDIDO, .ANO = p.YEAR, .KUNNR = p.CLIENTE,
             .FECHA_REC = OrderDates(p), .ESTADO = outp?.ESTADO, .FECHA_SAL = If(outp Is Nothing, Nothing, outp.FECHA_SAL),
-            .TIPO = p.MODO_FUNCIONAM, .BORRABLE = If(Borrable(p), "X", ""), .DEVOL_POSIBLE = If(p.VBELN = "", "", "X"), .url_tracking = ""}
-        If cab IsNot Nothing Then x.REF_CLIENTE = cab.REF_CLIENT : x.DESTMERC = cab.KUNWE
+            .TIPO = p.MODO_FUNCIONAM, .BORRABLE = If(Borrable(p), "X", ""), .DEVOL_POSIBLE = If(p.VBELN = "", "", "X"), .url_tracking = "",
+            .NOMBRE = If(c Is Nothing, p.CLIENTE, c.Name()), .HR_LLEGADA_CTE = ""}
+        x.NOMBREPED = x.NOMBRE
+        If cab IsNot Nothing Then
+            x.REF_CLIENTE = cab.REF_CLIENT : x.DESTMERC = cab.KUNWE : x.TIENE_MTJ = cab.MONTAJE
+            Dim dest As clsZES_DEST_MCIA = c?.AreaVenta?.listDESTINATARIOS.FirstOrDefault(Function(d) Same(d.CLIENTE, cab.KUNWE))
+            If dest IsNot Nothing Then x.NOMBREPED = dest.NOMBRE
+        End If
+        Dim t As XElement = Seed.Element("Transporte")
+        If outp IsNot Nothing AndAlso t IsNot Nothing Then
+            Dim llegada As Date = outp.FECHA_SAL.Date.AddDays(CInt(t.Attribute("DiasEnvio"))), hora As String = CStr(t.Attribute("HoraLlegada"))
+            x.FECHA_SRV = outp.FECHA_SAL : x.FP_LLEGADA_CTE = llegada : x.FECHA_TRATA_INICIO = llegada : x.NUEVA_FECHA_PREV = llegada
+            If outp.FECHA_SAL.Date <= Today AndAlso p.VBELN <> "" Then x.ENTREGA = p.VBELN : x.url_tracking = String.Format(CStr(t.Attribute("Tracking")), p.VBELN)
+            If llegada.Add(TimeSpan.Parse(hora)) <= Now Then x.FR_LLEGADA_CTE = llegada : x.HR_LLEGADA_CTE = hora
+        End If
+        Dim g As XElement = Seed.Element("Garantias")
+        Dim foco = Function(o As clsZES_OJO_INPUT) Left(If(Offer.listOFT_LENTES.FirstOrDefault(Function(l) l.JER_EDI_NET = o.JER_EDI_INET)?.FOCO_MATERIAL, o.FOCO_MATERIAL) & "", 1)
+        Dim tiene = Function(v As String) If(String.IsNullOrEmpty(v), "", "X")
         If od IsNot Nothing Then
-            x.PROD_OD = od.JER_EDI_INET : x.Z_SIGNO_ES_OD = od.SIGNO_ESF : x.Z_ESFERA_OD = od.ESFERA
+            x.PROD_OD = od.JER_EDI_INET : x.Z_SIGNO_ES_OD = od.SIGNO_ESF : x.Z_ESFERA_OD = od.ESFERA : x.Z_SIGNO_CL_OD = od.SIGNO_CIL
             x.Z_CILINDRO_OD = od.CILINDRO : x.ZEJE_OD = od.EJE : x.ZADICION_OD = od.ADICION
+            x.FOCO_OD = foco(od) : x.TIENE_TRAT_OD = tiene(od.TRATAM1 & od.TRATAM2) : x.TIENE_COL_OD = tiene(od.COLORACION)
+            x.PERPROD_OD = CStr(g?.Attribute("Producto")) : x.PERTRAT_OD = CStr(g?.Attribute("Tratamiento")) : x.PERCOLO_OD = CStr(g?.Attribute("Coloracion"))
         End If
         If oi IsNot Nothing Then
-            x.PROD_OI = oi.JER_EDI_INET : x.Z_SIGNO_ES_OI = oi.SIGNO_ESF : x.Z_ESFERA_OI = oi.ESFERA
+            x.PROD_OI = oi.JER_EDI_INET : x.Z_SIGNO_ES_OI = oi.SIGNO_ESF : x.Z_ESFERA_OI = oi.ESFERA : x.Z_SIGNO_CL_OI = oi.SIGNO_CIL
             x.Z_CILINDRO_OI = oi.CILINDRO : x.ZEJE_OI = oi.EJE : x.ZADICION_OI = oi.ADICION
+            x.FOCO_OI = foco(oi) : x.TIENE_TRAT_OI = tiene(oi.TRATAM1 & oi.TRATAM2) : x.TIENE_COL_OI = tiene(oi.COLORACION)
+            x.PERPROD_OI = CStr(g?.Attribute("Producto")) : x.PERTRAT_OI = CStr(g?.Attribute("Tratamiento")) : x.PERCOLO_OI = CStr(g?.Attribute("Coloracion"))
         End If
         Return x
     End Function

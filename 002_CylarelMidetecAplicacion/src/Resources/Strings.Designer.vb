@@ -1707,6 +1707,12 @@ Namespace Resources
             End Get
         End Property
 
+        Public Shared ReadOnly Property grabado() As String
+            Get
+                Return ResourceManager.GetString("grabado", resourceCulture)
+            End Get
+        End Property
+
         Public Shared ReadOnly Property grabar_cambios() As String
             Get
                 Return ResourceManager.GetString("grabar_cambios", resourceCulture)
@@ -2208,6 +2214,12 @@ Namespace Resources
         Public Shared ReadOnly Property pendiente_diagnostico() As String
             Get
                 Return ResourceManager.GetString("pendiente_diagnostico", resourceCulture)
+            End Get
+        End Property
+
+        Public Shared ReadOnly Property pendiente_revision() As String
+            Get
+                Return ResourceManager.GetString("pendiente_revision", resourceCulture)
             End Get
         End Property
 

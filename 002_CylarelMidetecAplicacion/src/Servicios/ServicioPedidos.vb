@@ -152,7 +152,7 @@ Namespace Servicios
                 ' namespace when s2 reads it into the library's clsPedidosLista.
                 sxml = sxml.Replace(" xmlns=" + Chr(34) + "http://tempuri.org/" + Chr(34), "")
 
-                stream1 = New MemoryStream(System.Text.Encoding.ASCII.GetBytes(sxml))
+                stream1 = New MemoryStream(System.Text.Encoding.UTF8.GetBytes(sxml))
 
                 ' cPedidosLista is ByRef, so the caller's variable, or the model property passed
                 ' in, now refers to this new object. Anything still holding the old instance sees

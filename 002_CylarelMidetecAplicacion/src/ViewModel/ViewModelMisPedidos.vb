@@ -60,6 +60,16 @@ Namespace ViewModel
             End Get
         End Property
 
+        ''' <summary>
+        ''' The states the search filters by (GRABADO): "T" every order, "S" the placed ones (with an
+        ''' order number), "N" those sent to the lab for review.
+        ''' </summary>
+        Public ReadOnly Property Estados As List(Of ValuePair)
+            Get
+                Return New List(Of ValuePair) From {New ValuePair("T", Strings.todo), New ValuePair("S", Strings.grabado), New ValuePair("N", Strings.pendiente_revision)}
+            End Get
+        End Property
+
         Private _imprimirListadoPedidosCommand As RelayCommand
 
         Public ReadOnly Property ImprimirListadoPedidosCommand As ICommand
@@ -92,45 +102,10 @@ Namespace ViewModel
             End Get
         End Property
 
-        ''' <summary>
-        ''' Same date rules as the case search: a single date searches the seven days up to it, else
-        ''' both ends of the range are needed and it may not pass 60 days.
-        ''' </summary>
         Private Sub BuscarPedidos()
             Try
                 Dim lNumRegistros As Integer
-                Dim bActualizar As Boolean = False
-                With Model.PedidosListaBusqueda
-                    If String.IsNullOrEmpty(.FECHA_REC1_HI) Then
-                        If String.IsNullOrEmpty(.FECHA_REC2_LOW) Then
-                            MsgBox(Strings.fecha_low_nula, MsgBoxStyle.Exclamation)
-                        ElseIf String.IsNullOrEmpty(.FECHA_REC2_HI) Then
-                            MsgBox(Strings.fecha_hi_nula, MsgBoxStyle.Exclamation)
-                        ElseIf Date.Parse(.FECHA_REC2_HI) < Date.Parse(.FECHA_REC2_LOW) Then
-                            MsgBox(Strings.fecha_hi_menor_low, MsgBoxStyle.Exclamation)
-                        Else
-                            bActualizar = True
-                            .FECHA_REC_HI = .FECHA_REC2_HI
-                            .FECHA_REC_LOW = .FECHA_REC2_LOW
-                        End If
-                    Else
-                        bActualizar = True
-                        .FECHA_REC_HI = .FECHA_REC1_HI
-                        .FECHA_REC_LOW = FormatDateTime(Date.Parse(.FECHA_REC_HI).AddDays(-7), DateFormat.ShortDate)
-                    End If
-                    If Not bActualizar Then Return
-
-                    Dim d1 As Date = Date.Parse(.FECHA_REC_HI)
-                    Dim d2 As Date = Date.Parse(.FECHA_REC_LOW)
-                    .FECHA_REC_HI = Format(d1, "dd/MM/yyyy")
-                    .FECHA_REC_LOW = Format(d2, "dd/MM/yyyy")
-                    If DateDiff(DateInterval.Day, d2, d1) > 60 Then
-                        MsgBox(Strings.aviso_mas_30_dias)
-                        Return
-                    End If
-                    ' Order numbers are padded to 10 digits with leading zeros.
-                    If Not String.IsNullOrEmpty(.VBELN) Then .VBELN = .VBELN.PadLeft(10, "0"c)
-                End With
+                If Not FijarFechasBusqueda() Then Return
 
                 Utilidades.AbrirVentanaEspera(Enumeraciones.eServicios.ePedidosBusqueda, Strings.ventana_espera_busqueda_pedidos, lNumRegistros)
                 If lNumRegistros <> 0 Then
@@ -141,6 +116,48 @@ Namespace ViewModel
                 LogAlroza.EscribirEventLog(ex.ToString, "ViewModelPedidos.BuscarPedidos")
             End Try
         End Sub
+
+        ''' <summary>
+        ''' Works out the range the search sends (FECHA_REC_LOW..FECHA_REC_HI) from the screen's dates,
+        ''' with the same rules as the case search: a single date searches the seven days up to it,
+        ''' else both ends of the range are needed and it may not pass 60 days. False, with the
+        ''' reason shown, when there is nothing to search.
+        ''' </summary>
+        Public Function FijarFechasBusqueda() As Boolean
+            Dim bActualizar As Boolean = False
+            With Model.PedidosListaBusqueda
+                If String.IsNullOrEmpty(.FECHA_REC1_HI) Then
+                    If String.IsNullOrEmpty(.FECHA_REC2_LOW) Then
+                        MsgBox(Strings.fecha_low_nula, MsgBoxStyle.Exclamation)
+                    ElseIf String.IsNullOrEmpty(.FECHA_REC2_HI) Then
+                        MsgBox(Strings.fecha_hi_nula, MsgBoxStyle.Exclamation)
+                    ElseIf Date.Parse(.FECHA_REC2_HI) < Date.Parse(.FECHA_REC2_LOW) Then
+                        MsgBox(Strings.fecha_hi_menor_low, MsgBoxStyle.Exclamation)
+                    Else
+                        bActualizar = True
+                        .FECHA_REC_HI = .FECHA_REC2_HI
+                        .FECHA_REC_LOW = .FECHA_REC2_LOW
+                    End If
+                Else
+                    bActualizar = True
+                    .FECHA_REC_HI = .FECHA_REC1_HI
+                    .FECHA_REC_LOW = FormatDateTime(Date.Parse(.FECHA_REC_HI).AddDays(-7), DateFormat.ShortDate)
+                End If
+                If Not bActualizar Then Return False
+
+                Dim d1 As Date = Date.Parse(.FECHA_REC_HI)
+                Dim d2 As Date = Date.Parse(.FECHA_REC_LOW)
+                .FECHA_REC_HI = Format(d1, "dd/MM/yyyy")
+                .FECHA_REC_LOW = Format(d2, "dd/MM/yyyy")
+                If DateDiff(DateInterval.Day, d2, d1) > 60 Then
+                    MsgBox(Strings.aviso_mas_30_dias)
+                    Return False
+                End If
+                ' Order numbers are padded to 10 digits with leading zeros.
+                If Not String.IsNullOrEmpty(.VBELN) Then .VBELN = .VBELN.PadLeft(10, "0"c)
+            End With
+            Return True
+        End Function
 
         ''' <summary>
         ''' Loads the initial list (code 10, on Model.PedidosListaInicio) with the search filters

@@ -11,7 +11,7 @@ Public Class ViewModelRutas
     Public Property ruta As List(Of clsZRUTAPEDIDOS)
     Public Property FECHA_SRV As Date
     Public Property FR_LLEGADA_CTE As Date
-    Public Property HR_LLEGADA_CTE As Date
+    Public Property HR_LLEGADA_CTE As String
 
 End Class
 End Namespace

@@ -978,5 +978,12 @@ Inherits Bindable
         End Set
     End Property
 
+    ' The requester and recipient names and the delivery forecasts the order grid shows, which the
+    ' service's list carries as the library's clsZLISTPEDIDOS names them.
+    Public Property NOMBRE As String
+    Public Property NOMBREPED As String
+    Public Property FECHA_TRATA_INICIO As Date
+    Public Property NUEVA_FECHA_PREV As Date
+
 End Class
 End Namespace
