@@ -63,6 +63,25 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             Return Model.ModelLocator.GetInstance().PedidosListaBusqueda.listLISTAPEDIDOS.Select(Function(p) p.NOMBRE).ToArray()
         End Function
 
+        ''' <summary>
+        ''' The reasons the return dialog offers for each lens of an order, right then left (codes
+        ''' joined by spaces, returns then checks): the reasons as its constructor loads them, the
+        ''' row as my orders lists it, that lens ticked. The search, an ASMX call, goes last.
+        ''' </summary>
+        Public Function MotivosOfrecidos(ByVal sPedido As String) As String()
+            Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.ObtenerListaTodosLosMotivos())
+            ConservarAppSettings()
+            BuscarPedidos()
+            Dim oFila As clsZLISTPEDIDOS = Model.ModelLocator.GetInstance().PedidosListaBusqueda.listLISTAPEDIDOS.First(Function(p) p.PEDIDO = sPedido)
+            Dim oMotivos As clsMotivosLista = Model.ModelLocator.GetInstance().MotivosLista
+            Return {True, False}.Select(Function(bDerecho)
+                                            oFila.SELECCION_OD = bDerecho
+                                            oFila.SELECCION_OI = Not bDerecho
+                                            Return String.Join(" ", Utilidades.MotivosDevolucionAplicables(oMotivos.listLISTAMOTIVOS, oFila).Concat(
+                                                Utilidades.MotivosDevolucionAplicables(oMotivos.listLISTAMOTIVOS_COMPROBACIONES, oFila)).Select(Function(m) m.MOTIVO))
+                                        End Function).ToArray()
+        End Function
+
         ''' <summary>The bin of my orders: anulability (code 18), then the cancellation (code 17).</summary>
         Public Function AnularPedido(ByVal sPedido As String) As Integer
             Dim oConsulta As New ServiciosVentanaEspera(eServicios.ePedidosConsultaAnulabilidad, Pedido:=New clsPedido With {.VBELN = sPedido, .CLIENTE = CLIENTE})
@@ -75,8 +94,8 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         End Function
 
         ''' <summary>One basket row submitted (code 210): the return offer number.</summary>
-        Public Function CrearDevolucion(ByVal sPedido As String) As String
-            Dim oDevolucion As New clsDevolucion With {.CLIENTE = CLIENTE, .NUMPEDIDO = sPedido, .LENTES = "D", .MOTIVO = "DGA", .OBSERVACIONES = "", .OFERTADEVOLUCION = "", .FECHACLIENTE = Today}
+        Public Function CrearDevolucion(ByVal sPedido As String, ByVal sLentes As String, ByVal sMotivo As String) As String
+            Dim oDevolucion As New clsDevolucion With {.CLIENTE = CLIENTE, .NUMPEDIDO = sPedido, .LENTES = sLentes, .MOTIVO = sMotivo, .OBSERVACIONES = "", .OFERTADEVOLUCION = "", .FECHACLIENTE = Today}
             Dim oServicios As New ServiciosVentanaEspera(eServicios.eDevolucionesCrear, oObjetoGenerico1:=oDevolucion)
             Assert.AreEqual(0, Codigo(oServicios), oServicios.MENSAJE_ERROR)
             Return oDevolucion.OFERTADEVOLUCION
@@ -87,6 +106,12 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             Utilidades.IniciamosDevolucionesListaBusqueda(True)
             Assert.AreEqual(0, Codigo(New ServiciosVentanaEspera(eServicios.eDevolucionesBuscar)))
             Return Model.ModelLocator.GetInstance().DevolucionesListaBusqueda.listDEVOLUCIONES.Select(Function(d) d.OFEDEV).ToArray()
+        End Function
+
+        ''' <summary>A return of the last search: its reason, the reason's text and the check mark.</summary>
+        Public Function Devolucion(ByVal sOferta As String) As String()
+            Dim oDevolucion As clsZES_IT_LIST_DEVOL = Model.ModelLocator.GetInstance().DevolucionesListaBusqueda.listDEVOLUCIONES.First(Function(d) d.OFEDEV = sOferta)
+            Return {oDevolucion.MOTDEV, oDevolucion.DESCRIPCION_MOTIVO, oDevolucion.ES_COMPROBACION}
         End Function
 
         ''' <summary>Cancelling a listed return (code 212).</summary>
@@ -187,11 +212,20 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Assert.That(oLlamadas.BuscarPedidos(sEstado:="S"), Has.No.Member("").And.Member(PEDIDO_DEVOLVER))
     End Sub
 
-    <Test()> Public Sub Devolucion_se_crea_se_busca_y_se_anula()
+    <Test()> Public Sub Devolucion_se_crea_con_el_motivo_del_dialogo_se_busca_y_se_anula()
+        ' Either lens of a monofocal: the reasons for any lens and the check reason, and the
+        ' treatment one for the treated right lens; never the progressive one.
+        Dim aMotivos As String() = Nuevas(False).MotivosOfrecidos(PEDIDO_DEVOLVER)
+        Assert.AreEqual({"01 02 DGA", "01 DGA"}, aMotivos)
         Dim oLlamadas As Llamadas = Nuevas(False)
-        Dim sOferta As String = oLlamadas.CrearDevolucion(PEDIDO_DEVOLVER)
+        Dim sOferta As String = oLlamadas.CrearDevolucion(PEDIDO_DEVOLVER, "D", aMotivos(0).Split(" "c)(1))
+        Dim sComprobacion As String = oLlamadas.CrearDevolucion(PEDIDO_DEVOLVER, "I", aMotivos(1).Split(" "c)(1))
         Assert.IsNotEmpty(sOferta)
         Assert.That(oLlamadas.BuscarDevoluciones(), Has.Member(sOferta))
+        ' Each comes back with its reason's text; a check reason marks a check.
+        Assert.AreEqual({"02", "Defecto del tratamiento", ""}, oLlamadas.Devolucion(sOferta))
+        Assert.AreEqual({"DGA", "Comprobar la graduación", "S"}, oLlamadas.Devolucion(sComprobacion))
+        Assert.AreEqual(0, oLlamadas.BorrarDevolucion(sComprobacion))
         Assert.AreEqual(0, oLlamadas.BorrarDevolucion(sOferta))
         Assert.That(oLlamadas.BuscarDevoluciones(), Has.No.Member(sOferta))
         ' A second cancellation of the same return is refused.

@@ -535,8 +535,13 @@ Module Wcf
             msg = "Lentes no válidas: " & lentes
         End If
         If msg <> "" Then Return r.Reply(KO, "ofertaDevolucion", "", "ExportReturnMessage", "E", "mensajeError", msg)
+        ' The reason's text from the seed; a check reason (comprobación) marks the return as a check.
+        Dim motivos As clsMotivosLista = Seeded(Of clsMotivosLista)()
+        Dim comprobacion As clsZES_IT_MOT_DEVOL = motivos.listLISTAMOTIVOS_COMPROBACIONES.FirstOrDefault(Function(m) m.MOTIVO = r.S("motivo"))
+        Dim motivo As clsZES_IT_MOT_DEVOL = If(comprobacion, motivos.listLISTAMOTIVOS.FirstOrDefault(Function(m) m.MOTIVO = r.S("motivo")))
         Dim d As New clsZES_IT_LIST_DEVOL With {.OFEDEV = Number("OFEDEV", 60000000), .VBELN = p.VBELN, .CLIENTE = cliente,
             .OJO = Ojo(lentes), .MOTDEV = r.S("motivo"), .OBSERV = r.S("observaciones"), .FECCLI = r.D("fechaCliente"),
+            .DESCRIPCION_MOTIVO = motivo?.BEZEI, .ES_COMPROBACION = If(comprobacion Is Nothing, "", "S"),
             .DESTMERC = p.listCABIN.FirstOrDefault()?.KUNWE, .REF_CLIENTE = p.listCABIN.FirstOrDefault()?.REF_CLIENT, .ESTADO = "Solicitada",
             .FECOFE = Today, .FECPED = OrderDates(p), .RECOG = If(r.B("pedirRecogida"), "X", "")}
         Returns.Add(d)

@@ -333,6 +333,178 @@ Partial Module Utilidades
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The reasons of a list (returns or checks) that the return dialog offers for the lenses ticked
+    ''' on the order row (SELECCION_OD, SELECCION_OI), each with its warranty still running.
+    ''' </summary>
+    Function MotivosDevolucionAplicables(ByVal listaMotivos As List(Of Estructuras.clsZES_IT_MOT_DEVOL), ByVal oPedido As Estructuras.clsZLISTPEDIDOS) As List(Of Estructuras.clsZES_IT_MOT_DEVOL)
+        Dim oMotivos As New List(Of Estructuras.clsZES_IT_MOT_DEVOL)
+        For Each ListMotivo As Estructuras.clsZES_IT_MOT_DEVOL In listaMotivos
+            Dim bAplica As Boolean = True
+
+            ' Reasons with no feature flag apply to any lens. They are checked against the
+            ' warranty class table (type 1) only.
+            If ListMotivo.INDCOLO = "" And ListMotivo.INDTRAT = "" _
+            And ListMotivo.TIPLEN = "" And ListMotivo.INDMONT = "" Then
+                'todas las garantias
+
+                bAplica = MiraSiAplicaGarantia(ListMotivo.CLVGAR, oPedido.FECHA_REC, 1, "", oPedido)
+
+                ' An empty CLVGAR means the reason has no warranty period, so it is added even
+                ' when the warranty check failed.
+                If bAplica Or ListMotivo.CLVGAR = String.Empty Then
+                    oMotivos.Add(ListMotivo)
+                End If
+
+            Else
+
+                ' An exception while testing a reason drops only that reason from the list. The
+                ' loop goes on with the next one.
+                Try
+
+                    ' Only the first non-empty flag is examined, in this order: TIPLEN, INDCOLO,
+                    ' INDTRAT, INDMONT. A reason with several flags is filtered by the first one
+                    ' alone.
+                    If ListMotivo.TIPLEN <> "" Then
+                        If oPedido.SELECCION_OD And oPedido.FOCO_OD = ListMotivo.TIPLEN Then
+                            bAplica = MiraSiAplicaGarantia(ListMotivo.CLVGAR, oPedido.FECHA_REC, 4, "D", oPedido)
+                            If bAplica Or ListMotivo.CLVGAR = String.Empty Then
+                                oMotivos.Add(ListMotivo)
+                                ' Continue For skips the left-lens test once the reason has been
+                                ' added for the right lens, so a reason matching both lenses
+                                ' appears only once.
+                                Continue For
+                            End If
+                        End If
+
+                        If oPedido.SELECCION_OI And oPedido.FOCO_OI = ListMotivo.TIPLEN Then
+                            bAplica = MiraSiAplicaGarantia(ListMotivo.CLVGAR, oPedido.FECHA_REC, 4, "I", oPedido)
+                            If bAplica Or ListMotivo.CLVGAR = String.Empty Then
+                                oMotivos.Add(ListMotivo)
+                            End If
+                        End If
+
+                    ElseIf ListMotivo.INDCOLO = "X" Then
+                        'miramos si tiene colorantes
+                        If oPedido.SELECCION_OD And oPedido.TIENE_COL_OD = "X" Then
+                            bAplica = MiraSiAplicaGarantia(ListMotivo.CLVGAR, oPedido.FECHA_REC, 3, "D", oPedido)
+                            If bAplica Or ListMotivo.CLVGAR = String.Empty Then
+                                oMotivos.Add(ListMotivo)
+                                Continue For
+                            End If
+                        End If
+
+                        If oPedido.SELECCION_OI And oPedido.TIENE_COL_OI = "X" Then
+                            bAplica = MiraSiAplicaGarantia(ListMotivo.CLVGAR, oPedido.FECHA_REC, 3, "I", oPedido)
+                            If bAplica Or ListMotivo.CLVGAR = String.Empty Then
+                                oMotivos.Add(ListMotivo)
+                            End If
+                        End If
+
+                    ElseIf ListMotivo.INDTRAT = "X" Then
+                        'miramos si tiene tratamiento
+
+                        If oPedido.SELECCION_OD And oPedido.TIENE_TRAT_OD = "X" Then
+                            bAplica = MiraSiAplicaGarantia(ListMotivo.CLVGAR, oPedido.FECHA_REC, 2, "D", oPedido)
+                            If bAplica Or ListMotivo.CLVGAR = String.Empty Then
+                                oMotivos.Add(ListMotivo)
+                                Continue For
+                            End If
+                        End If
+
+                        If oPedido.SELECCION_OI And oPedido.TIENE_TRAT_OI = "X" Then
+                            bAplica = MiraSiAplicaGarantia(ListMotivo.CLVGAR, oPedido.FECHA_REC, 2, "I", oPedido)
+                            If bAplica Or ListMotivo.CLVGAR = String.Empty Then
+                                oMotivos.Add(ListMotivo)
+                            End If
+                        End If
+
+                    ElseIf ListMotivo.INDMONT = "X" Then
+
+                        ' TIENE_MTJ is one order-level value, so both the right and the left
+                        ' branch test the same field.
+                        If oPedido.SELECCION_OD And oPedido.TIENE_MTJ = "X" Then
+                            bAplica = MiraSiAplicaGarantia(ListMotivo.CLVGAR, oPedido.FECHA_REC, 1, "D", oPedido)
+                            If bAplica Or ListMotivo.CLVGAR = String.Empty Then
+                                oMotivos.Add(ListMotivo)
+                                Continue For
+                            End If
+                        End If
+
+                        If oPedido.SELECCION_OI And oPedido.TIENE_MTJ = "X" Then
+                            bAplica = MiraSiAplicaGarantia(ListMotivo.CLVGAR, oPedido.FECHA_REC, 1, "I", oPedido)
+                            If bAplica Or ListMotivo.CLVGAR = String.Empty Then
+                                oMotivos.Add(ListMotivo)
+                            End If
+                        End If
+
+                    End If
+
+                Catch ex As Exception
+
+                End Try
+
+
+            End If
+
+        Next
+        Return oMotivos
+    End Function
+
+    ''' <summary>
+    ''' Returns True while the warranty of the given type is still running for the order: the period
+    ''' in months is added to the receipt date and compared with Now. Type 1 looks the period up by
+    ''' warranty class, types 2 to 4 read it per lens from the order ("D" right, anything else
+    ''' left), and any other type always passes.
+    ''' </summary>
+    Private Function MiraSiAplicaGarantia(sClaseGarantia As String, dFecha As Date, tipoGarantia As Integer, ojo As String, oPedido As Estructuras.clsZLISTPEDIDOS) As Boolean
+        Select Case tipoGarantia
+            Case 4 'focos
+                ' Val("0" & x) turns an empty period into 0 months, so the warranty has already
+                ' expired unless the receipt date is in the future. For example, "12" becomes
+                ' "012", which is 12 months: an order received on the 10th stays valid until the
+                ' 10th twelve months later.
+                If DateAdd(DateInterval.Month, Val("0" & IIf(ojo = "D", oPedido.PERPROD_OD, oPedido.PERPROD_OI)), dFecha) > Now Then
+                    Return True
+                Else
+                    Return False
+                End If
+
+            Case 1 'Montura
+                ' If no entry in the warranty list matches the class, the loop ends without a
+                ' Return and the Boolean function gives False. Callers still accept the reason
+                ' when CLVGAR is empty.
+                For Each myObject In model.MotivosLista.listLISTAGARANTIA
+                    If myObject.clvgar = sClaseGarantia Then
+                        If DateAdd(DateInterval.Month, Val("0" & myObject.perprod), dFecha) > Now Then
+                            Return True
+                        Else
+                            Return False
+                        End If
+                    End If
+                Next
+
+            Case 2 'Tratamiento
+                If DateAdd(DateInterval.Month, Val("0" & IIf(ojo = "D", oPedido.PERTRAT_OD, oPedido.PERTRAT_OI)), dFecha) > Now Then
+                    Return True
+                Else
+                    Return False
+                End If
+
+            Case 3 'colorante
+                If DateAdd(DateInterval.Month, Val("0" & IIf(ojo = "D", oPedido.PERCOLO_OD, oPedido.PERCOLO_OI)), dFecha) > Now Then
+                    Return True
+                Else
+                    Return False
+                End If
+
+            Case Else
+                Return True
+
+        End Select
+
+    End Function
+
 
 #End Region
 
