@@ -114,6 +114,19 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             Return {oDevolucion.MOTDEV, oDevolucion.DESCRIPCION_MOTIVO, oDevolucion.ES_COMPROBACION}
         End Function
 
+        ''' <summary>
+        ''' The warranty pickup (code 19, type "G", origin "I") for the recipient chosen, then the
+        ''' pickup BuscarRecogida finds for each client given.
+        ''' </summary>
+        Public Function RecogidaGarantia(ByVal sDestinatario As String, ByVal ParamArray aClientes As String()) As String()
+            Assert.AreEqual(0, Codigo(New ServiciosVentanaEspera(eServicios.ePedidosSolicitarRecogida, otrosDatos:="G", oObjetoGenerico1:="I", oObjetoGenerico2:=sDestinatario)))
+            Return aClientes.Select(Function(sCliente)
+                                        Dim sRecogida As String = "", sMensaje As String = ""
+                                        Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.BuscarRecogida(sRecogida, sMensaje, sCliente))
+                                        Return sRecogida
+                                    End Function).ToArray()
+        End Function
+
         ''' <summary>Cancelling a listed return (code 212).</summary>
         Public Function BorrarDevolucion(ByVal sOferta As String) As Integer
             Return Codigo(New ServiciosVentanaEspera(eServicios.eDevolucionesBorrar, CodigoClienteSAP:=CLIENTE, otrosDatos:=sOferta))
@@ -152,7 +165,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             "<add key=""UrlWsAlrozaSOAP"" value=""http://127.0.0.1:" & iAsmx & "/WSAlrozaSOAP.asmx"" />" &
             "<add key=""ServicioTimeout"" value=""1"" /><add key=""CarpetaDatos"" value=""User"" /><add key=""EntornoAppConfig"" value=""PRUEBAS"" />" &
             "</appSettings><system.serviceModel><client>" &
-            String.Concat({"BorrarPedido", "BuscarAnulPedido", "BuscarPedido"}.Select(Function(s) "<endpoint address=""" & sWcf & "ServRef" & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
+            String.Concat({"BorrarPedido", "BuscarAnulPedido", "BuscarPedido", "SolicitarRecogida2"}.Select(Function(s) "<endpoint address=""" & sWcf & "ServRef" & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
             "</client></system.serviceModel></configuration>")
 
         ' The server is up once its port answers.
@@ -230,6 +243,13 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Assert.That(oLlamadas.BuscarDevoluciones(), Has.No.Member(sOferta))
         ' A second cancellation of the same return is refused.
         Assert.AreNotEqual(0, oLlamadas.BorrarDevolucion(sOferta))
+    End Sub
+
+    <Test()> Public Sub Recogida_de_garantia_queda_para_el_destinatario_elegido()
+        ' Client 10001 books it for its other address, 10011.
+        Dim aRecogidas As String() = Nuevas(False).RecogidaGarantia("10011", "10011", CLIENTE)
+        Assert.IsNotEmpty(aRecogidas(0))
+        Assert.IsEmpty(aRecogidas(1))
     End Sub
 
     <Test()> Public Sub Cesta_de_devoluciones_se_guarda_y_se_recupera()

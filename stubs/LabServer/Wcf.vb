@@ -572,17 +572,19 @@ Module Wcf
     End Function
 
     ''' <summary>
-    ''' A pickup for today. Past the client's daily allowance the lab refuses it with message 592,
-    ''' which the application reads from MensajeErrorSAP.
+    ''' A pickup for today at the recipient's. Past the requester's daily allowance there the lab
+    ''' refuses it with message 592, which the application reads from MensajeErrorSAP.
     ''' </summary>
     Public Function IwcfSolicitarRecogida2_ExecuteSolicitanteDestinatario(r As Req) As XElement
         Dim c As Client = FindClient(r.S("sCliente"))
-        If c Is Nothing OrElse PickupsToday(r.S("sCliente")).Count >= c.PickupsPerDay Then
+        ' The pickup is the recipient's (sDestinatario), the requester's when none is named.
+        Dim destino As String = If(String.IsNullOrEmpty(r.S("sDestinatario")), r.S("sCliente"), r.S("sDestinatario"))
+        If c Is Nothing OrElse PickupsToday(destino).Count >= c.PickupsPerDay Then
             Return r.Reply(KO, "MensajeErrorSAP", "592", "sReturnNumber", "No quedan recogidas disponibles hoy",
                            "sPedidoRecogida", "", "sDestinatario", r.S("sDestinatario"))
         End If
         Dim n As String = Number("RECOGIDA", 80000000)
-        Pickups.Add(Tuple.Create(n, r.S("sCliente"), Today))
+        Pickups.Add(Tuple.Create(n, destino, Today))
         Return r.Reply(0, "MensajeErrorSAP", "", "sReturnNumber", "", "sPedidoRecogida", n, "sDestinatario", r.S("sDestinatario"))
     End Function
 

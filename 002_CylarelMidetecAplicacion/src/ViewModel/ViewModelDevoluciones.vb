@@ -266,6 +266,8 @@ Public Class ViewModelDevoluciones
     End Property
 
     Public Sub BuscarDevolucionesDesdeCrearDevoluciones()
+        ' Before any returns view has loaded the search has no dates: it starts as theirs does.
+        Utilidades.IniciamosDevolucionesListaBusqueda(Me.Model.DevolucionesListaBusqueda.listDEVOLUCIONES.Count = 0)
         BuscarDevoluciones()
     End Sub
 
@@ -882,7 +884,7 @@ NuevaComprobacionDeRecogidas:
         Utilidades.AbrirVentanaEspera(19, Resources.Strings.ventana_espera_esperar, lError, sMsgVal, _
          , , , , , , , , , , _
          , , , , , , , , , , _
-         , , "G", , , , "I")
+         , , "G", , , , "I", lPedido.CLIENTE)
 
         ' The service message is shown whatever the result of the call.
         MsgBox(sMsgVal)
