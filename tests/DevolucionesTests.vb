@@ -190,15 +190,11 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
     ''' run in domains of their own.
     ''' </summary>
     Private Function Nuevas(ByVal bAsmx As Boolean) As Llamadas
-        Descargar()
-        Dim oLlamadas = EnDominio(Of Llamadas)("Devoluciones", sConfig, oDominio)
-        If bAsmx Then oLlamadas.ConservarAppSettings() Else oLlamadas.PrepararContratosWcf()
-        Return oLlamadas
+        Return NuevasLlamadas(Of Llamadas)("Devoluciones", sConfig, oDominio, bAsmx)
     End Function
 
     <TearDown()> Public Sub Descargar()
-        If oDominio IsNot Nothing Then AppDomain.Unload(oDominio)
-        oDominio = Nothing
+        Pruebas.Descargar(oDominio)
     End Sub
 
     <Test()> Public Sub Pedido_anulado_sale_de_mis_pedidos()

@@ -166,15 +166,11 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
     ''' (see ServiciosTests.LlamadasServicio).
     ''' </summary>
     Private Function Nuevas(ByVal bAsmx As Boolean, Optional ByVal sFichero As String = Nothing) As LlamadasGalleRen
-        Descargar()
-        Dim oLlamadas = EnDominio(Of LlamadasGalleRen)("GalleRen", If(sFichero, sConfig), oDominio)
-        If bAsmx Then oLlamadas.ConservarAppSettings() Else oLlamadas.PrepararContratosWcf()
-        Return oLlamadas
+        Return NuevasLlamadas(Of LlamadasGalleRen)("GalleRen", If(sFichero, sConfig), oDominio, bAsmx)
     End Function
 
     <TearDown()> Public Sub Descargar()
-        If oDominio IsNot Nothing Then AppDomain.Unload(oDominio)
-        oDominio = Nothing
+        Pruebas.Descargar(oDominio)
     End Sub
 
     <Test()> Public Sub Entrada_al_portal_abre_la_sesion_que_mantienen_las_pantallas_y_cierra_el_logout()

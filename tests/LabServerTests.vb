@@ -168,15 +168,11 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
     ''' its WCF endpoints (see ServiciosTests.LlamadasServicio).
     ''' </summary>
     Private Function Nuevas(ByVal bAsmx As Boolean) As Llamadas
-        Descargar()
-        Dim oLlamadas = EnDominio(Of Llamadas)("LabServer", sConfig, oDominio)
-        If bAsmx Then oLlamadas.ConservarAppSettings() Else oLlamadas.PrepararContratosWcf()
-        Return oLlamadas
+        Return NuevasLlamadas(Of Llamadas)("LabServer", sConfig, oDominio, bAsmx)
     End Function
 
     <TearDown()> Public Sub Descargar()
-        If oDominio IsNot Nothing Then AppDomain.Unload(oDominio)
-        oDominio = Nothing
+        Pruebas.Descargar(oDominio)
     End Sub
 
     <Test()> Public Sub Login_entra_con_la_clave_del_cliente_y_no_con_otra()

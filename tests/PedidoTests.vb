@@ -111,15 +111,11 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 
     ''' <summary>A fresh domain for each step, as in LabServerTests (Mono: ASMX and WCF apart).</summary>
     Private Function Nuevas(ByVal bAsmx As Boolean) As Llamadas
-        Descargar()
-        Dim oLlamadas = EnDominio(Of Llamadas)("Pedido", sConfig, oDominio)
-        If bAsmx Then oLlamadas.ConservarAppSettings() Else oLlamadas.PrepararContratosWcf()
-        Return oLlamadas
+        Return NuevasLlamadas(Of Llamadas)("Pedido", sConfig, oDominio, bAsmx)
     End Function
 
     <TearDown()> Public Sub Descargar()
-        If oDominio IsNot Nothing Then AppDomain.Unload(oDominio)
-        oDominio = Nothing
+        Pruebas.Descargar(oDominio)
     End Sub
 
     <Test()> Public Sub Receta_marcada_se_envia_y_pasa_a_mis_pedidos()

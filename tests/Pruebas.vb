@@ -36,6 +36,23 @@ Friend Module Pruebas
     End Function
 
     ''' <summary>
+    ''' A fresh domain for each step, the last one unloaded: under Mono the first ASMX proxy of a
+    ''' domain leaves it without its WCF endpoints (see ServiciosTests.LlamadasServicio), so T is
+    ''' readied for the ASMX proxies (bAsmx) or for the WCF contracts.
+    ''' </summary>
+    Function NuevasLlamadas(Of T As ServiciosTests.LlamadasServicio)(ByVal sNombre As String, ByVal sConfig As String, ByRef oDominio As AppDomain, ByVal bAsmx As Boolean) As T
+        Descargar(oDominio)
+        Dim oLlamadas As T = EnDominio(Of T)(sNombre, sConfig, oDominio)
+        If bAsmx Then oLlamadas.ConservarAppSettings() Else oLlamadas.PrepararContratosWcf()
+        Return oLlamadas
+    End Function
+
+    Sub Descargar(ByRef oDominio As AppDomain)
+        If oDominio IsNot Nothing Then AppDomain.Unload(oDominio)
+        oDominio = Nothing
+    End Sub
+
+    ''' <summary>
     ''' Under Mono, in a domain with a configuration file of its own, the first ASMX proxy swaps
     ''' the configuration system for the web one, which lacks the domain's appSettings (and its
     ''' WCF endpoints): the settings go back into the collection it keeps. .NET keeps them. Runs in

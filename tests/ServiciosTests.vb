@@ -185,8 +185,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
     End Function
 
     <TearDown()> Public Sub Descargar()
-        If oDominio IsNot Nothing Then AppDomain.Unload(oDominio)
-        oDominio = Nothing
+        Pruebas.Descargar(oDominio)
     End Sub
 
     <Test()> Public Sub Cambio_de_clave_por_la_ventana_de_espera_llega_al_servicio_WCF()
