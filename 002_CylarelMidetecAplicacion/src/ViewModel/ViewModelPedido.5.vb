@@ -503,9 +503,10 @@ Partial Public Class ViewModelPedido
                     If Not String.IsNullOrEmpty(oPedido.RECETA.Trim) Then
                     End If
                 End If
-            Else
+            ElseIf Not bOculto Then
                 ' ALROZAFFS has no send window: the validated order is placed here (mode "L") and
-                ' the work ticket is asked for under the number the lab gives it.
+                ' the work ticket is asked for under the number the lab gives it. The hidden basket
+                ' step only validates the order; it is placed when the basket is sent.
                 oPedido.MODO_FUNCIONAM = "L"
                 If Servicios.ServicioPedidos.EnviarPedido(oPedido) <> Modulos.Enumeraciones.eErrores.enumOK OrElse String.IsNullOrEmpty(oPedido.VBELN) Then
                     MsgBox(Strings.error_envio_pedido_paso2_1 & ControlChars.Cr & Strings.error_envio_pedido_paso2_2 & ControlChars.Cr & Strings.error_envio_pedido_paso2_3, MsgBoxStyle.OkOnly)

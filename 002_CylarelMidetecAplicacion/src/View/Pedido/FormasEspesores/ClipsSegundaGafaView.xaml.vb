@@ -16,7 +16,8 @@ Partial Public Class ClipsSegundaGafaView
     Private Sub ClipsSegundaGafaView_Loaded(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
         If Me.IsVisible Then
             ' Frame data is loaded only while the shared brand list is empty. The brand combo
-            ' starts disabled in XAML and is enabled only here.
+            ' starts disabled in XAML and is enabled here or by FormaSegundaGafa, which shows
+            ' this tab.
             If ModelLocator.GetInstance().listaMarcaMonturasCLIPS.Count = 0 Then
                 Cylarel.Midetec.Aplicacion.Modulos.Utilidades.obtenerMonturasSegundaGafa()
                 Me.RefrescaListaMarcasClips()

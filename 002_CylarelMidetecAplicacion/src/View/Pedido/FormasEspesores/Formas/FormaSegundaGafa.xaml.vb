@@ -42,8 +42,16 @@ Public Class FormaSegundaGafa
             cmbSegundaGafaMarca.IsEnabled = True
         End If
         ' The second pair's clip-ons have their own tab (MainWorkFlow 3) while the source is "G".
+        ' Picking "G" loads the clips with the second-pair frames, so the tab's Loaded finds them
+        ' loaded and leaves its brand combo as it is: it is filled and enabled here.
         Dim wnd As MainView = TryCast(Window.GetWindow(Me), MainView)
-        If wnd IsNot Nothing Then wnd.viewPedido.tabClipsSegundaGafa.Visibility = If(pedido.CABFRM.ORIGEN_DATOS = "G", Visibility.Visible, Visibility.Collapsed)
+        If wnd IsNot Nothing Then
+            wnd.viewPedido.tabClipsSegundaGafa.Visibility = If(pedido.CABFRM.ORIGEN_DATOS = "G", Visibility.Visible, Visibility.Collapsed)
+            If pedido.CABFRM.ORIGEN_DATOS = "G" Then
+                wnd.viewPedido.frmClipsSegundaGafa.RefrescaListaMarcasClips()
+                wnd.viewPedido.frmClipsSegundaGafa.cmbClipsMarca.IsEnabled = True
+            End If
+        End If
 
         If pedido.bEsMaxima Then
 
