@@ -603,15 +603,15 @@ Public Class semiterminados
         sFiltroAux = txtFiltroIndex.Text
         sCreaFiltroLike(sFiltroAux)
         ' Whether a condition is added depends on the box text, not on sFiltroAux after
-        ' sCreaFiltroLike.
+        ' sCreaFiltroLike. The index and the base are numbers: Like needs them as text.
         If Not String.IsNullOrEmpty(txtFiltroIndex.Text.Trim) Then
-            sFiltroTotal &= " and [Calculado-Indice_Nominal] like '" & sFiltroAux & "'"
+            sFiltroTotal &= " and Convert([Calculado-Indice_Nominal], 'System.String') like '" & sFiltroAux & "'"
         End If
         '---Filtro de base
         sFiltroAux = txtFiltroBase.Text
         sCreaFiltroLike(sFiltroAux)
         If Not String.IsNullOrEmpty(txtFiltroBase.Text.Trim) Then
-            sFiltroTotal &= " and [alroza_semiterminados-BaseNominal] like '" & sFiltroAux & "'"
+            sFiltroTotal &= " and Convert([alroza_semiterminados-BaseNominal], 'System.String') like '" & sFiltroAux & "'"
         End If
 
 
@@ -696,9 +696,9 @@ Public Class semiterminados
     Private Sub btnExportar_Click(sender As Object, e As RoutedEventArgs) Handles btnExportar.Click
         Dim oImportadorExportador As New Aplicacion.View.ConfiguracionFFS.ImportadorExportador_dtgSemiterminadosFFS
 
-        ' The export writes the table last assigned to the query object. After a search, that is
-        ' the table the grid shows.
-        oImportadorExportador.source = oObjetoConsulta.oDataTable
+        ' The export writes the table the grid shows. The query object is shared with the view
+        ' model, whose family and manufacturer search leaves another table in it.
+        oImportadorExportador.source = Me.DataContext.dtSemiterminados
         oImportadorExportador.writeToFile()
 
     End Sub
@@ -751,9 +751,9 @@ Public Class semiterminados
     Private Sub btnImportar_Click(sender As Object, e As RoutedEventArgs) Handles btnImportar.Click
         Dim oImportadorExportador As New Aplicacion.View.ConfiguracionFFS.ImportadorExportador_dtgSemiterminadosFFS
 
-        oImportadorExportador.source = oObjetoConsulta.oDataTable
+        oImportadorExportador.source = Me.DataContext.dtSemiterminados
 
-        ' The file is read into the table given as source.
+        ' The file is read into the table given as source, the one the grid shows.
         oImportadorExportador.readFromFile()
 
         ' The imported table becomes the query object's table.
@@ -1198,8 +1198,9 @@ Public Class semiterminados
             End If
         End If
 
-        ' The new row belongs to the client code read at load time.
-        oRow.Item("alroza_semiterminados-id_cliente") = ModelLocator.GetInstance.Cliente.CODIGO_CLIENTE_FFS
+        ' The new row belongs to the client code read at load time, or, when the lab gave no
+        ' blank to read it from, to the signed-in client, as new families and manufacturers do.
+        oRow.Item("alroza_semiterminados-id_cliente") = If(ModelLocator.GetInstance.Cliente.CODIGO_CLIENTE_FFS, ModelLocator.GetInstance.DatosConfig.CUSTOMERNO)
 
         ' The row stays in the Added state and reaches the server only when Guardar is pressed.
         Me.DataContext.dtSemiterminados.Rows.Add(oRow)
