@@ -116,15 +116,18 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 
         ''' <summary>
         ''' The warranty pickup (code 19, type "G", origin "I") for the recipient chosen, then the
-        ''' pickup BuscarRecogida finds for each client given.
+        ''' pickups of the day and free ones BuscarNumRecogidas counts for it before the next, as
+        ''' "made/free", and the pickup BuscarRecogida finds for each client given.
         ''' </summary>
         Public Function RecogidaGarantia(ByVal sDestinatario As String, ByVal ParamArray aClientes As String()) As String()
             Assert.AreEqual(0, Codigo(New ServiciosVentanaEspera(eServicios.ePedidosSolicitarRecogida, otrosDatos:="G", oObjetoGenerico1:="I", oObjetoGenerico2:=sDestinatario)))
-            Return aClientes.Select(Function(sCliente)
+            Dim sRealizadas As String = "", sGratuitas As String = "", sTexto As String = ""
+            Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.BuscarNumRecogidas(sRealizadas, sGratuitas, sTexto, sDestinatario))
+            Return {sRealizadas & "/" & sGratuitas}.Concat(aClientes.Select(Function(sCliente)
                                         Dim sRecogida As String = "", sMensaje As String = ""
                                         Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.BuscarRecogida(sRecogida, sMensaje, sCliente))
                                         Return sRecogida
-                                    End Function).ToArray()
+                                    End Function)).ToArray()
         End Function
 
         ''' <summary>Cancelling a listed return (code 212).</summary>
@@ -242,10 +245,13 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
     End Sub
 
     <Test()> Public Sub Recogida_de_garantia_queda_para_el_destinatario_elegido()
-        ' Client 10001 books it for its other address, 10011.
+        ' Client 10001 books it for one of its other addresses, 10011, which has 10001's two a day.
         Dim aRecogidas As String() = Nuevas(False).RecogidaGarantia("10011", "10011", CLIENTE)
-        Assert.IsNotEmpty(aRecogidas(0))
-        Assert.IsEmpty(aRecogidas(1))
+        Assert.AreEqual("1/2", aRecogidas(0))
+        Assert.IsNotEmpty(aRecogidas(1))
+        Assert.IsEmpty(aRecogidas(2))
+        ' With the second the free ones are used up, which the returns ask about before a third.
+        Assert.AreEqual("2/2", Nuevas(False).RecogidaGarantia("10011")(0))
     End Sub
 
     <Test()> Public Sub Cesta_de_devoluciones_se_guarda_y_se_recupera()

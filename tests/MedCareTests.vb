@@ -157,6 +157,8 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
     ''' <summary>Caso_OFT, VerificaDiagnostico and ImprimirPedido take the VALTELOR screens, checks and report on "S" alone.</summary>
     <Test()> Public Sub Oftalmologo_VALTELOR_entra_marcado_S()
         Assert.AreEqual("0|S", Llamadas().EntrarOftalmologo("30001", "retina"))
+        ' Any other ophthalmologist takes the standard ones.
+        Assert.AreEqual("0|", Llamadas().EntrarOftalmologo("30002", "macula"))
     End Sub
 
 End Class

@@ -79,8 +79,8 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 
         ''' <summary>
         ''' The client's data as IniciamosAplicacion loads it (code 9), then its news as it reads them
-        ''' next (BuscaNoticiaEmergente): the code, Inicio's banner link, the pop-up notice and each
-        ''' entry of Inicio's news panel, as title|text.
+        ''' next (BuscaNoticiaEmergente): the code, Inicio's banner link, the contact's first name, the
+        ''' pop-up notice and each entry of Inicio's news panel, as title|text.
         ''' </summary>
         Public Function CargarDatosYNoticias(ByVal sCliente As String) As String()
             With Model.ModelLocator.GetInstance()
@@ -91,7 +91,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
                 oServicios.Ejecutar()
                 GetType(Utilidades).GetMethod("BuscaNoticiaEmergente", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing, Nothing)
                 Dim oEmergente As ValuePair = .AreaVenta.noticiaEmergente
-                Return {CStr(oServicios.CODIGO_RETORNO), .AreaVenta.LINKPROMO, If(oEmergente Is Nothing, "", oEmergente.id & "|" & oEmergente.name)}.Concat(.AreaVenta.noticias.Select(Function(n) n.id & "|" & n.name)).ToArray()
+                Return {CStr(oServicios.CODIGO_RETORNO), .AreaVenta.LINKPROMO, .DatosConfig.DIRECCIONCONTACTO.FIRSTNAME, If(oEmergente Is Nothing, "", oEmergente.id & "|" & oEmergente.name)}.Concat(.AreaVenta.noticias.Select(Function(n) n.id & "|" & n.name)).ToArray()
             End With
         End Function
 
@@ -219,17 +219,24 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
     End Sub
 
     <Test()> Public Sub Datos_del_cliente_traen_su_banner_y_sus_noticias_con_su_texto()
-        ' 10001 has one news row, a pop-up one (seed.xml): the panel lists it, and both show its text.
+        ' 10001 has one news row, a pop-up one (seed.xml): the panel lists it, and both show its text,
+        ' accents as the lab wrote them.
         Dim aNoticias As String() = Llamadas(True).CargarDatosYNoticias("10001")
-        Assert.AreEqual(4, aNoticias.Length)
+        Assert.AreEqual(5, aNoticias.Length)
         Assert.AreEqual("0", aNoticias(0))
         Using oWeb As New WebClient
             Assert.IsNotEmpty(oWeb.DownloadString(aNoticias(1).Replace(":8731/", ":" & iAsmx & "/")))
         End Using
-        Assert.AreEqual(aNoticias(2), aNoticias(3))
-        Assert.IsNotEmpty(aNoticias(3).Split("|"c)(1).Trim())
-        ' An unknown client gets the lab's refusal, not an exception.
-        Assert.AreEqual(CStr(CInt(eErrores.enumERROR)), Llamadas(True).CargarDatosYNoticias("99999")(0))
+        Assert.AreEqual("Óptica", aNoticias(2))
+        Assert.AreEqual(aNoticias(3), aNoticias(4))
+        StringAssert.Contains("lentes orgánicas", aNoticias(4))
+        ' 10002 has no news, so no pop-up; nor has an unknown client, which gets the lab's refusal, not
+        ' an exception.
+        aNoticias = Llamadas(True).CargarDatosYNoticias("10002")
+        Assert.AreEqual({"0", "Visión", ""}, {aNoticias(0), aNoticias(2), aNoticias(3)})
+        Assert.AreEqual(4, aNoticias.Length)
+        aNoticias = Llamadas(True).CargarDatosYNoticias("99999")
+        Assert.AreEqual({CStr(CInt(eErrores.enumERROR)), ""}, {aNoticias(0), aNoticias(3)})
     End Sub
 
     <Test()> Public Sub Comprobacion_de_oferta_al_dia_no_trae_filas()

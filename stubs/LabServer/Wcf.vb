@@ -246,21 +246,11 @@ Module Wcf
 
     ''' <summary>Where each session of IwcfActualizarOferta is in the paged tables.</summary>
     Private ReadOnly Cursors As New Dictionary(Of String, Integer)
-    ''' <summary>Sessions whose client already has the lab's offer: their header and pages hold no rows.</summary>
-    Private ReadOnly UpToDate As New HashSet(Of String)
 
     Public Function IwcfActualizarOferta_Execute(r As Req) As XElement
         Dim h As clsOfertaCabecera = r.O(Of clsOfertaCabecera)("oClaseBAPI")
         If FindClient(h.CLIENTE) Is Nothing Then Return r.Reply(KO, "oClaseBAPI", h, "MensajeErrorSAP", "Cliente inexistente")
         FillHeader(h)
-        ' A client whose offer is not older than the lab's gets a header without rows, and empty
-        ' pages: nothing new.
-        UpToDate.Remove(r.Session)
-        If h.FECHA_OFT >= Offer.FECHA_NVA Then
-            UpToDate.Add(r.Session)
-            h.iLentes = 0 : h.iLengra = 0 : h.iLendia = 0 : h.iClaves = 0 : h.iLentra = 0 : h.iLensup = 0
-            h.iLendat = 0 : h.iTracab = 0 : h.iSplcab = 0 : h.iSpldat = 0 : h.iValfij = 0
-        End If
         For Each k As String In Cursors.Keys.Where(Function(x) x.StartsWith(r.Session & "|")).ToList()
             Cursors.Remove(k)
         Next
@@ -273,7 +263,7 @@ Module Wcf
         Dim at As Integer = 0
         Cursors.TryGetValue(key, at)
         Cursors(key) = at + PageSize
-        Return r.Reply(If(UpToDate.Contains(r.Session), New List(Of T), rows.Skip(at).Take(PageSize).ToList()), "Resultado", 0)
+        Return r.Reply(rows.Skip(at).Take(PageSize).ToList(), "Resultado", 0)
     End Function
 
     Public Function IwcfActualizarOferta_getlistOFT_LENTES(r As Req) As XElement
@@ -632,12 +622,17 @@ Module Wcf
         Return r.Reply(0, "MensajeErrorSAP", "", "sReturnNumber", "", "sPedidoRecogida", If(last Is Nothing, "", last.Item1))
     End Function
 
+    ''' <summary>
+    ''' The pickups of the day at a client's or a recipient's, and the daily allowance of the client,
+    ''' for a recipient the one whose recipients hold it (as ExecuteSolicitanteDestinatario counts).
+    ''' </summary>
     Public Function IwcfSolicitarRecogida2_ExecuteBuscarNumeroRecogidas(r As Req) As XElement
-        Dim c As Client = FindClient(r.S("sCliente"))
+        Dim c As Client = If(FindClient(r.S("sCliente")),
+            Clients.FirstOrDefault(Function(x) x.AreaVenta.listDESTINATARIOS.Any(Function(d) Same(d.CLIENTE, r.S("sCliente")))))
         If c Is Nothing Then Return r.Reply(KO, "MensajeErrorSAP", "Cliente inexistente", "sReturnNumber", "", "sNumRecogidasRealizadas", "0", "sNumRecogidasDisponibles", "0")
         Dim done As Integer = PickupsToday(r.S("sCliente")).Count
         Return r.Reply(0, "MensajeErrorSAP", "", "sReturnNumber", "", "sNumRecogidasRealizadas", done.ToString(),
-                       "sNumRecogidasDisponibles", Math.Max(0, c.PickupsPerDay - done).ToString())
+                       "sNumRecogidasDisponibles", c.PickupsPerDay.ToString())
     End Function
 
 #End Region

@@ -184,7 +184,7 @@ Public Class clsClienteAreaVenta
             OnPropertyChanged("TIPO_CLIENTE")
         End Set
     End Property
-    Private _noticiaEmergente As New ValuePair
+    Private _noticiaEmergente As ValuePair
     Public Property noticiaEmergente() As ValuePair
         Get
             Return _noticiaEmergente

@@ -545,7 +545,7 @@ Module ServicioClientes
                     Dim sstring As String = ""
                     sstring = memStream2String(m)
                     sstring = sstring.Replace(" xmlns=""http://tempuri.org/""", "")
-                    m = New System.IO.MemoryStream(System.Text.Encoding.ASCII.GetBytes(sstring))
+                    m = New System.IO.MemoryStream(System.Text.Encoding.UTF8.GetBytes(sstring))
                     ' cClienteAreaVenta is replaced by a new object rather than updated, so other
                     ' references to the caller's earlier object keep the earlier data.
                     cClienteAreaVenta = serAV1.Deserialize(m)
@@ -555,7 +555,7 @@ Module ServicioClientes
                     serCD.Serialize(msd, CCD)
                     sstring = memStream2String(msd)
                     sstring = sstring.Replace(" xmlns=""http://tempuri.org/""", "")
-                    msd = New System.IO.MemoryStream(System.Text.Encoding.ASCII.GetBytes(sstring))
+                    msd = New System.IO.MemoryStream(System.Text.Encoding.UTF8.GetBytes(sstring))
                     ' The same replacement applies here: cClienteDatosConfig now points to a new
                     ' object.
                     cClienteDatosConfig = serCD1.Deserialize(msd)
