@@ -3,7 +3,8 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 
 ''' <summary>
-''' The rules of the class library (part 001): customer padding, SAP dates and the resets.
+''' The rules of the class library (part 001): customer padding, SAP dates, the resets and how a
+''' code finds its entry in a list of pairs.
 ''' </summary>
 <TestFixture>
 Public Class ClassLibraryAlrozaTests
@@ -56,6 +57,14 @@ Public Class ClassLibraryAlrozaTests
         Assert.AreEqual("", oRetorno.TYPE)
         Assert.AreEqual("", oRetorno.MESSAGE)
         Assert.AreEqual(1, oOferta.listOFT_LENTES.Count)
+    End Sub
+
+    <Test>
+    Public Sub ValuePair_DeUnCodigoEncuentraLaEntradaDeEseCodigo()
+        ' As the order tab probes its lists (a treatment, a diameter): the code as both fields.
+        Dim lLista As New List(Of ValuePair) From {New ValuePair("", "Seleccione..."), New ValuePair("AR", "Antirreflejante")}
+        Assert.IsTrue(lLista.Contains(New ValuePair("AR", "AR")))
+        Assert.IsFalse(lLista.Contains(New ValuePair("HC", "HC")))
     End Sub
 
     <Test>

@@ -10,9 +10,9 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 ''' <summary>
 ''' The lab's jobs as the screens run them against the stand-in lab server (stubs/LabServer),
 ''' started here as its own process on free loopback ports from its seed.xml: the sign-in, the
-''' offer download into the local database, sending an order, prescriptions, my bevels (shapes)
-''' and pickups, each through the wait-window code or the Servicios function its screen calls,
-''' as client 10001, in a domain whose configuration points the proxies at the server.
+''' offer download into the local database, sending an order and opening it, prescriptions, my
+''' bevels (shapes) and pickups, each through the wait-window code or the Servicios function its
+''' screen calls, as client 10001, in a domain whose configuration points the proxies at the server.
 ''' </summary>
 <TestFixture()> Public Class LabServerTests
 
@@ -73,6 +73,17 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             Dim iCodigo As Integer = Servicios.ServicioPedidos.EnviarPedido(oPedido)
             Dim oMensaje As clsBAPIRET1 = oPedido.listTRETURN.FirstOrDefault()
             Return {CStr(iCodigo), "" & oPedido.VBELN, If(oMensaje Is Nothing, "", oMensaje.TYPE & " " & oMensaje.INET_FOCO)}
+        End Function
+
+        ''' <summary>
+        ''' Opening an order of my orders (code 15) as MisPedidosView builds it from the row: the
+        ''' code, the frame's data origin the screen then reads, and each eye's lens and sphere.
+        ''' </summary>
+        Public Function RecuperarPedido(ByVal sPedido As String) As String()
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.ePedidosRecuperar, Pedido:=New clsPedido With {.VBELN = sPedido, .SOLICITANTE = CLIENTE, .CLIENTE = CLIENTE, .bVieneDePedido = True})
+            Dim iCodigo As Integer = Codigo(oServicios)
+            Dim oOrden As clsPedido = oServicios.PEDIDO_CARGADO
+            Return {CStr(iCodigo), "" & oOrden.CABFRM.ORIGEN_DATOS}.Concat(oOrden.listOJOIN.Select(Function(o) o.ZOJO & " " & o.JER_EDI_INET & " " & o.SIGNO_ESF & o.ESFERA)).ToArray()
         End Function
 
         ''' <summary>guardarReceta: the order as a prescription (code 23).</summary>
@@ -148,7 +159,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             "<add key=""ServicioTimeout"" value=""1"" /><add key=""CarpetaDatos"" value=""User"" /><add key=""EntornoAppConfig"" value=""PRUEBAS"" />" &
             "<add key=""NombreBD"" value=""alroza.sqlite"" /><add key=""BaseDatosLocal"" value=""SQLite"" />" &
             "</appSettings><system.serviceModel><client>" &
-            String.Concat({"ObtenerListaOferta", "ObtenerCabeceraOferta", "EnviarPedido", "GuardarReceta", "BuscarRecetas", "BorrarRecetas", "GuardarForma", "BuscarFormas", "BorrarForma", "SolicitarRecogida2"}.Select(
+            String.Concat({"ObtenerListaOferta", "ObtenerCabeceraOferta", "EnviarPedido", "RecuperarPedido", "GuardarReceta", "BuscarRecetas", "BorrarRecetas", "GuardarForma", "BuscarFormas", "BorrarForma", "SolicitarRecogida2"}.Select(
                 Function(s) "<endpoint address=""" & sWcf & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
             "</client></system.serviceModel></configuration>")
     End Sub
@@ -198,6 +209,14 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Assert.AreEqual("0", aEnviado(0))
         Assert.IsNotEmpty(aEnviado(1))
         Assert.That(Nuevas(True).BuscarPedidos(), Has.Member(aEnviado(1)))
+    End Sub
+
+    <Test()> Public Sub Pedido_enviado_se_abre_con_sus_dos_ojos()
+        Dim oLlamadas As Llamadas = Nuevas(False)
+        Dim sPedido As String = oLlamadas.EnviarPedido("L", "SV15")(1)
+        Assert.AreEqual({"0", "", "D SV15 -1.00", "I  "}, oLlamadas.RecuperarPedido(sPedido))
+        ' A number the lab does not know is refused, and the screen still finds a frame to read.
+        Assert.AreEqual({"-1", ""}, oLlamadas.RecuperarPedido("0099999999"))
     End Sub
 
     <Test()> Public Sub Paso_1_con_una_lente_fuera_de_la_oferta_devuelve_el_error_SAP_con_su_campo()

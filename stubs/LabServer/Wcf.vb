@@ -328,7 +328,8 @@ Module Wcf
         Dim ean As String = r.S("sEAN11")
         Dim stock As XElement = Seed.Elements("Stock").FirstOrDefault(Function(x) CStr(x.Attribute("EAN")) = ean)
         If stock Is Nothing Then Return r.Reply(KO, "sExistencia", "0", "MensajeErrorSAP", "EAN inexistente")
-        Dim used As Integer = Orders.Sum(Function(p) p.listCABIN.Where(Function(ci) ci.EAN11 = ean).Count() + p.listCABFRM.Where(Function(cf) cf.EAN11 = ean).Count())
+        ' A clip order names its EAN in both its header and its frame: one unit an order.
+        Dim used As Integer = Orders.Where(Function(p) p.listCABIN.Any(Function(ci) ci.EAN11 = ean) OrElse p.listCABFRM.Any(Function(cf) cf.EAN11 = ean)).Count()
         Return r.Reply(0, "sExistencia", Math.Max(0, CInt(stock.Attribute("Existencias")) - used).ToString(), "MensajeErrorSAP", "")
     End Function
 
@@ -377,7 +378,9 @@ Module Wcf
                 .ESF_CTRL = ojo.ESFERA : .CIL_CTRL = ojo.CILINDRO : .EJE_CTRL = ojo.EJE : .ADI_CTRL = ojo.ADICION
             End With
         Next
-        If Not p.listOJOOUT.Any(Function(o) o.TXT_LENT <> "") AndAlso p.listTRETURN.Count = 0 Then p.listTRETURN.Add(Err("El pedido no tiene lentes", "LNAM"))
+        ' A clip or frame served on its own (SERVIR_GAFA with its EAN in the header) needs no lens.
+        Dim montura As Boolean = p.listCABIN.Any(Function(c) c.SERVIR_GAFA = "X" AndAlso Not String.IsNullOrEmpty(c.EAN11))
+        If Not montura AndAlso Not p.listOJOOUT.Any(Function(o) o.TXT_LENT <> "") AndAlso p.listTRETURN.Count = 0 Then p.listTRETURN.Add(Err("El pedido no tiene lentes", "LNAM"))
         Dim ok As Boolean = p.listTRETURN.Count = 0
         p.cRETURN = If(ok, New clsBAPIRET1 With {.TYPE = "S", .MESSAGE = "OK"}, p.listTRETURN(0))
         p.oRETURN = p.cRETURN

@@ -1,4 +1,8 @@
 Namespace EntidadesAlroza
+''' <summary>
+''' A code (id) and its text (name). Two pairs are equal when their codes are, so a pair made from
+''' a code, as (code, code), finds the list's entry of that code.
+''' </summary>
 Public Class ValuePair
 
     Private _id As String
@@ -35,6 +39,14 @@ Public Class ValuePair
         _id = id
         _name = name
     End Sub
+
+    Public Overrides Function Equals(ByVal obj As Object) As Boolean
+        Return TypeOf obj Is ValuePair AndAlso String.Equals(_id, DirectCast(obj, ValuePair)._id)
+    End Function
+
+    Public Overrides Function GetHashCode() As Integer
+        Return If(_id Is Nothing, 0, _id.GetHashCode())
+    End Function
 
 End Class
 End Namespace

@@ -7,7 +7,8 @@ Namespace EntidadesAlroza
 ''' ojoInIzquierdo, CABIN, CABFRM, CABOUT, ojoOutDerecho and ojoOutIzquierdo are read-only views
 ''' of their first matching element, so they follow whatever list the order holds. A new order starts
 ''' with a right and a left eye, one header and one frame, whose changes are passed on through the
-''' datos*Cambiados events.
+''' datos*Cambiados events; CABIN and CABFRM add such a header or frame to a list left empty (a
+''' recovery and a clip order empty them).
 ''' </summary>
 Public Class clsPedido
     Inherits Bindable
@@ -320,45 +321,46 @@ Public Class clsPedido
     End Property
     ''' <summary>
     ''' FOTOCROMICO, COLORACION, COLOR and TONO are the eyes' own fields, shared by the pair: read
-    ''' from the right eye and written to both, so each eye's change event follows.
+    ''' from the right eye ("" without it) and written to the eyes the order holds, so each eye's
+    ''' change event follows. A recovery empties listOJOIN before the order is sent.
     ''' </summary>
     Public Property FOTOCROMICO() As String
         Get
-            Return ojoInDerecho.FOTOCROMICO
+            Return If(ojoInDerecho Is Nothing, "", ojoInDerecho.FOTOCROMICO)
         End Get
         Set(ByVal value As String)
-            ojoInDerecho.FOTOCROMICO = value
-            ojoInIzquierdo.FOTOCROMICO = value
+            If ojoInDerecho IsNot Nothing Then ojoInDerecho.FOTOCROMICO = value
+            If ojoInIzquierdo IsNot Nothing Then ojoInIzquierdo.FOTOCROMICO = value
             OnPropertyChanged("FOTOCROMICO")
         End Set
     End Property
     Public Property COLORACION() As String
         Get
-            Return ojoInDerecho.COLORACION
+            Return If(ojoInDerecho Is Nothing, "", ojoInDerecho.COLORACION)
         End Get
         Set(ByVal value As String)
-            ojoInDerecho.COLORACION = value
-            ojoInIzquierdo.COLORACION = value
+            If ojoInDerecho IsNot Nothing Then ojoInDerecho.COLORACION = value
+            If ojoInIzquierdo IsNot Nothing Then ojoInIzquierdo.COLORACION = value
             OnPropertyChanged("COLORACION")
         End Set
     End Property
     Public Property COLOR() As String
         Get
-            Return ojoInDerecho.COLOR
+            Return If(ojoInDerecho Is Nothing, "", ojoInDerecho.COLOR)
         End Get
         Set(ByVal value As String)
-            ojoInDerecho.COLOR = value
-            ojoInIzquierdo.COLOR = value
+            If ojoInDerecho IsNot Nothing Then ojoInDerecho.COLOR = value
+            If ojoInIzquierdo IsNot Nothing Then ojoInIzquierdo.COLOR = value
             OnPropertyChanged("COLOR")
         End Set
     End Property
     Public Property TONO() As String
         Get
-            Return ojoInDerecho.TONO
+            Return If(ojoInDerecho Is Nothing, "", ojoInDerecho.TONO)
         End Get
         Set(ByVal value As String)
-            ojoInDerecho.TONO = value
-            ojoInIzquierdo.TONO = value
+            If ojoInDerecho IsNot Nothing Then ojoInDerecho.TONO = value
+            If ojoInIzquierdo IsNot Nothing Then ojoInIzquierdo.TONO = value
             OnPropertyChanged("TONO")
         End Set
     End Property
@@ -875,13 +877,21 @@ Public Class clsPedido
     Public ReadOnly Property CABIN() As clsZES_CAB_INPUT
         Get
             If _listCABIN Is Nothing Then Return Nothing
-            Return _listCABIN.FirstOrDefault
+            If _listCABIN.Count = 0 Then
+                _listCABIN.Add(New clsZES_CAB_INPUT)
+                AddHandler _listCABIN(0).PropertyChanged, AddressOf cabINChange
+            End If
+            Return _listCABIN(0)
         End Get
     End Property
     Public ReadOnly Property CABFRM() As clsZES_CAB_FORMA
         Get
             If _listCABFRM Is Nothing Then Return Nothing
-            Return _listCABFRM.FirstOrDefault
+            If _listCABFRM.Count = 0 Then
+                _listCABFRM.Add(New clsZES_CAB_FORMA)
+                AddHandler _listCABFRM(0).PropertyChanged, AddressOf cabfrmChange
+            End If
+            Return _listCABFRM(0)
         End Get
     End Property
     Public ReadOnly Property CABOUT() As clsZES_CAB_OUTPUT
@@ -915,19 +925,20 @@ Public Class clsPedido
 
     ''' <summary>
     ''' Passes the changes of the current eyes, header and frame on through the datos*Cambiados
-    ''' events. A list setter detaches the elements it replaces first (QuitaHandlers).
+    ''' events. A list setter detaches the elements it replaces first (QuitaHandlers). The header and
+    ''' frame are read from their lists, so a serializer setting an empty list gets none added.
     ''' </summary>
     Private Sub AsignaHandlers()
         If ojoInDerecho IsNot Nothing Then AddHandler ojoInDerecho.PropertyChanged, AddressOf ojoInDChange
         If ojoInIzquierdo IsNot Nothing Then AddHandler ojoInIzquierdo.PropertyChanged, AddressOf ojoInIChange
-        If CABFRM IsNot Nothing Then AddHandler CABFRM.PropertyChanged, AddressOf cabfrmChange
-        If CABIN IsNot Nothing Then AddHandler CABIN.PropertyChanged, AddressOf cabINChange
+        If _listCABFRM?.Count > 0 Then AddHandler _listCABFRM(0).PropertyChanged, AddressOf cabfrmChange
+        If _listCABIN?.Count > 0 Then AddHandler _listCABIN(0).PropertyChanged, AddressOf cabINChange
     End Sub
     Private Sub QuitaHandlers()
         If ojoInDerecho IsNot Nothing Then RemoveHandler ojoInDerecho.PropertyChanged, AddressOf ojoInDChange
         If ojoInIzquierdo IsNot Nothing Then RemoveHandler ojoInIzquierdo.PropertyChanged, AddressOf ojoInIChange
-        If CABFRM IsNot Nothing Then RemoveHandler CABFRM.PropertyChanged, AddressOf cabfrmChange
-        If CABIN IsNot Nothing Then RemoveHandler CABIN.PropertyChanged, AddressOf cabINChange
+        If _listCABFRM?.Count > 0 Then RemoveHandler _listCABFRM(0).PropertyChanged, AddressOf cabfrmChange
+        If _listCABIN?.Count > 0 Then RemoveHandler _listCABIN(0).PropertyChanged, AddressOf cabINChange
     End Sub
 
     Public Sub ojoInDChange(ByVal sender As Object, ByVal e As PropertyChangedEventArgs)

@@ -366,9 +366,9 @@ Namespace ViewModel
 
                     Case "TRATAM2"
                         bPermiteEditarLenteOD = False
-                        ' The probe pair carries the code as both fields, so whether it is found
-                        ' depends on how ValuePair compares equal. An unmatched TRATAM2 is cleared
-                        ' before it is copied to the left eye.
+                        ' The probe pair carries the code as both fields and is found by its id.
+                        ' A TRATAM2 the list does not offer is cleared before it is copied to the
+                        ' left eye.
                         Dim valorPair As ValuePair = New ValuePair(pedido.ojoInDerecho.TRATAM2, pedido.ojoInDerecho.TRATAM2)
                         If (Not TratamientosAdicionalesOD.Contains(valorPair)) Then
                             pedido.ojoInDerecho.TRATAM2 = ""

@@ -103,8 +103,8 @@ Partial Public Class ViewModelPedido
             If lista.Count > 0 Then
                 Utilidades.SetValorPrompt(lista, Resources.Strings.selecciona)
             End If
-            ' The pair uses the code as both id and name. It is found only if ValuePair compares
-            ' by value and the list's entries follow that shape.
+            ' The pair uses the code as both id and name; ValuePair compares by id, so it finds
+            ' the list's entry of that code.
             Dim oPairTrat1 As New ValuePair(pedido.ojoInDerecho.TRATAM1, pedido.ojoInDerecho.TRATAM1)
             If Not lista.Contains(oPairTrat1) Then
                 ' The flag is only ever set here, never cleared. It marks a copied order whose
@@ -357,8 +357,7 @@ Partial Public Class ViewModelPedido
 
                 Dim vp2Sobra As New ValuePair("", "Selec.")
 
-                ' Only an entry equal to ("", "Selec.") is removed. A prompt with any other text
-                ' stays in the list.
+                ' Pairs compare by id, so this removes the prompt (empty id) whatever its text.
                 If DiametrosEspOD.Contains(vp2Sobra) Then DiametrosEspOD.Remove(vp2Sobra)
 
                 DiametrosEspOD = Nothing
