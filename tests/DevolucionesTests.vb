@@ -63,6 +63,11 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             Return Model.ModelLocator.GetInstance().PedidosListaBusqueda.listLISTAPEDIDOS.Select(Function(p) p.NOMBRE).ToArray()
         End Function
 
+        ''' <summary>Each order of the last search with its state, as the grid shows it.</summary>
+        Public Function Estados() As String()
+            Return Model.ModelLocator.GetInstance().PedidosListaBusqueda.listLISTAPEDIDOS.Select(Function(p) p.PEDIDO & " " & p.ESTADO).ToArray()
+        End Function
+
         ''' <summary>
         ''' The reasons the return dialog offers for each lens of an order, right then left (codes
         ''' joined by spaces, returns then checks): the reasons as its constructor loads them, the
@@ -211,6 +216,8 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         ' A single day searches the week up to it; a range, every day in it.
         Assert.AreEqual({PEDIDO_ANTIGUO}, oLlamadas.BuscarPedidos(Today.AddDays(-10)))
         Assert.That(oLlamadas.BuscarPedidos(Today.AddDays(-12), Today), Has.Member(PEDIDO_ANTIGUO).And.Member(PEDIDO_DEVOLVER))
+        ' Yesterday's stock order left the lab today; the one of ten days ago has been delivered.
+        Assert.That(oLlamadas.Estados(), Has.Member(PEDIDO_DEVOLVER & " Enviado").And.Member(PEDIDO_ANTIGUO & " Entregado"))
     End Sub
 
     <Test()> Public Sub Mis_pedidos_se_filtran_por_esfera_y_estado()

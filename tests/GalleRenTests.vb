@@ -1,5 +1,6 @@
 Imports NUnit.Framework
 Imports System.IO
+Imports System.Reflection
 Imports Cylarel.Midetec.Aplicacion.Modulos
 Imports Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones
 Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
@@ -11,17 +12,55 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 ''' session alive, the log-out closes it; the invoice search, the pending consumption, the
 ''' statistics and the points detail go through their wait-window codes, a voucher is renewed as
 ''' the Bonos screen does and its customer's vouchers reloaded. Client 10001, one of his
-''' customers, has placed two orders this month: a stock single-vision lens and a laboratory
-''' progressive one, both with anti-reflective treatment.
+''' customers, has placed two orders, both with anti-reflective treatment: a laboratory
+''' progressive lens last month and a stock single-vision one this month.
 ''' </summary>
 <TestFixture()> Public Class GalleRenTests
 
     Private Const GESTOR As String = "20001"
 
-    Private oServidor As Process
-    Private oDominio As AppDomain
+    Private oDominio, oDominioServidor As AppDomain
     Private sConfig, sConfigSinServidor As String
     Private aPedidos As String()
+
+    ''' <summary>
+    ''' The stand-in lab server in a domain of its own (DevolucionesTests runs it in the tests'
+    ''' domain), so that an order the program placed can be moved a month back, as time would.
+    ''' </summary>
+    Public Class Servidor
+        Inherits MarshalByRefObject
+
+        Private tStore As Type
+
+        ''' <summary>Starts it on the given ports and returns once it answers.</summary>
+        Public Sub Arrancar(ByVal iAsmx As Integer, ByVal iWcf As Integer, ByVal iTcp As Integer)
+            Dim sBase As String = AppDomain.CurrentDomain.BaseDirectory
+            Dim oServidor As Assembly = Assembly.LoadFrom(Path.Combine(sBase, "LabServer.exe"))
+            Dim aArgs As String() = {"--asmx", iAsmx.ToString, "--wcf", iWcf.ToString, "--tcp", iTcp.ToString, "--seed", Path.Combine(sBase, "seed.xml")}
+            tStore = oServidor.GetType("LabServer.Store")
+            Dim oHilo As New Threading.Thread(Sub() oServidor.EntryPoint.Invoke(Nothing, New Object() {aArgs})) With {.IsBackground = True}
+            oHilo.Start()
+            Threading.SpinWait.SpinUntil(Function()
+                                             Try
+                                                 Using New Net.Sockets.TcpClient("127.0.0.1", iWcf)
+                                                 End Using
+                                                 Return True
+                                             Catch ex As Net.Sockets.SocketException
+                                                 Return False
+                                             End Try
+                                         End Function, 5000)
+        End Sub
+
+        ''' <summary>An order placed a month earlier, promised for a month earlier too.</summary>
+        Public Sub MesAnterior(ByVal sPedido As String)
+            SyncLock tStore.GetField("Gate").GetValue(Nothing)
+                Dim oFechas = CType(tStore.GetField("OrderDates").GetValue(Nothing), Dictionary(Of clsPedido, Date))
+                Dim oPedido As clsPedido = oFechas.Keys.Single(Function(p) p.VBELN = sPedido)
+                oFechas(oPedido) = oFechas(oPedido).AddMonths(-1)
+                oPedido.listCABOUT(0).FECHA_SAL = oPedido.listCABOUT(0).FECHA_SAL.AddMonths(-1)
+            End SyncLock
+        End Sub
+    End Class
 
     ''' <summary>The portal's calls, in a domain whose configuration points at the server, with client 10001's session for his orders.</summary>
     Public Class LlamadasGalleRen
@@ -89,33 +128,35 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
         End Function
 
         ''' <summary>
-        ''' The statistics of this month as buscarEstadisticas2 asks for them: the consumption and
-        ''' supplement rows (code 202) as levels=pieces, then the service figures (code 203) as
-        ''' orders/on time/late from stock and from the laboratory.
+        ''' The statistics of the months from dDesde to dHasta as buscarEstadisticas2 asks for them:
+        ''' the consumption and supplement rows (code 202) as "levels year-month=pieces", the order
+        ''' modes as mode=percentage and the returns, then the service figures (code 203) of each
+        ''' month as orders/on time/late from stock and from the laboratory.
         ''' </summary>
-        Public Function BuscarEstadisticas() As String()
-            Dim oDatos As clsDatosObtenerFacturasIM = Datos("", Today, Today)
+        Public Function BuscarEstadisticas(ByVal dDesde As Date, ByVal dHasta As Date) As String()
+            Dim oDatos As clsDatosObtenerFacturasIM = Datos("", dDesde, dHasta)
             Dim oConsumo As New ServiciosVentanaEspera(eServicios.eGalleRenBuscarEstadisticas, oObjetoGenerico2:=oDatos)
             oConsumo.Ejecutar()
             Dim oServicio As New ServiciosVentanaEspera(eServicios.eGalleRenBuscarEstadisticasServicio, oObjetoGenerico2:=oDatos)
             oServicio.Ejecutar()
             Dim oEstadisticas = CType(oConsumo.OBJETO_GENERICO1, ValriRia.clsRespuestaEstadisticas)
-            Dim oMes As ValriRia.cls_ZES_STATISTICS_SERV = CType(oServicio.OBJETO_GENERICO1, ValriRia.clsRespuestaEstadisticaServicio).LISTASERVICIO.Single()
-            Return oEstadisticas.LISTACONSUMOS.Concat(oEstadisticas.LISTASUPLEMENTOS).Select(Function(f) f.IM_NIVEL1 & " / " & f.IM_NIVEL2 & "=" & f.PZA_MES).Concat(
-                {String.Join("/", oMes.SERVICIO_PACK, oMes.CUMPLE_PACK, oMes.DEMORAS_PACK, oMes.SERVICIO_LAB, oMes.CUMPLE_LAB, oMes.DEMORAS_LAB)}).ToArray()
+            Dim aMeses As ValriRia.cls_ZES_STATISTICS_SERV() = CType(oServicio.OBJETO_GENERICO1, ValriRia.clsRespuestaEstadisticaServicio).LISTASERVICIO
+            Return oEstadisticas.LISTACONSUMOS.Concat(oEstadisticas.LISTASUPLEMENTOS).Select(Function(f) f.IM_NIVEL1 & " / " & f.IM_NIVEL2 & " " & f.ANY_CNS & "-" & f.MES_CNS & "=" & f.PZA_MES).Concat(
+                {String.Join(",", oEstadisticas.LISTAMODOPEDIDO.Select(Function(m) m.BSARK & "=" & m.PORCENTAJE)), oEstadisticas.DEVOLUCIONES}).Concat(
+                aMeses.Select(Function(m) String.Join("/", m.SERVICIO_PACK, m.CUMPLE_PACK, m.DEMORAS_PACK, m.SERVICIO_LAB, m.CUMPLE_LAB, m.DEMORAS_LAB))).ToArray()
         End Function
 
         ''' <summary>
         ''' "Renovar bono" of Renovar_Bonos for a customer's voucher (the IP it sends aside), then the
         ''' customer's vouchers as its customer combo reloads them: the new voucher, then the vouchers
-        ''' of the renewal combo (ListaBonosCliIM) and of the chart (ListaBonosIM).
+        ''' of the renewal combo (ListaBonosCliIM) and of the chart (ListaBonosIM), with what each has consumed.
         ''' </summary>
         Public Function RenovarBono(ByVal sCliente As String, ByVal sBono As String) As String()
             Dim oRta = Portal().RenovarBonoCliente(GESTOR, "1000", "10", "00", sBono, Utilidades.comprobarip(), "ES", sCliente)
             With Model.ModelLocator.GetInstance()
                 .CodigoIM = GESTOR
                 Utilidades.BuscaListaBonosCLiIM(sCliente)
-                Return {oRta.bonoRenovado.BONO, String.Join(",", .ListaBonosCliIM.Select(Function(b) b.BONO)), String.Join(",", .ListaBonosIM.Select(Function(b) b.BONO))}
+                Return {oRta.bonoRenovado.BONO, String.Join(",", .ListaBonosCliIM.Select(Function(b) b.BONO)), String.Join(",", .ListaBonosIM.Select(Function(b) b.BONO & "/" & b.CANTIDAD_CONSUMIDA))}
             End With
         End Function
 
@@ -137,25 +178,27 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
             "<add key=""URLWebServiceBRIDAVIA"" value=""http://127.0.0.1:" & iAsmx & "/ValriRia.asmx"" />" &
             "<add key=""ServicioTimeout"" value=""1"" /><add key=""CarpetaDatos"" value=""User"" /><add key=""EntornoAppConfig"" value=""PRUEBAS"" />" &
             "</appSettings><system.serviceModel><client>" &
-            String.Concat({"Autenticacion", "EnviarPedido"}.Select(Function(s) "<endpoint address=""http://127.0.0.1:" & iWcf & "/ServRef" & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
+            String.Concat({"Autenticacion", "EnviarPedido", "BuscarPedido"}.Select(Function(s) "<endpoint address=""http://127.0.0.1:" & iWcf & "/ServRef" & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
             "</client></system.serviceModel></configuration>")
         Return sFichero
     End Function
 
     <OneTimeSetUp()> Public Sub Arrancar()
         Dim iAsmx As Integer = PuertoLibre(), iWcf As Integer = PuertoLibre()
-        oServidor = ArrancarLabServer(iAsmx, iWcf, PuertoLibre())
         sConfig = Configuracion(iAsmx, iWcf)
         ' The same portal on a port where nothing listens.
         sConfigSinServidor = Configuracion(PuertoLibre(), iWcf)
+        Dim oServidor As Servidor = EnDominio(Of Servidor)("LabServer", sConfig, oDominioServidor)
+        oServidor.Arrancar(iAsmx, iWcf, PuertoLibre())
 
         Dim oLlamadas As LlamadasGalleRen = Nuevas(False)
         aPedidos = {oLlamadas.EnviarPedido("SV15", "AR"), oLlamadas.EnviarPedido("PR15", "AR")}
+        oServidor.MesAnterior(aPedidos(1))
         Descargar()
     End Sub
 
     <OneTimeTearDown()> Public Sub Parar()
-        oServidor.Kill()
+        AppDomain.Unload(oDominioServidor)
         File.Delete(sConfig)
         File.Delete(sConfigSinServidor)
     End Sub
@@ -197,14 +240,21 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
         Assert.AreEqual({(2 * 30 * 1.21D).ToString("0.00")}.Concat(aPedidos).Concat({"OK/10001"}).ToArray(), Nuevas(True).CalcularConsumo())
     End Sub
 
-    <Test()> Public Sub Estadisticas_por_familia_y_linea_con_tratamientos_y_servicio_de_stock_y_laboratorio()
-        Assert.AreEqual({"(M1) Monofocal orgánica / (M1.SV15) Monofocal 1.5=1", "(P1) Progresiva orgánica / (P1.PR15) Progresiva 1.5=1",
-                         "(TR) Tratamientos / (TR.AR) Antirreflejante=2", "1/1/0/1/1/0"}, Nuevas(True).BuscarEstadisticas())
+    <Test()> Public Sub Estadisticas_por_familia_linea_y_mes_con_tratamientos_modos_devoluciones_y_servicio()
+        ' Today client 10001 returns last month's progressive, which left the lab after the day promised.
+        Nuevas(False).CrearDevolucion(aPedidos(1), "D", "DGA")
+        Dim dEste As New Date(Today.Year, Today.Month, 1), dAnterior As Date = dEste.AddMonths(-1)
+        Dim sEste As String = dEste.ToString("yyyy-MM"), sAnterior As String = dAnterior.ToString("yyyy-MM")
+        Assert.AreEqual({"(M1) Monofocal orgánica / (M1.SV15) Monofocal 1.5 " & sEste & "=1", "(P1) Progresiva orgánica / (P1.PR15) Progresiva 1.5 " & sAnterior & "=1",
+                         "(TR) Tratamientos / (TR.AR) Antirreflejante " & sAnterior & "=1", "(TR) Tratamientos / (TR.AR) Antirreflejante " & sEste & "=1",
+                         "L=100", "1", "0/0/0/1/0/1", "1/1/0/0/0/0"}, Nuevas(True).BuscarEstadisticas(dAnterior, dEste))
+        ' A month without orders or returns.
+        Assert.AreEqual({"", "0", "0/0/0/0/0/0"}, Nuevas(True).BuscarEstadisticas(dAnterior.AddMonths(-1), dAnterior.AddMonths(-1)))
     End Sub
 
-    <Test()> Public Sub Bono_renovado_sale_en_la_lista_de_renovacion_y_en_la_grafica()
+    <Test()> Public Sub Bono_renovado_sale_en_la_lista_de_renovacion_y_en_la_grafica_sin_consumo()
         Dim aRenovado As String() = Nuevas(True).RenovarBono("10001", "B1001")
-        Assert.AreEqual({"B1001," & aRenovado(0), "B1001," & aRenovado(0)}, aRenovado.Skip(1).ToArray())
+        Assert.AreEqual({"B1001," & aRenovado(0), "B1001/37," & aRenovado(0) & "/0"}, aRenovado.Skip(1).ToArray())
     End Sub
 
     <Test()> Public Sub Detalle_de_puntos_por_la_ventana_de_espera_da_los_del_bono_pedido()

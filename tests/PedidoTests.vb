@@ -36,14 +36,14 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         End Function
 
         ''' <summary>
-        ''' The bases of an order of sphere sEsfera (code 140) from the client's stored blanks: the
-        ''' row BuscaBaseAutomatica takes, with the columns it reads.
+        ''' The bases of an order of signed spheres sDerecha and sIzquierda, if any (code 140), from
+        ''' the client's stored blanks: the row BuscaBaseAutomatica takes, with the columns it reads.
         ''' </summary>
-        Public Function BaseOptima(ByVal sEsfera As String) As String()
+        Public Function BaseOptima(ByVal sDerecha As String, Optional ByVal sIzquierda As String = "") As String()
             Dim oPedido As New clsPedido With {.CLIENTE = "10001"}
-            With oPedido.ojoInDerecho
-                .JER_EDI_INET = "SV15" : .SIGNO_ESF = "+" : .ESFERA = sEsfera
-            End With
+            For Each oOjo In {Tuple.Create(oPedido.ojoInDerecho, sDerecha), Tuple.Create(oPedido.ojoInIzquierdo, sIzquierda)}.Where(Function(t) t.Item2 <> "")
+                oOjo.Item1.JER_EDI_INET = "SV15" : oOjo.Item1.SIGNO_ESF = Left(oOjo.Item2, 1) : oOjo.Item1.ESFERA = Mid(oOjo.Item2, 2)
+            Next
             Dim oBases As New clsConsultaTablasFFS
             Assert.AreEqual(0, Ffs(eServicios.eConsultaBasesFFS, oBases, oPedido).CODIGO_RETORNO)
             Dim oFila As DataRow = oBases.oDataTable.Select("baseoptima='S'", "Priority ASC")(0)
@@ -132,7 +132,9 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 
     <Test()> Public Sub Base_optima_es_el_semiterminado_mas_cercano_con_sus_datos()
         ' Sphere +2.00: Vogel's rule gives a front base of 8; of client 10001's seeded blanks (4.50, 6.50, 4.00) 6.50 is nearest.
-        Assert.AreEqual({"6.5", "70", "7", "6.5", "Lentes Norte", "Orgánico 1.5"}, Nuevas(True).BaseOptima("2.00"))
+        Assert.AreEqual({"6.5", "70", "7", "6.5", "Lentes Norte", "Orgánico 1.5"}, Nuevas(True).BaseOptima("+2.00"))
+        ' -8.00 and +1.00: the stronger eye's -8.00 gives 2, nearest 4.00.
+        Assert.AreEqual({"4", "75", "6", "4", "Policarb Ibérica", "Policarbonato 1.59"}, Nuevas(True).BaseOptima("-8.00", "+1.00"))
     End Sub
 
     <Test()> Public Sub Promociones_TOT_son_todas_las_que_estan_en_vigor()

@@ -442,13 +442,15 @@ Module Asmx
     ''' The lenses the manager's customers ordered in the months asked, one row per month and lens of
     ''' the offer, its levels "(code) text": the lens's family (FOCO_MATERIAL) and line (the lens).
     ''' The supplements, one row per month and treatment ordered with a lens, under "(TR) Tratamientos".
-    ''' Rows come by levels, then month, as the screen groups them. Also how orders were placed, and returns.
+    ''' Rows come by levels, then month, as the screen groups them. Also how the orders of those
+    ''' months were placed, and the returns asked for in them.
     ''' </summary>
     Public Function ValriRia_BuscarEstadisticasConsumos(r As Req) As XElement
         Dim scope As List(Of String) = ScopeOf(r.S("cliente_manager"), Nothing)
-        Dim mine As List(Of clsPedido) = Orders.Where(Function(p) p.VBELN <> "" AndAlso scope.Any(Function(s) Same(s, p.CLIENTE))).ToList()
         Dim meses As List(Of Date) = Months(r)
-        Dim ojos = (From p In mine Let m = New Date(OrderDates(p).Year, OrderDates(p).Month, 1) Where meses.Contains(m)
+        Dim mes = Function(d As Date) New Date(d.Year, d.Month, 1)
+        Dim mine As List(Of clsPedido) = Orders.Where(Function(p) p.VBELN <> "" AndAlso scope.Any(Function(s) Same(s, p.CLIENTE)) AndAlso meses.Contains(mes(OrderDates(p)))).ToList()
+        Dim ojos = (From p In mine Let m = mes(OrderDates(p))
                     From o In p.listOJOIN Let l = Offer.listOFT_LENTES.FirstOrDefault(Function(x) x.JER_EDI_NET = o.JER_EDI_INET) Where l IsNot Nothing
                     Select m, l, o).ToList()
         Dim filas = Function(t As IEnumerable(Of Tuple(Of String, String, Date))) Arr("cls_ZES_STATISTICS_BILL",
@@ -458,24 +460,22 @@ Module Asmx
         Dim suplementos = ojos.SelectMany(Function(x) {x.o.TRATAM1, x.o.TRATAM2}.Where(Function(t) Not String.IsNullOrEmpty(t)).Select(Function(t) Tuple.Create("(TR) Tratamientos", "(TR." & t & ") " & Texto("TR", t), x.m)))
         Dim modos = mine.GroupBy(Function(p) p.MODO_FUNCIONAM).Select(Function(g) Rec("BSARK", g.Key, "PORCENTAJE", (100.0 * g.Count() / mine.Count).ToString("0")))
         Return r.Reply(Rec("Respuesta", Respuesta("0", ""), "LISTACONSUMOS", filas(consumos), "LISTASUPLEMENTOS", filas(suplementos),
-                           "LISTAMODOPEDIDO", Arr("cls_ZES_MODO_PEDIDO", modos), "DEVOLUCIONES", Returns.Where(Function(d) scope.Any(Function(s) Same(s, d.CLIENTE))).Count().ToString()))
+                           "LISTAMODOPEDIDO", Arr("cls_ZES_MODO_PEDIDO", modos), "DEVOLUCIONES", Returns.Where(Function(d) scope.Any(Function(s) Same(s, d.CLIENTE)) AndAlso meses.Contains(mes(d.FECOFE))).Count().ToString()))
     End Function
 
     ''' <summary>
     ''' Orders per month, served from stock (PACK: every lens a stock lens of the offer, SERVICIO P or
     ''' PL) or by the laboratory (LAB), and of each how many leave the lab by the date promised
-    ''' (FECHA_SAL) and how many later: the stand-in lets an order go the day after it is placed.
+    ''' (FECHA_SAL) and how many later: an order leaves the lab on the day Wcf.Salida gives it.
     ''' </summary>
     Public Function ValriRia_BuscarEstadisticasServicio(r As Req) As XElement
         Dim scope As List(Of String) = ScopeOf(r.S("cliente_manager"), Nothing)
-        Dim deStock = Function(p As clsPedido) p.listOJOIN.Where(Function(o) Not String.IsNullOrEmpty(o.JER_EDI_INET)).All(
-            Function(o) Offer.listOFT_LENTES.Any(Function(l) l.JER_EDI_NET = o.JER_EDI_INET AndAlso (l.SERVICIO = "P" OrElse l.SERVICIO = "PL")))
-        Dim tarde = Function(p As clsPedido) p.listCABOUT.Any(Function(c) OrderDates(p).Date.AddDays(1) > c.FECHA_SAL.Date)
+        Dim tarde = Function(p As clsPedido) p.listCABOUT.Any(Function(c) Wcf.Salida(p) > c.FECHA_SAL.Date)
         Dim servicio = Months(r).Select(Function(m)
             Dim campos As New List(Of Object) From {"ANY_CNS", m.Year.ToString(), "MES_CNS", m.Month.ToString("00")}
             For Each g As String In {"PACK", "LAB"}
                 Dim n As List(Of clsPedido) = Orders.Where(Function(p) p.VBELN <> "" AndAlso scope.Any(Function(s) Same(s, p.CLIENTE)) AndAlso
-                                                               OrderDates(p).Year = m.Year AndAlso OrderDates(p).Month = m.Month AndAlso deStock(p) = (g = "PACK")).ToList()
+                                                               OrderDates(p).Year = m.Year AndAlso OrderDates(p).Month = m.Month AndAlso Wcf.DeStock(p) = (g = "PACK")).ToList()
                 campos.AddRange({"SERVICIO_" & g, n.Count.ToString(), "CUMPLE_" & g, n.Where(Function(p) Not tarde(p)).Count().ToString(), "DEMORAS_" & g, n.Where(tarde).Count().ToString()})
             Next
             Return Rec(campos.ToArray())
@@ -503,8 +503,9 @@ Module Asmx
     End Function
 
     ''' <summary>
-    ''' Renews a voucher: a new one with the same pack, from today for a year, following the old; it
-    ''' joins both the customer's vouchers (clsBono) and his vouchers to renew (clsBonoCli).
+    ''' Renews a voucher: a new one with the same pack, none of it used, from today for a year,
+    ''' following the old; it joins both the customer's vouchers (clsBono) and his vouchers to
+    ''' renew (clsBonoCli).
     ''' </summary>
     Public Function ValriRia_RenovarBonoCliente(r As Req) As XElement
         Dim scope As List(Of String) = ScopeOf(r.S("cliente_manager"), r.S("cliente"))
@@ -515,11 +516,11 @@ Module Asmx
             Dim viejo As XElement = GalleRen(tipo, scope).FirstOrDefault(Function(b) CStr(b.Element("BONO")) = r.S("bono"))
             If viejo Is Nothing Then Continue For
             Dim nuevo As New XElement(viejo)
-            For Each f As String In {"BONO", "FECINI", "FECFIN", "BONO_INI"}
+            For Each f As String In {"BONO", "FECINI", "FECFIN", "BONO_INI", "CANTIDAD_CONSUMIDA"}
                 nuevo.SetElementValue(f, Nothing)
             Next
             nuevo.Add(New XElement("BONO", n), New XElement("FECINI", Scalar(Today)), New XElement("FECFIN", Scalar(Today.AddYears(1))))
-            If tipo = "clsBono" Then nuevo.Add(New XElement("BONO_INI", r.S("bono")))
+            If tipo = "clsBono" Then nuevo.Add(New XElement("BONO_INI", r.S("bono")), New XElement("CANTIDAD_CONSUMIDA", 0))
             Seed.Element("GalleRen").Add(nuevo)
         Next
         Dim renovado As XElement = Rec("BONO", n, "ORG_VENTAS", r.S("org_ventas"), "CANAL", r.S("canal"), "SECTOR", r.S("sector"), "DESCRIP", CStr(old.Element("DESCRIPCION")),
@@ -990,7 +991,7 @@ Module Asmx
             bases.Clear()
             Return FfsReply(r, Nothing, "resultSerialized", r.S("resultSerialized"), "dtBases", bases, "dtDatosBlankRange", blank)
         End If
-        Dim se As Double = p.listOJOIN.Where(Function(o) o.JER_EDI_INET <> "").Select(Function(o) Val(o.ESFERA) * If(o.SIGNO_ESF = "-", -1, 1)).DefaultIfEmpty(0).Max()
+        Dim se As Double = p.listOJOIN.Where(Function(o) o.JER_EDI_INET <> "").Select(Function(o) Val(o.ESFERA) * If(o.SIGNO_ESF = "-", -1, 1)).OrderByDescending(Function(s) Math.Abs(s)).FirstOrDefault()
         Dim ideal As Double = Math.Max(0.5, Math.Round(If(se >= 0, se + 6, se / 2 + 6)))
         Dim distancia = Function(b As DataRow) Math.Abs(Val(b("alroza_semiterminados-frnt") & "") - ideal)
         Dim orden As List(Of DataRow) = bases.Rows.Cast(Of DataRow).OrderBy(distancia).ToList()

@@ -27,15 +27,15 @@ Partial Module Wcf
                 bytes = plano.ToArray()
             End Using
         End If
-        Dim imagen As Bitmap
+        Dim imagen As Bitmap, ancho, alto As Integer
         Try
             imagen = New Bitmap(New MemoryStream(bytes))
+            ancho = imagen.Width : alto = imagen.Height
         Catch ex As ArgumentException
             Return r.Reply("", "datosAdicionales", FormaMontura(datos, llamada, 1, "IMAGEN NO VALIDA", Nothing).ToString())
         End Try
 
         ' Brightness of each pixel, read once.
-        Dim ancho As Integer = imagen.Width, alto As Integer = imagen.Height
         Dim oscuro(ancho - 1, alto - 1) As Boolean
         Dim x0 As Integer = ancho, x1 As Integer = -1, y0 As Integer = alto, y1 As Integer = -1
         Using argb As Bitmap = imagen.Clone(New Rectangle(0, 0, ancho, alto), Imaging.PixelFormat.Format32bppArgb)

@@ -463,9 +463,23 @@ Module Wcf
         Return r.Reply(0, "oClaseBAPI", found, "MensajeErrorSAP", "")
     End Function
 
-    ''' <summary>An order can be cancelled until it leaves the lab: the stand-in lets it go the next day.</summary>
+    ''' <summary>Whether every lens of an order is a stock lens of the offer (SERVICIO P or PL).</summary>
+    Public Function DeStock(p As clsPedido) As Boolean
+        Return p.listOJOIN.Where(Function(o) Not String.IsNullOrEmpty(o.JER_EDI_INET)).All(
+            Function(o) Offer.listOFT_LENTES.Any(Function(l) l.JER_EDI_NET = o.JER_EDI_INET AndAlso (l.SERVICIO = "P" OrElse l.SERVICIO = "PL")))
+    End Function
+
+    ''' <summary>
+    ''' The day an order leaves the lab: a stock order the day after it is placed, one with a
+    ''' laboratory lens the seed's Transporte DiasLaboratorio days after.
+    ''' </summary>
+    Public Function Salida(p As clsPedido) As Date
+        Return OrderDates(p).Date.AddDays(If(DeStock(p), 1, CInt(Seed.Element("Transporte").Attribute("DiasLaboratorio"))))
+    End Function
+
+    ''' <summary>An order can be cancelled until it leaves the lab.</summary>
     Private Function Borrable(p As clsPedido) As Boolean
-        Return OrderDates(p).Date >= Today
+        Return Salida(p) > Today
     End Function
 
     Public Function IwcfBuscarAnulPedido_Execute(r As Req) As XElement
@@ -504,9 +518,11 @@ Module Wcf
 
     ''' <summary>
     ''' An order as a row of the order list. The requester and recipient are named from the seed's
-    ''' clients and destinations. Once the order leaves the lab (FECHA_SAL) it has its delivery,
-    ''' under the order number as RecuperarAlbaran names it, and the seed's carrier (Transporte)
-    ''' tracks it and delivers it DiasEnvio days later at HoraLlegada. Per eye, for the return
+    ''' clients and destinations. A placed order keeps the state it was placed with until it
+    ''' leaves the lab (Salida, FECHA_SRV; FECHA_SAL is the day promised): then it is "Enviado" and
+    ''' has its delivery, under the order number as RecuperarAlbaran names it, and the seed's
+    ''' carrier (Transporte) tracks it and delivers it DiasEnvio days later at HoraLlegada, when it
+    ''' is "Entregado". A request for review never leaves. Per eye, for the return
     ''' dialog: the focus of the lens (first letter of its material key in the offer, M or P),
     ''' whether it has a treatment or a tint, and the seed's warranty months (Garantias).
     ''' </summary>
@@ -527,11 +543,11 @@ Module Wcf
             If dest IsNot Nothing Then x.NOMBREPED = dest.NOMBRE
         End If
         Dim t As XElement = Seed.Element("Transporte")
-        If outp IsNot Nothing AndAlso t IsNot Nothing Then
-            Dim llegada As Date = outp.FECHA_SAL.Date.AddDays(CInt(t.Attribute("DiasEnvio"))), hora As String = CStr(t.Attribute("HoraLlegada"))
-            x.FECHA_SRV = outp.FECHA_SAL : x.FP_LLEGADA_CTE = llegada : x.FECHA_TRATA_INICIO = llegada : x.NUEVA_FECHA_PREV = llegada
-            If outp.FECHA_SAL.Date <= Today AndAlso p.VBELN <> "" Then x.ENTREGA = p.VBELN : x.url_tracking = String.Format(CStr(t.Attribute("Tracking")), p.VBELN)
-            If llegada.Add(TimeSpan.Parse(hora)) <= Now Then x.FR_LLEGADA_CTE = llegada : x.HR_LLEGADA_CTE = hora
+        If t IsNot Nothing Then
+            Dim sale As Date = Salida(p), llegada As Date = sale.AddDays(CInt(t.Attribute("DiasEnvio"))), hora As String = CStr(t.Attribute("HoraLlegada"))
+            x.FECHA_SRV = sale : x.FP_LLEGADA_CTE = llegada : x.FECHA_TRATA_INICIO = llegada : x.NUEVA_FECHA_PREV = llegada
+            If sale <= Today AndAlso p.VBELN <> "" Then x.ENTREGA = p.VBELN : x.url_tracking = String.Format(CStr(t.Attribute("Tracking")), p.VBELN) : x.ESTADO = "Enviado"
+            If llegada.Add(TimeSpan.Parse(hora)) <= Now AndAlso p.VBELN <> "" Then x.FR_LLEGADA_CTE = llegada : x.HR_LLEGADA_CTE = hora : x.ESTADO = "Entregado"
         End If
         Dim g As XElement = Seed.Element("Garantias")
         Dim foco = Function(o As clsZES_OJO_INPUT) Left(If(Offer.listOFT_LENTES.FirstOrDefault(Function(l) l.JER_EDI_NET = o.JER_EDI_INET)?.FOCO_MATERIAL, o.FOCO_MATERIAL) & "", 1)

@@ -206,8 +206,9 @@ Partial Public Class Estadisticas
         oChart.Series.Clear()
         oStk.Children.Clear()
         If oLista Is Nothing Then Return
-        ' fesResum reads the month points from LISTACONSUMOS, so this list stands there.
-        Dim oRespuesta As New ValriRia.clsRespuestaEstadisticas With {.LISTACONSUMOS = oLista}
+        ' fesResum reads the month points from LISTACONSUMOS, so this list stands there, in month
+        ' order: each run of one month makes a point.
+        Dim oRespuesta As New ValriRia.clsRespuestaEstadisticas With {.LISTACONSUMOS = oLista.OrderBy(Function(f) f.ANY_CNS & f.MES_CNS).ToArray()}
         For Each sFamilia1 As String In oLista.Where(Function(f) quitaParentesis("" & f.IM_NIVEL1).ToUpper.Contains(sFamilia)).Select(Function(f) Left(f.IM_NIVEL1, 3)).Distinct.ToList
             fesResum(oLista, oRespuesta, "", Nothing, sFamilia1, "", "", Nothing, oListas, oTitulos)
         Next
