@@ -114,8 +114,20 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
     End Sub
 
     <Test()> Public Sub Cesta_de_pedidos_se_guarda_y_se_recupera()
+        ' An order goes into the basket as ViewModelPedido copies it (its output header emptied,
+        ' deepCopy2, limpiaPedido), and the basket is saved and read back.
+        Dim oPedido As New clsPedido
+        oPedido.ojoInDerecho.JER_EDI_INET = "SV15" : oPedido.ojoInDerecho.ESFERA = "1.00"
+        oPedido.ojoInIzquierdo.JER_EDI_INET = "SV15" : oPedido.ojoInIzquierdo.ESFERA = "2.00"
+        oPedido.CABIN.KUNNR = "0000010001"
+        oPedido.CABFRM.CALIBRE = "52"
+        oPedido.listCABOUT = New List(Of clsZES_CAB_OUTPUT)
+        Dim oCopia As clsPedido = Utilidades.deepCopy2(oPedido)
+        Utilidades.limpiaPedido(oCopia, False)
+        ' Sending it from the basket (EnviarPedidoThread) writes to its output header.
+        Assert.IsNotNull(oCopia.CABOUT)
         Dim cesta As New List(Of clsPedidoEnCesta)
-        cesta.Add(New clsPedidoEnCesta With {.TOKEN = "T1", .DescripcionOD = "Lente OD"})
+        cesta.Add(New clsPedidoEnCesta With {.TOKEN = "T1", .DescripcionOD = "Lente OD", .pedido = oCopia})
         cesta.Add(New clsPedidoEnCesta With {.TOKEN = "T2"})
 
         Dim texto As String = Utilidades.SerializaListaPedidosCesta(cesta)
@@ -123,6 +135,13 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 
         Assert.AreEqual({"T1", "T2"}, recuperada.Select(Function(p) p.TOKEN).ToArray())
         Assert.AreEqual("Lente OD", recuperada(0).DescripcionOD)
+        ' The copy and the order read back hold the order's own eyes, header and frame, no blank ones.
+        For Each oLeido As clsPedido In {oCopia, recuperada(0).pedido}
+            Assert.AreEqual({"D SV15 1.00", "I SV15 2.00"}, oLeido.listOJOIN.Select(Function(o) o.ZOJO & " " & o.JER_EDI_INET & " " & o.ESFERA).ToArray())
+            Assert.AreEqual(2, oLeido.listOJOOUT.Count)
+            Assert.AreEqual("0000010001", oLeido.listCABIN.Single().KUNNR)
+            Assert.AreEqual("52", oLeido.listCABFRM.Single().CALIBRE)
+        Next
     End Sub
 
 End Class

@@ -1,4 +1,6 @@
 Imports System.ComponentModel
+Imports System.Runtime.Serialization
+Imports System.Xml.Serialization
 Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 
 Namespace EntidadesAlroza
@@ -7,8 +9,11 @@ Namespace EntidadesAlroza
 ''' ojoInIzquierdo, CABIN, CABFRM, CABOUT, ojoOutDerecho and ojoOutIzquierdo are read-only views
 ''' of their first matching element, so they follow whatever list the order holds. A new order starts
 ''' with a right and a left eye, one header and one frame, whose changes are passed on through the
-''' datos*Cambiados events; CABIN and CABFRM add such a header or frame to a list left empty (a
-''' recovery and a clip order empty them).
+''' datos*Cambiados events; CABIN, CABFRM and CABOUT add such a header or frame to a list left
+''' empty (a recovery and a clip order empty them, the basket empties listCABOUT before its copy).
+''' XmlSerializer (copies, the basket file, the ASMX calls) writes and reads those five lists
+''' through the xml* arrays, so an order read back holds the lists written, without the new
+''' order's eyes, header and frame ahead of them.
 ''' </summary>
 Public Class clsPedido
     Inherits Bindable
@@ -174,6 +179,7 @@ Public Class clsPedido
         End Set
     End Property
     Private _listCABIN As New List(Of clsZES_CAB_INPUT)
+    <XmlIgnore()>
     Public Property listCABIN() As List(Of clsZES_CAB_INPUT)
         Get
             Return _listCABIN
@@ -185,7 +191,21 @@ Public Class clsPedido
             AsignaHandlers()
         End Set
     End Property
+    ''' <summary>
+    ''' listCABIN for XmlSerializer, which adds to a list it finds but sets an array whole; the same
+    ''' for each list the constructor fills. WCF (DataContractSerializer) keeps the list itself.
+    ''' </summary>
+    <XmlArray("listCABIN"), IgnoreDataMember(), EditorBrowsable(EditorBrowsableState.Never)>
+    Public Property xmlCABIN() As clsZES_CAB_INPUT()
+        Get
+            Return _listCABIN?.ToArray()
+        End Get
+        Set(ByVal value As clsZES_CAB_INPUT())
+            listCABIN = value?.ToList()
+        End Set
+    End Property
     Private _listCABOUT As New List(Of clsZES_CAB_OUTPUT)
+    <XmlIgnore()>
     Public Property listCABOUT() As List(Of clsZES_CAB_OUTPUT)
         Get
             Return _listCABOUT
@@ -195,7 +215,17 @@ Public Class clsPedido
             OnPropertyChanged("listCABOUT")
         End Set
     End Property
+    <XmlArray("listCABOUT"), IgnoreDataMember(), EditorBrowsable(EditorBrowsableState.Never)>
+    Public Property xmlCABOUT() As clsZES_CAB_OUTPUT()
+        Get
+            Return _listCABOUT?.ToArray()
+        End Get
+        Set(ByVal value As clsZES_CAB_OUTPUT())
+            listCABOUT = value?.ToList()
+        End Set
+    End Property
     Private _listCABFRM As New List(Of clsZES_CAB_FORMA)
+    <XmlIgnore()>
     Public Property listCABFRM() As List(Of clsZES_CAB_FORMA)
         Get
             Return _listCABFRM
@@ -207,7 +237,17 @@ Public Class clsPedido
             AsignaHandlers()
         End Set
     End Property
+    <XmlArray("listCABFRM"), IgnoreDataMember(), EditorBrowsable(EditorBrowsableState.Never)>
+    Public Property xmlCABFRM() As clsZES_CAB_FORMA()
+        Get
+            Return _listCABFRM?.ToArray()
+        End Get
+        Set(ByVal value As clsZES_CAB_FORMA())
+            listCABFRM = value?.ToList()
+        End Set
+    End Property
     Private _listOJOIN As New List(Of clsZES_OJO_INPUT)
+    <XmlIgnore()>
     Public Property listOJOIN() As List(Of clsZES_OJO_INPUT)
         Get
             Return _listOJOIN
@@ -219,7 +259,17 @@ Public Class clsPedido
             AsignaHandlers()
         End Set
     End Property
+    <XmlArray("listOJOIN"), IgnoreDataMember(), EditorBrowsable(EditorBrowsableState.Never)>
+    Public Property xmlOJOIN() As clsZES_OJO_INPUT()
+        Get
+            Return _listOJOIN?.ToArray()
+        End Get
+        Set(ByVal value As clsZES_OJO_INPUT())
+            listOJOIN = value?.ToList()
+        End Set
+    End Property
     Private _listOJOOUT As New List(Of clsZES_OJO_OUTPUT)
+    <XmlIgnore()>
     Public Property listOJOOUT() As List(Of clsZES_OJO_OUTPUT)
         Get
             Return _listOJOOUT
@@ -227,6 +277,15 @@ Public Class clsPedido
         Set(ByVal value As List(Of clsZES_OJO_OUTPUT))
             _listOJOOUT = value
             OnPropertyChanged("listOJOOUT")
+        End Set
+    End Property
+    <XmlArray("listOJOOUT"), IgnoreDataMember(), EditorBrowsable(EditorBrowsableState.Never)>
+    Public Property xmlOJOOUT() As clsZES_OJO_OUTPUT()
+        Get
+            Return _listOJOOUT?.ToArray()
+        End Get
+        Set(ByVal value As clsZES_OJO_OUTPUT())
+            listOJOOUT = value?.ToList()
         End Set
     End Property
     Private _listFORMAS As New List(Of clsZFORMAS)
@@ -897,7 +956,8 @@ Public Class clsPedido
     Public ReadOnly Property CABOUT() As clsZES_CAB_OUTPUT
         Get
             If _listCABOUT Is Nothing Then Return Nothing
-            Return _listCABOUT.FirstOrDefault
+            If _listCABOUT.Count = 0 Then _listCABOUT.Add(New clsZES_CAB_OUTPUT)
+            Return _listCABOUT(0)
         End Get
     End Property
 
