@@ -1,7 +1,6 @@
 Imports NUnit.Framework
 Imports System.IO
 Imports System.Net
-Imports System.Reflection
 Imports Cylarel.Midetec.Aplicacion.Modulos
 Imports Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones
 Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
@@ -142,17 +141,12 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
     End Class
 
     <OneTimeSetUp()> Public Sub Arrancar()
-        Dim sBase As String = AppDomain.CurrentDomain.BaseDirectory
         Dim iAsmx As Integer = PuertoLibre(), iWcf As Integer = PuertoLibre()
-        Dim oServidor As Assembly = Assembly.LoadFrom(Path.Combine(sBase, "LabServer.exe"))
-        Dim aArgs As String() = {"--asmx", iAsmx.ToString, "--wcf", iWcf.ToString, "--tcp", PuertoLibre().ToString, "--seed", Path.Combine(sBase, "seed.xml")}
-        Dim oHilo As New Threading.Thread(Sub() oServidor.EntryPoint.Invoke(Nothing, New Object() {aArgs})) With {.IsBackground = True}
-        oHilo.Start()
+        Dim tStore As Type = ArrancarLabServerAqui(iAsmx, iWcf, PuertoLibre())
 
         ' The client's orders as the order service keeps them: one placed today, which the lab
         ' still lets cancel, one placed yesterday with a monofocal lens per eye (the right one
         ' treated), one placed ten days ago, and a request sent today for review.
-        Dim tStore As Type = oServidor.GetType("LabServer.Store")
         Dim oPedidos = CType(tStore.GetField("Orders").GetValue(Nothing), List(Of clsPedido))
         Dim oFechas = CType(tStore.GetField("OrderDates").GetValue(Nothing), Dictionary(Of clsPedido, Date))
         For Each sPedido As String In {PEDIDO_ANULAR, PEDIDO_DEVOLVER, PEDIDO_ANTIGUO, ""}
@@ -175,17 +169,6 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             "</appSettings><system.serviceModel><client>" &
             String.Concat({"BorrarPedido", "BuscarAnulPedido", "BuscarPedido", "SolicitarRecogida2"}.Select(Function(s) "<endpoint address=""" & sWcf & "ServRef" & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
             "</client></system.serviceModel></configuration>")
-
-        ' The server is up once its port answers.
-        For i As Integer = 1 To 50
-            Try
-                Using oSocket As New Sockets.TcpClient("127.0.0.1", iWcf)
-                End Using
-                Exit For
-            Catch ex As Sockets.SocketException
-                Threading.Thread.Sleep(100)
-            End Try
-        Next
     End Sub
 
     <OneTimeTearDown()> Public Sub Parar()

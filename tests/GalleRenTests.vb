@@ -1,6 +1,5 @@
 Imports NUnit.Framework
 Imports System.IO
-Imports System.Reflection
 Imports Cylarel.Midetec.Aplicacion.Modulos
 Imports Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones
 Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
@@ -34,21 +33,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 
         ''' <summary>Starts it on the given ports and returns once it answers.</summary>
         Public Sub Arrancar(ByVal iAsmx As Integer, ByVal iWcf As Integer, ByVal iTcp As Integer)
-            Dim sBase As String = AppDomain.CurrentDomain.BaseDirectory
-            Dim oServidor As Assembly = Assembly.LoadFrom(Path.Combine(sBase, "LabServer.exe"))
-            Dim aArgs As String() = {"--asmx", iAsmx.ToString, "--wcf", iWcf.ToString, "--tcp", iTcp.ToString, "--seed", Path.Combine(sBase, "seed.xml")}
-            tStore = oServidor.GetType("LabServer.Store")
-            Dim oHilo As New Threading.Thread(Sub() oServidor.EntryPoint.Invoke(Nothing, New Object() {aArgs})) With {.IsBackground = True}
-            oHilo.Start()
-            Threading.SpinWait.SpinUntil(Function()
-                                             Try
-                                                 Using New Net.Sockets.TcpClient("127.0.0.1", iWcf)
-                                                 End Using
-                                                 Return True
-                                             Catch ex As Net.Sockets.SocketException
-                                                 Return False
-                                             End Try
-                                         End Function, 5000)
+            tStore = ArrancarLabServerAqui(iAsmx, iWcf, iTcp)
         End Sub
 
         ''' <summary>An order placed a month earlier, promised for a month earlier too.</summary>

@@ -29,6 +29,28 @@ Friend Module Pruebas
         Return oServidor
     End Function
 
+    ''' <summary>
+    ''' Starts stubs/LabServer inside the calling domain, on the given ports with the seed beside
+    ''' it, so that a test can reach its store; returns the store's type once the WCF port answers.
+    ''' </summary>
+    Function ArrancarLabServerAqui(ByVal iAsmx As Integer, ByVal iWcf As Integer, ByVal iTcp As Integer) As Type
+        Dim sBase As String = AppDomain.CurrentDomain.BaseDirectory
+        Dim oServidor As Reflection.Assembly = Reflection.Assembly.LoadFrom(Path.Combine(sBase, "LabServer.exe"))
+        Dim aArgs As String() = {"--asmx", iAsmx.ToString, "--wcf", iWcf.ToString, "--tcp", iTcp.ToString, "--seed", Path.Combine(sBase, "seed.xml")}
+        Dim oHilo As New Threading.Thread(Sub() oServidor.EntryPoint.Invoke(Nothing, New Object() {aArgs})) With {.IsBackground = True}
+        oHilo.Start()
+        For i As Integer = 1 To 50
+            Try
+                Using oSocket As New Sockets.TcpClient("127.0.0.1", iWcf)
+                End Using
+                Exit For
+            Catch ex As Sockets.SocketException
+                Threading.Thread.Sleep(100)
+            End Try
+        Next
+        Return oServidor.GetType("LabServer.Store")
+    End Function
+
     ''' <summary>A new domain reading sConfig, and T made in it.</summary>
     Function EnDominio(Of T As MarshalByRefObject)(ByVal sNombre As String, ByVal sConfig As String, ByRef oDominio As AppDomain) As T
         oDominio = AppDomain.CreateDomain(sNombre, Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = sConfig})
