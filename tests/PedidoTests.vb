@@ -2,6 +2,7 @@ Imports NUnit.Framework
 Imports System.IO
 Imports System.IO.Compression
 Imports System.Xml.Linq
+Imports Cylarel.Midetec.Aplicacion.Modulos
 Imports Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones
 Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
 Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
@@ -57,6 +58,38 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             Return oServicios
         End Function
 
+        ''' <summary>
+        ''' An order of the right lens only, reference sReferencia, through the basket as
+        ''' ViewModelPedido runs it: EnviarPedidoCestaBackground's copy (deepCopy2, limpiaPedido),
+        ''' EnviarPedidoThread's step 1 ("V"), the basket saved and read back at the next session,
+        ''' then EnviarPedidoPaso2Thread's step 2 ("L", as ViewModelEnviarPedido.enviarPedido sends
+        ''' it). The order number, reference and eyes of the order the lab places.
+        ''' </summary>
+        Public Function PedidoDesdeLaCesta(ByVal sReferencia As String) As String()
+            Dim oPedido As New clsPedido With {.CLIENTE = "10001", .MODO_FUNCIONAM = "V"}
+            With oPedido.CABIN
+                .KUNNR = oModelo.Cliente.CLIENTESAP : .AUGRU = "INET" : .REF_CLIENT = sReferencia : .KUNWE = .KUNNR
+            End With
+            With oPedido.ojoInDerecho
+                .JER_EDI_INET = "SV15" : .SIGNO_ESF = "-" : .ESFERA = "1.00"
+            End With
+            oPedido.listCABOUT = New List(Of clsZES_CAB_OUTPUT)
+            oPedido.bVieneDeCesta = True
+            Dim oCopia As clsPedido = Utilidades.deepCopy2(oPedido)
+            Utilidades.limpiaPedido(oCopia, False)
+            ' EnviarPedidoThread reads both eyes of the copy, which holds the right one only.
+            For Each oOjo As clsZES_OJO_INPUT In {oCopia.ojoInDerecho, oCopia.ojoInIzquierdo}
+                If oOjo.DIAMETRO = "OK" Then oOjo.DIAMETRO = "80"
+            Next
+            Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.EnviarPedido(oCopia))
+            Dim oCesta As New List(Of clsPedidoEnCesta) From {New clsPedidoEnCesta With {.TOKEN = "T1", .pedido = oCopia}}
+            Dim oLeido As clsPedido = Utilidades.DesSerializaListaPedidosCesta(Utilidades.SerializaListaPedidosCesta(oCesta))(0).pedido
+            oLeido.MODO_FUNCIONAM = "L"
+            Utilidades.rellenaDatosOrganizacion(oLeido)
+            Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.EnviarPedido(oLeido))
+            Return {oLeido.VBELN, oLeido.CABIN.REF_CLIENT}.Concat(oLeido.listOJOIN.Select(Function(o) o.ZOJO & " " & o.JER_EDI_INET & " " & o.SIGNO_ESF & o.ESFERA)).ToArray()
+        End Function
+
         ''' <summary>The promotions' detail as Utilidades asks for it ("TOT"): generating lenses, then prizes.</summary>
         Public Function PromocionesEnVigor() As String()
             Dim oPromo As New clsZUNL_PROM_PROMO, aGeneradores As clsZES_PROM_PROD() = Nothing, aPremios As clsZES_PROM_PROD() = Nothing, sMensaje As String = ""
@@ -99,7 +132,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             "<add key=""URLWebServiceFreeFormSolutions"" value=""http://127.0.0.1:" & iAsmx & "/WSAlrozaFFSR.asmx"" />" &
             "<add key=""ServicioTimeout"" value=""1"" /><add key=""CarpetaDatos"" value=""User"" />" &
             "</appSettings><system.serviceModel><client>" &
-            String.Concat({"GuardarReceta", "BuscarRecetas", "EnviarPedidoReceta", "InfoBonos", "ZaldaNix"}.Select(
+            String.Concat({"GuardarReceta", "BuscarRecetas", "EnviarPedidoReceta", "InfoBonos", "ZaldaNix", "EnviarPedido"}.Select(
                 Function(s) "<endpoint address=""" & sWcf & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
             "</client></system.serviceModel></configuration>")
     End Sub
@@ -128,6 +161,12 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Assert.AreEqual(0, oLlamadas.EnviarReceta("REC-ENVIO"))
         Assert.That(oLlamadas.BuscarRecetas(), Has.No.Member("REC-ENVIO"))
         Assert.AreEqual(aAntes.Length + 1, Nuevas(True).BuscarPedidos().Length)
+    End Sub
+
+    <Test()> Public Sub Pedido_de_un_ojo_pasa_por_la_cesta_al_laboratorio_con_su_referencia()
+        Dim aPedido As String() = Nuevas(False).PedidoDesdeLaCesta("Cesta Núñez")
+        Assert.IsNotEmpty(aPedido(0))
+        Assert.AreEqual({"Cesta Núñez", "D SV15 -1.00"}, aPedido.Skip(1).ToArray())
     End Sub
 
     <Test()> Public Sub Base_optima_es_el_semiterminado_mas_cercano_con_sus_datos()

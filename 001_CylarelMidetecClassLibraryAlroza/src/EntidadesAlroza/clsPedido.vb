@@ -7,7 +7,9 @@ Namespace EntidadesAlroza
 ''' <summary>
 ''' Order sent to and returned by the ERP. The lists carry the data on the wire; ojoInDerecho,
 ''' ojoInIzquierdo, CABIN, CABFRM, CABOUT, ojoOutDerecho and ojoOutIzquierdo are read-only views
-''' of their first matching element, so they follow whatever list the order holds. A new order starts
+''' of their first matching element, so they follow whatever list the order holds; an input eye the
+''' list lacks (the basket keeps only the eyes with a lens) reads as a blank eye of its side, which
+''' the list does not take, so the order is sent with the eyes it holds. A new order starts
 ''' with a right and a left eye, one header and one frame, whose changes are passed on through the
 ''' datos*Cambiados events; CABIN, CABFRM and CABOUT add such a header or frame to a list left
 ''' empty (a recovery and a clip order empty them, the basket empties listCABOUT before its copy).
@@ -380,46 +382,45 @@ Public Class clsPedido
     End Property
     ''' <summary>
     ''' FOTOCROMICO, COLORACION, COLOR and TONO are the eyes' own fields, shared by the pair: read
-    ''' from the right eye ("" without it) and written to the eyes the order holds, so each eye's
-    ''' change event follows. A recovery empties listOJOIN before the order is sent.
+    ''' from the right eye and written to both, so each eye's change event follows.
     ''' </summary>
     Public Property FOTOCROMICO() As String
         Get
-            Return If(ojoInDerecho Is Nothing, "", ojoInDerecho.FOTOCROMICO)
+            Return ojoInDerecho.FOTOCROMICO
         End Get
         Set(ByVal value As String)
-            If ojoInDerecho IsNot Nothing Then ojoInDerecho.FOTOCROMICO = value
-            If ojoInIzquierdo IsNot Nothing Then ojoInIzquierdo.FOTOCROMICO = value
+            ojoInDerecho.FOTOCROMICO = value
+            ojoInIzquierdo.FOTOCROMICO = value
             OnPropertyChanged("FOTOCROMICO")
         End Set
     End Property
     Public Property COLORACION() As String
         Get
-            Return If(ojoInDerecho Is Nothing, "", ojoInDerecho.COLORACION)
+            Return ojoInDerecho.COLORACION
         End Get
         Set(ByVal value As String)
-            If ojoInDerecho IsNot Nothing Then ojoInDerecho.COLORACION = value
-            If ojoInIzquierdo IsNot Nothing Then ojoInIzquierdo.COLORACION = value
+            ojoInDerecho.COLORACION = value
+            ojoInIzquierdo.COLORACION = value
             OnPropertyChanged("COLORACION")
         End Set
     End Property
     Public Property COLOR() As String
         Get
-            Return If(ojoInDerecho Is Nothing, "", ojoInDerecho.COLOR)
+            Return ojoInDerecho.COLOR
         End Get
         Set(ByVal value As String)
-            If ojoInDerecho IsNot Nothing Then ojoInDerecho.COLOR = value
-            If ojoInIzquierdo IsNot Nothing Then ojoInIzquierdo.COLOR = value
+            ojoInDerecho.COLOR = value
+            ojoInIzquierdo.COLOR = value
             OnPropertyChanged("COLOR")
         End Set
     End Property
     Public Property TONO() As String
         Get
-            Return If(ojoInDerecho Is Nothing, "", ojoInDerecho.TONO)
+            Return ojoInDerecho.TONO
         End Get
         Set(ByVal value As String)
-            If ojoInDerecho IsNot Nothing Then ojoInDerecho.TONO = value
-            If ojoInIzquierdo IsNot Nothing Then ojoInIzquierdo.TONO = value
+            ojoInDerecho.TONO = value
+            ojoInIzquierdo.TONO = value
             OnPropertyChanged("TONO")
         End Set
     End Property
@@ -911,14 +912,12 @@ Public Class clsPedido
 
     Public ReadOnly Property ojoInDerecho() As clsZES_OJO_INPUT
         Get
-            If _listOJOIN Is Nothing Then Return Nothing
-            Return _listOJOIN.Find(Function(o) o.ZOJO = "D")
+            Return If(_listOJOIN?.Find(Function(o) o.ZOJO = "D"), New clsZES_OJO_INPUT With {.ZOJO = "D"})
         End Get
     End Property
     Public ReadOnly Property ojoInIzquierdo() As clsZES_OJO_INPUT
         Get
-            If _listOJOIN Is Nothing Then Return Nothing
-            Return _listOJOIN.Find(Function(o) o.ZOJO = "I")
+            Return If(_listOJOIN?.Find(Function(o) o.ZOJO = "I"), New clsZES_OJO_INPUT With {.ZOJO = "I"})
         End Get
     End Property
     Public ReadOnly Property ojoOutDerecho() As clsZES_OJO_OUTPUT
@@ -966,8 +965,7 @@ Public Class clsPedido
     ''' </summary>
     Public ReadOnly Property NoHayLentes() As Boolean
         Get
-            Return (ojoInDerecho Is Nothing OrElse String.IsNullOrEmpty(ojoInDerecho.JER_EDI_INET)) AndAlso
-                   (ojoInIzquierdo Is Nothing OrElse String.IsNullOrEmpty(ojoInIzquierdo.JER_EDI_INET))
+            Return String.IsNullOrEmpty(ojoInDerecho.JER_EDI_INET) AndAlso String.IsNullOrEmpty(ojoInIzquierdo.JER_EDI_INET)
         End Get
     End Property
     ''' <summary>

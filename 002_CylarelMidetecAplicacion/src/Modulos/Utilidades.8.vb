@@ -464,7 +464,7 @@ Partial Module Utilidades
             y.Dispose()
 
 
-            Dim oob As New System.IO.MemoryStream(System.Text.Encoding.ASCII.GetBytes(sCadena))
+            Dim oob As New System.IO.MemoryStream(System.Text.Encoding.UTF8.GetBytes(sCadena))
             Dim salida As Object
             salida = x.Deserialize(oob)
 
@@ -699,7 +699,7 @@ Partial Module Utilidades
             Dim x As System.Xml.Serialization.XmlSerializer
             Dim salida As Object
             x = New System.Xml.Serialization.XmlSerializer(type)
-            y = New System.IO.MemoryStream(System.Text.Encoding.ASCII.GetBytes(sCadena))
+            y = New System.IO.MemoryStream(System.Text.Encoding.UTF8.GetBytes(sCadena))
             salida = x.Deserialize(y)
 
             Return salida

@@ -28,15 +28,15 @@ Partial Public Class ModFamilias
             Dim dr() As Data.DataRow
             Dim index As Integer
             dr = Me.DataContext.dtFamilias.Select("id_cliente=" & Model.ModelLocator.GetInstance().DatosConfig.CUSTOMERNO & " AND id_fabricante='" & Me.cmbFabricante.SelectedItem.id & "'" & " AND id_familia='" & Me.cmbFamilia.SelectedItem.id & "'")
-            Dim coma As String = System.Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator
+            Dim coma As String = "."
 
             ' If no row matches, dr(0) throws and the Catch block shows the error, so nothing is
             ' changed.
             index = Me.DataContext.dtFamilias.Rows.IndexOf(dr(0))
 
             Me.DataContext.dtFamilias.Rows(index)("descripcion") = Me.txtDescripcion.Text
-            ' Both ',' and '.' are mapped to the culture's decimal separator before Val, so "1.5"
-            ' and "1,5" become the same string.
+            ' Both ',' and '.' are mapped to '.', the only decimal separator Val reads, so "1.5"
+            ' and "1,5" both give 1.5 in any culture.
             Me.DataContext.dtFamilias.Rows(index)("densidad") = Val(Me.txtDensidad.Text.Replace(",", coma).Replace(".", coma))
             Me.DataContext.dtFamilias.Rows(index)("lind") = Val(Me.txtLind.Text.Replace(",", coma).Replace(".", coma))
             Me.DataContext.dtFamilias.Rows(index)("foco") = Me.txtFoco.Text
@@ -113,7 +113,7 @@ Partial Public Class ModFamilias
             Dim listaFamilia As List(Of ValuePair) = Me.DataContext.oListaFamilias
             Me.DataContext.oListaFamilias = Nothing
             Me.DataContext.oListaFamilias = listaFamilia
-            Dim coma As String = System.Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator
+            Dim coma As String = "."
 
             Dim drAdd As DataRow = Me.DataContext.dtFamilias.NewRow()
             drAdd("id_cliente") = Model.ModelLocator.GetInstance().DatosConfig.CUSTOMERNO

@@ -812,12 +812,11 @@ Public Class semiterminados
         Me.DataContext.dtSemiterminados.Columns.Item("alroza_cliente_rawmaterial-descripcion").ReadOnly = False
 
         '------Tratamos FRNT
-        sFormatoNumero = Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator
+        sFormatoNumero = "."
 
         sFiltro = ""
         If Not String.IsNullOrEmpty(txtFRNT.Text) Then
-            ' Both "," and "." are replaced by the current culture's decimal separator before Val
-            ' is applied.
+            ' Both "," and "." become ".", the only decimal separator Val reads, in any culture.
             sFiltro = txtFRNT.Text.Replace(",", sFormatoNumero)
             sFiltro = sFiltro.Replace(".", sFormatoNumero)
             oRowVista.Item("alroza_semiterminados-frnt") = Val(sFiltro)
@@ -988,10 +987,11 @@ Public Class semiterminados
         Dim nRet As Double
         Dim nTind As Double
         _sFRNT = txtFRNT.Text
-        nRet = Val(txtFRNT.Text)
+        ' Val reads only "."; Format writes the culture's "," and a user may type one.
+        nRet = Val(Replace(txtFRNT.Text, ",", "."))
         ' A TextBox never returns Nothing for Text. A blank TIND gives 0 from Val and is replaced
         ' by 1.523 below.
-        nTind = IIf(Not txtTIND.Text Is Nothing, Val(txtTIND.Text), 1.523)
+        nTind = IIf(Not txtTIND.Text Is Nothing, Val(Replace(txtTIND.Text, ",", ".")), 1.523)
         If nTind = 0 Then
             nTind = 1.523
         End If
@@ -1025,9 +1025,9 @@ Public Class semiterminados
         Dim nRet As Double
         Dim nTind As Double
 
-        nRet = Val(_sFRNTmm)
+        nRet = Val(Replace(_sFRNTmm, ",", "."))
         ' The index comes from txtTIND, with 1.523 when it is blank or zero.
-        nTind = IIf(Not txtTIND.Text Is Nothing, Val(txtTIND.Text), 1.523)
+        nTind = IIf(Not txtTIND.Text Is Nothing, Val(Replace(txtTIND.Text, ",", ".")), 1.523)
         If nTind = 0 Then
             nTind = 1.523
         End If
@@ -1058,8 +1058,8 @@ Public Class semiterminados
         ' The text entered is stored before converting, so later TIND changes start from it.
         _sFRNTmm = txtFRNTmm.Text
         ' Sender is txtFRNTmm.
-        nRet = Val(sender.text)
-        nTind = IIf(Not txtTIND.Text Is Nothing, Val(txtTIND.Text), 1.523)
+        nRet = Val(Replace(sender.text, ",", "."))
+        nTind = IIf(Not txtTIND.Text Is Nothing, Val(Replace(txtTIND.Text, ",", ".")), 1.523)
         If nTind = 0 Then
             nTind = 1.523
         End If
@@ -1082,7 +1082,7 @@ Public Class semiterminados
 
 
         '------Tratamos FRNT
-        sFormatoNumero = Globalization.NumberFormatInfo.CurrentInfo.NumberDecimalSeparator
+        sFormatoNumero = "."
 
         sFiltro = ""
         If Not String.IsNullOrEmpty(txtFRNT.Text) Then
@@ -1414,7 +1414,7 @@ Public Class semiterminados
             ncant = IIf(String.IsNullOrEmpty(txtIndex.Text), 0, Val(txtIndex.Text))
             ' The nominal index shown comes from the family's index through
             ' OfertaDAO.getIndiceNormalizado.
-            txtNomIndex.Text = OfertaDAO.getIndiceNormalizado(Val(txtIndex.Text))
+            txtNomIndex.Text = OfertaDAO.getIndiceNormalizado(Val(Replace(txtIndex.Text, ",", ".")))
 
         End If
 
