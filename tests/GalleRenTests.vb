@@ -10,7 +10,9 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 ''' loopback ports: the manager 20001 signs in as LoginGalleRenControl does, each screen keeps the
 ''' session alive, the log-out closes it; the invoice search, the pending consumption, the
 ''' statistics and the points detail go through their wait-window codes, a voucher is renewed as
-''' the Bonos screen does and its customer's vouchers reloaded. Client 10001, one of his
+''' the Bonos screen does and its customer's vouchers reloaded; an invoice opens as a PDF, and the
+''' renewal-mailing choice, the password and the e-mail change as Bonos and MiCuenta (WPF views
+''' that do not load under Mono) call the portal. Client 10001, one of his
 ''' customers, has placed two orders, both with anti-reflective treatment: a laboratory
 ''' progressive lens last month and a stock single-vision one this month.
 ''' </summary>
@@ -73,7 +75,10 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
             Return oPedido.VBELN
         End Function
 
-        ''' <summary>LoginGalleRenControl.IniciarSesion's call (WCF, type "V"): the result and the sales organisation returned.</summary>
+        ''' <summary>
+        ''' LoginGalleRenControl.IniciarSesion's call (WCF, type "V"): the result, the sales organisation
+        ''' and the renewal-mailing choice returned (MailingIM, which the Bonos box shows).
+        ''' </summary>
         Public Function IniciarSesion(ByVal sCodigo As String, ByVal sClave As String) As String
             Dim oDatosCliente As New ClassLibraryAlroza.clsDatosCliente With {.CLIENTE = sCodigo.Trim.ToUpper, .PASSWORD = sClave.Trim}
             Dim sMensaje As String = ""
@@ -81,7 +86,33 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
             Utilidades.ConfiguracionServicio(oServicio)
             Dim rw As Integer = oServicio.executeChequeaPasswordIM(sMensaje, oDatosCliente, Utilidades.comprobarip, String.Empty, String.Empty, String.Empty, "V")
             oServicio.Close()
-            Return rw & ":" & oDatosCliente.ORGANIZACION_VENTAS
+            Return rw & ":" & oDatosCliente.ORGANIZACION_VENTAS & ":" & oDatosCliente.SMAILING
+        End Function
+
+        ''' <summary>"Guardar Opción" of Bonos (GuardarMailBonos) with the box ticked or not.</summary>
+        Public Sub GuardarOpcionMailing(ByVal bMarcada As Boolean)
+            Portal().Recibir_mailings_renovacion_bono(GESTOR, IIf(bMarcada, "S", "N"), Utilidades.comprobarip(), "es-ES")
+        End Sub
+
+        ''' <summary>"Cambiar clave" of MiCuenta for the manager, new and confirmed alike: the message shown.</summary>
+        Public Function CambiarClave(ByVal sClave As String, ByVal sNueva As String) As String
+            Dim oRta As ValriRia.clsRespuesta = Portal().CambioPasswordIM(GESTOR, sClave, sNueva, sNueva, "ES", "")
+            Return If("" & oRta.Mensaje = "", "OK", oRta.Mensaje)
+        End Function
+
+        ''' <summary>"Cambiar email" of MiCuenta for the manager: the message shown.</summary>
+        Public Function CambiarEmail(ByVal sEmail As String, ByVal sClave As String) As String
+            Return Portal().CambioEmailIM(GESTOR, sEmail, sClave, "E", "").Mensaje
+        End Function
+
+        ''' <summary>
+        ''' A double-click on an invoice of Facturacion's list: RecuperarFactura of its number. The
+        ''' page of the PDF written and opened, as text, or Nothing where the lab's message is shown instead.
+        ''' </summary>
+        Public Function AbrirFactura(ByVal sFactura As String) As String
+            Dim oFactura As ValriRia.clsFicheroFactura = Portal().RecuperarFactura(GESTOR, sFactura, Utilidades.comprobarip, "ES")
+            If oFactura.sRetorno <> "OK" Then Return Nothing
+            Return Text.Encoding.GetEncoding(1252).GetString(New iTextSharp.text.pdf.PdfReader(oFactura.contenido).GetPageContent(1))
         End Function
 
         ''' <summary>The keep-alive every screen's Loaded makes, or the log-out of ViewModelGalleRen.LogOutDesdeFuera.</summary>
@@ -203,13 +234,41 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 
     <Test()> Public Sub Entrada_al_portal_abre_la_sesion_que_mantienen_las_pantallas_y_cierra_el_logout()
         Dim oLlamadas As LlamadasGalleRen = Nuevas(False)
-        Assert.AreEqual("-1:", oLlamadas.IniciarSesion(GESTOR, "otra"))
-        Assert.AreEqual("0:1000", oLlamadas.IniciarSesion(GESTOR, "gestor"))
+        Assert.AreEqual("-1::", oLlamadas.IniciarSesion(GESTOR, "otra"))
+        Assert.AreEqual("0:1000:S", oLlamadas.IniciarSesion(GESTOR, "gestor"))
         oLlamadas.ConservarAppSettings()
         Assert.AreEqual("OK", oLlamadas.Sesion(False))
         Assert.AreEqual("OK", oLlamadas.Sesion(True))
         ' Once closed, every screen sends the manager back to the sign-in.
         Assert.AreEqual("KO", oLlamadas.Sesion(False))
+    End Sub
+
+    <Test()> Public Sub Opcion_de_mailing_guardada_es_la_que_da_la_entrada_siguiente()
+        For Each bMarcada As Boolean In {False, True}
+            Nuevas(True).GuardarOpcionMailing(bMarcada)
+            Assert.AreEqual("0:1000:" & If(bMarcada, "S", "N"), Nuevas(False).IniciarSesion(GESTOR, "gestor"))
+        Next
+    End Sub
+
+    <Test()> Public Sub Clave_cambiada_abre_el_portal_y_cambia_el_correo()
+        Dim oCuenta As LlamadasGalleRen = Nuevas(True)
+        ' A wrong current password changes neither.
+        Assert.AreNotEqual("OK", oCuenta.CambiarClave("otra", "nueva"))
+        Assert.AreEqual("OK", oCuenta.CambiarClave("gestor", "nueva"))
+        Assert.AreNotEqual("OK", oCuenta.CambiarEmail("laura.perez@example.com", "gestor"))
+        Assert.AreEqual("OK", oCuenta.CambiarEmail("laura.perez@example.com", "nueva"))
+        Dim oEntrada As LlamadasGalleRen = Nuevas(False)
+        Assert.AreEqual({"-1::", "0:1000:S"}, {oEntrada.IniciarSesion(GESTOR, "gestor"), oEntrada.IniciarSesion(GESTOR, "nueva")})
+        Assert.AreEqual("OK", Nuevas(True).CambiarClave("nueva", "gestor"))
+    End Sub
+
+    <Test()> Public Sub Factura_abierta_es_el_pdf_de_su_numero()
+        Dim oLlamadas As LlamadasGalleRen = Nuevas(True)
+        Dim sPagina As String = oLlamadas.AbrirFactura("F2024002")
+        StringAssert.Contains("F2024002", sPagina)
+        StringAssert.DoesNotContain("F2024001", sPagina)
+        ' A number the lab does not have opens nothing.
+        Assert.IsNull(oLlamadas.AbrirFactura("F2099001"))
     End Sub
 
     <Test()> Public Sub Busqueda_de_cargos_encuentra_los_cargos_de_los_clientes_del_gestor()

@@ -6,7 +6,10 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
 ''' <summary>
 ''' MedCare cases against the lab server stand-in (stubs/LabServer): an optician's case goes up
 ''' through the proxy call NuevoCaso makes, the case search (wait-window code 171) finds it and the
-''' delete (code 172) removes it. Each fixture starts its own server on free loopback ports.
+''' delete (code 172) removes it; an ophthalmologist finds it in his list (code 173), opens it, and
+''' assesses, diagnoses or rejects it with the calls of ViewModelLorsaRexMainView, whose class does
+''' not load under Mono (its view field is a WPF window); both sides exchange messages through
+''' Utilidades. Each fixture starts its own server on free loopback ports.
 ''' </summary>
 <TestFixture()> Public Class MedCareTests
 
@@ -20,6 +23,17 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
     Public Class LlamadasCasos
         Inherits MarshalByRefObject
 
+        ''' <summary>The case the screens work on once opened (ViewModelLorsaRexMainView.miCaso).</summary>
+        Private miCaso As ClassLibraryAlroza.EntidadesAlroza.clsCASOMedCare
+
+        Private Function WS() As ValriRia.Service1
+            Return New ValriRia.Service1 With {.Url = System.Configuration.ConfigurationManager.AppSettings("URLWebServiceBRIDAVIA")}
+        End Function
+
+        Private Function ClienteSAP() As String
+            Return Model.ModelLocator.GetInstance().Cliente.CLIENTESAP
+        End Function
+
         ''' <summary>The session as Login leaves it, and the configuration kept past the first ASMX proxy under Mono.</summary>
         Public Sub Iniciar()
             With Model.ModelLocator.GetInstance()
@@ -29,15 +43,14 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
             Pruebas.ConservarAppSettings()
         End Sub
 
-        ''' <summary>What NuevoCaso's Aceptar sends: the case translated to the web service's record, the gzip and the logo.</summary>
-        Public Function CrearCaso(ByVal sPaciente As String) As String
+        ''' <summary>What NuevoCaso's Aceptar sends: the case translated to the web service's record, the gzip with its scheme and the logo.</summary>
+        Public Function CrearCaso(ByVal sPaciente As String, Optional ByVal aFotos As Byte() = Nothing, Optional ByVal sEsquema As String = "", Optional ByVal aLogo As Byte() = Nothing) As String
             Dim oMiCaso As New ClassLibraryAlroza.EntidadesAlroza.clsCASOMedCare
             oMiCaso.sCODIGO_PACIENTE = sPaciente
             oMiCaso.sEdad = "60"
             Dim oCaso As New ValriRia.cls_ZES_FO_EXPED, oCasoNuevo As New ValriRia.cls_ZES_FO_EXPED
             Modulos.Utilidades.TraduceCasoAZES_FO_EXPED(oMiCaso, oCaso)
-            Dim oWS As New ValriRia.Service1 With {.Url = System.Configuration.ConfigurationManager.AppSettings("URLWebServiceBRIDAVIA")}
-            Dim sRet As String = oWS.CrearNuevoCasoLorsaRex(OPTICO, oCaso, "122", "ES", oCasoNuevo, New Byte() {31, 139}, "", New Byte() {0})
+            Dim sRet As String = WS().CrearNuevoCasoLorsaRex(OPTICO, oCaso, "122", "ES", oCasoNuevo, If(aFotos, New Byte() {31, 139}), sEsquema, If(aLogo, New Byte() {0}))
             Return sRet & "|" & oCasoNuevo.NUM_EXP
         End Function
 
@@ -46,11 +59,112 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
         ''' as ViewModelCasos.BuscarPedidos sets them (the number padded to 10 digits, the dates).
         ''' </summary>
         Public Function BuscarCasos(ByVal iCodigo As Integer, Optional ByVal sNumero As String = "", Optional ByVal dDesde As Date = Nothing) As String()
+            Dim oServicios As ServiciosVentanaEspera = Buscar(iCodigo, sNumero, dDesde)
+            Dim oLista As ValriRia.clsListaCasos = oServicios.OBJETO_GENERICO1
+            Return {CStr(oServicios.CODIGO_RETORNO)}.Concat(If(oLista.listaCasos, {}).Select(Function(c) c.NUM_EXP)).ToArray()
+        End Function
+
+        Private Function Buscar(ByVal iCodigo As Integer, ByVal sNumero As String, Optional ByVal dDesde As Date = Nothing) As ServiciosVentanaEspera
             Dim oFiltro As New ValriRia.clsListaCasos With {.sNumExp = If(sNumero = "", "", sNumero.PadLeft(10, "0"c)), .dFEC_DES = dDesde, .dFEC_HAS = dDesde}
             Dim oServicios As New ServiciosVentanaEspera(iCodigo, CodigoClienteSAP:=OPTICO_SAP, oObjetoGenerico1:=oFiltro)
             oServicios.Ejecutar()
-            Dim oLista As ValriRia.clsListaCasos = oServicios.OBJETO_GENERICO1
-            Return {CStr(oServicios.CODIGO_RETORNO)}.Concat(If(oLista.listaCasos, {}).Select(Function(c) c.NUM_EXP)).ToArray()
+            Return oServicios
+        End Function
+
+        ''' <summary>
+        ''' A double-click on the case in the start list (code iCodigo narrowed to its number), handed
+        ''' to CargaCaso as CasosInicioView does: the case the screens then work on. Its state.
+        ''' </summary>
+        Public Function AbrirCaso(ByVal iCodigo As Integer, ByVal sNumExp As String) As String
+            miCaso = New ClassLibraryAlroza.EntidadesAlroza.clsCASOMedCare
+            Modulos.Utilidades.TraduceCasoDesdeZES_FO_EXPED(miCaso, CType(Buscar(iCodigo, sNumExp).OBJETO_GENERICO1, ValriRia.clsListaCasos).listaCasos.Single())
+            Return miCaso.sEstadoExpediente
+        End Function
+
+        ''' <summary>The opened case as the calls send it.</summary>
+        Private Function Expediente() As ValriRia.cls_ZES_FO_EXPED
+            Dim oCaso As New ValriRia.cls_ZES_FO_EXPED
+            Modulos.Utilidades.TraduceCasoAZES_FO_EXPED(miCaso, oCaso)
+            Return oCaso
+        End Function
+
+        ''' <summary>
+        ''' RecuperaImagenesDelWS's calls for the opened case: the photos' archive and the optician's
+        ''' logo (in base64), then the lines of the scheme DescomprimeixFitxers unpacks the archive by,
+        ''' or Nothing where it shows "No se han recuperado imágenes de este caso".
+        ''' </summary>
+        Public Function RecuperarImagenes() As String()
+            Dim aFotos(0) As Byte, aLogo(0) As Byte, sEsquema As String = ""
+            Dim oCaso As ValriRia.cls_ZES_FO_EXPED = Expediente()
+            WS().RecuperaCaso(Model.ModelLocator.GetInstance().Cliente.CLIENTE, oCaso, "122", "ES", aFotos, sEsquema)
+            WS().RecuperaLogoOptico(Model.ModelLocator.GetInstance().Cliente.CLIENTE, oCaso, "122", "ES", aLogo)
+            If aFotos.Length < 2 Then Return Nothing
+            Return {Convert.ToBase64String(aFotos), Convert.ToBase64String(aLogo)}.Concat(sEsquema.Split({vbCrLf, vbCr, vbLf}, StringSplitOptions.None)).ToArray()
+        End Function
+
+        ''' <summary>ImprimirPedido("D")'s upload of the signed report: its result, "OK" when it went up.</summary>
+        Public Function Diagnosticar(ByVal aInforme As Byte()) As String
+            Dim oCaso As New ValriRia.clsCasoBririNor
+            Modulos.Utilidades.TraduceCaso(miCaso, oCaso)
+            Return WS().SubeDiagnosticoDesdeOftalm(ClienteSAP(), Expediente(), oCaso, aInforme, "122", "ES", New ValriRia.clsRespuesta)
+        End Function
+
+        ''' <summary>
+        ''' "Descargar diagnóstico" (RecuperaDiagnosticoParaOptico): the file written and its content in
+        ''' base64, or Nothing where it shows "Error recuperando diagnóstico".
+        ''' </summary>
+        Public Function DescargarDiagnostico() As String()
+            Dim aFicheros(0) As ValriRia.clsFicheroFactura
+            If WS().ObtieneDiagnosticoLorsaRex(ClienteSAP(), "122", "ES", miCaso.sCODIGO_EXPEDIENTE, aFicheros) <> "" Then Return Nothing
+            Return {aFicheros(0).Mensaje, Convert.ToBase64String(aFicheros(0).contenido)}
+        End Function
+
+        ''' <summary>
+        ''' ImprimirPedido("V") once the first alteration and result of the right eye and a photo are
+        ''' chosen: the case serialized, under its number. The message it shows, "" for "Valoración guardada".
+        ''' </summary>
+        Public Function Valorar(ByVal sAlteracion As String, ByVal sResultado As String, ByVal sImagen As String) As String
+            miCaso.sAlteracion1OD = sAlteracion : miCaso.sResultado1OD = sResultado : miCaso.sImagen1 = sImagen
+            Dim oCaso As New ValriRia.clsCasoBririNor, oResp As New ValriRia.clsRespuesta
+            Modulos.Utilidades.TraduceCaso(miCaso, oCaso)
+            Dim oFichero As New ValriRia.clsFicheroFactura With {.contenido = Text.Encoding.Unicode.GetBytes(Modulos.Utilidades.SerializaObjeto(miCaso)), .Mensaje = oCaso.sCODIGO_EXPEDIENTE.Trim}
+            WS().SubeValoracion(ClienteSAP(), oFichero, "122", "ES", oResp)
+            Return "" & oResp.Mensaje
+        End Function
+
+        ''' <summary>
+        ''' Caso_OFT's "Recuperar valoración": the message of the read, then the alteration, result and
+        ''' photo it shows again, or Nothing where it shows that the case has none.
+        ''' </summary>
+        Public Function RecuperarValoracion() As String()
+            Dim aDatos(0) As ValriRia.clsFicheroFactura
+            WS().RecuperaValoracion(ClienteSAP(), miCaso.sCODIGO_EXPEDIENTE, "122", "es-ES", aDatos)
+            If aDatos Is Nothing OrElse aDatos.Count < 1 OrElse aDatos(0).contenido.Length <= 1 Then Return Nothing
+            Dim oValoracion As New ClassLibraryAlroza.EntidadesAlroza.clsCASOMedCare, sMsg As String = ""
+            Modulos.Utilidades.DesSerializaObjeto(aDatos(0).contenido, oValoracion, sMsg)
+            Return {sMsg, oValoracion.sAlteracion1OD, oValoracion.sResultado1OD, oValoracion.sImagen1}
+        End Function
+
+        ''' <summary>ImprimirPedido("R"): the opened case rejected.</summary>
+        Public Sub Rechazar()
+            WS().RechazarDiagnostico(ClienteSAP(), Expediente(), "122", "ES", New ValriRia.clsRespuesta)
+        End Sub
+
+        ''' <summary>
+        ''' A message on the opened case as NuevoCaso's "Guardar mensaje" (to "F") or MensajesView (to
+        ''' "O") sends it: the case's messages shown after it, or Nothing when it did not go.
+        ''' </summary>
+        Public Function EnviarMensaje(ByVal sPara As String, ByVal sTexto As String) As String
+            Dim sTodos As String = ""
+            If Not Modulos.Utilidades.EnviaMensajeLorsaRex(miCaso.sCODIGO_EXPEDIENTE, miCaso.sRutaFicheroCaso, sPara, sTexto, sTodos) Then Return Nothing
+            Return sTodos
+        End Function
+
+        ''' <summary>The messages NuevoCaso shows on loading (RecuperaMensajesLorsaRex), one a line.</summary>
+        Public Function LeerMensajes() As String()
+            Dim sTodos As String = "", sError As String = ""
+            Modulos.Utilidades.RecuperaMensajesLorsaRex(miCaso.sCODIGO_EXPEDIENTE, miCaso.sRutaFicheroCaso, sTodos, sError)
+            Return sTodos.Split({vbCrLf}, StringSplitOptions.RemoveEmptyEntries)
         End Function
 
         Public Function BorrarCaso(ByVal sNumExp As String) As Integer
@@ -62,8 +176,7 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
         ''' <summary>What the ophthalmologist's CargaCaso ("M", "F") and the optician's FinalizarCaso ("M", "O") send: the case number alone.</summary>
         Public Function TomarYDescargarCaso(ByVal sNumExp As String) As Integer
             Dim oCaso As New ValriRia.cls_ZES_FO_EXPED With {.NUM_EXP = sNumExp}
-            Dim oWS As New ValriRia.Service1 With {.Url = System.Configuration.ConfigurationManager.AppSettings("URLWebServiceBRIDAVIA")}
-            oWS.ModificaCasoLorsaRex(OPTICO, oCaso, "M", "F", "122", "ES")
+            WS().ModificaCasoLorsaRex(OPTICO, oCaso, "M", "F", "122", "ES")
             Return Servicios.ServicioPedidos.FinalizarCaso(OPTICO_SAP, oCaso)
         End Function
 
@@ -72,9 +185,8 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
         ''' as RellenaInformePDF opens it from there: its PostScript name.
         ''' </summary>
         Public Function FuenteDelInforme(ByVal sCarpeta As String) As String
-            Dim oWS As New ValriRia.Service1 With {.Url = System.Configuration.ConfigurationManager.AppSettings("URLWebServiceBRIDAVIA")}
             Dim plantillapdf() As ValriRia.clsFicheroFactura = Nothing
-            oWS.ObtienePlantillaLorsaRex("0000030001", "122", "ES", plantillapdf)
+            WS().ObtienePlantillaLorsaRex("0000030001", "122", "ES", plantillapdf)
             For Each oFichero In plantillapdf
                 File.WriteAllBytes(sCarpeta & "\" & oFichero.Mensaje, oFichero.contenido)
             Next
@@ -159,6 +271,93 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
         Assert.AreEqual("0|S", Llamadas().EntrarOftalmologo("30001", "retina"))
         ' Any other ophthalmologist takes the standard ones.
         Assert.AreEqual("0|", Llamadas().EntrarOftalmologo("30002", "macula"))
+    End Sub
+
+    <Test()> Public Sub Caso_abierto_por_el_oftalmologo_trae_fotos_esquema_y_logo_del_optico()
+        Dim oOptico As LlamadasCasos = Llamadas()
+        Dim aFotos As Byte() = {31, 139, 8, 0, 7, 7}, aLogo As Byte() = {255, 216, 255, 224}
+        Dim sNumero As String = oOptico.CrearCaso("PAC-4", aFotos, "2" & vbCrLf & "S1\IMG1.JPG", aLogo).Split("|"c)(1)
+        Dim oOftalmologo As LlamadasCasos = Llamadas()
+        oOftalmologo.EntrarOftalmologo("30002", "macula")
+        oOftalmologo.AbrirCaso(eServicios.eCasosBusquedaOFT, sNumero)
+        Assert.AreEqual({Convert.ToBase64String(aFotos), Convert.ToBase64String(aLogo), "2", "S1\IMG1.JPG"}, oOftalmologo.RecuperarImagenes())
+        ' Once the optician deletes it there are no photos to show.
+        oOptico.BorrarCaso(sNumero)
+        Assert.IsNull(oOftalmologo.RecuperarImagenes())
+    End Sub
+
+    ''' <summary>Code 173 lists the cases nobody has diagnosed yet and those the signed-in ophthalmologist diagnosed.</summary>
+    <Test()> Public Sub Lista_del_oftalmologo_da_los_pendientes_y_los_que_diagnostico()
+        Dim oOptico As LlamadasCasos = Llamadas()
+        Dim sPendiente As String = oOptico.CrearCaso("PAC-5").Split("|"c)(1), sDiagnosticado As String = oOptico.CrearCaso("PAC-6").Split("|"c)(1)
+        Dim oOftalmologo As LlamadasCasos = Llamadas()
+        oOftalmologo.EntrarOftalmologo("30001", "retina")
+        oOftalmologo.AbrirCaso(eServicios.eCasosBusquedaOFT, sDiagnosticado)
+        Assert.AreEqual("OK", oOftalmologo.Diagnosticar({37, 80, 68, 70}))
+        Assert.That(oOftalmologo.BuscarCasos(eServicios.eCasosBusquedaOFT), Has.Member(sPendiente).And.Member(sDiagnosticado))
+        oOftalmologo.EntrarOftalmologo("30002", "macula")
+        Dim aOtro As String() = oOftalmologo.BuscarCasos(eServicios.eCasosBusquedaOFT)
+        Assert.AreEqual(CStr(eErrores.enumOK), aOtro(0))
+        Assert.That(aOtro, Has.Member(sPendiente).And.No.Member(sDiagnosticado))
+    End Sub
+
+    <Test()> Public Sub Diagnostico_firmado_se_descarga_en_pdf_y_el_caso_queda_diagnosticado()
+        Dim oOptico As LlamadasCasos = Llamadas()
+        Dim sNumero As String = oOptico.CrearCaso("PAC-7").Split("|"c)(1)
+        oOptico.AbrirCaso(eServicios.eCasosBusqueda, sNumero)
+        ' Before the diagnosis there is nothing to download.
+        Assert.IsNull(oOptico.DescargarDiagnostico())
+        Dim aInforme As Byte() = Text.Encoding.ASCII.GetBytes("%PDF-1.4 informe de PAC-7")
+        Dim oOftalmologo As LlamadasCasos = Llamadas()
+        oOftalmologo.EntrarOftalmologo("30001", "retina")
+        oOftalmologo.AbrirCaso(eServicios.eCasosBusquedaOFT, sNumero)
+        oOftalmologo.Diagnosticar(aInforme)
+        oOptico.Iniciar()
+        Dim aDescargado As String() = oOptico.DescargarDiagnostico()
+        StringAssert.EndsWith(".pdf", aDescargado(0))
+        Assert.AreEqual(Convert.ToBase64String(aInforme), aDescargado(1))
+        Assert.AreEqual("2", oOptico.AbrirCaso(eServicios.eCasosBusqueda, sNumero))
+    End Sub
+
+    <Test()> Public Sub Valoracion_guardada_se_recupera_con_su_alteracion_resultado_e_imagen()
+        Dim sNumero As String = Llamadas().CrearCaso("PAC-8").Split("|"c)(1)
+        Dim oOftalmologo As LlamadasCasos = Llamadas()
+        oOftalmologo.EntrarOftalmologo("30002", "macula")
+        oOftalmologo.AbrirCaso(eServicios.eCasosBusquedaOFT, sNumero)
+        ' Nothing saved yet.
+        Assert.IsNull(oOftalmologo.RecuperarValoracion())
+        Assert.AreEqual("", oOftalmologo.Valorar("S", "Drusas", "S1\IMG1.JPG"))
+        Assert.AreEqual({"", "S", "Drusas", "S1\IMG1.JPG"}, oOftalmologo.RecuperarValoracion())
+    End Sub
+
+    <Test()> Public Sub Caso_rechazado_lo_ve_el_optico_rechazado()
+        Dim oOptico As LlamadasCasos = Llamadas()
+        Dim sNumero As String = oOptico.CrearCaso("PAC-9").Split("|"c)(1)
+        Dim oOftalmologo As LlamadasCasos = Llamadas()
+        oOftalmologo.EntrarOftalmologo("30002", "macula")
+        oOftalmologo.AbrirCaso(eServicios.eCasosBusquedaOFT, sNumero)
+        oOftalmologo.Rechazar()
+        oOptico.Iniciar()
+        Assert.AreEqual("3", oOptico.AbrirCaso(eServicios.eCasosBusqueda, sNumero))
+    End Sub
+
+    <Test()> Public Sub Mensajes_del_optico_y_del_oftalmologo_se_leen_en_su_orden()
+        Dim oOptico As LlamadasCasos = Llamadas()
+        Dim sNumero As String = oOptico.CrearCaso("PAC-10").Split("|"c)(1)
+        oOptico.AbrirCaso(eServicios.eCasosBusqueda, sNumero)
+        Dim oOftalmologo As LlamadasCasos = Llamadas()
+        oOftalmologo.EntrarOftalmologo("30001", "retina")
+        oOftalmologo.AbrirCaso(eServicios.eCasosBusquedaOFT, sNumero)
+        Dim sPregunta As String = "¿Antecedentes de glaucoma?", sRespuesta As String = "Ninguno conocido"
+        StringAssert.Contains(sPregunta, oOptico.EnviarMensaje("F", sPregunta))
+        StringAssert.Contains(sRespuesta, oOftalmologo.EnviarMensaje("O", sRespuesta))
+        Dim aMensajes As String() = oOptico.LeerMensajes()
+        Assert.AreEqual(2, aMensajes.Length)
+        StringAssert.EndsWith(sPregunta, aMensajes(0))
+        StringAssert.EndsWith(sRespuesta, aMensajes(1))
+        ' A message on a case the optician has deleted does not go.
+        oOptico.BorrarCaso(sNumero)
+        Assert.IsNull(oOptico.EnviarMensaje("F", sPregunta))
     End Sub
 
 End Class

@@ -601,15 +601,16 @@ Module Asmx
         Return r.Reply("")
     End Function
 
+    ''' <summary>A case's photos and their scheme; none (an empty file, whose length the screens check) for a case not there.</summary>
     Public Function ValriRia_RecuperaCaso(r As Req) As XElement
         Dim c As Caso = CaseOf(r, "oCasoIN")
-        If c Is Nothing Then Return r.Reply("Caso inexistente", "oFichero", Nothing, "sEsquema", "")
+        If c Is Nothing Then Return r.Reply("Caso inexistente", "oFichero", New Byte() {}, "sEsquema", "")
         Return r.Reply("", "oFichero", c.Fichero, "sEsquema", c.Esquema)
     End Function
 
     Public Function ValriRia_RecuperaLogoOptico(r As Req) As XElement
         Dim c As Caso = CaseOf(r, "oCasoIN")
-        If c Is Nothing Then Return r.Reply("Caso inexistente", "oFichero", Nothing)
+        If c Is Nothing Then Return r.Reply("Caso inexistente", "oFichero", New Byte() {})
         Return r.Reply("", "oFichero", c.Logo)
     End Function
 
