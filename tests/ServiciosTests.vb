@@ -163,10 +163,16 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
         iAsmx = PuertoLibre()
         Dim iWcf As Integer = PuertoLibre(), iTcp As Integer = PuertoLibre()
         oServidor = ArrancarLabServer(iAsmx, iWcf, iTcp)
-        sConfig = Path.Combine(Path.GetTempPath(), "ServiciosTests" & iWcf & ".config")
-        File.WriteAllText(sConfig, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Alroza.exe.config")).
-            Replace("127.0.0.1:8731/", "127.0.0.1:" & iAsmx & "/").Replace("127.0.0.1:8732/", "127.0.0.1:" & iWcf & "/").Replace("127.0.0.1:8733/", "127.0.0.1:" & iTcp & "/"))
+        sConfig = ConfiguracionAplicacion("ServiciosTests", iAsmx, iWcf, iTcp)
     End Sub
+
+    ''' <summary>The application's own configuration with the lab server's ports moved to these, in a temporary file.</summary>
+    Friend Shared Function ConfiguracionAplicacion(ByVal sNombre As String, ByVal iAsmx As Integer, ByVal iWcf As Integer, ByVal iTcp As Integer) As String
+        Dim sFichero As String = Path.Combine(Path.GetTempPath(), sNombre & iWcf & ".config")
+        File.WriteAllText(sFichero, File.ReadAllText(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Alroza.exe.config")).
+            Replace("127.0.0.1:8731/", "127.0.0.1:" & iAsmx & "/").Replace("127.0.0.1:8732/", "127.0.0.1:" & iWcf & "/").Replace("127.0.0.1:8733/", "127.0.0.1:" & iTcp & "/"))
+        Return sFichero
+    End Function
 
     <OneTimeTearDown()> Public Sub Parar()
         oServidor.Kill()
