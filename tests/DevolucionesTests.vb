@@ -10,8 +10,9 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 ''' <summary>
 ''' My orders and returns as the screens reach them: the wait-window codes run ServicioPedidos
 ''' against the stand-in lab server (stubs/LabServer), started here on free ports and given
-''' three placed orders of client 10001 and a request sent for review; and the returns basket
-''' the request dialog saves and the main window reads back.
+''' three placed orders of client 10001 and a request sent for review; the pickups of the day;
+''' the orders a prescription or a clip places; and the returns basket the request dialog saves
+''' and the main window reads back.
 ''' </summary>
 <TestFixture()> Public Class DevolucionesTests
 
@@ -19,6 +20,10 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
     Private Const PEDIDO_ANULAR As String = "0039000001"
     Private Const PEDIDO_DEVOLVER As String = "0039000002"
     Private Const PEDIDO_ANTIGUO As String = "0039000003"
+    ''' <summary>The reference and the right lens's text the order to return was placed with.</summary>
+    Private Const REFERENCIA As String = "GARCIA", LENTE As String = "Monofocal 1.5"
+    ''' <summary>seed.xml: client 10001 has two free pickups a day.</summary>
+    Private Const GRATUITAS As Integer = 2
 
     Private sConfig As String
     Private oDominio As AppDomain
@@ -31,7 +36,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Public Sub New()
             With Model.ModelLocator.GetInstance()
                 .Cliente = New clsCliente With {.CLIENTE = CLIENTE}
-                .AreaVenta = New clsClienteAreaVenta With {.ORG_VENTA = "1000", .CANAL_DIST = "10", .SECTOR = "00"}
+                .AreaVenta = New clsClienteAreaVenta With {.CLIENTE = CLIENTE, .ORG_VENTA = "1000", .CANAL_DIST = "10", .SECTOR = "00"}
             End With
         End Sub
 
@@ -62,6 +67,21 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             Return Model.ModelLocator.GetInstance().PedidosListaBusqueda.listLISTAPEDIDOS.Select(Function(p) p.NOMBRE).ToArray()
         End Function
 
+        ''' <summary>
+        ''' The leave date promised (FECHA_SAL) of each order of the last search with the client's
+        ''' reference given, as the grid shows it, marked "con demora" where the order leaves the lab
+        ''' (FECHA_SRV) after it, as GalleRen counts it.
+        ''' </summary>
+        Public Function Salidas(ByVal sReferencia As String) As String()
+            Return Model.ModelLocator.GetInstance().PedidosListaBusqueda.listLISTAPEDIDOS.Where(Function(p) p.REF_CLIENTE = sReferencia).
+                Select(Function(p) p.FECHA_SAL.ToString("yyyy-MM-dd") & If(p.FECHA_SRV.Date > p.FECHA_SAL.Date, " con demora", "")).ToArray()
+        End Function
+
+        ''' <summary>The orders of the last search the return dialog takes (AbrirDevolucionPedido: DEVOL_POSIBLE set).</summary>
+        Public Function Devolvibles() As String()
+            Return Model.ModelLocator.GetInstance().PedidosListaBusqueda.listLISTAPEDIDOS.Where(Function(p) Not String.IsNullOrEmpty(p.DEVOL_POSIBLE)).Select(Function(p) p.PEDIDO).ToArray()
+        End Function
+
         ''' <summary>Each order of the last search with its state, as the grid shows it.</summary>
         Public Function Estados() As String()
             Return Model.ModelLocator.GetInstance().PedidosListaBusqueda.listLISTAPEDIDOS.Select(Function(p) p.PEDIDO & " " & p.ESTADO).ToArray()
@@ -86,22 +106,24 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
                                         End Function).ToArray()
         End Function
 
-        ''' <summary>The bin of my orders: anulability (code 18), then the cancellation (code 17).</summary>
+        ''' <summary>
+        ''' The bin of my orders: anulability (code 18), then, where the lab lets it, the
+        ''' cancellation (code 17): its code, enumERROR where the screen is told it can't be.
+        ''' </summary>
         Public Function AnularPedido(ByVal sPedido As String) As Integer
             Dim oConsulta As New ServiciosVentanaEspera(eServicios.ePedidosConsultaAnulabilidad, Pedido:=New clsPedido With {.VBELN = sPedido, .CLIENTE = CLIENTE})
             Assert.AreEqual(0, Codigo(oConsulta))
             ' The wait window hands the answered order back to the screen.
             Dim oPedido As clsPedido = oConsulta.PEDIDO_CARGADO
-            Assert.IsTrue(oPedido.BORRABLE)
+            If Not oPedido.BORRABLE Then Return eErrores.enumERROR
             Dim oFila As New clsZLISTPEDIDOS With {.PEDIDO = sPedido, .KUNNR = CLIENTE}
             Return Codigo(New ServiciosVentanaEspera(eServicios.ePedidosBorrar, Pedido:=oPedido, oLista:=New List(Of clsZLISTPEDIDOS) From {oFila}))
         End Function
 
-        ''' <summary>One basket row submitted (code 210): the return offer number.</summary>
+        ''' <summary>One basket row submitted (code 210): the return offer number, "" when the lab refuses it.</summary>
         Public Function CrearDevolucion(ByVal sPedido As String, ByVal sLentes As String, ByVal sMotivo As String) As String
             Dim oDevolucion As New clsDevolucion With {.CLIENTE = CLIENTE, .NUMPEDIDO = sPedido, .LENTES = sLentes, .MOTIVO = sMotivo, .OBSERVACIONES = "", .OFERTADEVOLUCION = "", .FECHACLIENTE = Today}
-            Dim oServicios As New ServiciosVentanaEspera(eServicios.eDevolucionesCrear, oObjetoGenerico1:=oDevolucion)
-            Assert.AreEqual(0, Codigo(oServicios), oServicios.MENSAJE_ERROR)
+            Codigo(New ServiciosVentanaEspera(eServicios.eDevolucionesCrear, oObjetoGenerico1:=oDevolucion))
             Return oDevolucion.OFERTADEVOLUCION
         End Function
 
@@ -119,19 +141,72 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         End Function
 
         ''' <summary>
-        ''' The warranty pickup (code 19, type "G", origin "I") for the recipient chosen, then the
-        ''' pickups of the day and free ones BuscarNumRecogidas counts for it before the next, as
-        ''' "made/free", and the pickup BuscarRecogida finds for each client given.
+        ''' What a return document (prints 4 and 7) shows for a return of the last search: its
+        ''' order recovered by number alone (code 15), then the client's reference and, per eye, the
+        ''' lens and treatment returned, "X" for an eye that is not.
         ''' </summary>
-        Public Function RecogidaGarantia(ByVal sDestinatario As String, ByVal ParamArray aClientes As String()) As String()
-            Assert.AreEqual(0, Codigo(New ServiciosVentanaEspera(eServicios.ePedidosSolicitarRecogida, otrosDatos:="G", oObjetoGenerico1:="I", oObjetoGenerico2:=sDestinatario)))
-            Dim sRealizadas As String = "", sGratuitas As String = "", sTexto As String = ""
+        Public Function Impreso(ByVal sOferta As String) As String()
+            Dim o As clsZES_IT_LIST_DEVOL = Model.ModelLocator.GetInstance().DevolucionesListaBusqueda.listDEVOLUCIONES.First(Function(d) d.OFEDEV = sOferta)
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.ePedidosRecuperar, Pedido:=New clsPedido With {.VBELN = o.VBELN})
+            Assert.AreEqual(0, Codigo(oServicios))
+            Dim lPedido As clsPedido = oServicios.PEDIDO_CARGADO
+            Dim OD As String = Resources.Strings.OD, OI As String = Resources.Strings.OI, ODyOI As String = OD & "," & OI
+            Return {lPedido.CABIN.REF_CLIENT, If(o.OJO = OD Or o.OJO = ODyOI, lPedido.ojoOutDerecho.TXT_LENT & "/" & lPedido.ojoOutDerecho.TXT_TRAT, "X"),
+                    If(o.OJO = OI Or o.OJO = ODyOI, lPedido.ojoOutIzquierdo.TXT_LENT & "/" & lPedido.ojoOutIzquierdo.TXT_TRAT, "X")}
+        End Function
+
+        ''' <summary>The recipient chooser's entries as code 9 loads them for the client: their codes, the chooser's values.</summary>
+        Public Function Destinatarios() As String()
+            With Model.ModelLocator.GetInstance()
+                .DatosConfig.CUSTOMERNO = CLIENTE
+                Assert.AreEqual(0, Codigo(New ServiciosVentanaEspera(eServicios.eObtenerDatosClienteIntegrados)))
+                Return .AreaVenta.listDESTINATARIOS.Select(Function(d) d.CLIENTE).ToArray()
+            End With
+        End Function
+
+        ''' <summary>The pickups panel (RecogidaView.BuscaRecogida), which asks with the signed-in client: "made/available".</summary>
+        Public Function RecogidasEnPantalla() As String
+            Dim sEfectuadas As String = "", sGratuitas As String = "", sTexto As String = ""
+            Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.BuscarNumRecogidas(sEfectuadas, sGratuitas, sTexto, Model.ModelLocator.GetInstance().AreaVenta.CLIENTE))
+            Return sEfectuadas & "/" & Math.Max(0, CInt(Val(sGratuitas) - Val(sEfectuadas)))
+        End Function
+
+        ''' <summary>
+        ''' The pickup of the returns for one recipient, as Tramitar's loop (and the warranty pickup
+        ''' for the recipient chosen) asks for it: the count asked with the recipient, "made/free",
+        ''' then "?" where it asks about the free ones used up; the pickup (code 19, "G", origin
+        ''' "I"), its code; and whether BuscarRecogida then finds one at the recipient's.
+        ''' </summary>
+        Public Function RecogidaDevolucion(ByVal sDestinatario As String) As String
+            Dim sRealizadas As String = "", sGratuitas As String = "", sTexto As String = "", sRecogida As String = ""
             Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.BuscarNumRecogidas(sRealizadas, sGratuitas, sTexto, sDestinatario))
-            Return {sRealizadas & "/" & sGratuitas}.Concat(aClientes.Select(Function(sCliente)
-                                        Dim sRecogida As String = "", sMensaje As String = ""
-                                        Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.BuscarRecogida(sRecogida, sMensaje, sCliente))
-                                        Return sRecogida
-                                    End Function)).ToArray()
+            Dim iCodigo As Integer = Codigo(New ServiciosVentanaEspera(eServicios.ePedidosSolicitarRecogida, otrosDatos:="G", oObjetoGenerico1:="I", oObjetoGenerico2:=sDestinatario))
+            Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.BuscarRecogida(sRecogida, sTexto, sDestinatario))
+            Return sRealizadas & "/" & sGratuitas & If(Val(sGratuitas) - Val(sRealizadas) <= 0, "?", "") & " " & iCodigo & " " & (sRecogida <> "")
+        End Function
+
+        ''' <summary>
+        ''' One unit of a clip as enviarClips sends it, its own order (mode "L") with the clip's EAN
+        ''' in the frame and in the header served alone: the order number and the type of the lab's
+        ''' first message, which the clip's line of the send window shows.
+        ''' </summary>
+        Public Function EnviarClip(ByVal sEAN As String) As String()
+            Dim oClip As New clsPedido With {.CLIENTE = CLIENTE, .MODO_FUNCIONAM = "L"}
+            oClip.listCABFRM.Clear()
+            With oClip.CABFRM
+                .ORIGEN_DATOS = "G" : .EAN11 = sEAN : .MARCA = "RIVA" : .MODELO = "CLIP-SOL" : .COLOR_TXT = "VERDE"
+            End With
+            With oClip.CABIN
+                .KUNNR = Model.ModelLocator.GetInstance().Cliente.CLIENTESAP : .KUNWE = CLIENTE : .SERVIR_GAFA = "X" : .EAN11 = sEAN
+            End With
+            Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.EnviarPedido(oClip))
+            Return {"" & oClip.VBELN, oClip.listTRETURN.Select(Function(m) m.TYPE).FirstOrDefault()}
+        End Function
+
+        ''' <summary>The stock of an EAN as the second pair's check reads it (code 61): its code and the units left.</summary>
+        Public Function Existencias(ByVal sEAN As String) As String
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.eComprobarDispSegundaGafa, sEAN11:=sEAN)
+            Return Codigo(oServicios) & " " & oServicios.EXISTENCIA
         End Function
 
         ''' <summary>Cancelling a listed return (code 212).</summary>
@@ -155,6 +230,8 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
                 oPedido.listOJOIN = New List(Of clsZES_OJO_INPUT) From {
                     New clsZES_OJO_INPUT With {.ZOJO = "D", .JER_EDI_INET = "SV15", .SIGNO_ESF = "-", .ESFERA = "2.00", .TRATAM1 = "AR"},
                     New clsZES_OJO_INPUT With {.ZOJO = "I", .JER_EDI_INET = "SV15", .SIGNO_ESF = "-", .ESFERA = "1.50"}}
+                oPedido.listOJOOUT = oPedido.listOJOIN.Select(Function(o) New clsZES_OJO_OUTPUT With {.ZOJO = o.ZOJO, .TXT_LENT = LENTE, .TXT_TRAT = o.TRATAM1}).ToList()
+                oPedido.CABIN.REF_CLIENT = REFERENCIA
             End If
             oPedidos.Add(oPedido)
             oFechas(oPedido) = Now.AddDays(If(sPedido = PEDIDO_DEVOLVER, -1, If(sPedido = PEDIDO_ANTIGUO, -10, 0)))
@@ -167,7 +244,8 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             "<add key=""UrlWsAlrozaSOAP"" value=""http://127.0.0.1:" & iAsmx & "/WSAlrozaSOAP.asmx"" />" &
             "<add key=""ServicioTimeout"" value=""1"" /><add key=""CarpetaDatos"" value=""User"" /><add key=""EntornoAppConfig"" value=""PRUEBAS"" />" &
             "</appSettings><system.serviceModel><client>" &
-            String.Concat({"BorrarPedido", "BuscarAnulPedido", "BuscarPedido", "SolicitarRecogida2"}.Select(Function(s) "<endpoint address=""" & sWcf & "ServRef" & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
+            String.Concat({"BorrarPedido", "BuscarAnulPedido", "BuscarPedido", "SolicitarRecogida2", "RecuperarPedido", "EnviarPedido", "ComprobarDispSegundaGafa",
+                           "ObtenerDatosClienteIntegrado", "GuardarReceta", "BuscarRecetas", "EnviarPedidoReceta"}.Select(Function(s) "<endpoint address=""" & sWcf & "ServRef" & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
             "</client></system.serviceModel></configuration>")
     End Sub
 
@@ -188,8 +266,13 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Pruebas.Descargar(oDominio)
     End Sub
 
-    <Test()> Public Sub Pedido_anulado_sale_de_mis_pedidos()
-        Assert.That(Nuevas(True).BuscarPedidos(), Has.Member(PEDIDO_ANULAR))
+    <Test()> Public Sub Pedido_aun_en_el_laboratorio_no_se_devuelve_y_se_anula()
+        ' Placed today, it has not left the lab: my orders offer no return for it and the lab
+        ' refuses one; yesterday's stock order left today and is offered.
+        Dim oLlamadas As Llamadas = Nuevas(True)
+        Assert.That(oLlamadas.BuscarPedidos(), Has.Member(PEDIDO_ANULAR))
+        Assert.That(oLlamadas.Devolvibles(), Has.Member(PEDIDO_DEVOLVER).And.No.Member(PEDIDO_ANULAR))
+        Assert.IsEmpty(Nuevas(False).CrearDevolucion(PEDIDO_ANULAR, "D", "01"))
         Assert.AreEqual(0, Nuevas(False).AnularPedido(PEDIDO_ANULAR))
         Assert.That(Nuevas(True).BuscarPedidos(), Has.No.Member(PEDIDO_ANULAR))
     End Sub
@@ -227,6 +310,9 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         ' Each comes back with its reason's text; a check reason marks a check.
         Assert.AreEqual({"02", "Defecto del tratamiento", ""}, oLlamadas.Devolucion(sOferta))
         Assert.AreEqual({"DGA", "Comprobar la graduación", "S"}, oLlamadas.Devolucion(sComprobacion))
+        ' Its documents find the order by its number alone; gone from the lab, it can no longer be cancelled.
+        Assert.AreEqual({REFERENCIA, LENTE & "/AR", "X"}, oLlamadas.Impreso(sOferta))
+        Assert.AreEqual(CInt(eErrores.enumERROR), oLlamadas.AnularPedido(PEDIDO_DEVOLVER))
         Assert.AreEqual(0, oLlamadas.BorrarDevolucion(sComprobacion))
         Assert.AreEqual(0, oLlamadas.BorrarDevolucion(sOferta))
         Assert.That(oLlamadas.BuscarDevoluciones(), Has.No.Member(sOferta))
@@ -234,14 +320,50 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Assert.AreNotEqual(0, oLlamadas.BorrarDevolucion(sOferta))
     End Sub
 
-    <Test()> Public Sub Recogida_de_garantia_queda_para_el_destinatario_elegido()
-        ' Client 10001 books it for one of its other addresses, 10011, which has 10001's two a day.
-        Dim aRecogidas As String() = Nuevas(False).RecogidaGarantia("10011", "10011", CLIENTE)
-        Assert.AreEqual("1/2", aRecogidas(0))
-        Assert.IsNotEmpty(aRecogidas(1))
-        Assert.IsEmpty(aRecogidas(2))
-        ' With the second the free ones are used up, which the returns ask about before a third.
-        Assert.AreEqual("2/2", Nuevas(False).RecogidaGarantia("10011")(0))
+    <Test()> Public Sub Recogidas_del_dia_cuentan_para_el_cliente_en_todos_sus_destinatarios()
+        ' The chooser offers the client's addresses as code 9 brings them (an ASMX call beside a WCF client).
+        Pruebas.Descargar(oDominio)
+        Dim oLlamadas As Llamadas = EnDominio(Of Llamadas)("Devoluciones", sConfig, oDominio)
+        oLlamadas.PrepararAsmxYWcf()
+        Dim aDestinatarios As String() = oLlamadas.Destinatarios()
+        Assert.AreEqual({CLIENTE, "10011", "10012"}, aDestinatarios)
+        ' A pickup for each, as Tramitar's loop asks for them: each waits at its own address, and
+        ' each counts for the client, whether asked with a recipient or by the panel with the
+        ' client; past the free ones the next is asked about first, and refused.
+        For i As Integer = 0 To aDestinatarios.Length - 1
+            Assert.AreEqual(i & "/" & Math.Max(0, GRATUITAS - i), oLlamadas.RecogidasEnPantalla())
+            Assert.AreEqual(i & "/" & GRATUITAS & If(i < GRATUITAS, " 0 True", "? " & CInt(eErrores.enumERROR) & " False"), oLlamadas.RecogidaDevolucion(aDestinatarios(i)))
+        Next
+    End Sub
+
+    <Test()> Public Sub Pedido_de_receta_sale_cuando_el_enviado_directamente()
+        ' The same stock lens sent today from a saved prescription and straight from the order
+        ' screen (under the reference "LabServerTests"): my orders show both promised for the same
+        ' day, neither late.
+        Dim oPedido As PedidoTests.Llamadas = NuevasLlamadas(Of PedidoTests.Llamadas)("Devoluciones", sConfig, oDominio, False)
+        Assert.AreEqual(0, oPedido.GuardarReceta("REC-SALIDA"))
+        oPedido.BuscarRecetas()
+        Assert.AreEqual(0, oPedido.EnviarReceta("REC-SALIDA"))
+        Assert.AreEqual("0", oPedido.EnviarPedido("L", "SV15")(0))
+        Dim oLlamadas As Llamadas = Nuevas(True)
+        oLlamadas.BuscarPedidos()
+        Dim aDirecto As String() = oLlamadas.Salidas("LabServerTests")
+        Assert.That(aDirecto(0), Does.Not.EndWith("con demora"))
+        Assert.AreEqual(aDirecto, oLlamadas.Salidas("REC-SALIDA"))
+    End Sub
+
+    <Test()> Public Sub Clip_sale_de_sus_existencias_y_no_con_un_EAN_desconocido()
+        ' seed.xml: the clip-on of collection M04; the EAN of no frame at all.
+        Const CLIP As String = "8412345000035", DESCONOCIDO As String = "0000000000000"
+        Dim oLlamadas As Llamadas = Nuevas(False)
+        Dim iQuedan As Integer = CInt(oLlamadas.Existencias(CLIP).Split(" "c)(1))
+        Dim aPedido As String() = oLlamadas.EnviarClip(CLIP)
+        Assert.IsNotEmpty(aPedido(0))
+        Assert.IsNull(aPedido(1))
+        Assert.AreEqual("0 " & (iQuedan - 1), oLlamadas.Existencias(CLIP))
+        ' An EAN the second pair's check doesn't know places no order: the clip's line gets the lab's error.
+        Assert.AreEqual(CInt(eErrores.enumERROR) & " 0", oLlamadas.Existencias(DESCONOCIDO))
+        Assert.AreEqual({"", "E"}, oLlamadas.EnviarClip(DESCONOCIDO))
     End Sub
 
     <Test()> Public Sub Cesta_de_devoluciones_se_guarda_y_se_recupera()

@@ -411,10 +411,18 @@ Module Asmx
         Return r.Reply(Fichero("Factura " & r.S("sNumero"), f.Elements().Select(Function(e) e.Name.LocalName & ": " & e.Value)))
     End Function
 
-    ''' <summary>The delivery note of an order; sSolicitante comes back as the customer it went to.</summary>
+    ''' <summary>
+    ''' The delivery note of an order, or one an invoice of the manager's customers lists;
+    ''' sSolicitante comes back as the customer it went to.
+    ''' </summary>
     Public Function ValriRia_RecuperarAlbaran(r As Req) As XElement
         Dim scope As List(Of String) = ScopeOf(r.S("sCliente"), Nothing)
         Dim p As clsPedido = Orders.FirstOrDefault(Function(o) Same(o.VBELN, r.S("pedido")) AndAlso o.VBELN <> "" AndAlso scope.Any(Function(s) Same(s, o.CLIENTE)))
+        Dim f As XElement = GalleRen("clsFactura", scope).FirstOrDefault(Function(x) x.Elements("ALBARAN").Any(Function(a) Same(a.Value, r.S("pedido"))))
+        If p Is Nothing AndAlso f IsNot Nothing Then
+            Return r.Reply(Fichero("Albaran " & r.S("pedido"), {"Albarán " & r.S("pedido"), "Cliente: " & CStr(f.Attribute("Cliente")), "Factura: " & CStr(f.Element("FACTURA"))}),
+                           "sSolicitante", CStr(f.Attribute("Cliente")))
+        End If
         If p Is Nothing Then Return r.Reply(Rec("sRetorno", "KO", "Mensaje", "Albarán inexistente"), "sSolicitante", r.S("sSolicitante"))
         Dim lines As New List(Of String) From {"Albarán del pedido " & p.VBELN, "Cliente: " & p.CLIENTE, "Fecha: " & OrderDates(p).ToString("dd/MM/yyyy")}
         lines.AddRange(p.listOJOOUT.Where(Function(o) o.JER_EDI_INET <> "").Select(Function(o) o.ZOJO & ": " & o.TXT_LENT & " " & o.ESF_CTRL & " " & o.CIL_CTRL & " " & o.EJE_CTRL))

@@ -313,14 +313,22 @@ Module Wcf
         Return r.Reply(0, "oClaseBAPI", g, "MensajeErrorSAP", "")
     End Function
 
-    ''' <summary>The stock of a second-pair frame or clip, by EAN (the seed's Stock entries), less what orders already took.</summary>
-    Public Function IwcfComprobarDispSegundaGafa_Execute(r As Req) As XElement
-        Dim ean As String = r.S("sEAN11")
+    ''' <summary>
+    ''' The stock of a second-pair frame or clip, by EAN (the seed's Stock entries), less what orders
+    ''' already took; -1 for an EAN the seed has no entry for.
+    ''' </summary>
+    Private Function Existencias(ean As String) As Integer
         Dim stock As XElement = Seed.Elements("Stock").FirstOrDefault(Function(x) CStr(x.Attribute("EAN")) = ean)
-        If stock Is Nothing Then Return r.Reply(KO, "sExistencia", "0", "MensajeErrorSAP", "EAN inexistente")
+        If stock Is Nothing Then Return -1
         ' A clip order names its EAN in both its header and its frame: one unit an order.
         Dim used As Integer = Orders.Where(Function(p) p.listCABIN.Any(Function(ci) ci.EAN11 = ean) OrElse p.listCABFRM.Any(Function(cf) cf.EAN11 = ean)).Count()
-        Return r.Reply(0, "sExistencia", Math.Max(0, CInt(stock.Attribute("Existencias")) - used).ToString(), "MensajeErrorSAP", "")
+        Return Math.Max(0, CInt(stock.Attribute("Existencias")) - used)
+    End Function
+
+    Public Function IwcfComprobarDispSegundaGafa_Execute(r As Req) As XElement
+        Dim n As Integer = Existencias(r.S("sEAN11"))
+        If n < 0 Then Return r.Reply(KO, "sExistencia", "0", "MensajeErrorSAP", "EAN inexistente")
+        Return r.Reply(0, "sExistencia", n.ToString(), "MensajeErrorSAP", "")
     End Function
 
 #End Region
@@ -368,9 +376,12 @@ Module Wcf
                 .ESF_CTRL = ojo.ESFERA : .CIL_CTRL = ojo.CILINDRO : .EJE_CTRL = ojo.EJE : .ADI_CTRL = ojo.ADICION
             End With
         Next
-        ' A clip or frame served on its own (SERVIR_GAFA with its EAN in the header) needs no lens.
-        Dim montura As Boolean = p.listCABIN.Any(Function(c) c.SERVIR_GAFA = "X" AndAlso Not String.IsNullOrEmpty(c.EAN11))
-        If Not montura AndAlso Not p.listOJOOUT.Any(Function(o) o.TXT_LENT <> "") AndAlso p.listTRETURN.Count = 0 Then p.listTRETURN.Add(Err("El pedido no tiene lentes", "LNAM"))
+        ' A clip or frame served on its own (SERVIR_GAFA with its EAN in the header) needs no lens,
+        ' but a unit of that EAN in stock, as code 61 counts it.
+        Dim montura As clsZES_CAB_INPUT = p.listCABIN.FirstOrDefault(Function(c) c.SERVIR_GAFA = "X" AndAlso Not String.IsNullOrEmpty(c.EAN11))
+        Dim quedan As Integer = If(montura Is Nothing, 0, Existencias(montura.EAN11))
+        If montura IsNot Nothing AndAlso quedan <= 0 Then p.listTRETURN.Add(Err(If(quedan < 0, "EAN inexistente", "Sin existencias del EAN " & montura.EAN11)))
+        If montura Is Nothing AndAlso Not p.listOJOOUT.Any(Function(o) o.TXT_LENT <> "") AndAlso p.listTRETURN.Count = 0 Then p.listTRETURN.Add(Err("El pedido no tiene lentes", "LNAM"))
         Dim ok As Boolean = p.listTRETURN.Count = 0
         p.cRETURN = If(ok, New clsBAPIRET1 With {.TYPE = "S", .MESSAGE = "OK"}, p.listTRETURN(0))
         p.oRETURN = p.cRETURN
@@ -392,15 +403,20 @@ Module Wcf
         p.LLAMADA = Number("LLAMADA", 500000)
         p.VBELN = If(p.MODO_FUNCIONAM = "L", Number("VBELN", 30000000), "")
         p.BORRABLE = True
-        p.listCABOUT = New List(Of clsZES_CAB_OUTPUT) From {New clsZES_CAB_OUTPUT With {
-            .VKORG = p.VKORG, .VTWEG = p.VTWEG, .SPART = p.SPART, .VBELN = p.VBELN, .ZFECHA_GRA = Today, .ZHORA_GRA = Now.ToString("HH:mm:ss"),
-            .FECHA_SAL = Today.AddDays(2), .HORA_SAL = "18:00:00", .ESTADO = If(p.VBELN = "", "Pendiente de revisión", "Grabado")}}
+        p.listCABOUT = CabeceraSalida(p)
         ' A validation ("V") only checks the order: nothing is kept.
         If p.MODO_FUNCIONAM <> "V" Then
             Orders.Add(Clone(p))
             OrderDates(Orders.Last()) = Now
         End If
         Return r.Reply(0, "oClaseBAPI", p, "MensajeErrorSAP", "")
+    End Function
+
+    ''' <summary>The output header of an order the lab keeps: saved now, promised to leave the lab in two days.</summary>
+    Private Function CabeceraSalida(p As clsPedido) As List(Of clsZES_CAB_OUTPUT)
+        Return New List(Of clsZES_CAB_OUTPUT) From {New clsZES_CAB_OUTPUT With {
+            .VKORG = p.VKORG, .VTWEG = p.VTWEG, .SPART = p.SPART, .VBELN = p.VBELN, .ZFECHA_GRA = Today, .ZHORA_GRA = Now.ToString("HH:mm:ss"),
+            .FECHA_SAL = Today.AddDays(2), .HORA_SAL = "18:00:00", .ESTADO = If(p.VBELN = "", "Pendiente de revisión", "Grabado")}}
     End Function
 
     Public Function IwcfEnviarPedido_ExecuteGuardarNumPedidosCesta(r As Req) As XElement
@@ -470,9 +486,9 @@ Module Wcf
         Return OrderDates(p).Date.AddDays(If(DeStock(p), 1, CInt(Seed.Element("Transporte").Attribute("DiasLaboratorio"))))
     End Function
 
-    ''' <summary>An order can be cancelled until it leaves the lab.</summary>
+    ''' <summary>An order can be cancelled until it leaves the lab; a request for review (no VBELN) never leaves.</summary>
     Private Function Borrable(p As clsPedido) As Boolean
-        Return Salida(p) > Today
+        Return p.VBELN = "" OrElse Salida(p) > Today
     End Function
 
     Public Function IwcfBuscarAnulPedido_Execute(r As Req) As XElement
@@ -515,9 +531,10 @@ Module Wcf
     ''' leaves the lab (Salida, FECHA_SRV; FECHA_SAL is the day promised): then it is "Enviado" and
     ''' has its delivery, under the order number as RecuperarAlbaran names it, and the seed's
     ''' carrier (Transporte) tracks it and delivers it DiasEnvio days later at HoraLlegada, when it
-    ''' is "Entregado". A request for review never leaves. Per eye, for the return
-    ''' dialog: the focus of the lens (first letter of its material key in the offer, M or P),
-    ''' whether it has a treatment or a tint, and the seed's warranty months (Garantias).
+    ''' is "Entregado"; once it has left it can be returned (DEVOL_POSIBLE). A request for review
+    ''' never leaves: it has no forecast. Per eye, for the return dialog: the focus of the lens
+    ''' (first letter of its material key in the offer, M or P), whether it has a treatment or a
+    ''' tint, and the seed's warranty months (Garantias).
     ''' </summary>
     Public Function Row(p As clsPedido) As clsZLISTPEDIDOS
         Dim od As clsZES_OJO_INPUT = p.listOJOIN.FirstOrDefault(Function(o) o.ZOJO = "D")
@@ -527,7 +544,7 @@ Module Wcf
         Dim c As Client = FindClient(p.CLIENTE)
         Dim x As New clsZLISTPEDIDOS With {.PEDIDO = p.VBELN, .REF_PEDIDO = p.REF_PEDIDO, .ANO = p.YEAR, .KUNNR = p.CLIENTE,
             .FECHA_REC = OrderDates(p), .ESTADO = outp?.ESTADO, .FECHA_SAL = If(outp Is Nothing, Nothing, outp.FECHA_SAL),
-            .TIPO = p.MODO_FUNCIONAM, .BORRABLE = If(Borrable(p), "X", ""), .DEVOL_POSIBLE = If(p.VBELN = "", "", "X"), .url_tracking = "",
+            .TIPO = p.MODO_FUNCIONAM, .BORRABLE = If(Borrable(p), "X", ""), .DEVOL_POSIBLE = "", .url_tracking = "",
             .NOMBRE = If(c Is Nothing, p.CLIENTE, c.Name()), .HR_LLEGADA_CTE = ""}
         x.NOMBREPED = x.NOMBRE
         If cab IsNot Nothing Then
@@ -536,11 +553,11 @@ Module Wcf
             If dest IsNot Nothing Then x.NOMBREPED = dest.NOMBRE
         End If
         Dim t As XElement = Seed.Element("Transporte")
-        If t IsNot Nothing Then
+        If t IsNot Nothing AndAlso p.VBELN <> "" Then
             Dim sale As Date = Salida(p), llegada As Date = sale.AddDays(CInt(t.Attribute("DiasEnvio"))), hora As String = CStr(t.Attribute("HoraLlegada"))
             x.FECHA_SRV = sale : x.FP_LLEGADA_CTE = llegada : x.FECHA_TRATA_INICIO = llegada : x.NUEVA_FECHA_PREV = llegada
-            If sale <= Today AndAlso p.VBELN <> "" Then x.ENTREGA = p.VBELN : x.url_tracking = String.Format(CStr(t.Attribute("Tracking")), p.VBELN) : x.ESTADO = "Enviado"
-            If llegada.Add(TimeSpan.Parse(hora)) <= Now AndAlso p.VBELN <> "" Then x.FR_LLEGADA_CTE = llegada : x.HR_LLEGADA_CTE = hora : x.ESTADO = "Entregado"
+            If sale <= Today Then x.ENTREGA = p.VBELN : x.url_tracking = String.Format(CStr(t.Attribute("Tracking")), p.VBELN) : x.ESTADO = "Enviado" : x.DEVOL_POSIBLE = "X"
+            If llegada.Add(TimeSpan.Parse(hora)) <= Now Then x.FR_LLEGADA_CTE = llegada : x.HR_LLEGADA_CTE = hora : x.ESTADO = "Entregado"
         End If
         Dim g As XElement = Seed.Element("Garantias")
         Dim foco = Function(o As clsZES_OJO_INPUT) Left(If(Offer.listOFT_LENTES.FirstOrDefault(Function(l) l.JER_EDI_NET = o.JER_EDI_INET)?.FOCO_MATERIAL, o.FOCO_MATERIAL) & "", 1)
@@ -570,13 +587,15 @@ Module Wcf
         Return r.Reply(0, "Motivos", m, "ExportReturnMessage", "", "mensajeError", "")
     End Function
 
-    ''' <summary>A return of one or both lenses (D, I, P) of a placed order; it may ask for a pickup too.</summary>
+    ''' <summary>A return of one or both lenses (D, I, P) of an order that has left the lab; it may ask for a pickup too.</summary>
     Public Function IwcfBuscarPedido_executeCrearDevolucion(r As Req) As XElement
         Dim cliente As String = r.S("cliente"), pedido As String = r.S("numPedido"), lentes As String = r.S("lentes")
         Dim p As clsPedido = Orders.FirstOrDefault(Function(o) Same(o.VBELN, pedido) AndAlso o.VBELN <> "")
         Dim msg As String = ""
         If p Is Nothing Then
             msg = "Pedido " & pedido & " inexistente"
+        ElseIf Salida(p) > Today Then
+            msg = "El pedido " & pedido & " aún no ha salido del laboratorio"
         ElseIf Returns.Any(Function(x) Same(x.VBELN, pedido) AndAlso (lentes = "P" OrElse x.OJO = "OD,OI" OrElse x.OJO = Ojo(lentes))) Then
             msg = "Ya existe una devolución para el pedido " & pedido
         ElseIf Not "DIP".Contains(lentes) OrElse lentes = "" Then
@@ -615,19 +634,32 @@ Module Wcf
         Return r.Reply(0, "ExportReturnMessage", "S", "mensajeError", "")
     End Function
 
-    Private Function PickupsToday(cliente As String) As List(Of Tuple(Of String, String, Date))
-        Return Pickups.Where(Function(x) Same(x.Item2, cliente) AndAlso x.Item3 = Today).ToList()
+    ''' <summary>The pickups of the day at one destination.</summary>
+    Private Function PickupsToday(destino As String) As List(Of Tuple(Of String, String, Date))
+        Return Pickups.Where(Function(x) Same(x.Item2, destino) AndAlso x.Item3 = Today).ToList()
+    End Function
+
+    ''' <summary>The client a destination belongs to: the client of that code, or the one whose recipients hold it.</summary>
+    Private Function Holder(destino As String) As Client
+        Return If(FindClient(destino), Clients.FirstOrDefault(Function(x) x.AreaVenta.listDESTINATARIOS.Any(Function(d) Same(d.CLIENTE, destino))))
+    End Function
+
+    ''' <summary>How many pickups of the day count for a client: those at its own code and at its recipients'.</summary>
+    Private Function PickupsHeldToday(c As Client) As Integer
+        Return Pickups.Where(Function(x) x.Item3 = Today AndAlso Holder(x.Item2) Is c).Count()
     End Function
 
     ''' <summary>
-    ''' A pickup for today at the recipient's. Past the requester's daily allowance there the lab
-    ''' refuses it with message 592, which the application reads from MensajeErrorSAP.
+    ''' A pickup for today at the recipient's. Past the daily allowance of the client that holds the
+    ''' recipient, counted over all its destinations, the lab refuses it with message 592, which
+    ''' the application reads from MensajeErrorSAP.
     ''' </summary>
     Public Function IwcfSolicitarRecogida2_ExecuteSolicitanteDestinatario(r As Req) As XElement
         Dim c As Client = FindClient(r.S("sCliente"))
         ' The pickup is the recipient's (sDestinatario), the requester's when none is named.
         Dim destino As String = If(String.IsNullOrEmpty(r.S("sDestinatario")), r.S("sCliente"), r.S("sDestinatario"))
-        If c Is Nothing OrElse PickupsToday(destino).Count >= c.PickupsPerDay Then
+        Dim h As Client = If(Holder(destino), c)
+        If c Is Nothing OrElse PickupsHeldToday(h) >= h.PickupsPerDay Then
             Return r.Reply(KO, "MensajeErrorSAP", "592", "sReturnNumber", "No quedan recogidas disponibles hoy",
                            "sPedidoRecogida", "", "sDestinatario", r.S("sDestinatario"))
         End If
@@ -642,14 +674,14 @@ Module Wcf
     End Function
 
     ''' <summary>
-    ''' The pickups of the day at a client's or a recipient's, and the daily allowance of the client,
-    ''' for a recipient the one whose recipients hold it (as ExecuteSolicitanteDestinatario counts).
+    ''' The pickups of the day that count for a client, asked with its code or a recipient's (all
+    ''' those at its own code and its recipients'), and its daily allowance, as
+    ''' ExecuteSolicitanteDestinatario counts them.
     ''' </summary>
     Public Function IwcfSolicitarRecogida2_ExecuteBuscarNumeroRecogidas(r As Req) As XElement
-        Dim c As Client = If(FindClient(r.S("sCliente")),
-            Clients.FirstOrDefault(Function(x) x.AreaVenta.listDESTINATARIOS.Any(Function(d) Same(d.CLIENTE, r.S("sCliente")))))
+        Dim c As Client = Holder(r.S("sCliente"))
         If c Is Nothing Then Return r.Reply(KO, "MensajeErrorSAP", "Cliente inexistente", "sReturnNumber", "", "sNumRecogidasRealizadas", "0", "sNumRecogidasDisponibles", "0")
-        Dim done As Integer = PickupsToday(r.S("sCliente")).Count
+        Dim done As Integer = PickupsHeldToday(c)
         Return r.Reply(0, "MensajeErrorSAP", "", "sReturnNumber", "", "sNumRecogidasRealizadas", done.ToString(),
                        "sNumRecogidasDisponibles", c.PickupsPerDay.ToString())
     End Function
@@ -670,7 +702,8 @@ Module Wcf
         Recetas.Where(Function(x) x.RECETA = rc.RECETA).ToList().ForEach(AddressOf QuitarReceta)
         Recetas.Add(Clone(rc))
         ' The list rows carry no prescription number: the client and the moment it was saved name it.
-        Dim saved As Date = Now.AddTicks(-(Now.Ticks Mod TimeSpan.TicksPerSecond))
+        Dim ahora As Date = Now
+        Dim saved As Date = ahora.AddTicks(-(ahora.Ticks Mod TimeSpan.TicksPerSecond))
         Do While RecetaDates.Values.Contains(saved)
             saved = saved.AddSeconds(1)
         Loop
@@ -743,7 +776,7 @@ Module Wcf
             Next
             If Not Calcular(p) Then Return r.Reply(KO, "oClaseBAPI", l, "MensajeErrorSAP", "Receta " & rc.RECETA & ": " & p.cRETURN.MESSAGE)
             p.YEAR = Now.Year : p.REF_PEDIDO = Number("REF_PEDIDO", 1000000) : p.VBELN = Number("VBELN", 30000000)
-            p.MODO_FUNCIONAM = "L" : p.BORRABLE = True
+            p.MODO_FUNCIONAM = "L" : p.BORRABLE = True : p.listCABOUT = CabeceraSalida(p)
             Orders.Add(p)
             OrderDates(p) = Now
             QuitarReceta(rc)
