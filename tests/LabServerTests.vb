@@ -30,7 +30,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         ' Not ReadOnly: EnviarPedido takes it ByRef and the lab's answer replaces it.
         Private oPedido As New clsPedido With {.CLIENTE = CLIENTE}
 
-        Private Function Codigo(ByVal oServicios As ServiciosVentanaEspera) As Integer
+        Protected Function Codigo(ByVal oServicios As ServiciosVentanaEspera) As Integer
             oServicios.Ejecutar()
             Return oServicios.CODIGO_RETORNO
         End Function
@@ -58,17 +58,44 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         End Function
 
         ''' <summary>
-        ''' One step of the send (mode "V" validates, "L" places it) with the right lens given, as
-        ''' the order screen and the send window call ServicioPedidos: the code, the order number
-        ''' and the first SAP message's type and OMA label.
+        ''' The order as the order screen leaves it: the header (reference sReferencia, recipient
+        ''' 10011), the right lens at -1.00, the left one, if given, at +2.00, and a frame of the brands
+        ''' database, RIVA R-100 of calibre 52 and bridge 18.
         ''' </summary>
-        Public Function EnviarPedido(ByVal sModo As String, ByVal sLente As String) As String()
-            With oPedido.CABIN
-                .KUNNR = oModelo.Cliente.CLIENTESAP : .AUGRU = "INET" : .REF_CLIENT = "LabServerTests"
+        Protected Function Rellenar(ByVal oOrden As clsPedido, ByVal sReferencia As String, ByVal sDerecha As String, Optional ByVal sIzquierda As String = "") As clsPedido
+            With oOrden.CABIN
+                .KUNNR = oModelo.Cliente.CLIENTESAP : .AUGRU = "INET" : .REF_CLIENT = sReferencia : .KUNWE = "10011"
             End With
-            With oPedido.ojoInDerecho
-                .JER_EDI_INET = sLente : .SIGNO_ESF = "-" : .ESFERA = "1.00"
+            With oOrden.ojoInDerecho
+                .JER_EDI_INET = sDerecha : .SIGNO_ESF = "-" : .ESFERA = "1.00"
             End With
+            If sIzquierda <> "" Then
+                With oOrden.ojoInIzquierdo
+                    .JER_EDI_INET = sIzquierda : .SIGNO_ESF = "+" : .ESFERA = "2.00"
+                End With
+            End If
+            With oOrden.CABFRM
+                .ORIGEN_DATOS = "M" : .MARCA = "RIVA" : .MODELO = "R-100" : .CALIBRE = "52" : .PUENTE = "18"
+            End With
+            Return oOrden
+        End Function
+
+        ''' <summary>
+        ''' An order as the order screen shows it: the header's reference and recipient, the frame's
+        ''' data origin, brand, model, calibre and bridge, and each eye's lens and sphere.
+        ''' </summary>
+        Protected Shared Function Ver(ByVal oOrden As clsPedido) As String()
+            Return {Trim(oOrden.CABIN.REF_CLIENT & " " & oOrden.CABIN.KUNWE), Trim(String.Join(" ", oOrden.CABFRM.ORIGEN_DATOS, oOrden.CABFRM.MARCA, oOrden.CABFRM.MODELO, oOrden.CABFRM.CALIBRE, oOrden.CABFRM.PUENTE))}.
+                Concat(oOrden.listOJOIN.Select(Function(o) o.ZOJO & " " & o.JER_EDI_INET & " " & o.SIGNO_ESF & o.ESFERA)).ToArray()
+        End Function
+
+        ''' <summary>
+        ''' One step of the send (mode "V" validates, "L" places it, "A" sends it for review) of the
+        ''' order Rellenar gives with the lenses given, as the order screen and the send window call
+        ''' ServicioPedidos: the code, the order number and the first SAP message's type and OMA label.
+        ''' </summary>
+        Public Function EnviarPedido(ByVal sModo As String, ByVal sLente As String, Optional ByVal sIzquierda As String = "") As String()
+            Rellenar(oPedido, "LabServerTests", sLente, sIzquierda)
             oPedido.MODO_FUNCIONAM = sModo
             Dim iCodigo As Integer = Servicios.ServicioPedidos.EnviarPedido(oPedido)
             Dim oMensaje As clsBAPIRET1 = oPedido.listTRETURN.FirstOrDefault()
@@ -77,22 +104,30 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 
         ''' <summary>
         ''' Opening an order of my orders (code 15) as MisPedidosView builds it from the row: the
-        ''' code, the frame's data origin the screen then reads, and each eye's lens and sphere.
+        ''' code and the order as the screen then shows it (Ver).
         ''' </summary>
         Public Function RecuperarPedido(ByVal sPedido As String) As String()
             Dim oServicios As New ServiciosVentanaEspera(eServicios.ePedidosRecuperar, Pedido:=New clsPedido With {.VBELN = sPedido, .SOLICITANTE = CLIENTE, .CLIENTE = CLIENTE, .bVieneDePedido = True})
             Dim iCodigo As Integer = Codigo(oServicios)
-            Dim oOrden As clsPedido = oServicios.PEDIDO_CARGADO
-            Return {CStr(iCodigo), "" & oOrden.CABFRM.ORIGEN_DATOS}.Concat(oOrden.listOJOIN.Select(Function(o) o.ZOJO & " " & o.JER_EDI_INET & " " & o.SIGNO_ESF & o.ESFERA)).ToArray()
+            Return {CStr(iCodigo)}.Concat(Ver(oServicios.PEDIDO_CARGADO)).ToArray()
         End Function
 
-        ''' <summary>guardarReceta: the order as a prescription (code 23).</summary>
+        ''' <summary>guardarReceta: the order Rellenar gives, of lenses SV15 and SV16, as a prescription (code 23).</summary>
         Public Function GuardarReceta(ByVal sReferencia As String) As Integer
-            Dim oOrden As New clsPedido With {.CLIENTE = CLIENTE}
-            oOrden.CABIN.KUNNR = oModelo.Cliente.CLIENTESAP
-            oOrden.CABIN.REF_CLIENT = sReferencia
-            oOrden.ojoInDerecho.JER_EDI_INET = "SV15"
+            Dim oOrden As clsPedido = Rellenar(New clsPedido With {.CLIENTE = CLIENTE}, sReferencia, "SV15", "SV16")
             Return Codigo(New ServiciosVentanaEspera(eServicios.eRecetasSalvar, Receta:=Utilidades.pedidoToReceta(oOrden)))
+        End Function
+
+        ''' <summary>
+        ''' AbrirReceta of the saved prescriptions' tab: the row's reference loaded with the tab's
+        ''' client (CargarReceta, code 15 with a prescription), turned into an order (recetaToPedido).
+        ''' The code and the order as the order screen then shows it (Ver).
+        ''' </summary>
+        Public Function AbrirReceta(ByVal sReferencia As String) As String()
+            Dim oReceta As New clsReceta With {.RECETA = sReferencia, .CLIENTE = New ViewModel.ViewModelRecetas().RecetasListaBusqueda.CLIENTE}
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.ePedidosRecuperar, Receta:=oReceta)
+            Dim iCodigo As Integer = Codigo(oServicios)
+            Return {CStr(iCodigo)}.Concat(Ver(Utilidades.recetaToPedido(oServicios.RECETA_CARGADA))).ToArray()
         End Function
 
         ''' <summary>The saved prescriptions' search (code 21): their references.</summary>
@@ -159,7 +194,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             "<add key=""ServicioTimeout"" value=""1"" /><add key=""CarpetaDatos"" value=""User"" /><add key=""EntornoAppConfig"" value=""PRUEBAS"" />" &
             "<add key=""NombreBD"" value=""alroza.sqlite"" /><add key=""BaseDatosLocal"" value=""SQLite"" />" &
             "</appSettings><system.serviceModel><client>" &
-            String.Concat({"ObtenerListaOferta", "ObtenerCabeceraOferta", "EnviarPedido", "RecuperarPedido", "GuardarReceta", "BuscarRecetas", "BorrarRecetas", "GuardarForma", "BuscarFormas", "BorrarForma", "SolicitarRecogida2"}.Select(
+            String.Concat({"ObtenerListaOferta", "ObtenerCabeceraOferta", "EnviarPedido", "RecuperarPedido", "GuardarReceta", "BuscarRecetas", "BorrarRecetas", "RecuperarReceta", "GuardarForma", "BuscarFormas", "BorrarForma", "SolicitarRecogida2"}.Select(
                 Function(s) "<endpoint address=""" & sWcf & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
             "</client></system.serviceModel></configuration>")
     End Sub
@@ -195,7 +230,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
     End Sub
 
     <Test()> Public Sub Oferta_descargada_queda_en_la_base_de_datos_local()
-        Dim oSemilla As XElement = XDocument.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed.xml")).Root.Element("clsOferta")
+        Dim oSemilla As XElement = Semilla().Element("clsOferta")
         Dim aEsperado As String() = {"0", CDate(oSemilla.Element("FECHA_NVA").Value).ToString("yyyy-MM-dd")}.Concat(
             oSemilla.Element("listOFT_LENTES").Elements().Select(Function(l) l.Element("JER_EDI_NET").Value).OrderBy(Function(s) s, StringComparer.Ordinal)).ToArray()
         Assert.AreEqual(aEsperado, Nuevas(False).DescargarOferta())
@@ -213,10 +248,22 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 
     <Test()> Public Sub Pedido_enviado_se_abre_con_sus_dos_ojos()
         Dim oLlamadas As Llamadas = Nuevas(False)
-        Dim sPedido As String = oLlamadas.EnviarPedido("L", "SV15")(1)
-        Assert.AreEqual({"0", "", "D SV15 -1.00", "I  "}, oLlamadas.RecuperarPedido(sPedido))
-        ' A number the lab does not know is refused, and the screen still finds a frame to read.
-        Assert.AreEqual({"-1", ""}, oLlamadas.RecuperarPedido("0099999999"))
+        Dim sPedido As String = oLlamadas.EnviarPedido("L", "SV15", "SV16")(1)
+        ' What was sent (Rellenar): reference and recipient, the RIVA R-100 frame, SV15 at -1.00 and SV16 at +2.00.
+        Assert.AreEqual({"0", "LabServerTests 10011", "M RIVA R-100 52 18", "D SV15 -1.00", "I SV16 +2.00"}, oLlamadas.RecuperarPedido(sPedido))
+        ' A number the lab does not know is refused, and the screen still finds a header and a frame to read.
+        Assert.AreEqual({"-1", "", ""}, oLlamadas.RecuperarPedido("0099999999"))
+    End Sub
+
+    <Test()> Public Sub Pedido_enviado_a_revision_no_tiene_numero_y_se_lista_entre_los_no_grabados()
+        Dim aAntes As String() = Nuevas(True).BuscarPedidos(sEstado:="N")
+        Dim oLlamadas As Llamadas = Nuevas(False)
+        oLlamadas.EnviarPedido("V", "SV15", "SV16")
+        ' btnEnviarRevision: step 2 in mode "A" comes back with no order number, which the send
+        ' window (pedidoCorrecto) takes as sent for review; my orders lists it among those not
+        ' placed (GRABADO "N").
+        Assert.AreEqual({"0", "", ""}, oLlamadas.EnviarPedido("A", "SV15", "SV16"))
+        Assert.AreEqual(aAntes.Length + 1, Nuevas(True).BuscarPedidos(sEstado:="N").Length)
     End Sub
 
     <Test()> Public Sub Paso_1_con_una_lente_fuera_de_la_oferta_devuelve_el_error_SAP_con_su_campo()
@@ -231,6 +278,15 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Assert.That(oLlamadas.BuscarRecetas(), Has.Member("REC-LAB"))
         Assert.AreEqual(0, oLlamadas.BorrarReceta("REC-LAB"))
         Assert.That(oLlamadas.BuscarRecetas(), Has.No.Member("REC-LAB"))
+    End Sub
+
+    <Test()> Public Sub Receta_guardada_se_abre_como_pedido()
+        Dim oLlamadas As Llamadas = Nuevas(False)
+        Assert.AreEqual(0, oLlamadas.GuardarReceta("REC-ABRIR"))
+        ' The order the prescription was saved from (Rellenar), both eyes, header and frame.
+        Assert.AreEqual({"0", "REC-ABRIR 10011", "M RIVA R-100 52 18", "D SV15 -1.00", "I SV16 +2.00"}, oLlamadas.AbrirReceta("REC-ABRIR"))
+        ' A reference the lab does not hold: CargarReceta shows error_recuperando_receta and opens nothing.
+        Assert.AreEqual("-1", oLlamadas.AbrirReceta("REC-NINGUNA")(0))
     End Sub
 
     <Test()> Public Sub Forma_se_guarda_en_mis_biselados_y_se_borra()

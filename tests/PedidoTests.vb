@@ -9,15 +9,18 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 
 ''' <summary>
 ''' Placing an order, against the stand-in lab server started here: sending saved prescriptions,
-''' the free-form blanks for the base, the promotions in force, and the scanner's image turned
-''' into a frame shape, each through the wait-window code or the proxy call its screen makes, as
-''' client 10001.
+''' the free-form blanks for the base, the promotions in force, the scanner's image turned into a
+''' frame shape, comparing lenses, the recipients, the lab's frames and second pairs with their
+''' stock, the remote tracer's and the JalmeNia device's readings and the FFS work ticket, each
+''' through the wait-window code or the proxy call its screen makes, as client 10001.
 ''' </summary>
 <TestFixture()> Public Class PedidoTests
 
     Private oServidor As Process
     Private oDominio As AppDomain
     Private sConfig As String
+    ' The tracer agent's port (net.tcp) of the lab server.
+    Private iTcp As Integer
 
     Public Class Llamadas
         Inherits LabServerTests.Llamadas
@@ -86,21 +89,128 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             sForma = oServicios.OTROS_DATOS
             Return oServicios.CODIGO_RETORNO
         End Function
+
+        ''' <summary>
+        ''' Comparar of the comparator (ViewModelComparador.comparar, then compararLentes, code 16): the
+        ''' order Rellenar gives, of lenses SV15, against lens sLente of diameter sDiametro. The code and
+        ''' the answer's type, then, as compararLentes reads it, on an "E" the message the order shows,
+        ''' else each eye of the compared order: lens, diameter, centre/edge thickness.
+        ''' </summary>
+        Public Function CompararLentes(ByVal sLente As String, ByVal sDiametro As String) As String()
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.ePedidosComparar, Pedido:=Rellenar(New clsPedido With {.CLIENTE = "10001"}, "COMPARAR", "SV15", "SV15"),
+                pedidoComparar:=New clsPedido, datosComparacion:=New clsZES_OJO_INPUT With {.JER_EDI_INET = sLente, .DIAMETRO = sDiametro})
+            Dim iCodigo As Integer = Codigo(oServicios)
+            Dim oComparado As clsPedido = oServicios.PEDIDO_COMPARAR
+            Return {CStr(iCodigo), oComparado.cRETURN.TYPE}.Concat(If(oComparado.cRETURN.TYPE = "E", {oComparado.cRETURN.MESSAGE},
+                oComparado.listOJOOUT.Select(Function(o) o.ZOJO & " " & o.JER_EDI_INET & " " & o.DIAMETRO & " " & o.ESP_CTRO & "/" & o.ESP_MIN))).ToArray()
+        End Function
+
+        ''' <summary>
+        ''' Carga_Destinatarios: the sales area's recipients (code 50) with the choose prompt first, as
+        ''' the recipient combo lists them, by name.
+        ''' </summary>
+        Public Function Destinatarios() As String()
+            ' The sales area the sign-in leaves names its client.
+            oModelo.AreaVenta.CLIENTE = "10001"
+            Assert.AreEqual(0, Codigo(New ServiciosVentanaEspera(eServicios.eDestinatarios)))
+            Dim lista As List(Of clsZES_DEST_MCIA) = oModelo.AreaVenta.listDESTINATARIOS
+            Modulos.Utilidades.SetValorPrompt(lista, Resources.Strings.selecciona)
+            Return lista.Select(Function(d) d.NOMBRE).ToArray()
+        End Function
+
+        ''' <summary>
+        ''' obtenerMonturas (code 51) into the session, then the brands combo of the brands database
+        ''' and the models of its first brand, as MonturasDAO gives them (origin "M").
+        ''' </summary>
+        Public Function Monturas() As String()
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.eMonturas, Monturas:=New clsMonturasLista With {.CLIENTE = oModelo.Cliente.CLIENTE,
+                .ORG_VENTA = oModelo.AreaVenta.ORG_VENTA, .CANAL_DIST = oModelo.AreaVenta.CANAL_DIST, .SECTOR = oModelo.AreaVenta.SECTOR, .TIPO_MONTURA = ""})
+            Assert.AreEqual(0, Codigo(oServicios))
+            oModelo.listaMarcaMonturas = oServicios.MONTURAS_CARGADAS.listMARCAS
+            Dim aMarcas As List(Of String) = DAO.MonturasDAO.filterListaMarcas("M")
+            Return {String.Join(",", aMarcas), String.Join(",", DAO.MonturasDAO.filterListaModelos(aMarcas(0), "M"))}
+        End Function
+
+        ''' <summary>
+        ''' obtenerMonturasSegundaGafa (code 60) into the session, its collection M04 as the clips:
+        ''' the models the second-pair combo and the clips combo then list (MonturasDAO).
+        ''' </summary>
+        Public Function SegundaGafa() As String()
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.eMonturasSegundaGafa, MonturasSegundaGafa:=New clsListaZGAFAS With {.CLIENTE = oModelo.Cliente.CLIENTE,
+                .ORG_VENTA = oModelo.AreaVenta.ORG_VENTA, .CANAL_DIST = oModelo.AreaVenta.CANAL_DIST, .SECTOR = oModelo.AreaVenta.SECTOR})
+            Assert.AreEqual(0, Codigo(oServicios))
+            Dim aGafas As List(Of clsZGAFAS) = oServicios.MONTURAS_SG_CARGADAS.listaZGAFAS
+            oModelo.listaMarcaMonturasCLIPS = aGafas.Where(Function(g) ("" & g.COLECCION).ToUpper.Trim = "M04").ToList()
+            oModelo.listaMarcaMonturasSegundaGafa = aGafas.Except(oModelo.listaMarcaMonturasCLIPS).ToList()
+            Return {"G", "CLIPS"}.Select(Function(o) String.Join(",", DAO.MonturasDAO.filterListaModelos("", o))).ToArray()
+        End Function
+
+        ''' <summary>VerDisponibilidad (code 61) of an EAN: the code and the text its message box shows.</summary>
+        Public Function Disponibilidad(ByVal sEAN As String) As String()
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.eComprobarDispSegundaGafa, sEAN11:=sEAN)
+            Dim iCodigo As Integer = Codigo(oServicios)
+            Return {CStr(iCodigo), "Existencia: " & Val(oServicios.EXISTENCIA).ToString}
+        End Function
+
+        ''' <summary>
+        ''' The remote tracer, an agent at sDireccion:iPuerto as the tracers' table holds it:
+        ''' EsAgenteTrazadorConectado (code 40), LecturasAgenteTrazador (code 41, every reading) and
+        ''' the reading ViewModelFormasRemotas.Aceptar asks for (code 42, job sJob). Each code, then
+        ''' the readings' tracer ID and job.
+        ''' </summary>
+        Public Function Trazador(ByVal sDireccion As String, ByVal iPuerto As Integer, ByVal sJob As String) As String()
+            Dim oTrazador As New INFO_AGENTESTRAZADOR With {.ID = 3, .DIRECCION = sDireccion, .PUERTO = CStr(iPuerto)}
+            Dim aCodigos As New List(Of String) From {CStr(Codigo(New ServiciosVentanaEspera(eServicios.eVerificaConexionTrazador, Trazador:=oTrazador)))}
+            For Each oServicios As ServiciosVentanaEspera In {New ServiciosVentanaEspera(eServicios.eLecturasTrazador, Trazador:=oTrazador, LecturasTrazador:=New List(Of clsLecturasTrazador)),
+                    New ServiciosVentanaEspera(eServicios.eObtenerJobTrazador, Trazador:=oTrazador, LecturasTrazador:=New List(Of clsLecturasTrazador), ID_job:=sJob)}
+                aCodigos.Add(Codigo(oServicios) & ":" & String.Join(",", oServicios.LISTA_LECTURAS_TRAZADOR.Select(Function(l) l.IDTrazador & " " & l.JOB)))
+            Next
+            Return aCodigos.ToArray()
+        End Function
+
+        ''' <summary>
+        ''' LecturasJalmeNia (code 44): the code, then each reading of the client's centring device
+        ''' with the fields aCampos, as recuperarLecturasJalmeNia puts them on the order.
+        ''' </summary>
+        Public Function LecturasJalmeNia(ByVal aCampos As String()) As String()
+            Dim oServicios As New ServiciosVentanaEspera(eServicios.eLecturasJalmeNia, oObjetoGenerico1:=New List(Of ValriRia.clsLecturaJalmeNia))
+            Dim iCodigo As Integer = Codigo(oServicios)
+            Return {CStr(iCodigo)}.Concat(CType(oServicios.OBJETO_GENERICO1, List(Of ValriRia.clsLecturaJalmeNia)).Select(
+                Function(l) String.Join(" ", aCampos.Select(Function(c) Convert.ToString(CallByName(l, c, CallType.Get), Globalization.CultureInfo.InvariantCulture))))).ToArray()
+        End Function
+
+        ''' <summary>
+        ''' The work ticket of an order placed in FFS mode, as cargaPaso1 asks for it: the workshop
+        ''' user's sign-in to SpycaWS, then SpycaOMA_GetOMAOT of the order number. The sign-in's
+        ''' answer, then the ticket's records.
+        ''' </summary>
+        Public Function OrdenDeTrabajo(ByVal sPedido As String) As String()
+            Dim wsSpyca As New SpycaWS.SpycaWS With {.Url = System.Configuration.ConfigurationManager.AppSettings("URLWebServiceSpyca")}
+            Dim sUsuario As String = ""
+            Dim sLogin As String = wsSpyca.SpycaUsrLogin("<spyca-usuario>", "<spyca-clave>", sUsuario)
+            Return {sLogin}.Concat(wsSpyca.SpycaOMA_GetOMAOT("<spyca-usuario>", sPedido, 0, "*", "101", Nothing, Nothing).Split({vbCr, vbLf}, StringSplitOptions.RemoveEmptyEntries)).ToArray()
+        End Function
     End Class
 
     <OneTimeSetUp()> Public Sub Arrancar()
         Dim iAsmx As Integer = PuertoLibre(), iWcf As Integer = PuertoLibre()
-        oServidor = ArrancarLabServer(iAsmx, iWcf, PuertoLibre())
+        iTcp = PuertoLibre()
+        oServidor = ArrancarLabServer(iAsmx, iWcf, iTcp)
         Dim sWcf As String = "http://127.0.0.1:" & iWcf & "/ServRef"
         sConfig = Path.Combine(Path.GetTempPath(), "PedidoTests" & iWcf & ".config")
         File.WriteAllText(sConfig,
             "<configuration><appSettings>" &
             "<add key=""UrlWsAlrozaSOAP"" value=""http://127.0.0.1:" & iAsmx & "/WSAlrozaSOAP.asmx"" />" &
             "<add key=""URLWebServiceFreeFormSolutions"" value=""http://127.0.0.1:" & iAsmx & "/WSAlrozaFFSR.asmx"" />" &
+            "<add key=""URLWebServiceBRIDAVIA"" value=""http://127.0.0.1:" & iAsmx & "/ValriRia.asmx"" />" &
+            "<add key=""URLWebServiceSpyca"" value=""http://127.0.0.1:" & iAsmx & "/SpycaWS.asmx"" />" &
             "<add key=""ServicioTimeout"" value=""1"" /><add key=""CarpetaDatos"" value=""User"" />" &
-            "</appSettings><system.serviceModel><client>" &
-            String.Concat({"GuardarReceta", "BuscarRecetas", "EnviarPedidoReceta", "InfoBonos", "ZaldaNix"}.Select(
+            "<add key=""EndPointServicioTrazador"" value=""Trazador"" /><add key=""ServicioTrazadorTimeout"" value=""5"" />" &
+            "</appSettings><system.serviceModel><bindings><netTcpBinding><binding name=""Tcp""><security mode=""None"" /></binding></netTcpBinding></bindings><client>" &
+            String.Concat({"GuardarReceta", "BuscarRecetas", "EnviarPedidoReceta", "InfoBonos", "ZaldaNix", "EnviarPedido", "ActualizarPedido", "DestinosMerc",
+                           "RecuperarMonturas", "RecuperaMonturasSegundaGafa", "ComprobarDispSegundaGafa"}.Select(
                 Function(s) "<endpoint address=""" & sWcf & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
+            "<endpoint name=""Trazador"" address=""net.tcp://127.0.0.1/"" binding=""netTcpBinding"" bindingConfiguration=""Tcp"" contract=""ServRefAgenteTrazador.IServicioAgenteTrazador"" />" &
             "</client></system.serviceModel></configuration>")
     End Sub
 
@@ -138,12 +248,74 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
     End Sub
 
     <Test()> Public Sub Promociones_TOT_son_todas_las_que_estan_en_vigor()
-        Dim oSemilla As XElement = XDocument.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed.xml")).Root.Element("Promos")
+        Dim oSemilla As XElement = Semilla().Element("Promos")
         Dim aVigentes As String() = oSemilla.Elements("clsZUNL_PROM_PROMO").Where(Function(p) p.Element("ESTADO").Value = "V" AndAlso CDate(p.Element("FECHA_FIN").Value) >= Today).Select(Function(p) p.Element("PROMO").Value).ToArray()
         Dim aEsperado As String() = oSemilla.Elements("clsZES_PROM_PROD").Where(Function(p) aVigentes.Contains(p.Element("PROMO").Value)).
             OrderBy(Function(p) If(p.Element("EFECTO").Value = "G", 0, 1)).Select(Function(p) If(p.Element("EFECTO").Value = "G", "G ", "P ") & p.Element("PROMO").Value & " " & p.Element("JERGA_EDI").Value).ToArray()
         Assert.IsNotEmpty(aEsperado)
         Assert.AreEqual(aEsperado, Nuevas(False).PromocionesEnVigor())
+    End Sub
+
+    <Test()> Public Sub Comparar_lentes_da_la_lente_comparada_en_cada_ojo_con_sus_espesores()
+        Dim oLlamadas As Llamadas = Nuevas(False)
+        ' SV15 against SV16 of 70 mm. The lab's sagitta, power x (70 / 2)^2 / 2000 / (1.5 - 1): the
+        ' right eye's -1.00 gives 1.225, an edge of 1.5 + 1.225 = 2.7 on a centre of 1.5; the left
+        ' eye's +2.00 gives 2.45, a centre of 1.5 + 2.45 = 4.0 on an edge of 1.0.
+        Assert.AreEqual({"0", "S", "D SV16 70 1.5/2.7", "I SV16 70 4.0/1.0"}, oLlamadas.CompararLentes("SV16", "70"))
+        ' A lens outside the offer: the order shows the lab's message, which names it.
+        Dim aFuera As String() = oLlamadas.CompararLentes("XX99", "70")
+        Assert.AreEqual({"0", "E"}, aFuera.Take(2).ToArray())
+        StringAssert.Contains("XX99", aFuera(2))
+    End Sub
+
+    <Test()> Public Sub Destinatarios_son_los_del_cliente_tras_el_aviso_de_elegir()
+        Dim aDestinatarios = Semilla().Elements("Client").First(Function(c) c.@Code = "10001").Descendants("clsZES_DEST_MCIA").Select(Function(d) d.Element("NOMBRE").Value)
+        Assert.AreEqual({Resources.Strings.selecciona}.Concat(aDestinatarios).ToArray(), Nuevas(False).Destinatarios())
+    End Sub
+
+    <Test()> Public Sub Monturas_del_laboratorio_llenan_las_marcas_y_sus_modelos()
+        Dim aMonturas = Semilla().Element("clsMonturasLista").Descendants("clsZES_INET_MARCAS")
+        Dim sPrimera As String = aMonturas.First().Element("MARCA").Value
+        Assert.AreEqual({String.Join(",", aMonturas.Select(Function(m) m.Element("MARCA").Value).Distinct()),
+                         String.Join(",", aMonturas.Where(Function(m) m.Element("MARCA").Value = sPrimera).Select(Function(m) m.Element("MODELO").Value))}, Nuevas(False).Monturas())
+    End Sub
+
+    <Test()> Public Sub Segunda_gafa_separa_los_clips_y_muestra_sus_existencias()
+        Dim aGafas = Semilla().Element("clsListaZGAFAS").Descendants("clsZGAFAS")
+        Dim aClips = aGafas.Where(Function(g) g.Element("COLECCION").Value = "M04")
+        Dim oLlamadas As Llamadas = Nuevas(False)
+        Assert.AreEqual({String.Join(",", aGafas.Except(aClips).Select(Function(g) g.Element("MODELO").Value)), String.Join(",", aClips.Select(Function(g) g.Element("MODELO").Value))}, oLlamadas.SegundaGafa())
+        ' A clip's EAN has the seed's stock: no order of this fixture took one.
+        Dim sEAN As String = aClips.First().Element("EAN11").Value
+        Assert.AreEqual({"0", "Existencia: " & Semilla().Elements("Stock").First(Function(x) x.@EAN = sEAN).@Existencias}, oLlamadas.Disponibilidad(sEAN))
+        ' An EAN the lab does not know is refused, and the box shows none.
+        Assert.AreEqual({"-1", "Existencia: 0"}, oLlamadas.Disponibilidad("8400000000000"))
+    End Sub
+
+    <Test()> Public Sub Trazador_remoto_se_conecta_y_da_sus_lecturas()
+        Dim aLecturas = Semilla().Element("Readings").Elements("clsLecturasTrazador")
+        Dim oSegunda As XElement = aLecturas.ElementAt(1)
+        ' Every reading stamped with the agent's ID 3; the one of a job comes alone and unstamped.
+        Assert.AreEqual({"0", "0:" & String.Join(",", aLecturas.Select(Function(l) "3 " & l.Element("JOB").Value)), "0:0 " & oSegunda.Element("JOB").Value},
+                        Nuevas(False).Trazador("127.0.0.1", iTcp, oSegunda.Element("ID_JOB").Value))
+        ' An agent saved without an address is not reached: EsAgenteTrazadorConectado says no.
+        Assert.AreEqual({"-1", "-1:", "-1:"}, Nuevas(False).Trazador("", iTcp, oSegunda.Element("ID_JOB").Value))
+    End Sub
+
+    <Test()> Public Sub JalmeNia_da_las_medidas_que_toma_el_pedido()
+        Dim aCampos As String() = {"Referencia", "DNP_OD", "DNP_OI", "Altura_Montaje_OD", "Altura_Montaje_OI", "Calibre", "Puente", "AlturaBoxing", "Curva_Base"}
+        Dim aLecturas = Semilla().Element("Readings").Elements("clsLecturaJalmeNia").Select(Function(l) String.Join(" ", aCampos.Select(Function(c) l.Element(c).Value)))
+        Assert.IsNotEmpty(aLecturas)
+        Assert.AreEqual({"0"}.Concat(aLecturas).ToArray(), Nuevas(True).LecturasJalmeNia(aCampos))
+    End Sub
+
+    <Test()> Public Sub Pedido_FFS_grabado_da_su_orden_de_trabajo()
+        Dim aEnviado As String() = Nuevas(False).EnviarPedido("L", "SV15", "SV16")
+        Assert.AreEqual("0", aEnviado(0))
+        Dim aOrden As String() = Nuevas(True).OrdenDeTrabajo(aEnviado(1))
+        Assert.AreEqual("OK", aOrden(0))
+        ' The order placed (Rellenar): SV15 at -1.00 and SV16 at +2.00, in a frame of calibre 52 and bridge 18.
+        Assert.That(aOrden, [Is].SupersetOf({"JOB=" & aEnviado(1), "LNAM=SV15;SV16", "SPH=-1.00;2.00", "HBOX=52;52", "DBL=18"}))
     End Sub
 
     <Test()> Public Sub Imagen_escaneada_da_la_forma_de_la_montura_en_mm()

@@ -51,6 +51,11 @@ Friend Module Pruebas
         Return oServidor.GetType("LabServer.Store")
     End Function
 
+    ''' <summary>The stand-in lab server's seed.xml, copied beside the tests.</summary>
+    Function Semilla() As Xml.Linq.XElement
+        Return Xml.Linq.XElement.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed.xml"))
+    End Function
+
     ''' <summary>A new domain reading sConfig, and T made in it.</summary>
     Function EnDominio(Of T As MarshalByRefObject)(ByVal sNombre As String, ByVal sConfig As String, ByRef oDominio As AppDomain) As T
         oDominio = AppDomain.CreateDomain(sNombre, Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = sConfig})

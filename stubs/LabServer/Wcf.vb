@@ -437,11 +437,18 @@ Module Wcf
         Return r.Reply(0, "oClaseBAPI", p, "MensajeErrorSAP", "")
     End Function
 
-    ''' <summary>The same order with one eye's input replaced by oClaseAComparar, worked out again.</summary>
+    ''' <summary>
+    ''' The same order with one eye's input replaced by oClaseAComparar, worked out again; the
+    ''' comparator sends another lens and diameter with no eye, which every eye with a lens takes.
+    ''' </summary>
     Public Function IwcfActualizarPedido_Comparar(r As Req) As XElement
         Dim p As clsPedido = r.O(Of clsPedido)("oClaseBAPI")
         Dim ojo As clsZES_OJO_INPUT = r.O(Of clsZES_OJO_INPUT)("oClaseAComparar")
-        If ojo IsNot Nothing Then
+        If ojo IsNot Nothing AndAlso String.IsNullOrEmpty(ojo.ZOJO) Then
+            For Each x As clsZES_OJO_INPUT In p.listOJOIN.Where(Function(o) Not String.IsNullOrEmpty(o.JER_EDI_INET))
+                x.JER_EDI_INET = ojo.JER_EDI_INET : x.DIAMETRO = ojo.DIAMETRO
+            Next
+        ElseIf ojo IsNot Nothing Then
             p.listOJOIN.RemoveAll(Function(x) x.ZOJO = ojo.ZOJO)
             p.listOJOIN.Add(ojo)
         End If
