@@ -145,11 +145,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Dim iAsmx As Integer = PuertoLibre(), iWcf As Integer = PuertoLibre()
         oServidor = ArrancarLabServer(iAsmx, iWcf, PuertoLibre())
 
-        ' The local database goes to the user's data folder, which under Mono follows XDG_CONFIG_HOME.
-        sXdg = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
-        sDatos = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Directory.CreateDirectory(sDatos)
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", sDatos)
+        sDatos = NuevaCarpetaDatos(sXdg)
 
         Dim sWcf As String = "http://127.0.0.1:" & iWcf & "/ServRef"
         sConfig = Path.Combine(Path.GetTempPath(), "LabServerTests" & iWcf & ".config")
@@ -167,11 +163,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
     <OneTimeTearDown()> Public Sub Parar()
         oServidor.Kill()
         File.Delete(sConfig)
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", sXdg)
-        ' FolderAlroza joins with "\", a plain character on Linux unless MONO_IOMAP maps it.
-        For Each sCarpeta As String In {sDatos & "\Midetec", sDatos}
-            If Directory.Exists(sCarpeta) Then Directory.Delete(sCarpeta, True)
-        Next
+        BorrarCarpetaDatos(sDatos, sXdg)
     End Sub
 
     ''' <summary>

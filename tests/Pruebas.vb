@@ -51,6 +51,27 @@ Friend Module Pruebas
         Return oServidor.GetType("LabServer.Store")
     End Function
 
+    ''' <summary>
+    ''' A new temporary folder for the user's data, where the local database goes: under Mono it
+    ''' follows XDG_CONFIG_HOME, whose value sXdg keeps to be put back.
+    ''' </summary>
+    Function NuevaCarpetaDatos(ByRef sXdg As String) As String
+        sXdg = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
+        Dim sDatos As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(sDatos)
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", sDatos)
+        Return sDatos
+    End Function
+
+    ''' <summary>XDG_CONFIG_HOME back to sXdg, and the folder of NuevaCarpetaDatos deleted.</summary>
+    Sub BorrarCarpetaDatos(ByVal sDatos As String, ByVal sXdg As String)
+        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", sXdg)
+        ' FolderAlroza joins with "\", a plain character on Linux unless MONO_IOMAP maps it.
+        For Each sCarpeta As String In {sDatos & "\Midetec", sDatos}
+            If Directory.Exists(sCarpeta) Then Directory.Delete(sCarpeta, True)
+        Next
+    End Sub
+
     ''' <summary>A new domain reading sConfig, and T made in it.</summary>
     Function EnDominio(Of T As MarshalByRefObject)(ByVal sNombre As String, ByVal sConfig As String, ByRef oDominio As AppDomain) As T
         oDominio = AppDomain.CreateDomain(sNombre, Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = sConfig})
