@@ -180,20 +180,13 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
         sConfig = ServiciosTests.ConfiguracionAplicacion("InicioTests", iAsmx, iWcf, iTcp)
         oServidor = EnDominio(Of GalleRenTests.Servidor)("LabServer", sConfig, oDominioServidor)
         oServidor.Arrancar(iAsmx, iWcf, iTcp)
-        ' The local database goes to the user's data folder, which under Mono follows XDG_CONFIG_HOME.
-        sXdg = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
-        sDatos = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Directory.CreateDirectory(sDatos)
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", sDatos)
+        sDatos = NuevaCarpetaDatos(sXdg)
     End Sub
 
     <OneTimeTearDown()> Public Sub Parar()
         AppDomain.Unload(oDominioServidor)
         File.Delete(sConfig)
-        Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", sXdg)
-        For Each sCarpeta As String In {sDatos & "\Midetec", sDatos}
-            If Directory.Exists(sCarpeta) Then Directory.Delete(sCarpeta, True)
-        Next
+        BorrarCarpetaDatos(sDatos, sXdg)
     End Sub
 
     ''' <summary>A fresh domain, readied for the ASMX proxies (and the WCF ones after them) or for WCF alone (see ServiciosTests.LlamadasServicio).</summary>
