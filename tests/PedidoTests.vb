@@ -142,7 +142,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         ''' Carga_Destinatarios: the sales area's recipients (code 50) with the choose prompt first, as
         ''' the recipient combo lists them, by name.
         ''' </summary>
-        Public Function Destinatarios() As String()
+        Public Function DestinatariosDeMercancia() As String()
             ' The sales area the sign-in leaves names its client.
             oModelo.AreaVenta.CLIENTE = "10001"
             Assert.AreEqual(0, Codigo(New ServiciosVentanaEspera(eServicios.eDestinatarios)))
@@ -309,7 +309,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 
     <Test()> Public Sub Destinatarios_son_los_del_cliente_tras_el_aviso_de_elegir()
         Dim aDestinatarios = Semilla().Elements("Client").First(Function(c) c.@Code = "10001").Descendants("clsZES_DEST_MCIA").Select(Function(d) d.Element("NOMBRE").Value)
-        Assert.AreEqual({Resources.Strings.selecciona}.Concat(aDestinatarios).ToArray(), Nuevas(False).Destinatarios())
+        Assert.AreEqual({Resources.Strings.selecciona}.Concat(aDestinatarios).ToArray(), Nuevas(False).DestinatariosDeMercancia())
     End Sub
 
     <Test()> Public Sub Monturas_del_laboratorio_llenan_las_marcas_y_sus_modelos()
