@@ -291,7 +291,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
     End Sub
 
     <Test()> Public Sub Los_productos_son_la_oferta_y_el_credito_baja_con_cada_trabajo()
-        Dim oSemilla As XElement = XDocument.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed.xml")).Root
+        Dim oSemilla As XElement = Semilla()
         Dim oCredito As XElement = oSemilla.Elements("Client").First(Function(c) CStr(c.Attribute("Code")) = "10001").Element("Credito")
         Dim aAntes As String() = Llamadas().Credito("10001")
         Assert.AreEqual({"0"}.Concat(oSemilla.Element("clsOferta").Element("listOFT_LENTES").Elements().Select(Function(l) l.Element("JER_EDI_NET").Value)), Llamadas().Productos("10001"))

@@ -40,11 +40,6 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             End With
         End Sub
 
-        Private Function Codigo(ByVal oServicios As ServiciosVentanaEspera) As Integer
-            oServicios.Ejecutar()
-            Return oServicios.CODIGO_RETORNO
-        End Function
-
         ''' <summary>
         ''' "Buscar" of my orders as the screen runs it: the dates its pickers leave (the day it
         ''' loaded; the single day dDesde; or, with that one cleared, dDesde to dHasta) and the other

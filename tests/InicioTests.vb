@@ -27,11 +27,6 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 
         Private ReadOnly oModelo As Model.ModelLocator = Model.ModelLocator.GetInstance()
 
-        Private Function Codigo(ByVal oServicios As ServiciosVentanaEspera) As Integer
-            oServicios.Ejecutar()
-            Return oServicios.CODIGO_RETORNO
-        End Function
-
         ''' <summary>Login's check of the terms of sAplicacion (MiraSiHaAceptatCondicions), after recording their acceptance when bAceptar.</summary>
         Public Function CondicionesAceptadas(ByVal sCliente As String, ByVal sAplicacion As String, ByVal bAceptar As Boolean) As Boolean
             Dim oWS As New WSAlrozaSOAP.Service1 With {.Url = ConfigurationManager.AppSettings("UrlWsAlrozaSOAP")}
@@ -202,7 +197,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
     End Sub
 
     Private Shared Function Semilla(ByVal sCliente As String) As XElement
-        Return XDocument.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed.xml")).Root.Elements("Client").Single(Function(c) CStr(c.Attribute("Code")) = sCliente)
+        Return Pruebas.Semilla().Elements("Client").Single(Function(c) CStr(c.Attribute("Code")) = sCliente)
     End Function
 
     <Test()> Public Sub Condiciones_de_uso_aceptadas_no_se_vuelven_a_pedir()
@@ -303,7 +298,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
         Dim sAntiguo As String = NuevasLlamadas(Of LabServerTests.Llamadas)("Inicio", sConfig, oDominio, False).EnviarPedido("L", "SV15")(1)
         oServidor.MesAnterior(sAntiguo)
         Dim sNuevo As String = NuevasLlamadas(Of LabServerTests.Llamadas)("Inicio", sConfig, oDominio, False).EnviarPedido("L", "PR15")(1)
-        Dim sSeguimiento As String = String.Format(XDocument.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed.xml")).Root.Element("Transporte").Attribute("Tracking").Value, sAntiguo)
+        Dim sSeguimiento As String = String.Format(Pruebas.Semilla().Element("Transporte").Attribute("Tracking").Value, sAntiguo)
         Dim aPedidos As String() = Nuevas(True).PedidosInicio("10001")
         Assert.AreEqual(2, aPedidos.Length)
         StringAssert.IsMatch("^" & sNuevo & " \S+  PR15$", aPedidos(0))

@@ -30,11 +30,6 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         ' Not ReadOnly: EnviarPedido takes it ByRef and the lab's answer replaces it.
         Private oPedido As New clsPedido With {.CLIENTE = CLIENTE}
 
-        Protected Function Codigo(ByVal oServicios As ServiciosVentanaEspera) As Integer
-            oServicios.Ejecutar()
-            Return oServicios.CODIGO_RETORNO
-        End Function
-
         ''' <summary>
         ''' The offer download as ActualizarOfertaOFFLine joins it: the date of the local offer,
         ''' the service (code 3), then the new offer into the database under its own date. Gives

@@ -62,20 +62,14 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         End Function
 
         ''' <summary>
-        ''' An order of the right lens only, reference sReferencia, through the basket as
+        ''' The order Rellenar gives of the right lens only, reference sReferencia, through the basket as
         ''' ViewModelPedido runs it: EnviarPedidoCestaBackground's copy (deepCopy2, limpiaPedido),
         ''' EnviarPedidoThread's step 1 ("V"), the basket saved and read back at the next session,
         ''' then EnviarPedidoPaso2Thread's step 2 ("L", as ViewModelEnviarPedido.enviarPedido sends
         ''' it). The order number, reference and eyes of the order the lab places.
         ''' </summary>
         Public Function PedidoDesdeLaCesta(ByVal sReferencia As String) As String()
-            Dim oPedido As New clsPedido With {.CLIENTE = "10001", .MODO_FUNCIONAM = "V"}
-            With oPedido.CABIN
-                .KUNNR = oModelo.Cliente.CLIENTESAP : .AUGRU = "INET" : .REF_CLIENT = sReferencia : .KUNWE = .KUNNR
-            End With
-            With oPedido.ojoInDerecho
-                .JER_EDI_INET = "SV15" : .SIGNO_ESF = "-" : .ESFERA = "1.00"
-            End With
+            Dim oPedido As clsPedido = Rellenar(New clsPedido With {.CLIENTE = "10001", .MODO_FUNCIONAM = "V"}, sReferencia, "SV15")
             oPedido.listCABOUT = New List(Of clsZES_CAB_OUTPUT)
             oPedido.bVieneDeCesta = True
             Dim oCopia As clsPedido = Utilidades.deepCopy2(oPedido)

@@ -51,6 +51,12 @@ Friend Module Pruebas
         Return oServidor.GetType("LabServer.Store")
     End Function
 
+    ''' <summary>A wait-window code run as its window runs it: the code it returns.</summary>
+    Function Codigo(ByVal oServicios As Cylarel.Midetec.Aplicacion.View.ProgressBar.ServiciosVentanaEspera) As Integer
+        oServicios.Ejecutar()
+        Return oServicios.CODIGO_RETORNO
+    End Function
+
     ''' <summary>The stand-in lab server's seed.xml, copied beside the tests.</summary>
     Function Semilla() As Xml.Linq.XElement
         Return Xml.Linq.XElement.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed.xml"))

@@ -246,7 +246,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
     End Sub
 
     <Test()> Public Sub Comprobacion_de_oferta_al_dia_no_trae_filas()
-        Dim dLaboratorio As Date = CDate(XDocument.Load(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "seed.xml")).Root.Element("clsOferta").Element("FECHA_NVA").Value)
+        Dim dLaboratorio As Date = CDate(Semilla().Element("clsOferta").Element("FECHA_NVA").Value)
         Dim oLlamadas As LlamadasServicio = Llamadas()
         Assert.AreEqual({0, 0}, oLlamadas.ComprobarOferta(dLaboratorio))
         ' A local offer a day older gets the lab's.

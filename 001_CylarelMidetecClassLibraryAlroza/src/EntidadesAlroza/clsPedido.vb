@@ -987,14 +987,14 @@ Public Class clsPedido
     ''' frame are read from their lists, so a serializer setting an empty list gets none added.
     ''' </summary>
     Private Sub AsignaHandlers()
-        If ojoInDerecho IsNot Nothing Then AddHandler ojoInDerecho.PropertyChanged, AddressOf ojoInDChange
-        If ojoInIzquierdo IsNot Nothing Then AddHandler ojoInIzquierdo.PropertyChanged, AddressOf ojoInIChange
+        AddHandler ojoInDerecho.PropertyChanged, AddressOf ojoInDChange
+        AddHandler ojoInIzquierdo.PropertyChanged, AddressOf ojoInIChange
         If _listCABFRM?.Count > 0 Then AddHandler _listCABFRM(0).PropertyChanged, AddressOf cabfrmChange
         If _listCABIN?.Count > 0 Then AddHandler _listCABIN(0).PropertyChanged, AddressOf cabINChange
     End Sub
     Private Sub QuitaHandlers()
-        If ojoInDerecho IsNot Nothing Then RemoveHandler ojoInDerecho.PropertyChanged, AddressOf ojoInDChange
-        If ojoInIzquierdo IsNot Nothing Then RemoveHandler ojoInIzquierdo.PropertyChanged, AddressOf ojoInIChange
+        RemoveHandler ojoInDerecho.PropertyChanged, AddressOf ojoInDChange
+        RemoveHandler ojoInIzquierdo.PropertyChanged, AddressOf ojoInIChange
         If _listCABFRM?.Count > 0 Then RemoveHandler _listCABFRM(0).PropertyChanged, AddressOf cabfrmChange
         If _listCABIN?.Count > 0 Then RemoveHandler _listCABIN(0).PropertyChanged, AddressOf cabINChange
     End Sub
