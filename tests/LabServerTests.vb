@@ -102,9 +102,14 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         ''' code and the order as the screen then shows it (Ver).
         ''' </summary>
         Public Function RecuperarPedido(ByVal sPedido As String) As String()
+            Dim iCodigo As Integer
+            Dim oOrden As clsPedido = Abrir(sPedido, iCodigo)
+            Return {CStr(iCodigo)}.Concat(Ver(oOrden)).ToArray()
+        End Function
+        Protected Function Abrir(ByVal sPedido As String, Optional ByRef iCodigo As Integer = 0) As clsPedido
             Dim oServicios As New ServiciosVentanaEspera(eServicios.ePedidosRecuperar, Pedido:=New clsPedido With {.VBELN = sPedido, .SOLICITANTE = CLIENTE, .CLIENTE = CLIENTE, .bVieneDePedido = True})
-            Dim iCodigo As Integer = Codigo(oServicios)
-            Return {CStr(iCodigo)}.Concat(Ver(oServicios.PEDIDO_CARGADO)).ToArray()
+            iCodigo = Codigo(oServicios)
+            Return oServicios.PEDIDO_CARGADO
         End Function
 
         ''' <summary>guardarReceta: the order Rellenar gives, of lenses SV15 and SV16, as a prescription (code 23).</summary>

@@ -62,29 +62,81 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         End Function
 
         ''' <summary>
-        ''' The order Rellenar gives of the right lens only, reference sReferencia, through the basket as
-        ''' ViewModelPedido runs it: EnviarPedidoCestaBackground's copy (deepCopy2, limpiaPedido),
-        ''' EnviarPedidoThread's step 1 ("V"), the basket saved and read back at the next session,
-        ''' then EnviarPedidoPaso2Thread's step 2 ("L", as ViewModelEnviarPedido.enviarPedido sends
-        ''' it). The order number, reference and eyes of the order the lab places.
+        ''' The order Rellenar gives of the right lens only, reference sReferencia, through the basket
+        ''' (Encestar), then EnviarPedidoPaso2Thread's step 2 (Colocar). The order number, reference
+        ''' and eyes of the order the lab places.
         ''' </summary>
         Public Function PedidoDesdeLaCesta(ByVal sReferencia As String) As String()
-            Dim oPedido As clsPedido = Rellenar(New clsPedido With {.CLIENTE = "10001", .MODO_FUNCIONAM = "V"}, sReferencia, "SV15")
+            Return Colocar(Encestar(Rellenar(New clsPedido With {.CLIENTE = "10001"}, sReferencia, "SV15")))
+        End Function
+
+        ''' <summary>
+        ''' "Duplicar" of order sPedido opened from My orders (code 15, then CargaPedido), with its
+        ''' missing eye typed (Teclear) and the duplicate placed (Colocar). The eyes whose change the
+        ''' order tab heard, then what Colocar gives.
+        ''' </summary>
+        Public Function DuplicarConElOtroOjo(ByVal sPedido As String, ByVal sLente As String) As String()
+            Dim oPedido As clsPedido = Abrir(sPedido)
+            Return {Teclear(oPedido, sLente)}.Concat(Colocar(oPedido)).ToArray()
+        End Function
+
+        ''' <summary>
+        ''' A left-only order of lens sIzquierda, coloured "SO", through the basket (Encestar), its row
+        ''' opened in the order tab ("Editar pedido de la cesta": mostrarPedido, CargaPedido), the
+        ''' right eye typed (Teclear), queued again (Encestar) and placed (Colocar). The colouring the
+        ''' tab shows, the eyes whose change it heard, then what Colocar gives.
+        ''' </summary>
+        Public Function EditarEnLaCestaConElOtroOjo(ByVal sReferencia As String, ByVal sIzquierda As String, ByVal sLente As String) As String()
+            Dim oOrden As clsPedido = Rellenar(New clsPedido With {.CLIENTE = "10001"}, sReferencia, "", sIzquierda)
+            oOrden.COLORACION = "SO"
+            Dim oFila As clsPedido = Encestar(oOrden)
+            Return {oFila.COLORACION, Teclear(oFila, sLente)}.Concat(Colocar(Encestar(oFila))).ToArray()
+        End Function
+
+        ''' <summary>
+        ''' The order tab's load of a one-eye order (CargaPedido's completaOjos), then its missing eye
+        ''' typed as the eye's bindings write it: lens sLente at +0.50. The eyes whose change the tab
+        ''' heard (datosOjoInCambiados).
+        ''' </summary>
+        Private Function Teclear(ByVal oPedido As clsPedido, ByVal sLente As String) As String
+            oPedido.completaOjos()
+            Dim lOjos As New List(Of String)
+            AddHandler oPedido.datosOjoInCambiados, Sub(o, e) If Not lOjos.Contains(o.ZOJO) Then lOjos.Add(o.ZOJO)
+            With oPedido.listOJOIN.First(Function(o) String.IsNullOrEmpty(o.JER_EDI_INET))
+                .JER_EDI_INET = sLente : .SIGNO_ESF = "+" : .ESFERA = "0.50"
+            End With
+            Return String.Join(" ", lOjos)
+        End Function
+
+        ''' <summary>
+        ''' oPedido queued in the basket as ViewModelPedido runs it: EnviarPedidoCestaBackground's copy
+        ''' (deepCopy2, limpiaPedido), EnviarPedidoThread's step 1 ("V"), the basket saved and read
+        ''' back at the next session. The basket's order.
+        ''' </summary>
+        Private Function Encestar(ByVal oPedido As clsPedido) As clsPedido
+            oPedido.MODO_FUNCIONAM = "V"
             oPedido.listCABOUT = New List(Of clsZES_CAB_OUTPUT)
             oPedido.bVieneDeCesta = True
             Dim oCopia As clsPedido = Utilidades.deepCopy2(oPedido)
             Utilidades.limpiaPedido(oCopia, False)
-            ' EnviarPedidoThread reads both eyes of the copy, which holds the right one only.
+            ' EnviarPedidoThread reads both eyes of the copy, which may hold one only.
             For Each oOjo As clsZES_OJO_INPUT In {oCopia.ojoInDerecho, oCopia.ojoInIzquierdo}
                 If oOjo.DIAMETRO = "OK" Then oOjo.DIAMETRO = "80"
             Next
             Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.EnviarPedido(oCopia))
             Dim oCesta As New List(Of clsPedidoEnCesta) From {New clsPedidoEnCesta With {.TOKEN = "T1", .pedido = oCopia}}
-            Dim oLeido As clsPedido = Utilidades.DesSerializaListaPedidosCesta(Utilidades.SerializaListaPedidosCesta(oCesta))(0).pedido
-            oLeido.MODO_FUNCIONAM = "L"
-            Utilidades.rellenaDatosOrganizacion(oLeido)
-            Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.EnviarPedido(oLeido))
-            Return {oLeido.VBELN, oLeido.CABIN.REF_CLIENT}.Concat(oLeido.listOJOIN.Select(Function(o) o.ZOJO & " " & o.JER_EDI_INET & " " & o.SIGNO_ESF & o.ESFERA)).ToArray()
+            Return Utilidades.DesSerializaListaPedidosCesta(Utilidades.SerializaListaPedidosCesta(oCesta))(0).pedido
+        End Function
+
+        ''' <summary>
+        ''' Step 2 ("L") of oPedido, as ViewModelEnviarPedido.enviarPedido sends it. The order number,
+        ''' reference and eyes of the order the lab places.
+        ''' </summary>
+        Private Function Colocar(ByVal oPedido As clsPedido) As String()
+            oPedido.MODO_FUNCIONAM = "L"
+            Utilidades.rellenaDatosOrganizacion(oPedido)
+            Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.EnviarPedido(oPedido))
+            Return {oPedido.VBELN, oPedido.CABIN.REF_CLIENT}.Concat(oPedido.listOJOIN.Select(Function(o) o.ZOJO & " " & o.JER_EDI_INET & " " & o.SIGNO_ESF & o.ESFERA)).ToArray()
         End Function
 
         ''' <summary>The promotions' detail as Utilidades asks for it ("TOT"): generating lenses, then prizes.</summary>
@@ -234,7 +286,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             "<add key=""ServicioTimeout"" value=""1"" /><add key=""CarpetaDatos"" value=""User"" />" &
             "<add key=""EndPointServicioTrazador"" value=""Trazador"" /><add key=""ServicioTrazadorTimeout"" value=""5"" />" &
             "</appSettings><system.serviceModel><bindings><netTcpBinding><binding name=""Tcp""><security mode=""None"" /></binding></netTcpBinding></bindings><client>" &
-            String.Concat({"GuardarReceta", "BuscarRecetas", "EnviarPedidoReceta", "InfoBonos", "ZaldaNix", "EnviarPedido", "ActualizarPedido", "DestinosMerc",
+            String.Concat({"GuardarReceta", "BuscarRecetas", "EnviarPedidoReceta", "InfoBonos", "ZaldaNix", "EnviarPedido", "ActualizarPedido", "RecuperarPedido", "DestinosMerc",
                            "RecuperarMonturas", "RecuperaMonturasSegundaGafa", "ComprobarDispSegundaGafa"}.Select(
                 Function(s) "<endpoint address=""" & sWcf & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
             "<endpoint name=""Trazador"" address=""net.tcp://127.0.0.1/"" binding=""netTcpBinding"" bindingConfiguration=""Tcp"" contract=""ServRefAgenteTrazador.IServicioAgenteTrazador"" />" &
@@ -267,10 +319,17 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Assert.AreEqual(aAntes.Length + 1, Nuevas(True).BuscarPedidos().Length)
     End Sub
 
-    <Test()> Public Sub Pedido_de_un_ojo_pasa_por_la_cesta_al_laboratorio_con_su_referencia()
-        Dim aPedido As String() = Nuevas(False).PedidoDesdeLaCesta("Cesta Núñez")
+    <Test()> Public Sub Pedido_de_un_ojo_pasa_por_la_cesta_y_abierto_en_la_pestana_toma_el_otro_ojo()
+        Dim oLlamadas As Llamadas = Nuevas(False)
+        Dim aPedido As String() = oLlamadas.PedidoDesdeLaCesta("Cesta Núñez")
         Assert.IsNotEmpty(aPedido(0))
         Assert.AreEqual({"Cesta Núñez", "D SV15 -1.00"}, aPedido.Skip(1).ToArray())
+        ' Duplicated from My orders: the left eye typed in the tab is heard and placed with the right one.
+        Dim aDuplicado As String() = oLlamadas.DuplicarConElOtroOjo(aPedido(0), "SV16")
+        Assert.AreNotEqual(aPedido(0), aDuplicado(1))
+        Assert.AreEqual({"I", "Cesta Núñez", "D SV15 -1.00", "I SV16 +0.50"}, aDuplicado.Where(Function(s, i) i <> 1).ToArray())
+        ' A left-only basket row shows its left eye's colouring, and its typed right eye goes to the lab with it.
+        Assert.AreEqual({"SO", "D", "Cesta izquierda", "D SV15 +0.50", "I SV16 +2.00"}, oLlamadas.EditarEnLaCestaConElOtroOjo("Cesta izquierda", "SV16", "SV15").Where(Function(s, i) i <> 2).ToArray())
     End Sub
 
     <Test()> Public Sub Base_optima_es_el_semiterminado_mas_cercano_con_sus_datos()

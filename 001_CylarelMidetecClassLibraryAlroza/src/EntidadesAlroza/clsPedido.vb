@@ -9,7 +9,8 @@ Namespace EntidadesAlroza
 ''' ojoInIzquierdo, CABIN, CABFRM, CABOUT, ojoOutDerecho and ojoOutIzquierdo are read-only views
 ''' of their first matching element, so they follow whatever list the order holds; an input eye the
 ''' list lacks (the basket keeps only the eyes with a lens) reads as a blank eye of its side, which
-''' the list does not take, so the order is sent with the eyes it holds. A new order starts
+''' the list does not take, so the order is sent with the eyes it holds, until the order tab loads
+''' it (completaOjos) and gives it that eye to type. A new order starts
 ''' with a right and a left eye, one header and one frame, whose changes are passed on through the
 ''' datos*Cambiados events; CABIN, CABFRM and CABOUT add such a header or frame to a list left
 ''' empty (a recovery and a clip order empty them, the basket empties listCABOUT before its copy).
@@ -382,11 +383,12 @@ Public Class clsPedido
     End Property
     ''' <summary>
     ''' FOTOCROMICO, COLORACION, COLOR and TONO are the eyes' own fields, shared by the pair: read
-    ''' from the right eye and written to both, so each eye's change event follows.
+    ''' from the right eye, or from the left when only the left has a lens (a left-only order), and
+    ''' written to both, so each eye's change event follows.
     ''' </summary>
     Public Property FOTOCROMICO() As String
         Get
-            Return ojoInDerecho.FOTOCROMICO
+            Return ojoColoracion.FOTOCROMICO
         End Get
         Set(ByVal value As String)
             ojoInDerecho.FOTOCROMICO = value
@@ -396,7 +398,7 @@ Public Class clsPedido
     End Property
     Public Property COLORACION() As String
         Get
-            Return ojoInDerecho.COLORACION
+            Return ojoColoracion.COLORACION
         End Get
         Set(ByVal value As String)
             ojoInDerecho.COLORACION = value
@@ -406,7 +408,7 @@ Public Class clsPedido
     End Property
     Public Property COLOR() As String
         Get
-            Return ojoInDerecho.COLOR
+            Return ojoColoracion.COLOR
         End Get
         Set(ByVal value As String)
             ojoInDerecho.COLOR = value
@@ -416,7 +418,7 @@ Public Class clsPedido
     End Property
     Public Property TONO() As String
         Get
-            Return ojoInDerecho.TONO
+            Return ojoColoracion.TONO
         End Get
         Set(ByVal value As String)
             ojoInDerecho.TONO = value
@@ -920,6 +922,22 @@ Public Class clsPedido
             Return If(_listOJOIN?.Find(Function(o) o.ZOJO = "I"), New clsZES_OJO_INPUT With {.ZOJO = "I"})
         End Get
     End Property
+    Private ReadOnly Property ojoColoracion() As clsZES_OJO_INPUT
+        Get
+            Return If(String.IsNullOrEmpty(ojoInDerecho.JER_EDI_INET) AndAlso Not String.IsNullOrEmpty(ojoInIzquierdo.JER_EDI_INET), ojoInIzquierdo, ojoInDerecho)
+        End Get
+    End Property
+    ''' <summary>
+    ''' Gives an order of one eye (one sent from the basket) the other input eye, blank, in its list
+    ''' with its change handler, so what the order tab types for it is kept, shown and sent. The order
+    ''' tab calls it on every order it loads (ViewModelPedido.CargaPedido).
+    ''' </summary>
+    Public Sub completaOjos()
+        Dim lista As List(Of clsZES_OJO_INPUT) = If(_listOJOIN, New List(Of clsZES_OJO_INPUT))
+        If Not lista.Exists(Function(o) o.ZOJO = "D") Then lista.Insert(0, ojoInDerecho)
+        If Not lista.Exists(Function(o) o.ZOJO = "I") Then lista.Add(ojoInIzquierdo)
+        listOJOIN = lista
+    End Sub
     Public ReadOnly Property ojoOutDerecho() As clsZES_OJO_OUTPUT
         Get
             If _listOJOOUT Is Nothing Then Return Nothing

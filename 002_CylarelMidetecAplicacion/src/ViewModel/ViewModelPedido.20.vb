@@ -458,6 +458,8 @@ Partial Public Class ViewModelPedido
     <MediatorMessageSink("GetPedido", ParameterType:=GetType(clsPedido))>
     Public Sub CargaPedido(pedidoToLoad As clsPedido)
 
+        ' An order of one eye (from the basket) takes the other eye blank, so it can be typed.
+        pedidoToLoad.completaOjos()
 
         ' For orders with ORIGEN_DATOS "B" that serve glasses, the second-pair frame list is
         ' loaded only while it is empty. A failure there is ignored and the order still loads.
