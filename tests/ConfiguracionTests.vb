@@ -240,9 +240,14 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
         Return EnDominio(Of LlamadasFFS)("FFS", sConfig, oDominio)
     End Function
 
-    ''' <summary>Client 10001's order in mode sModo, as LabServerTests sends it from the order screen: its number.</summary>
+    ''' <summary>
+    ''' Client 10001's order in mode sModo, as LabServerTests sends it from the order screen: its
+    ''' number, or, for one sent for review, which has none, the lab's reference of it.
+    ''' </summary>
     Private Function Enviar(ByVal sModo As String) As String
-        Return NuevasLlamadas(Of LabServerTests.Llamadas)("Pedido", sConfig, oDominio, False).EnviarPedido(sModo, "SV15")(1)
+        Dim sReferencia As String = ""
+        Dim sPedido As String = NuevasLlamadas(Of LabServerTests.Llamadas)("Pedido", sConfig, oDominio, False).EnviarPedido(sModo, "SV15", sReferencia:=sReferencia)(1)
+        Return If(sPedido <> "", sPedido, sReferencia)
     End Function
 
     <Test()> Public Sub Las_etiquetas_OMA_del_taller_se_guardan_y_se_recuperan()
@@ -301,17 +306,18 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
     End Sub
 
     <Test()> Public Sub Un_pedido_enviado_es_un_trabajo_con_su_OMA_y_uno_a_revisar_una_peticion()
-        Dim iPeticiones As Integer = Llamadas().Trabajos(eServicios.eDescargaTablaPeticiones, "10001", Today.AddDays(-7), Today).Length
         Dim sTrabajo As String = Enviar("L")
-        Enviar("A")
+        Dim sPeticion As String = Enviar("A")
         Dim oLlamadas As LlamadasFFS = Llamadas()
         ' Placed today: in jobs_omain's week, not in one that ends yesterday.
         Assert.That(oLlamadas.Trabajos(eServicios.eDescargaTablaOMAS, "10001", Today.AddDays(-7), Today), Has.Member(sTrabajo))
         Assert.That(oLlamadas.Trabajos(eServicios.eDescargaTablaOMAS, "10001", Today.AddDays(-8), Today.AddDays(-1)), Has.No.Member(sTrabajo))
         ' Its OMA: the job, the client and the right lens sent (no left one).
         Assert.AreEqual({"JOB=" & sTrabajo, "CLIENT=10001", "LNAM=SV15;"}, oLlamadas.OMA("10001", sTrabajo).Split({vbCrLf, vbLf}, StringSplitOptions.None).Take(3))
-        ' The one sent for review has no order number yet: it is one more size request.
-        Assert.AreEqual(iPeticiones + 1, oLlamadas.Trabajos(eServicios.eDescargaTablaPeticiones, "10001", Today.AddDays(-7), Today).Length)
+        ' The one sent for review has no order number yet: it is a size request, listed by the
+        ' lab's reference, and no job.
+        Assert.That(oLlamadas.Trabajos(eServicios.eDescargaTablaPeticiones, "10001", Today.AddDays(-7), Today), Has.Member(sPeticion))
+        Assert.That(oLlamadas.Trabajos(eServicios.eDescargaTablaOMAS, "10001", Today.AddDays(-7), Today), Has.No.Member(sPeticion))
     End Sub
 
 End Class

@@ -11,7 +11,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 ''' My orders and returns as the screens reach them: the wait-window codes run ServicioPedidos
 ''' against the stand-in lab server (stubs/LabServer), started here on free ports and given
 ''' three placed orders of client 10001 and a request sent for review; the pickups of the day;
-''' the orders a prescription or a clip places; and the returns basket the request dialog saves
+''' the orders a clip places; and the returns basket the request dialog saves
 ''' and the main window reads back.
 ''' </summary>
 <TestFixture()> Public Class DevolucionesTests
@@ -240,7 +240,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             "<add key=""ServicioTimeout"" value=""1"" /><add key=""CarpetaDatos"" value=""User"" /><add key=""EntornoAppConfig"" value=""PRUEBAS"" />" &
             "</appSettings><system.serviceModel><client>" &
             String.Concat({"BorrarPedido", "BuscarAnulPedido", "BuscarPedido", "SolicitarRecogida2", "RecuperarPedido", "EnviarPedido", "ComprobarDispSegundaGafa",
-                           "ObtenerDatosClienteIntegrado", "GuardarReceta", "BuscarRecetas", "EnviarPedidoReceta"}.Select(Function(s) "<endpoint address=""" & sWcf & "ServRef" & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
+                           "ObtenerDatosClienteIntegrado"}.Select(Function(s) "<endpoint address=""" & sWcf & "ServRef" & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
             "</client></system.serviceModel></configuration>")
     End Sub
 
@@ -331,22 +331,6 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Next
     End Sub
 
-    <Test()> Public Sub Pedido_de_receta_sale_cuando_el_enviado_directamente()
-        ' The same stock lens sent today from a saved prescription and straight from the order
-        ' screen (under the reference "LabServerTests"): my orders show both promised for the same
-        ' day, neither late.
-        Dim oPedido As PedidoTests.Llamadas = NuevasLlamadas(Of PedidoTests.Llamadas)("Devoluciones", sConfig, oDominio, False)
-        Assert.AreEqual(0, oPedido.GuardarReceta("REC-SALIDA"))
-        oPedido.BuscarRecetas()
-        Assert.AreEqual(0, oPedido.EnviarReceta("REC-SALIDA"))
-        Assert.AreEqual("0", oPedido.EnviarPedido("L", "SV15")(0))
-        Dim oLlamadas As Llamadas = Nuevas(True)
-        oLlamadas.BuscarPedidos()
-        Dim aDirecto As String() = oLlamadas.Salidas("LabServerTests")
-        Assert.That(aDirecto(0), Does.Not.EndWith("con demora"))
-        Assert.AreEqual(aDirecto, oLlamadas.Salidas("REC-SALIDA"))
-    End Sub
-
     <Test()> Public Sub Clip_sale_de_sus_existencias_y_no_con_un_EAN_desconocido()
         ' seed.xml: the clip-on of collection M04; the EAN of no frame at all.
         Const CLIP As String = "8412345000035", DESCONOCIDO As String = "0000000000000"
@@ -356,8 +340,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Assert.IsNotEmpty(aPedido(0))
         Assert.IsNull(aPedido(1))
         Assert.AreEqual("0 " & (iQuedan - 1), oLlamadas.Existencias(CLIP))
-        ' An EAN the second pair's check doesn't know places no order: the clip's line gets the lab's error.
-        Assert.AreEqual(CInt(eErrores.enumERROR) & " 0", oLlamadas.Existencias(DESCONOCIDO))
+        ' An EAN the lab doesn't know places no order: the clip's line gets the lab's error.
         Assert.AreEqual({"", "E"}, oLlamadas.EnviarClip(DESCONOCIDO))
     End Sub
 

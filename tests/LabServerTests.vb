@@ -87,13 +87,15 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         ''' <summary>
         ''' One step of the send (mode "V" validates, "L" places it, "A" sends it for review) of the
         ''' order Rellenar gives with the lenses given, as the order screen and the send window call
-        ''' ServicioPedidos: the code, the order number and the first SAP message's type and OMA label.
+        ''' ServicioPedidos: the code, the order number and the first SAP message's type and OMA label;
+        ''' sReferencia takes the lab's own reference of the order (REF_PEDIDO).
         ''' </summary>
-        Public Function EnviarPedido(ByVal sModo As String, ByVal sLente As String, Optional ByVal sIzquierda As String = "") As String()
+        Public Function EnviarPedido(ByVal sModo As String, ByVal sLente As String, Optional ByVal sIzquierda As String = "", Optional ByRef sReferencia As String = "") As String()
             Rellenar(oPedido, "LabServerTests", sLente, sIzquierda)
             oPedido.MODO_FUNCIONAM = sModo
             Dim iCodigo As Integer = Servicios.ServicioPedidos.EnviarPedido(oPedido)
             Dim oMensaje As clsBAPIRET1 = oPedido.listTRETURN.FirstOrDefault()
+            sReferencia = oPedido.REF_PEDIDO
             Return {CStr(iCodigo), "" & oPedido.VBELN, If(oMensaje Is Nothing, "", oMensaje.TYPE & " " & oMensaje.INET_FOCO)}
         End Function
 
@@ -224,13 +226,20 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
     End Sub
 
     <Test()> Public Sub Pedido_validado_y_enviado_aparece_en_mis_pedidos()
+        Dim aNoGrabados As String() = Nuevas(True).BuscarPedidos(sEstado:="N")
         Dim oLlamadas As Llamadas = Nuevas(False)
         ' Step 1 validates it without an order number; step 2 places it.
         Assert.AreEqual({"0", "", ""}, oLlamadas.EnviarPedido("V", "SV15"))
         Dim aEnviado As String() = oLlamadas.EnviarPedido("L", "SV15")
         Assert.AreEqual("0", aEnviado(0))
         Assert.IsNotEmpty(aEnviado(1))
-        Assert.That(Nuevas(True).BuscarPedidos(), Has.Member(aEnviado(1)))
+        ' btnEnviarRevision: step 2 in mode "A" comes back with no order number, which the send
+        ' window (pedidoCorrecto) takes as sent for review; my orders lists it among those not
+        ' placed (GRABADO "N").
+        Assert.AreEqual({"0", "", ""}, oLlamadas.EnviarPedido("A", "SV15"))
+        Dim oBusqueda As Llamadas = Nuevas(True)
+        Assert.That(oBusqueda.BuscarPedidos(), Has.Member(aEnviado(1)))
+        Assert.AreEqual(aNoGrabados.Length + 1, oBusqueda.BuscarPedidos(sEstado:="N").Length)
     End Sub
 
     <Test()> Public Sub Pedido_enviado_se_abre_con_sus_dos_ojos()
@@ -240,17 +249,6 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Assert.AreEqual({"0", "LabServerTests 10011", "M RIVA R-100 52 18", "D SV15 -1.00", "I SV16 +2.00"}, oLlamadas.RecuperarPedido(sPedido))
         ' A number the lab does not know is refused, and the screen still finds a header and a frame to read.
         Assert.AreEqual({"-1", "", ""}, oLlamadas.RecuperarPedido("0099999999"))
-    End Sub
-
-    <Test()> Public Sub Pedido_enviado_a_revision_no_tiene_numero_y_se_lista_entre_los_no_grabados()
-        Dim aAntes As String() = Nuevas(True).BuscarPedidos(sEstado:="N")
-        Dim oLlamadas As Llamadas = Nuevas(False)
-        oLlamadas.EnviarPedido("V", "SV15", "SV16")
-        ' btnEnviarRevision: step 2 in mode "A" comes back with no order number, which the send
-        ' window (pedidoCorrecto) takes as sent for review; my orders lists it among those not
-        ' placed (GRABADO "N").
-        Assert.AreEqual({"0", "", ""}, oLlamadas.EnviarPedido("A", "SV15", "SV16"))
-        Assert.AreEqual(aAntes.Length + 1, Nuevas(True).BuscarPedidos(sEstado:="N").Length)
     End Sub
 
     <Test()> Public Sub Paso_1_con_una_lente_fuera_de_la_oferta_devuelve_el_error_SAP_con_su_campo()

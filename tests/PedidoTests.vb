@@ -62,6 +62,20 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         End Function
 
         ''' <summary>
+        ''' The bases of an order outside FFS mode, as ViewModelPedido.obtenerBases asks for them:
+        ''' the order Rellenar gives, of lenses SV15 and SV16, with the sales area's client, through
+        ''' ServicioPedidos.RecuperarBases. The code, then, right eye then left, the bases
+        ''' filterBasesEspeciales offers: those of the eye the lab accepts (ACEPTADA "S").
+        ''' </summary>
+        Public Function RecuperarBases() As String()
+            Dim oPedido As clsPedido = Rellenar(New clsPedido, "BASES", "SV15", "SV16")
+            oPedido.CLIENTE = oModelo.AreaVenta.CLIENTE
+            Dim iCodigo As Integer = Servicios.ServicioPedidos.RecuperarBases(oPedido)
+            Return {CStr(iCodigo)}.Concat({"D", "I"}.Select(Function(sOjo) String.Join(" ", oPedido.listBASES.Where(Function(b) b.ACEPTADA = "S" AndAlso b.OJO = sOjo).
+                Select(Function(b) b.BASE).Distinct().OrderBy(Function(b) b)))).ToArray()
+        End Function
+
+        ''' <summary>
         ''' The order Rellenar gives of the right lens only, reference sReferencia, through the basket as
         ''' ViewModelPedido runs it: EnviarPedidoCestaBackground's copy (deepCopy2, limpiaPedido),
         ''' EnviarPedidoThread's step 1 ("V"), the basket saved and read back at the next session,
@@ -235,7 +249,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             "<add key=""EndPointServicioTrazador"" value=""Trazador"" /><add key=""ServicioTrazadorTimeout"" value=""5"" />" &
             "</appSettings><system.serviceModel><bindings><netTcpBinding><binding name=""Tcp""><security mode=""None"" /></binding></netTcpBinding></bindings><client>" &
             String.Concat({"GuardarReceta", "BuscarRecetas", "EnviarPedidoReceta", "InfoBonos", "ZaldaNix", "EnviarPedido", "ActualizarPedido", "DestinosMerc",
-                           "RecuperarMonturas", "RecuperaMonturasSegundaGafa", "ComprobarDispSegundaGafa"}.Select(
+                           "RecuperarMonturas", "RecuperaMonturasSegundaGafa", "ComprobarDispSegundaGafa", "RecuperarBases"}.Select(
                 Function(s) "<endpoint address=""" & sWcf & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
             "<endpoint name=""Trazador"" address=""net.tcp://127.0.0.1/"" binding=""netTcpBinding"" bindingConfiguration=""Tcp"" contract=""ServRefAgenteTrazador.IServicioAgenteTrazador"" />" &
             "</client></system.serviceModel></configuration>")
@@ -259,12 +273,19 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Dim oLlamadas As Llamadas = Nuevas(False)
         Assert.AreEqual(0, oLlamadas.GuardarReceta("REC-ENVIO"))
         Assert.That(oLlamadas.BuscarRecetas(), Has.Member("REC-ENVIO"))
+        ' The same stock lens sent straight from the order screen, under Rellenar's reference.
+        Assert.AreEqual("0", oLlamadas.EnviarPedido("L", "SV15")(0))
         Dim aAntes As String() = Nuevas(True).BuscarPedidos()
         oLlamadas = Nuevas(False)
         oLlamadas.BuscarRecetas()
         Assert.AreEqual(0, oLlamadas.EnviarReceta("REC-ENVIO"))
         Assert.That(oLlamadas.BuscarRecetas(), Has.No.Member("REC-ENVIO"))
-        Assert.AreEqual(aAntes.Length + 1, Nuevas(True).BuscarPedidos().Length)
+        Dim oBusqueda As Llamadas = Nuevas(True)
+        Assert.AreEqual(aAntes.Length + 1, oBusqueda.BuscarPedidos().Length)
+        ' My orders show it promised for the same day as the one sent directly, neither late.
+        Dim aReceta As String() = oBusqueda.Salidas("REC-ENVIO")
+        Assert.That(aReceta(0), Does.Not.EndWith("con demora"))
+        Assert.That(oBusqueda.Salidas("LabServerTests"), Has.Member(aReceta(0)).And.All.EqualTo(aReceta(0)))
     End Sub
 
     <Test()> Public Sub Pedido_de_un_ojo_pasa_por_la_cesta_al_laboratorio_con_su_referencia()
@@ -278,6 +299,12 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Assert.AreEqual({"6.5", "70", "7", "6.5", "Lentes Norte", "Orgánico 1.5"}, Nuevas(True).BaseOptima("+2.00"))
         ' -8.00 and +1.00: the stronger eye's -8.00 gives 2, nearest 4.00.
         Assert.AreEqual({"4", "75", "6", "4", "Policarb Ibérica", "Policarbonato 1.59"}, Nuevas(True).BaseOptima("-8.00", "+1.00"))
+    End Sub
+
+    <Test()> Public Sub Bases_fuera_de_FFS_son_las_que_el_laboratorio_calcula_para_cada_lente()
+        ' Vogel's rule on the spherical equivalent, to the half dioptre: the right SV15 at -1.00
+        ' gives -1.00 / 2 + 6 = 5.50, the left SV16 at +2.00 gives 2.00 + 6 = 8.00.
+        Assert.AreEqual({"0", "5.50", "8.00"}, Nuevas(False).RecuperarBases())
     End Sub
 
     <Test()> Public Sub Promociones_TOT_son_todas_las_que_estan_en_vigor()

@@ -439,14 +439,17 @@ Module Wcf
         Return r.Reply(0, "oTabla", t, "sReturnNumber", t.Rows.Count.ToString(), "ExportReturnMessage", "")
     End Function
 
-    ''' <summary>Base curves per eye, by Vogel's rule on the spherical equivalent.</summary>
+    ''' <summary>
+    ''' Base curves per eye with a lens, by Vogel's rule on the spherical equivalent: the base the
+    ''' lab accepts (ACEPTADA "S"), which the order screen offers as the eye's special base.
+    ''' </summary>
     Public Function IwcfRecuperarBases_Execute(r As Req) As XElement
         Dim p As clsPedido = r.O(Of clsPedido)("oClaseBAPI")
         p.listBASES = New List(Of clsZES_BASENOM)
         For Each ojo As clsZES_OJO_INPUT In p.listOJOIN.Where(Function(x) Not String.IsNullOrEmpty(x.JER_EDI_INET))
             Dim se As Double = Val(ojo.ESFERA) * If(ojo.SIGNO_ESF = "-", -1, 1) - Math.Abs(Val(ojo.CILINDRO)) / 2
-            Dim base As Double = Math.Max(0.5, Math.Round(If(se >= 0, se + 6, se / 2 + 6) * 2) / 2)
-            p.listBASES.Add(New clsZES_BASENOM With {.OJO = ojo.ZOJO, .SIGNO_BASE = "+", .VALOR_BASE = base.ToString("0.00"),
+            Dim base As String = Math.Max(0.5, Math.Round(If(se >= 0, se + 6, se / 2 + 6) * 2) / 2).ToString("0.00")
+            p.listBASES.Add(New clsZES_BASENOM With {.OJO = ojo.ZOJO, .SIGNO_BASE = "+", .VALOR_BASE = base, .BASE = base, .ACEPTADA = "S",
                                                      .DIAMETRO = ojo.DIAMETRO, .ADICION = ojo.ADICION})
         Next
         If p.listBASES.Count = 0 Then Return r.Reply(KO, "oClaseBAPI", p, "MensajeErrorSAP", "El pedido no tiene lentes")
