@@ -150,7 +150,8 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             oPedido.MODO_FUNCIONAM = "L"
             Utilidades.rellenaDatosOrganizacion(oPedido)
             Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.EnviarPedido(oPedido))
-            Return {oPedido.VBELN, oPedido.CABIN.REF_CLIENT}.Concat(oPedido.listOJOIN.Select(Function(o) o.ZOJO & " " & o.JER_EDI_INET & " " & o.SIGNO_ESF & o.ESFERA)).ToArray()
+            ' Ver's eyes, after its header and frame.
+            Return {oPedido.VBELN, oPedido.CABIN.REF_CLIENT}.Concat(Ver(oPedido).Skip(2)).ToArray()
         End Function
 
         ''' <summary>The promotions' detail as Utilidades asks for it ("TOT"): generating lenses, then prizes.</summary>
