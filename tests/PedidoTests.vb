@@ -76,12 +76,12 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         End Function
 
         ''' <summary>
-        ''' The order Rellenar gives of the right lens only, reference sReferencia, through the basket
-        ''' (Encestar), then EnviarPedidoPaso2Thread's step 2 (Colocar). The order number, reference
-        ''' and eyes of the order the lab places.
+        ''' The order Rellenar gives of the right lens only, reference sReferencia, coloured SO/GR, through
+        ''' the basket (Encestar), then EnviarPedidoPaso2Thread's step 2 (Colocar). The order number,
+        ''' reference and eyes of the order the lab places.
         ''' </summary>
         Public Function PedidoDesdeLaCesta(ByVal sReferencia As String) As String()
-            Return Colocar(Encestar(Rellenar(New clsPedido With {.CLIENTE = "10001"}, sReferencia, "SV15")))
+            Return Colocar(Encestar(Colorear(Rellenar(New clsPedido With {.CLIENTE = "10001"}, sReferencia, "SV15"))))
         End Function
 
         ''' <summary>
@@ -95,16 +95,20 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         End Function
 
         ''' <summary>
-        ''' A left-only order of lens sIzquierda, coloured "SO", through the basket (Encestar), its row
+        ''' A left-only order of lens sIzquierda, coloured SO/GR, through the basket (Encestar), its row
         ''' opened in the order tab ("Editar pedido de la cesta": mostrarPedido, CargaPedido), the
         ''' right eye typed (Teclear), queued again (Encestar) and placed (Colocar). The colouring the
-        ''' tab shows, the eyes whose change it heard, then what Colocar gives.
+        ''' tab shows, the eyes whose change it heard, the colouring it shows then, and what Colocar gives.
         ''' </summary>
         Public Function EditarEnLaCestaConElOtroOjo(ByVal sReferencia As String, ByVal sIzquierda As String, ByVal sLente As String) As String()
-            Dim oOrden As clsPedido = Rellenar(New clsPedido With {.CLIENTE = "10001"}, sReferencia, "", sIzquierda)
-            oOrden.COLORACION = "SO"
-            Dim oFila As clsPedido = Encestar(oOrden)
-            Return {oFila.COLORACION, Teclear(oFila, sLente)}.Concat(Colocar(Encestar(oFila))).ToArray()
+            Dim oFila As clsPedido = Encestar(Colorear(Rellenar(New clsPedido With {.CLIENTE = "10001"}, sReferencia, "", sIzquierda)))
+            Return {oFila.COLORACION, Teclear(oFila, sLente), oFila.COLORACION}.Concat(Colocar(Encestar(oFila))).ToArray()
+        End Function
+
+        ''' <summary>The order tab's colouring SO and colour GR, which it writes to both eyes.</summary>
+        Private Function Colorear(ByVal oPedido As clsPedido) As clsPedido
+            oPedido.COLORACION = "SO" : oPedido.COLOR = "GR"
+            Return oPedido
         End Function
 
         ''' <summary>
@@ -144,14 +148,14 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 
         ''' <summary>
         ''' Step 2 ("L") of oPedido, as ViewModelEnviarPedido.enviarPedido sends it. The order number,
-        ''' reference and eyes of the order the lab places.
+        ''' reference and eyes, each with its colouring and colour, of the order the lab places.
         ''' </summary>
         Private Function Colocar(ByVal oPedido As clsPedido) As String()
             oPedido.MODO_FUNCIONAM = "L"
             Utilidades.rellenaDatosOrganizacion(oPedido)
             Assert.AreEqual(eErrores.enumOK, Servicios.ServicioPedidos.EnviarPedido(oPedido))
             ' Ver's eyes, after its header and frame.
-            Return {oPedido.VBELN, oPedido.CABIN.REF_CLIENT}.Concat(Ver(oPedido).Skip(2)).ToArray()
+            Return {oPedido.VBELN, oPedido.CABIN.REF_CLIENT}.Concat(Ver(oPedido).Skip(2).Zip(oPedido.listOJOIN, Function(s, o) s & " " & o.COLORACION & "/" & o.COLOR)).ToArray()
         End Function
 
         ''' <summary>The promotions' detail as Utilidades asks for it ("TOT"): generating lenses, then prizes.</summary>
@@ -345,13 +349,13 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Dim oLlamadas As Llamadas = Nuevas(False)
         Dim aPedido As String() = oLlamadas.PedidoDesdeLaCesta("Cesta Núñez")
         Assert.IsNotEmpty(aPedido(0))
-        Assert.AreEqual({"Cesta Núñez", "D SV15 -1.00"}, aPedido.Skip(1).ToArray())
-        ' Duplicated from My orders: the left eye typed in the tab is heard and placed with the right one.
+        Assert.AreEqual({"Cesta Núñez", "D SV15 -1.00 SO/GR"}, aPedido.Skip(1).ToArray())
+        ' Duplicated from My orders: the left eye typed in the tab is heard and placed with the right one, both coloured.
         Dim aDuplicado As String() = oLlamadas.DuplicarConElOtroOjo(aPedido(0), "SV16")
         Assert.AreNotEqual(aPedido(0), aDuplicado(1))
-        Assert.AreEqual({"I", "Cesta Núñez", "D SV15 -1.00", "I SV16 +0.50"}, aDuplicado.Where(Function(s, i) i <> 1).ToArray())
-        ' A left-only basket row shows its left eye's colouring, and its typed right eye goes to the lab with it.
-        Assert.AreEqual({"SO", "D", "Cesta izquierda", "D SV15 +0.50", "I SV16 +2.00"}, oLlamadas.EditarEnLaCestaConElOtroOjo("Cesta izquierda", "SV16", "SV15").Where(Function(s, i) i <> 2).ToArray())
+        Assert.AreEqual({"I", "Cesta Núñez", "D SV15 -1.00 SO/GR", "I SV16 +0.50 SO/GR"}, aDuplicado.Where(Function(s, i) i <> 1).ToArray())
+        ' A left-only basket row shows its left eye's colouring before and after its right eye is typed, and both go to the lab coloured.
+        Assert.AreEqual({"SO", "D", "SO", "Cesta izquierda", "D SV15 +0.50 SO/GR", "I SV16 +2.00 SO/GR"}, oLlamadas.EditarEnLaCestaConElOtroOjo("Cesta izquierda", "SV16", "SV15").Where(Function(s, i) i <> 3).ToArray())
     End Sub
 
     <Test()> Public Sub Base_optima_es_el_semiterminado_mas_cercano_con_sus_datos()

@@ -10,7 +10,7 @@ Namespace EntidadesAlroza
 ''' of their first matching element, so they follow whatever list the order holds; an input eye the
 ''' list lacks (the basket keeps only the eyes with a lens) reads as a blank eye of its side, which
 ''' the list does not take, so the order is sent with the eyes it holds, until the order tab loads
-''' it (completaOjos) and gives it that eye to type. A new order starts
+''' it (completaOjos) and gives it that eye, with the pair's colouring, to type. A new order starts
 ''' with a right and a left eye, one header and one frame, whose changes are passed on through the
 ''' datos*Cambiados events; CABIN, CABFRM and CABOUT add such a header or frame to a list left
 ''' empty (a recovery and a clip order empty them, the basket empties listCABOUT before its copy).
@@ -928,14 +928,17 @@ Public Class clsPedido
         End Get
     End Property
     ''' <summary>
-    ''' Gives an order of one eye (one sent from the basket) the other input eye, blank, in its list
-    ''' with its change handler, so what the order tab types for it is kept, shown and sent. The order
-    ''' tab calls it on every order it loads (ViewModelPedido.CargaPedido).
+    ''' Gives an order of one eye (one sent from the basket) the other input eye in its list with its
+    ''' change handler, so what the order tab types for it is kept, shown and sent. The eye is blank but
+    ''' for the pair's FOTOCROMICO, COLORACION, COLOR and TONO, taken from the eye the order holds
+    ''' before it joins the list. The order tab calls it on every order it loads (ViewModelPedido.CargaPedido).
     ''' </summary>
     Public Sub completaOjos()
         Dim lista As List(Of clsZES_OJO_INPUT) = If(_listOJOIN, New List(Of clsZES_OJO_INPUT))
-        If Not lista.Exists(Function(o) o.ZOJO = "D") Then lista.Insert(0, ojoInDerecho)
-        If Not lista.Exists(Function(o) o.ZOJO = "I") Then lista.Add(ojoInIzquierdo)
+        Dim oOtro As clsZES_OJO_INPUT = If(lista.FirstOrDefault(), New clsZES_OJO_INPUT)
+        Dim nuevo = Function(sOjo As String) New clsZES_OJO_INPUT With {.ZOJO = sOjo, .FOTOCROMICO = oOtro.FOTOCROMICO, .COLORACION = oOtro.COLORACION, .COLOR = oOtro.COLOR, .TONO = oOtro.TONO}
+        If Not lista.Exists(Function(o) o.ZOJO = "D") Then lista.Insert(0, nuevo("D"))
+        If Not lista.Exists(Function(o) o.ZOJO = "I") Then lista.Add(nuevo("I"))
         listOJOIN = lista
     End Sub
     Public ReadOnly Property ojoOutDerecho() As clsZES_OJO_OUTPUT
