@@ -48,7 +48,7 @@ Public Class MensajeLog
 
     ''' <summary>
     ''' The returned text is only a trace of the steps taken. When _path is set but does not exist,
-    ''' it is replaced by the current directory plus "\log" rather than created as given.
+    ''' it is replaced by the current directory plus "\log\" rather than created as given.
     ''' </summary>
     Private Function CheckPath() As String
         Dim ss As String
@@ -60,7 +60,7 @@ Public Class MensajeLog
             If Directory.Exists(_path) = False Then
                 Try
                     ss += "Vamos a Crear Path."
-                    _path = Directory.GetCurrentDirectory() & "\log"
+                    _path = Directory.GetCurrentDirectory() & "\log\"
                     ss += "Creamos Path." & _path
                     Directory.CreateDirectory(_path)
                     ss += "Ya está creado."
@@ -75,7 +75,7 @@ Public Class MensajeLog
             ss = "No Hay Path."
             Try
                 ss += "Vamos a Crear Path."
-                _path = Directory.GetCurrentDirectory() & "\log"
+                _path = Directory.GetCurrentDirectory() & "\log\"
                 ss += "Creamos Path." & _path
                 Directory.CreateDirectory(_path)
                 ss += "Ya está creado."
@@ -111,15 +111,19 @@ Public Class MensajeLog
             ' Serialises writes from threads sharing this instance. The mutex is unnamed, so other
             ' processes are not excluded.
             mMutex.WaitOne()
-            ' The name is rebuilt on every write, so writes after midnight go to a new file. This
-            ' relies on _path ending in a backslash.
-            _filepath = _path & DateTime.Now.ToString("yyyy-MM-dd") & ".log"
+            Try
+                ' The name is rebuilt on every write, so writes after midnight go to a new file. This
+                ' relies on _path ending in a backslash.
+                _filepath = _path & DateTime.Now.ToString("yyyy-MM-dd") & ".log"
 
-            Dim sw As New StreamWriter(_filepath, True)
-            sw.WriteLine(e.ToString())
-            sw.Flush()
-            sw.Close()
-            mMutex.ReleaseMutex()
+                Using sw As New StreamWriter(_filepath, True)
+                    sw.WriteLine(e.ToString())
+                    sw.Flush()
+                    sw.Close()
+                End Using
+            Finally
+                mMutex.ReleaseMutex()
+            End Try
         Catch ex As Exception
             If ThrowInternalExceptions = True Then
                 Throw ex
