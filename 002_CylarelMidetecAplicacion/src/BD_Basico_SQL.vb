@@ -90,9 +90,10 @@ Public Class BD_Basico_SQL
             End If
 
             If _oConexion.State = ConnectionState.Open Then
-                Dim command As New SQLiteCommand(_oConexion)
+                Using command As New SQLiteCommand(_oConexion)
                 command.CommandText = Query
                 reader = command.ExecuteReader()
+                Using reader
                 'obtener el el numero de campos a obtener
                 numCampos = reader.VisibleFieldCount
                 ' A query that returns no rows gives a table with no columns, because columns
@@ -127,6 +128,8 @@ Public Class BD_Basico_SQL
                     ' añade la fila al dataTable con los resultados recibidis
                     result.Rows.Add(fila)
                 End While
+                End Using
+                End Using
             Else
                 Throw New Exception("Error al ejecutar la consulta en la base de datos. " & vbCrLf & Query)
             End If
