@@ -26,7 +26,13 @@ Public Class BD_Basico_Sybase
             If _miConexion Is Nothing Then
                 ' instanciamos el objeto de conexion con la cadena de conexion del usuario logado
                 _miConexion = New OleDb.OleDbConnection(cadenaconexion)
-                _miConexion.Open()
+                Try
+                    _miConexion.Open()
+                Catch
+                    _miConexion.Dispose()
+                    _miConexion = Nothing
+                    Throw
+                End Try
             Else
                 ' ya estaba instanciado
                 ' comprobamos si la conexion estaba cerrada
