@@ -58,7 +58,7 @@ Public Class AutoCompleteComboBox
 
     End Sub
 
-    Private Sub TextoCambiado(ByVal sender As TextBox, e As TextChangedEventArgs)
+    Private Sub TextoCambiado(ByVal sender As Object, e As TextChangedEventArgs)
         IsTextSearchEnabled = False
         e.Handled = True
         textCanged()
@@ -67,7 +67,7 @@ Public Class AutoCompleteComboBox
 
     Dim needChange As Boolean = True
     Private Sub textCanged()
-        If needChange Then
+        If needChange AndAlso list IsNot Nothing Then
             Dim t = list.Where(Function(item) item.name.ToUpper.StartsWith(txtInput.Text.ToUpper)).Select(Function(item) item).ToList
             Me.listFilted.ItemsSource = t
             If t.Count > 0 Then
@@ -104,9 +104,11 @@ Public Class AutoCompleteComboBox
         Me.popUp = GetTemplateChild("PopupTexto")
         Me.listFilted = GetTemplateChild("ListBoxTexto")
         If txtInput IsNot Nothing Then
+            RemoveHandler txtInput.TextChanged, AddressOf TextoCambiado
             AddHandler txtInput.TextChanged, AddressOf TextoCambiado
         End If
         If listFilted IsNot Nothing Then
+            RemoveHandler listFilted.SelectionChanged, AddressOf listFilted_SelectionChanged
             AddHandler listFilted.SelectionChanged, AddressOf listFilted_SelectionChanged
         End If
     End Sub
