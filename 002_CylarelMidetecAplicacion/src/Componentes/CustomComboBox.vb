@@ -74,6 +74,7 @@ Public Class CustomComboBox
 
     Protected Overrides Sub OnPreviewTextInput(e As TextCompositionEventArgs)
         buffer = buffer + e.Text.ToUpper
+        Dim found As Boolean = False
         For Each item In Me.Items
             Dim strItem As String
             If Not String.IsNullOrEmpty(Me.DisplayMemberPath) Then
@@ -84,9 +85,11 @@ Public Class CustomComboBox
 
             If strItem.ToUpper.Contains(buffer) Then
                 Me.SelectedItem = item
+                found = True
                 Exit For
             End If
         Next
+        If Not found Then buffer = ""
 
         e.Handled = True
 
