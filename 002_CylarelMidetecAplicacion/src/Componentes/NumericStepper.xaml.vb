@@ -135,7 +135,7 @@ Public Class NumericStepper
             sTexto = sender.Text.ToString.Replace(".", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
 
             ' Unparseable text leaves dTexto at 0, which is then range-checked like a typed 0.
-            Double.TryParse(sTexto, dTexto)
+            Decimal.TryParse(sTexto, System.Globalization.NumberStyles.Float Or System.Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.CurrentCulture, dTexto)
             If dTexto < MinValue Then
                 If bAvisoMargenes Then
                     sMensaje = Cylarel.Midetec.Aplicacion.Resources.Strings.valor_fuera_de_margenes
