@@ -44,7 +44,10 @@ Public Class CheckedConverter
     ''' Checking the control writes its parameter back to the source.
     ''' </summary>
     Public Function ConvertBack(ByVal value As Object, ByVal targetType As System.Type, ByVal parameter As Object, ByVal culture As System.Globalization.CultureInfo) As Object Implements System.Windows.Data.IValueConverter.ConvertBack
-        Return parameter
+        If TypeOf value Is Boolean AndAlso CBool(value) Then
+            Return parameter
+        End If
+        Return Binding.DoNothing
     End Function
 
 End Class
