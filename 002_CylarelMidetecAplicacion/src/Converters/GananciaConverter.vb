@@ -22,7 +22,7 @@ Public Class GananciaConverter
 
             ' Example: prices 100 and 60 give (100 - 60) * 100 / 100 = 40, shown as "40%".
             Dim resultado As Double = ((precio1 - precio2) * 100) / precio1
-            valor = Math.Round(resultado, 0) & "%"
+            If precio1 <> 0 Then valor = Math.Round(resultado, 0) & "%"
 
         Catch ex As Exception
 
