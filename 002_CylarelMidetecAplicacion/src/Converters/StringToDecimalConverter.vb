@@ -19,8 +19,8 @@ Public Class StringToDecimalConverter
     End Function
 
     Public Function ConvertBack(ByVal value As Object, ByVal targetType As System.Type, ByVal parameter As Object, ByVal culture As System.Globalization.CultureInfo) As Object Implements System.Windows.Data.IValueConverter.ConvertBack
-        ' ConvertBack parses again instead of formatting.
-        Return Convert(value, targetType, parameter, culture)
+        ' ConvertBack formats the value as text in the current culture.
+        Return String.Format(Thread.CurrentThread.CurrentCulture, "{0}", value)
     End Function
 End Class
 End Namespace
