@@ -18,7 +18,7 @@ Public Class TrimLeftZerosConverter
                 ' Text that is not a number, or is beyond Integer range, throws here and is shown
                 ' unchanged.
                 num = CInt(value)
-                resultado = num
+                resultado = CDec(value)
             Catch ex As Exception
                 resultado = value
             End Try
