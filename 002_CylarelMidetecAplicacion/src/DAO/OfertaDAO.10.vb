@@ -107,7 +107,7 @@ Namespace DAO
         End Function
 
         Public Shared Function getDescripcionBasePrisma(ByVal sVALOR_PARAM As String, Optional ByVal sCarAdicional As String = "") As String
-            If (String.IsNullOrEmpty(TRATAMIENTO)) Then
+            If (String.IsNullOrEmpty(sVALOR_PARAM)) Then
                 Return ""
             End If
             Using content As New ZenveNiaEntities(BaseDaoManager.formatConectionString(ModelLocator.GetInstance.Cliente.CLIENTE))
