@@ -93,8 +93,8 @@ Partial Public Class OfertaDAO
                     Else
 
                         ' Reached whenever a second treatment is chosen, with or without a first.
-                        ' TRATAM1 must equal the first treatment, and the second treatment may sit
-                        ' in either TRATAM1 or TRATAM2.
+                        ' The first treatment and the second treatment may each sit in either
+                        ' TRATAM1 or TRATAM2.
                         queryList = (From lentes In entidades.OFT_LENTRA
                                      Join l In entidades.OFT_LENTES On lentes.JER_EDI_NET Equals l.JER_EDI_NET
                                      Where (String.IsNullOrEmpty(selectedCriteria.focoMaterial) Or lentes.FOCO_MATERIAL.Equals(selectedCriteria.focoMaterial)) _
@@ -104,7 +104,7 @@ Partial Public Class OfertaDAO
                                      And (String.IsNullOrEmpty(selectedCriteria.tono) Or lentes.TONO.Equals(selectedCriteria.tono)) _
                                      And (String.IsNullOrEmpty(selectedCriteria.indice) Or lentes.IND_REFR.Equals(selectedCriteria.indice)) _
                                      And (lentes.SERVICIO = "P" Or lentes.SERVICIO = "PL") _
-                                     And (lentes.TRATAM1.Equals(selectedCriteria.tratamiento) Or lentes.TRATAM1.Equals(selectedCriteria.tratamiento)) _
+                                     And (lentes.TRATAM1.Equals(selectedCriteria.tratamiento) Or lentes.TRATAM2.Equals(selectedCriteria.tratamiento)) _
                                      And (lentes.TRATAM1.Equals(selectedCriteria.tratamiento2) Or lentes.TRATAM2.Equals(selectedCriteria.tratamiento2))
                                      Select l.ORDEN_LEN, l.DESC_EDI_NET, l.JER_EDI_NET, l.ZFLAG_MB).Distinct.OrderByDescending(Function(l) l.ZFLAG_MB).ThenBy(Function(l) l.ORDEN_LEN).ThenBy(Function(l) l.DESC_EDI_NET.ToUpper)
 
