@@ -304,7 +304,7 @@ Partial Public Class OfertaDAO
             tolerancia = 0.5
         End If
 
-        Return 0.25
+        Return tolerancia
 
     End Function
 
