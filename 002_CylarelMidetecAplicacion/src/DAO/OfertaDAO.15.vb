@@ -34,7 +34,7 @@ Namespace DAO
 
                 Dim tipoLente As String = ""
                 Dim foco As String = ""
-                ' Errors are swallowed without logging, so a failed query and an unknown code both
+                ' Errors are logged, and a failed query and an unknown code both
                 ' return "".
                 Try
                     If (From lentes In baseModel.OFT_LENTES
@@ -52,7 +52,7 @@ Namespace DAO
 
                     End If
                 Catch ex As Exception
-
+                    LogAlroza.EscribirEventLog(ex.ToString, "getTipoLente")
                 End Try
 
                 Return tipoLente
