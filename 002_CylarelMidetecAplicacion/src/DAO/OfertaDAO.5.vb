@@ -68,26 +68,32 @@ Namespace DAO
                     oConexio.Open()
                 End If
 
-                If String.IsNullOrEmpty(soloStock) Then
-
-                    LogAlroza.EscribirEventLog("Comença la select de Color", "getColorList")
-                    Dim cmd As New SQLiteCommand
-                    cmd.CommandText = "SELECT DISTINCT color.* FROM OFT_CLAVES color Join OFT_LENTRA tratamiento On color.CARACTERISTICA = tratamiento.COLOR Where tratamiento.COLORACION = @coloracion And (tratamiento.SERVICIO='P' Or tratamiento.SERVICIO='PL')  Order By color.ORDEN"
+                LogAlroza.EscribirEventLog("Comença la select de Color", "getColorList")
+                Using cmd As New SQLiteCommand
+                    ' Any non-empty soloStock limits the colours to treatments whose SERVICIO is "P"
+                    ' or "PL"; an empty one takes every service.
+                    If String.IsNullOrEmpty(soloStock) Then
+                        cmd.CommandText = "SELECT DISTINCT color.* FROM OFT_CLAVES color Join OFT_LENTRA tratamiento On color.CARACTERISTICA = tratamiento.COLOR Where tratamiento.COLORACION = @coloracion Order By color.ORDEN"
+                    Else
+                        cmd.CommandText = "SELECT DISTINCT color.* FROM OFT_CLAVES color Join OFT_LENTRA tratamiento On color.CARACTERISTICA = tratamiento.COLOR Where tratamiento.COLORACION = @coloracion And (tratamiento.SERVICIO='P' Or tratamiento.SERVICIO='PL')  Order By color.ORDEN"
+                    End If
                     ' A Nothing code is bound as an empty string, not as a null parameter.
                     cmd.Parameters.AddWithValue("@coloracion", If(codigoColoracion, ""))
                     cmd.Connection = oConexio
                     dataReader = cmd.ExecuteReader
-                    LogAlroza.EscribirEventLog("Acaba la select de Color", "getColorList")
-                    LogAlroza.EscribirEventLog("Comença a omplir list Color", "getColorList")
-                    If dataReader.HasRows Then
-                        While dataReader.Read
-                            ' The columns are read by name from color.*, so they must match the
-                            ' OFT_CLAVES schema.
-                            aux.Add(New ValuePair(dataReader.Item("CARACTERISTICA"), dataReader.Item("DESC_CARACT")))
-                        End While
-                    End If
+                    Using dataReader
+                        LogAlroza.EscribirEventLog("Acaba la select de Color", "getColorList")
+                        LogAlroza.EscribirEventLog("Comença a omplir list Color", "getColorList")
+                        If dataReader.HasRows Then
+                            While dataReader.Read
+                                ' The columns are read by name from color.*, so they must match the
+                                ' OFT_CLAVES schema.
+                                aux.Add(New ValuePair(dataReader.Item("CARACTERISTICA"), dataReader.Item("DESC_CARACT")))
+                            End While
+                        End If
+                    End Using
                     LogAlroza.EscribirEventLog("Acaba d'omplir list Color", "getColorList")
-                End If
+                End Using
             Catch ex As Exception
                 LogAlroza.EscribirEventLog(ex.ToString, "GetColorList")
             Finally
