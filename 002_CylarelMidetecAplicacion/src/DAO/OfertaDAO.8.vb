@@ -18,7 +18,6 @@ Partial Public Class OfertaDAO
                                                              ModelLocator.GetInstance().AreaVenta.CANAL_DIST,
                                                              ModelLocator.GetInstance().AreaVenta.SECTOR)
             Dim endTime As DateTime = Now
-            MsgBox(endTime & " " & startTime)
 
             ' The service filters by the sales area; its pairs are copied into the local ValuePair
             ' type.
