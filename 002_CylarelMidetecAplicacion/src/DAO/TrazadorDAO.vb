@@ -116,7 +116,7 @@ Namespace DAO
                 Try
                     ' All rows are scanned to find the ID. When none matches, nothing is saved and
                     ' nothing is logged.
-                    For Each actual In context.INFO_AGENTESTRAZADOR
+                    For Each actual In context.INFO_AGENTESTRAZADOR.ToList()
                         If trazador.ID = actual.ID Then
                             context.Attach(actual)
                             ' This copies the property values of the detached argument onto the
@@ -138,7 +138,7 @@ Namespace DAO
         Public Shared Sub deleteTrazadores(Optional ID As Integer = 0)
             Using context As New ZenveNiaEntities(BaseDaoManager.formatConectionString(ModelLocator.GetInstance().Cliente.CLIENTE))
                 Try
-                    For Each Trazador In context.INFO_AGENTESTRAZADOR
+                    For Each Trazador In context.INFO_AGENTESTRAZADOR.ToList()
                         ' An ID of zero or less deletes every row, saving after each one. A
                         ' positive ID stops after its first match.
                         If ID <= 0 Or ID = Trazador.ID Then
