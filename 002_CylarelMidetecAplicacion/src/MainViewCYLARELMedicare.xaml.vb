@@ -133,7 +133,7 @@ Partial Public Class MainViewCYLARELMediCare
                         img.StreamSource = resSet.GetObject("resources/assets/LorsaRexBlanco.fw.png", True)
 
                     Else
-                        img.StreamSource = IO.File.OpenRead(Modulos.Utilidades.FolderAlroza() & "\logoapp.png")
+                        img.StreamSource = New IO.MemoryStream(IO.File.ReadAllBytes(Modulos.Utilidades.FolderAlroza() & "\logoapp.png"))
                     End If
 
                 Catch ex As Exception
