@@ -29,7 +29,7 @@ Friend Class WeakAction
     Friend Function CreateAction() As [Delegate]
         Dim target As Object = weakRef.Target
         If target IsNot Nothing Then
-            Return [Delegate].CreateDelegate(delegateType, weakRef.Target, method)
+            Return [Delegate].CreateDelegate(delegateType, target, method)
         End If
         Return Nothing
     End Function
@@ -86,10 +86,11 @@ Friend Class MessageToActionsMap
             ' visited yet.
             For i As Integer = list.Count - 1 To 0 Step -1
                 Dim wa As WeakAction = list(i)
-                If Not wa.IsAlive Then
+                Dim action As [Delegate] = wa.CreateAction()
+                If action Is Nothing Then
                     list.RemoveAt(i)
                 Else
-                    result.Add(wa.CreateAction())
+                    result.Add(action)
                 End If
             Next
             ' Once every target is collected, the entry is dropped, and later calls give Nothing.
