@@ -59,7 +59,7 @@ Module LogAlroza
 
         ' The file is created only when missing. Existing content is never truncated.
         If Not File.Exists(Fichero) Then
-            File.Create(Fichero)
+            File.Create(Fichero).Close()
         End If
 
     End Sub
