@@ -235,6 +235,10 @@ Namespace Modulos
                 inFile.Close()
             Catch ex As Exception
                 Return False
+            Finally
+                Decompress.Close()
+                outFile.Close()
+                inFile.Close()
             End Try
 
 
@@ -267,13 +271,21 @@ Namespace Modulos
             outFile = New FileStream(rutaSalida, FileMode.Create, FileAccess.Write, FileShare.Write)
             Compress = New System.IO.Compression.GZipStream(outFile, System.IO.Compression.CompressionMode.Compress, True)
 
-            Compress.Write(byteEntrada, 0, byteEntrada.Length)
-            Compress.Flush()
-            ' Closing the GZip stream writes its trailer. Because it was opened with leaveOpen
-            ' True, the file stream has to be closed separately afterwards.
-            Compress.Close()
-            outFile.Flush()
-            outFile.Close()
+            Try
+                Compress.Write(byteEntrada, 0, byteEntrada.Length)
+                Compress.Flush()
+                ' Closing the GZip stream writes its trailer. Because it was opened with leaveOpen
+                ' True, the file stream has to be closed separately afterwards.
+                Compress.Close()
+                outFile.Flush()
+                outFile.Close()
+            Finally
+                Try
+                    Compress.Close()
+                Finally
+                    outFile.Close()
+                End Try
+            End Try
 
             Return True
         End Function
