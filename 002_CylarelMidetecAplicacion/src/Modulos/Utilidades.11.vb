@@ -16,8 +16,8 @@ Namespace Modulos
 Partial Module Utilidades
 
     Public Function MirarSiExisteCampo(ByVal sTabla As String, ByVal sCampo As String) As Boolean
-        Dim reader As SQLite.SQLiteDataReader
-        Dim comm As SQLite.SQLiteCommand
+        Dim reader As SQLite.SQLiteDataReader = Nothing
+        Dim comm As SQLite.SQLiteCommand = Nothing
         Dim i As Integer
         Try
             MirarSiExisteCampo = False
@@ -42,6 +42,8 @@ Partial Module Utilidades
             ' Errors are rethrown, so a missing table throws here rather than returning False.
             Throw ex
         Finally
+            If reader IsNot Nothing Then reader.Close()
+            If comm IsNot Nothing Then comm.Dispose()
             BBDD.cerrar()
         End Try
     End Function
@@ -80,8 +82,8 @@ Partial Module Utilidades
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function MirarSiExisteTabla(ByVal sTabla As String) As Boolean
-        Dim reader As SQLite.SQLiteDataReader
-        Dim comm As SQLite.SQLiteCommand
+        Dim reader As SQLite.SQLiteDataReader = Nothing
+        Dim comm As SQLite.SQLiteCommand = Nothing
         Try
             ' The Throw in the inner Catch is still inside this outer Try. A connection failure is
             ' therefore logged twice and returns False instead of reaching the caller.
@@ -102,6 +104,8 @@ Partial Module Utilidades
         Catch ex As Exception
             EscribirEventLog(ex.ToString, "Utilidades.MirarSiExisteTabla")
         Finally
+            If reader IsNot Nothing Then reader.Close()
+            If comm IsNot Nothing Then comm.Dispose()
             BBDD.cerrar()
         End Try
     End Function
@@ -404,12 +408,13 @@ Partial Module Utilidades
         'leer configuración el numero de días a guardar en app.config
         Dim numeroDiasGuardar As Integer = 90
         Try
-            numeroDiasGuardar = CType(System.Configuration.ConfigurationManager.AppSettings.Item("DiasAGuardarEnLog"), Integer)
+            If System.Configuration.ConfigurationManager.AppSettings.Item("DiasAGuardarEnLog") IsNot Nothing Then
+                numeroDiasGuardar = CType(System.Configuration.ConfigurationManager.AppSettings.Item("DiasAGuardarEnLog"), Integer)
+            End If
         Catch ex As Exception
         End Try
         ' DateAdd needs a negative count to go back in time. A missing DiasAGuardarEnLog key
-        ' converts to 0, not the 90 default, so every log dated before today is deleted. Only
-        ' non-numeric text throws and keeps 90.
+        ' keeps the 90 default. Non-numeric text throws and also keeps 90.
         numeroDiasGuardar *= -1
         'calculamos la fecha límite. Los logs con fecha anterior a la fecha límite se deben borrar
         Dim dfechalimite As Date = DateAdd(DateInterval.Day, numeroDiasGuardar, Now())
@@ -461,9 +466,9 @@ Partial Module Utilidades
         Dim valuenames() As String
         Dim regflash2 As Microsoft.Win32.RegistryKey
 
-        ' The key is opened writable, so this needs write access to HKLM. A missing key throws
-        ' here, outside the Try, to the caller.
-        regflash2 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\Macromedia\\", True)
+        ' The key is opened read-only. A missing key returns Nothing.
+        regflash2 = Microsoft.Win32.Registry.LocalMachine.OpenSubKey("SOFTWARE\\Macromedia\\", False)
+        If regflash2 Is Nothing Then Return Nothing
         valuenames = regflash2.GetValueNames
 
         Dim snuevoFlashVersion As String
@@ -535,7 +540,7 @@ Partial Module Utilidades
                 Try
                     Dim Arry(CInt(fileStream.Length)) As Byte
 
-                    ReDim Contenido(CInt(fileStream.Length))
+                    ReDim Contenido(CInt(fileStream.Length) - 1)
                     fileStream.Read(Contenido, 0, CInt(fileStream.Length))
                     oRespuesta.iRetorno = 0
                     oRespuesta.Mensaje = ""
@@ -577,6 +582,8 @@ Partial Module Utilidades
             client.Close()
             sDameIPLocal = sLocalIpCompleta
         Catch excpt As Exception
+        Finally
+            client.Close()
         End Try
     End Function
 
