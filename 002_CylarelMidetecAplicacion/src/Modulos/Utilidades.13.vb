@@ -123,9 +123,9 @@ Partial Module Utilidades
                 ' P1 banners whose link already matches LINKPROMO (case-insensitive) are skipped,
                 ' so the promo link is not listed twice.
                 If b.TIPO.ToString.ToUpper = "P1" And b.LINKPROMO.ToString.ToUpper = model.AreaVenta.LINKPROMO.ToString.ToUpper Then Continue For
-                ' The P2 test compares the upper-cased banner link with LINKPROMO2 as stored, so
-                ' it matches only when LINKPROMO2 is upper case.
-                If b.TIPO.ToString.ToUpper = "P2" And b.LINKPROMO.ToString.ToUpper = model.AreaVenta.LINKPROMO2 Then Continue For
+                ' The P2 test compares the upper-cased banner link with the upper-cased LINKPROMO2,
+                ' so case does not matter.
+                If b.TIPO.ToString.ToUpper = "P2" And b.LINKPROMO.ToString.ToUpper = ("" & model.AreaVenta.LINKPROMO2).ToUpper Then Continue For
 
                 clienteBono = New ValriRia.clsBonoCli
                 With clienteBono
@@ -449,7 +449,7 @@ Partial Module Utilidades
 
             EscribirEventLog("Elimina link alroza: " & sFolder & sEntradaMenu, "")
 
-            File.Delete(sFolder & sEntradaMenu)
+            Directory.Delete(sFolder & sEntradaMenu, True)
         Catch ex As Exception
 
         End Try
