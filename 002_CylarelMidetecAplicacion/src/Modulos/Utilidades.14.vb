@@ -283,6 +283,7 @@ Partial Module Utilidades
         ' message text is empty and "T" goes where the send variant passes the recipient.
         objServiceCylarelMed.EnviaMensajesOptOft(sCodigoCaso, sCarpetaFicheros, "", "T", "192.0", "ES", sTodosMensajes, sMensajeError)
         objServiceCylarelMed = Nothing
+        Return (sMensajeError = "")
     End Function
     'FIN Facultad Indomed
 
@@ -297,6 +298,7 @@ Partial Module Utilidades
         Try
             objServiceCylarelMed.EnviaMensajesOptOft(sCodigoCaso, sCarpetaFicheros, sMensaje, sMensajeA, "192.0", "ES", sTodosMensajes, sMensajeError)
         Catch ex As Exception
+            sMensajeError = ex.Message
         Finally
             objServiceCylarelMed = Nothing
         End Try
