@@ -298,12 +298,14 @@ Namespace Modulos
                         LogAlroza.EscribirEventLog("URL BANNER INICIAL LINKPROMO3:" & model.AreaVenta.LINKPROMO3, "")
                         LogAlroza.EscribirEventLog("URL BANNER INICIAL LINKPROMO4:" & model.AreaVenta.LINKPROMO4, "")
 
+                        Dim nuevo As Thread = Nothing
                         Try
                             Try
-                                ' These threads are started and never joined, so this method
+                                ' The bonus-list thread is joined below before its list is read.
+                                ' The other threads are started and never joined, so this method
                                 ' returns while they may still be running. By default they are
                                 ' foreground threads and keep the process alive until they finish.
-                                Dim nuevo As New Thread(AddressOf Utilidades.BuscaListaBonosCLi)
+                                nuevo = New Thread(AddressOf Utilidades.BuscaListaBonosCLi)
                                 nuevo.Start()
                             Catch exTh As Exception
 
@@ -328,6 +330,7 @@ Namespace Modulos
                         model.BanerMostradodatosbasicos2 = 999
                         model.BanerMostradodatosbasicos3 = 999
                         model.BanerMostradoPaso2 = 999
+                        If nuevo IsNot Nothing AndAlso nuevo.IsAlive Then nuevo.Join()
 
                         Try
                             ' The "0" prefix makes a missing or empty setting read as 0, and text
