@@ -64,6 +64,9 @@ Partial Module Utilidades
 
             'recuperamos las promociones
             DescarregaTotesLesPromos = ServicioInfoBonos.ObtenerListaPromos(model.ListaTodasLasPromos, model.Cliente.CLIENTESAP, model.AreaVenta.ORG_VENTA, model.AreaVenta.CANAL_DIST, model.AreaVenta.SECTOR, MensajeErrorSAP)
+            If DescarregaTotesLesPromos <> eErrores.enumOK Then
+                Exit Function
+            End If
 
             ' Cleared first so repeated downloads do not add duplicates; only promotions with
             ' EFECTO 3 or 2 are kept.
@@ -74,8 +77,7 @@ Partial Module Utilidades
                     model.ListaPromos.Add(detallePromo)
                 End If
             Next
-            ' Reaching this line reports success whatever ObtenerListaPromos returned; only an
-            ' exception yields enumERROR.
+            ' Reaching this line means ObtenerListaPromos returned enumOK.
             DescarregaTotesLesPromos = eErrores.enumOK
 
         Catch ex As Exception
@@ -153,11 +155,11 @@ Partial Module Utilidades
                     Dim oPair As New ClassLibraryAlroza.EntidadesAlroza.ValuePair(row.NOM_NEWS, sTexto)
                     oPair.oObjetoACargar = row
                     model.AreaVenta.noticiaEmergente = oPair
+                    bHaSacado = True
                 End If
-                ' Set after the first row with EMERGENTE, even when nothing was assigned, so later
-                ' pop-up rows are never tried. If no row qualifies, noticiaEmergente keeps its
+                ' Set only once a pop-up news has been assigned, so later pop-up rows are tried
+                ' until one qualifies. If no row qualifies, noticiaEmergente keeps its
                 ' previous value.
-                bHaSacado = True
             Next
         End If
         model.AreaVenta.noticias = lNoticias
@@ -202,11 +204,11 @@ Partial Module Utilidades
 
             Next
         Catch ex As Exception
-
+            _tmpListaFavoritos = model.DatosConfig.listaFavoritos
         End Try
 
-        ' Favourites with no lens name are dropped. If an exception stops the loop, only the
-        ' favourites kept before it remain.
+        ' Favourites with no lens name are dropped. If an exception stops the loop, the full
+        ' list of favourites is kept.
         model.DatosConfig.listaFavoritos = _tmpListaFavoritos
         LogAlroza.EscribirEventLog("termina descripcion favoritos " & Now, "")
 
@@ -250,9 +252,12 @@ Partial Module Utilidades
         If regs.HasRows Then
             'quiere decir que ya existe, no hacemos nada
             If regs.Read() = False Then
+                regs.Close()
                 Throw New Excepciones.ExcepcionBaseDatos
             End If
+            regs.Close()
         Else
+            regs.Close()
             'Lo creamos
             sSelect = "CREATE INDEX " + sNombre.Trim() + " ON " + sTabla + "(" + sCampo + ")"
             BBDD.ejecutarcomando(sSelect)
@@ -265,9 +270,12 @@ Partial Module Utilidades
         If regs.HasRows Then
             'quiere decir que ya existe, no hacemos nada
             If regs.Read() = False Then
+                regs.Close()
                 Throw New Excepciones.ExcepcionBaseDatos
             End If
+            regs.Close()
         Else
+            regs.Close()
             'Lo creamos
             BBDD.ejecutarcomando("CREATE INDEX [Caracteristica] ON [OFT_CLAVES] ([CARACTERISTICA])")
         End If
