@@ -82,8 +82,8 @@ Partial Module Utilidades
                 Dim ofertaString As String = reader.ReadToEnd()
                 reader.Close()
 
-                ' Encoding.ASCII turns any non-ASCII character into "?" before deserialising.
-                Dim MemoriaOferta As New MemoryStream(Encoding.ASCII.GetBytes(ofertaString))
+                ' The text is turned back into UTF-8 bytes, so non-ASCII characters are kept before deserialising.
+                Dim MemoriaOferta As New MemoryStream(Encoding.UTF8.GetBytes(ofertaString))
 
                 Dim serOferta As New XmlSerializer(GetType(Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza.clsOferta))
 
@@ -323,7 +323,7 @@ Partial Module Utilidades
                     Dim ofertaString As String = reader.ReadToEnd()
                     reader.Close()
 
-                    Dim MemoriaOferta As New MemoryStream(Encoding.ASCII.GetBytes(ofertaString))
+                    Dim MemoriaOferta As New MemoryStream(Encoding.UTF8.GetBytes(ofertaString))
 
                     Dim serOferta As New XmlSerializer(GetType(Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza.clsOferta))
 
@@ -439,8 +439,11 @@ Partial Module Utilidades
                 Return True  'si se ha accedido a info_alroza correctamente
 
             Catch ex As Exception
+                LogAlroza.EscribirEventLog(ex.ToString, "Utilidades.bBuscaFechaOfertaEnBDD")
                 Return False
 
+            Finally
+                If objConex IsNot Nothing Then objConex.Cerrar()
             End Try
 
 
@@ -483,6 +486,7 @@ Partial Module Utilidades
 
         '----- Fecha actual de catalogo ----//
         objConex.get_INFO_ALROZA(1, Oferta.FECHA_OFT, "")
+        objConex.Cerrar()
 
         'Descarga de oferta
 
@@ -571,7 +575,7 @@ Partial Module Utilidades
                 Dim ofertaString As String = reader.ReadToEnd()
                 reader.Close()
 
-                Dim MemoriaOferta As New MemoryStream(Encoding.ASCII.GetBytes(ofertaString))
+                Dim MemoriaOferta As New MemoryStream(Encoding.UTF8.GetBytes(ofertaString))
 
                 Dim tmpOferta As New Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza.clsOferta
 
