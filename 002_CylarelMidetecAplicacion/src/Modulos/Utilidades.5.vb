@@ -206,7 +206,8 @@ Partial Module Utilidades
             End If
 
         Catch ex As Exception
-            LogAlroza.EscribirEventLog(Resources.Strings.error_busqueda_inicial_pedidos, "Utilidades.BuscamosCasos")
+            LogAlroza.EscribirEventLog(Resources.Strings.error_busqueda_inicial_pedidos + " " + ex.ToString, "Utilidades.BuscamosCasos")
+            MsgBox(Resources.Strings.error_busqueda_inicial_pedidos, MsgBoxStyle.Exclamation, Resources.Strings.alroza)
         End Try
 
     End Sub
@@ -514,10 +515,10 @@ Partial Module Utilidades
 
     Function FindAncestorOrSelf(obj As DependencyObject) As DependencyObject
         While obj IsNot Nothing
-            Dim adorner As DependencyObject = obj
+            Dim ventana As Window = TryCast(obj, Window)
 
-            If adorner IsNot Nothing Then
-                Return adorner
+            If ventana IsNot Nothing Then
+                Return ventana
             End If
             obj = VisualTreeHelper.GetParent(obj)
         End While
@@ -565,7 +566,9 @@ Partial Module Utilidades
                         lExiste = True
                     End If
                 End If
+                Subkeys.Close()
             Next
+            RegPath.Close()
             ' The exception raised here is caught just below, logged and rethrown.
             If Not lExiste Then
                 Throw New Excepciones.ExcepcionAbrirAplicacion()
