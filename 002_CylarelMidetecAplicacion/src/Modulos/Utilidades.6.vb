@@ -72,7 +72,7 @@ Partial Friend Module Utilidades
         Optional ByVal MensajeCorreo As String = "",
         Optional ByRef pedidoComparar As ClassLibraryAlroza.EntidadesAlroza.clsPedido = Nothing,
         Optional ByRef datosComparacion As ClassLibraryAlroza.Estructuras.clsZES_OJO_INPUT = Nothing,
-        Optional precalibrado As Boolean = False,
+        Optional ByRef precalibrado As Boolean = False,
         Optional ByRef MonturasSegundaGafa As ClassLibraryAlroza.EntidadesAlroza.clsListaZGAFAS = Nothing,
         Optional ByVal sEAN11 As String = "",
         Optional ByRef sExistencia As String = "",
