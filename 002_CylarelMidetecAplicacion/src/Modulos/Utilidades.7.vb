@@ -35,6 +35,8 @@ Partial Module Utilidades
         If Not String.IsNullOrEmpty(sFile) And Not String.IsNullOrEmpty(sFolder) Then
             oLectura.JOB = sFile.ToUpper.Replace(sFolder.ToUpper + "\", "")
         End If
+        If sFile Is Nothing Then sFile = ""
+        If sFolder Is Nothing Then sFolder = ""
 
         Try
             'Validamos nombre de fichero y leemos fichero OMA si hace falta
@@ -237,8 +239,8 @@ Partial Module Utilidades
                 If sVBox(0) = "" Or sHBox(0) = "" Or sCirc(0) = "" Then
                     dHBox_D = 0 : dVBox_D = 0 : dCir_D = 0
 
-                    If sVBox(0) <> "" Then dHBox_D = Val(sVBox(0))
-                    If sHBox(0) <> "" Then dVBox_D = Val(sHBox(0))
+                    If sHBox(0) <> "" Then dHBox_D = Val(sHBox(0))
+                    If sVBox(0) <> "" Then dVBox_D = Val(sVBox(0))
                     If sCirc(0) <> "" Then dCir_D = Val(sCirc(0))
 
                     CalculaBoxing(dHBox_D, dVBox_D, dCir_D, FMT(5), FMT(1))
@@ -254,8 +256,8 @@ Partial Module Utilidades
             If FMTL(5) <> Nothing And FMTL(1) <> Nothing Then
                 If sVBox(1) = "" Or sHBox(1) = "" Or sCirc(1) = "" Then
                     dHBox_I = 0 : dVBox_I = 0 : dCir_I = 0
-                    If sVBox(1) <> "" Then dHBox_I = Val(sVBox(1))
-                    If sHBox(1) <> "" Then dVBox_I = Val(sHBox(1))
+                    If sHBox(1) <> "" Then dHBox_I = Val(sHBox(1))
+                    If sVBox(1) <> "" Then dVBox_I = Val(sVBox(1))
                     If sCirc(1) <> "" Then dCir_I = Val(sCirc(1))
 
                     CalculaBoxing(dHBox_I, dVBox_I, dCir_I, FMTL(5), FMTL(1))
@@ -370,7 +372,7 @@ Partial Module Utilidades
                 ' JOB is sFile in upper case with "FOLDER\" removed, so a bare file name stays as
                 ' it is.
                 o.JOB = sFile.ToUpper.Replace(sFolder.ToUpper + "\", "")
-                o.FECHA = Format("yyyyMMdd", "")
+                o.FECHA = Format(Now, "yyyyMMdd")
                 o.TRAZADOR = sTrazador
                 o.LENTE = FMT(3)
                 o.TIPO_PUNTOS = "R"
@@ -388,7 +390,7 @@ Partial Module Utilidades
             If Rx(4) <> Nothing Then
                 o = New ClassLibraryAlroza.EntidadesAlroza.clsLecturasTrazador
                 o.JOB = sFile.ToUpper.Replace(sFolder.ToUpper + "\", "")
-                o.FECHA = Format("yyyyMMdd", "")
+                o.FECHA = Format(Now, "yyyyMMdd")
                 o.TRAZADOR = sTrazador
                 o.LENTE = Rx(3)
                 o.TIPO_PUNTOS = "G"
@@ -406,7 +408,7 @@ Partial Module Utilidades
                 o = Nothing
                 o = New ClassLibraryAlroza.EntidadesAlroza.clsLecturasTrazador
                 o.JOB = sFile.ToUpper.Replace(sFolder.ToUpper + "\", "")
-                o.FECHA = Format("yyyyMMdd", "")
+                o.FECHA = Format(Now, "yyyyMMdd")
                 o.TRAZADOR = sTrazador
                 o.LENTE = ak(3)
                 o.TIPO_PUNTOS = "A"
@@ -424,7 +426,7 @@ Partial Module Utilidades
                 o = Nothing
                 o = New ClassLibraryAlroza.EntidadesAlroza.clsLecturasTrazador
                 o.JOB = sFile.ToUpper.Replace(sFolder.ToUpper + "\", "")
-                o.FECHA = Format("yyyyMMdd", "")
+                o.FECHA = Format(Now, "yyyyMMdd")
                 o.TRAZADOR = sTrazador
                 o.LENTE = akax(3)
                 o.TIPO_PUNTOS = "GA"
@@ -444,7 +446,7 @@ Partial Module Utilidades
                 o = Nothing
                 o = New ClassLibraryAlroza.EntidadesAlroza.clsLecturasTrazador
                 o.JOB = sFile.ToUpper.Replace(sFolder.ToUpper + "\", "")
-                o.FECHA = Format("yyyyMMdd", "")
+                o.FECHA = Format(Now, "yyyyMMdd")
                 o.TRAZADOR = sTrazador
                 o.LENTE = FMTL(3)
                 o.TIPO_PUNTOS = "R"
@@ -462,7 +464,7 @@ Partial Module Utilidades
                 o = Nothing
                 o = New ClassLibraryAlroza.EntidadesAlroza.clsLecturasTrazador
                 o.JOB = sFile.ToUpper.Replace(sFolder.ToUpper + "\", "")
-                o.FECHA = Format("yyyyMMdd", "")
+                o.FECHA = Format(Now, "yyyyMMdd")
                 o.TRAZADOR = sTrazador
                 o.LENTE = Lx(3)
                 o.TIPO_PUNTOS = "G"
@@ -480,7 +482,7 @@ Partial Module Utilidades
                 o = Nothing
                 o = New ClassLibraryAlroza.EntidadesAlroza.clsLecturasTrazador
                 o.JOB = sFile.ToUpper.Replace(sFolder.ToUpper + "\", "")
-                o.FECHA = Format("yyyyMMdd", "")
+                o.FECHA = Format(Now, "yyyyMMdd")
                 o.TRAZADOR = sTrazador
                 o.LENTE = akx(3)
                 o.TIPO_PUNTOS = "A"
@@ -498,7 +500,7 @@ Partial Module Utilidades
                 o = Nothing
                 o = New ClassLibraryAlroza.EntidadesAlroza.clsLecturasTrazador
                 o.JOB = sFile.ToUpper.Replace(sFolder.ToUpper + "\", "")
-                o.FECHA = Format("yyyyMMdd", "")
+                o.FECHA = Format(Now, "yyyyMMdd")
                 o.TRAZADOR = sTrazador
                 o.LENTE = akaxx(3)
                 o.TIPO_PUNTOS = "GA"
@@ -528,7 +530,7 @@ Partial Module Utilidades
     ''' </summary>
     Private Function BuscaParametrosOma(ByVal sCadenaOMA As String, ByVal sEtiqueta As String) As String()
         Dim sOMA() As String = {"", ""}
-        ' The value runs from the "=" to the next CR. The substring also takes that CR, and Trim
+        ' The value runs from the "=" to the next CR, or to the end of the text. The substring also takes that CR, and Trim
         ' removes it. Only the first occurrence of the tag is read.
         Dim iInd As Integer = sCadenaOMA.IndexOf(sEtiqueta.Trim + "=")
         If iInd >= 0 Then
@@ -536,6 +538,7 @@ Partial Module Utilidades
             Dim iIniPar, iFinPar As Integer
 
             iFinPar = sCadenaOMA.IndexOf(vbCr, iInd + 1)
+            If iFinPar < 0 Then iFinPar = sCadenaOMA.Length - 1
             iIniPar = sCadenaOMA.IndexOf("=", iInd + 1)
             sPar = sCadenaOMA.Substring(iIniPar + 1, iFinPar - iIniPar)
 
