@@ -49,6 +49,7 @@ Namespace Modulos
                 Dim obj As ICloneable
 
                 For Each prop In vNewObj.GetType.GetProperties()
+                    If prop.GetIndexParameters().Length > 0 Then Continue For
                     ' A property whose type is ICloneable takes that type's own Clone, however
                     ' deep it goes. Other properties recurse through deepCopy. A Nothing value is
                     ' skipped, so the new instance keeps its constructor default.
@@ -186,7 +187,7 @@ Namespace Modulos
             Try
                 Dim oType As Type = GetType(List(Of ClassLibraryAlroza.Estructuras.clsZES_IT_LIST_DEVOL))
                 Dim s As New XmlSerializer(oType)
-                Dim memStream As New System.IO.MemoryStream(System.Text.Encoding.ASCII.GetBytes(sCadena))
+                Dim memStream As New System.IO.MemoryStream(System.Text.Encoding.UTF8.GetBytes(sCadena))
                 Dim copy As Object = s.Deserialize(memStream)
                 DesSerializaListaDevolucionesCesta = copy
                 Exit Function
@@ -222,7 +223,7 @@ Namespace Modulos
             Try
                 Dim oNuevoELemento As Object
                 If objDestino Is Nothing Then
-                    objDestino = New System.Windows.Documents.List
+                    objDestino = Activator.CreateInstance(ObjOrigen.GetType)
                 Else
                     objDestino.clear() 'Borramos la lista
                 End If
@@ -274,7 +275,7 @@ Namespace Modulos
         End Sub
 
         ''' <summary>
-        ''' Stores NOMBRE_FICHERO_LOGODEFECTO as the logo and makes sure a default logo file exists
+        ''' Stores the default logo name for the current mode as the logo and makes sure a default logo file exists
         ''' on disk.
         ''' </summary>
         Public Sub Copiar_LogoAplicacionPorDefecto()
@@ -287,7 +288,7 @@ Namespace Modulos
 
                         Dim sNuevoLogo As String = ""
                         CargarLogoDefecto(sNuevoLogo)
-                        BBDD.Actualizar_INFO_ALROZA(Enumeraciones.eTipoActualizacionBD.etafUPDATELogo, Nothing, NOMBRE_FICHERO_LOGODEFECTO)
+                        BBDD.Actualizar_INFO_ALROZA(Enumeraciones.eTipoActualizacionBD.etafUPDATELogo, Nothing, sNuevoLogo)
                     Catch ex As Exception
                         CargarLogoDefecto(sLogotipo)
                     Finally
@@ -432,7 +433,7 @@ Namespace Modulos
                 End Try
 
 
-                Dim miFichero As FileStream = New FileStream(sDestino + "\" + sFichero, FileMode.OpenOrCreate, FileAccess.Write)
+                Dim miFichero As FileStream = New FileStream(sDestino + "\" + sFichero, FileMode.Create, FileAccess.Write)
                 Try
                     miFichero.Write(bytesLogo, 0, bytesLogo.Length)
 
@@ -525,8 +526,11 @@ Namespace Modulos
             Try
                 If System.IO.File.Exists(NombreFichero) Then
                     imgSRC.BeginInit()
-                    imgSRC.StreamSource = System.IO.File.OpenRead(NombreFichero)
-                    imgSRC.EndInit()
+                    Using fs As System.IO.FileStream = System.IO.File.OpenRead(NombreFichero)
+                        imgSRC.CacheOption = System.Windows.Media.Imaging.BitmapCacheOption.OnLoad
+                        imgSRC.StreamSource = fs
+                        imgSRC.EndInit()
+                    End Using
                 Else
                     imgSRC = Nothing
                 End If
@@ -542,7 +546,7 @@ Namespace Modulos
         ''' </summary>
         Public Function AdaptacionTamanoImagen(ByVal img As System.Windows.Media.Imaging.BitmapImage, ByVal Anchura As Integer, ByVal Altura As Integer) As System.Windows.Media.Stretch
 
-            If img.PixelHeight > Anchura Or img.PixelWidth > Altura Then
+            If img.PixelWidth > Anchura Or img.PixelHeight > Altura Then
                 Return System.Windows.Media.Stretch.Uniform
             Else
                 Return System.Windows.Media.Stretch.None
