@@ -317,7 +317,7 @@ Partial Public Class PedidoReport
 
     ''' <summary>
     ''' Builds a LensPainter for one order and adds it to visorContainer. Any exception is
-    ''' swallowed, and then no painter is added for that order.
+    ''' swallowed, and then an empty placeholder takes that order's slot instead of a painter.
     ''' </summary>
     Private Sub preparaVisor(ByVal pedido As clsPedido)
 
@@ -531,6 +531,7 @@ Partial Public Class PedidoReport
             visorContainer.Children.Add(painter)
 
         Catch ex As Exception
+            visorContainer.Children.Add(New Border())
 
         End Try
 
