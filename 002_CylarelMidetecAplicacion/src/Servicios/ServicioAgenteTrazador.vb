@@ -37,7 +37,7 @@ Module ServicioAgenteTrazador
                 Dim ruta_identidad As String
                 Try
                     ruta = "net.tcp://" & DireccionTrazador & "/Cylarel.Midetec.AgenteTrazador/ServicioAgenteTrazador/"
-                    ruta_identidad = System.Configuration.ConfigurationManager.AppSettings("EndPointServicioTrazador")
+                    ruta_identidad = If(System.Configuration.ConfigurationManager.AppSettings("EndPointServicioTrazador"), "")
                     ' ruta always carries the net.tcp prefix, so this branch is taken whenever
                     ' EndPointServicioTrazador is set. The named endpoint configuration is then
                     ' used with the address built above in place of its own.
@@ -98,7 +98,7 @@ Module ServicioAgenteTrazador
                 Dim ruta_identidad As String
                 Try
                     ruta = "net.tcp://" & DireccionTrazador & "/Cylarel.Midetec.AgenteTrazador/ServicioAgenteTrazador/"
-                    ruta_identidad = System.Configuration.ConfigurationManager.AppSettings("EndPointServicioTrazador")
+                    ruta_identidad = If(System.Configuration.ConfigurationManager.AppSettings("EndPointServicioTrazador"), "")
                     If ruta.Trim.Length > 0 And ruta_identidad.Trim.Length > 0 Then
                         ser = New ServRefAgenteTrazador.ServicioAgenteTrazadorClient(ruta_identidad, ruta)
                     Else
@@ -208,6 +208,7 @@ Module ServicioAgenteTrazador
                     Next
                     resultado = 0
                 Catch ex As Exception
+                    LogAlroza.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador.LeerDatosJalmeNia")
                     resultado = -2
                 Finally
                     ' The proxy is disposed on both success and failure of the download.
@@ -243,7 +244,7 @@ Module ServicioAgenteTrazador
                 Dim ruta_identidad As String
                 Try
                     ruta = "net.tcp://" & DireccionTrazador & "/Cylarel.Midetec.AgenteTrazador/ServicioAgenteTrazador/"
-                    ruta_identidad = System.Configuration.ConfigurationManager.AppSettings("EndPointServicioTrazador")
+                    ruta_identidad = If(System.Configuration.ConfigurationManager.AppSettings("EndPointServicioTrazador"), "")
                     If ruta.Trim.Length > 0 And ruta_identidad.Trim.Length > 0 Then
                         ser = New ServRefAgenteTrazador.ServicioAgenteTrazadorClient(ruta_identidad, ruta)
                     Else
@@ -281,7 +282,7 @@ Module ServicioAgenteTrazador
                                 ' them. For example, C:\formas\job1.oma gives folder C:\formas\
                                 ' and name job1.oma. The trailing backslash is then dropped, so
                                 ' the folder sent to the agent is C:\formas.
-                                directorio_fichero = ficheroResultado.Replace(ficheroOpen.SafeFileName, "")
+                                directorio_fichero = ficheroResultado.Substring(0, ficheroResultado.Length - ficheroOpen.SafeFileName.Length)
                                 fichero_simple = ficheroOpen.FileName.Replace(directorio_fichero, "")
                                 Dim fichero_contenido As String = ""
                                 ' If the file cannot be read, fichero_contenido stays empty and
@@ -366,7 +367,7 @@ Module ServicioAgenteTrazador
                 Dim ruta_identidad As String
                 Try
                     ruta = "net.tcp://" & DireccionTrazador & "/Cylarel.Midetec.AgenteTrazador/ServicioAgenteTrazador/"
-                    ruta_identidad = System.Configuration.ConfigurationManager.AppSettings("EndPointServicioTrazador")
+                    ruta_identidad = If(System.Configuration.ConfigurationManager.AppSettings("EndPointServicioTrazador"), "")
                     If ruta.Trim.Length > 0 And ruta_identidad.Trim.Length > 0 Then
                         ser = New ServRefAgenteTrazador.ServicioAgenteTrazadorClient(ruta_identidad, ruta)
                     Else
