@@ -42,8 +42,8 @@ Namespace Servicios
             Return eErrAvisoEsp
         End Function
         ''' <summary>
-        ''' A non-OK SAP result is only logged here. The function still returns enumOK, so the
-        ''' return value does not tell a SAP error apart from a successful download.
+        ''' A non-OK SAP result is logged here and the function returns enumERROR, so the
+        ''' return value tells a SAP error apart from a successful download.
         ''' </summary>
         Public Function ObtenerListaFormas(ByRef cFormasLista As clsFormasLista) As Enumeraciones.eErrores
             Utilidades.InstalaProxy(False, Nothing, Nothing)
@@ -64,9 +64,11 @@ Namespace Servicios
                 srvBuscarFormas.Close()
                 If eResultado <> Enumeraciones.eResultadoWCF.rwcfOK Then
                     LogAlroza.EscribirEventLog("Error SAP: " & MensajeErrorSAP, "ServicioFormas.ObtenerListaFormas")
+                    eErrAvisoEsp = Enumeraciones.eErrores.enumERROR
+                Else
+                    eErrAvisoEsp = Enumeraciones.eErrores.enumOK
                 End If
                 LogAlroza.EscribirEventLog("Acabada la descarga de ListaFormas ", "ServicioFormas.ObtenerListaFormas")
-                eErrAvisoEsp = Enumeraciones.eErrores.enumOK
             Catch ex As Exception
                 srvBuscarFormas.Abort()
                 LogAlroza.EscribirEventLog(ex.ToString, "ServicioFormas.ObtenerListaFormas")
