@@ -48,7 +48,7 @@ Module ServicioInfoBonos
 
             Dim rErr As Enumeraciones.eResultadoWCF = svComercial.ExecuteObtenerListaPromos(oClaseC, clienteSAP, organizacion, Canal, sector, ExportReturnMessage)
             Dim oLPromosRes As New List(Of clsZUNL_PROM_PROMO)
-            oLPromosRes = oClaseC.ToList
+            If oClaseC IsNot Nothing Then oLPromosRes = oClaseC.ToList
 
             oListaPromos.Clear
             For Each oPromo As clsZUNL_PROM_PROMO In oLPromosRes
@@ -120,9 +120,9 @@ Module ServicioInfoBonos
 
             Dim rErr As Enumeraciones.eResultadoWCF = svComercial.ExecuteObtenerDetallePromosNew(oClaseBAPI, oClaseGeneradores, oClasePremios, Promo, clienteSAP, organizacion, Canal, sector, ExportReturnMessage)
             Dim oLGeneradores As New List(Of clsZES_PROM_PROD)
-            oLGeneradores = oClaseGeneradores.ToList
+            If oClaseGeneradores IsNot Nothing Then oLGeneradores = oClaseGeneradores.ToList
             Dim oLPremios As New List(Of clsZES_PROM_PROD)
-            oLPremios = oClasePremios.ToList
+            If oClasePremios IsNot Nothing Then oLPremios = oClasePremios.ToList
             ' The lens-name table is read only when at least one of the two lists has rows, which
             ' avoids a database read for empty promotions.
             If (Not (oLGeneradores Is Nothing OrElse oLGeneradores.Count <= 0)) Or (Not (oLPremios Is Nothing OrElse oLPremios.Count <= 0)) Then
