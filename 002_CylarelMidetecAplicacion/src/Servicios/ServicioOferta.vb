@@ -481,9 +481,9 @@ Module ServicioOferta
 
                     sMensajePendiente &= Configuration.ConfigurationManager.AppSettings.Get("EnviarMensajesFinDescarga")
 
-                    ' Any exception inside this block is swallowed. rResultadoWCF then keeps the
-                    ' value of the last call that completed, which can be the rwcfOK of the main
-                    ' request.
+                    ' Any exception inside this block is logged and then passed over. rResultadoWCF
+                    ' then keeps the value of the last call that completed, which can be the rwcfOK
+                    ' of the main request.
                     Try
 
                         ' Calculem si cal enviar mensaje finalizacion descarga
@@ -514,10 +514,10 @@ Module ServicioOferta
 
                         Loop Until iVeces >= 10 Or rResultadoWCF = Aplicacion.Modulos.Enumeraciones.eResultadoWCF.rwcfOK
 
-                        oServicio.Close()
+                        oServicio1.Close()
 
                     Catch ex As Exception
-
+                        Aplicacion.Modulos.LogAlroza.EscribirEventLog(ex.ToString, "ServicioOferta.Actualizar3")
                     End Try
 
                     ' FIN_DESCARGA is attempted only after the type "6" notice returned rwcfOK.
@@ -1022,9 +1022,9 @@ Module ServicioOferta
 
                         Aplicacion.Modulos.LogAlroza.EscribirEventLog("***> End Downloads.", "ServicioOferta.Actualizar2")
 
-                        ' Any exception inside this block is swallowed. oResultadoWCF then keeps
-                        ' the value of the last call that completed, which can be the rwcfOK of
-                        ' the list downloads.
+                        ' Any exception inside this block is logged and then passed over.
+                        ' oResultadoWCF then keeps the value of the last call that completed,
+                        ' which can be the rwcfOK of the list downloads.
                         Try
 
                             ' Calculem si cal enviar mensaje finalizacion descarga
@@ -1058,7 +1058,7 @@ Module ServicioOferta
                             oServicio.Close()
 
                         Catch ex As Exception
-
+                            Aplicacion.Modulos.LogAlroza.EscribirEventLog(ex.ToString, "ServicioOferta.Actualizar2")
                         End Try
 
                         ' FIN_DESCARGA is attempted only after the type "6" notice returned
