@@ -12,7 +12,15 @@ Namespace View.Componentes
 #Region "Propiedades"
 
         Public Shared ReadOnly ImageContainerProperty As DependencyProperty = _
-            DependencyProperty.Register("ImageContainer", GetType(ImageSource), GetType(RadioButtonForma))
+            DependencyProperty.Register("ImageContainer", GetType(ImageSource), GetType(RadioButtonForma), _
+                New PropertyMetadata(Nothing, New PropertyChangedCallback(AddressOf OnImageContainerChanged)))
+
+        Private Shared Sub OnImageContainerChanged(ByVal d As DependencyObject, ByVal e As DependencyPropertyChangedEventArgs)
+            Dim boton As RadioButtonForma = TryCast(d, RadioButtonForma)
+            If boton Is Nothing Then Return
+            Dim imagen As Controls.Image = TryCast(boton.GetTemplateChild("imageContent"), Controls.Image)
+            If imagen IsNot Nothing Then imagen.Source = CType(e.NewValue, ImageSource)
+        End Sub
 
         Public Property ImageContainer() As ImageSource
             Get
@@ -41,8 +49,8 @@ Namespace View.Componentes
             ' The template must contain an Image named imageContent; otherwise imagen is Nothing
             ' and the next line throws.
             Dim imagen As Controls.Image = CType(Me.GetTemplateChild("imageContent"), Controls.Image)
-            ' Copied once when the template is applied; later changes to ImageContainer do not
-            ' reach the image.
+            ' Copied when the template is applied; later changes to ImageContainer are applied by
+            ' OnImageContainerChanged.
             imagen.Source = ImageContainer
         End Sub
 
