@@ -43,13 +43,14 @@ Partial Public Class CondicionesView2
         Dim url As String = Strings.url_condiciones_alroza_new
         ' cargar la url de condiciones
 
-        Dim recurso_web As New WebClient
+        Using recurso_web As New WebClient
 
         ' path del recurso
         Dim linkURL As String = url
 
         ' bajar el recurso
         recurso = recurso_web.DownloadData(linkURL)
+        End Using
 
         ' A failed download throws out of the constructor, so no window is created. The bytes are
         ' always decoded as UTF-8.
@@ -72,13 +73,14 @@ Partial Public Class CondicionesView2
         Dim url As String = unaURL
         ' cargar la url de condiciones
 
-        Dim recurso_web As New WebClient
+        Using recurso_web As New WebClient
 
         ' path del recurso
         Dim linkURL As String = url
 
         ' bajar el recurso
         recurso = recurso_web.DownloadData(linkURL)
+        End Using
 
         textCondiciones.Text = Encoding.UTF8.GetString(recurso)
 
