@@ -377,8 +377,8 @@ Public Class Contacto
                     sNombreFichero = oFichero_local.nombreFichero.ToString().Substring(pos2 + 1, lonNomFich - 1)
                     oFichero = New ValriRia.clsFichero
                     oFichero.sNombre = sNombreFichero
-                    ' If the file cannot be read, the exception is swallowed and the entry still
-                    ' goes out with its name but without Contenido.
+                    ' If the file cannot be read, the exception is passed on to the caller, which
+                    ' shows it, and the request is not sent.
                     Try
                         Dim vFich As Byte()
                         Dim vFich2 As Byte()
@@ -399,7 +399,7 @@ Public Class Contacto
 
                         oFichero.Contenido = vFich2
                     Catch ex As Exception
-
+                        Throw
                     End Try
                     oFich(i) = oFichero
                     i += 1
@@ -569,7 +569,7 @@ Public Class Contacto
                     ElseIf sValor = "JalmeNia" Then
                         sMotivo = "Incidencia JalmeNia"
                         sValor = ""
-                    ElseIf sValor = "Otros" Then
+                    ElseIf sValor = "Otro" Then
                         sMotivo = "Incidencia Otros"
                         sValor = ("" & txtDetalles.Text).Trim
                     End If
