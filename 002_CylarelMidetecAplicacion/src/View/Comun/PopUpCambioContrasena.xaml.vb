@@ -28,7 +28,7 @@ Namespace View.Comun
 
         Private Sub btnCambiarClave_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
             Dim lRet As Integer
-            bResultado = True
+            bResultado = False
             Try
                 Dim szPopError As String = ""
                 If CambiarClave() = True Then
@@ -77,16 +77,16 @@ Namespace View.Comun
             Dim salt As Integer
             s = ""
             s = "*"
-            Dim szCliente As String = CLIENTE.Trim()
+            Dim szCliente As String = If(CLIENTE, "").Trim()
             'si el informado usuario no esta avto rellena con ceros por delante.
-            If Not String.IsNullOrEmpty(CLIENTE.Trim()) Then
-                While szCliente.Substring(0, 1) = "0"
+            If Not String.IsNullOrEmpty(szCliente) Then
+                While szCliente.Length > 0 AndAlso szCliente.Substring(0, 1) = "0"
                     szCliente = szCliente.Substring(1, szCliente.Length - 1)
                 End While
-                s = s & szCliente.Substring(0, 1)
+                If szCliente.Length > 0 Then s = s & szCliente.Substring(0, 1)
             End If
 
-            s = s & szCliente.Substring(szCliente.Length - 1, 1)
+            If szCliente.Length > 0 Then s = s & szCliente.Substring(szCliente.Length - 1, 1)
 
             salt = Val(Format(Now(), "HH"))
             salt = salt - Val(Format(DateAdd(DateInterval.Day, -1, Now()), "dd"))
