@@ -48,11 +48,14 @@ Public Class PopUpSeleccionPromo
         ' Shrinks row filaCliente to 5 pixels.
         filaCliente.Height = fila
     End Sub
+    Dim _bListaCargada As Boolean = False
     ''' <summary>
-    ''' Activated fires every time the window regains focus, so the list is reloaded and the choice
-    ''' reset to the placeholder each time.
+    ''' Activated fires every time the window regains focus, so the list is loaded and the choice
+    ''' reset to the placeholder only the first time.
     ''' </summary>
     Private Sub PopUpSeleccionPromo_Activated(sender As Object, e As EventArgs) Handles Me.Activated
+        If _bListaCargada Then Return
+        _bListaCargada = True
         DataContext.listaPromos = ModelLocator.GetInstance.ListaPromos
         cmbPromos.ItemsSource = DataContext.ListaPromos
         cmbPromos.SelectedValue = Strings.selecciona
