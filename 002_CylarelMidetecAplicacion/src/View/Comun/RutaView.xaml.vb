@@ -29,6 +29,7 @@ Public Class RutaView
     ''' </summary>
     Private Sub RutaView_Loaded(sender As Object, e As RoutedEventArgs) Handles Me.Loaded
         Dim _VMR As ViewModelRutas = DataContext
+        If _VMR Is Nothing Then Return
         If _VMR.FECHA_SRV.Year < 2000 Then
             fechaBox.Visibility = Visibility.Collapsed
         Else
