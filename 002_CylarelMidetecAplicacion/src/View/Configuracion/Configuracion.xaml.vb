@@ -76,6 +76,7 @@ Public Class Configuracion
 
         ' The warning appears only after the first load has finished. Loaded clears bPrimeraVez
         ' and sets debeMirarCambios once the baseline exists.
+        HayCambiosConfiguracion = hayCambiosConfig
         If hayCambiosConfig And bPrimeraVez = False And debeMirarCambios = True Then
             debeMirarCambios = True
             MsgBox(Aplicacion.Resources.Strings.aviso_cambios_sin_guardar)
@@ -329,15 +330,13 @@ Public Class Configuracion
     End Sub
 
     ''' <summary>
-    ''' The baseline is refreshed only after GuardarConfiguracion returns without throwing. This
+    ''' The baseline is refreshed by GuardarConfiguracion only when the save succeeds. This
     ''' keeps the unsaved-changes check comparing against the values last sent.
     ''' </summary>
     Private Sub btnAceptar_Click(sender As System.Object, e As System.Windows.RoutedEventArgs)
 
         Try
             GuardarConfiguracion()
-
-            GuardaValoresIniciales()
 
         Catch ex As Exception
             MsgBox(ex.ToString, MsgBoxStyle.Exclamation)
@@ -348,12 +347,14 @@ Public Class Configuracion
         Dim RC As Integer
         Dim MENSAJE_ERROR As String = ""
         Try
-            ' The password change runs before the configuration save. A confirmation mismatch or
-            ' an SAP error exits without saving anything. A non-SAP non-zero RC falls through and
-            ' the save continues.
+            ' The password change runs before the configuration save. A confirmation mismatch, a
+            ' rejected new password or any non-zero RC exits without saving anything.
             If CanCambiarClave Then
                 If txtNuevaClave.Password.Trim <> txtConfirmarClave.Password.Trim Then
                     MsgBox(Aplicacion.Resources.Strings.error_caracteres_diferentes_clave_acceso, MsgBoxStyle.Exclamation)
+                    Exit Sub
+                ElseIf txtNuevaClave.Password.Trim.ToUpper = "ALROZA" Then
+                    MsgBox(Aplicacion.Resources.Strings.aviso_nueva_clave_no_es_alroza, MsgBoxStyle.Exclamation)
                     Exit Sub
                 Else
                     ' Same positional call as in fCambiarClave, with operation 6 and the client's
@@ -397,6 +398,13 @@ Public Class Configuracion
                             MsgBox(MENSAJE_ERROR, MsgBoxStyle.Exclamation, Aplicacion.Resources.Strings.error_cambiando_password)
                             Exit Sub
                         End If
+                        MsgBox(Aplicacion.Resources.Strings.error_cambiando_password, MsgBoxStyle.Exclamation, Aplicacion.Resources.Strings.error_cambiando_password)
+                        Exit Sub
+                    Else
+                        txtClaveActual.Password = ""
+                        txtNuevaClave.Password = ""
+                        txtConfirmarClave.Password = ""
+                        Model.ModelLocator.GetInstance().bTieneQueCambiarContrasenya = False
 
                     End If
 
@@ -451,6 +459,7 @@ Public Class Configuracion
 
             Else
                 MsgBox(Aplicacion.Resources.Strings.configuracion_guardada_correctamente, MsgBoxStyle.Information, Aplicacion.Resources.Strings.alroza)
+                GuardaValoresIniciales()
             End If
 
 
@@ -532,6 +541,7 @@ Public Class Configuracion
                 MsgBox(Aplicacion.Resources.Strings.aviso_debe_rellenar_todos_los_campos)
             End If
         Catch ex As Exception
+            MsgBox(ex.ToString, MsgBoxStyle.Exclamation)
 
 
         End Try
@@ -558,9 +568,8 @@ Public Class Configuracion
 
     Private ReadOnly Property CanCambiarClave() As Boolean
         Get
-            ' Only the current password is trimmed here. The new and confirmation fields count as
-            ' filled even if they hold only spaces.
-            If String.IsNullOrEmpty(txtClaveActual.Password.Trim()) Or String.IsNullOrEmpty(txtConfirmarClave.Password) Or String.IsNullOrEmpty(txtNuevaClave.Password) Then
+            ' All three fields are trimmed here, so a field holding only spaces counts as empty.
+            If String.IsNullOrEmpty(txtClaveActual.Password.Trim()) Or String.IsNullOrEmpty(txtConfirmarClave.Password.Trim()) Or String.IsNullOrEmpty(txtNuevaClave.Password.Trim()) Then
 
                 Return False
             End If
