@@ -259,11 +259,13 @@ Partial Public Class DatosOptica
             'Actualizamos valores en la tabla INFO_ALROZA
             BBDD.Conectar()
 
-            ' Only the file name is stored, not the path. Loading rebuilds the path from
-            ' FolderAlroza().
-            BBDD.Actualizar_INFO_ALROZA(Enumeraciones.eTipoActualizacionBD.etafUPDATELogo, Nothing, Me.txtLogoTipo.Text.Trim())
-
-            BBDD.Cerrar()
+            Try
+                ' Only the file name is stored, not the path. Loading rebuilds the path from
+                ' FolderAlroza().
+                BBDD.Actualizar_INFO_ALROZA(Enumeraciones.eTipoActualizacionBD.etafUPDATELogo, Nothing, Me.txtLogoTipo.Text.Trim())
+            Finally
+                BBDD.Cerrar()
+            End Try
 
             ' NEW_MAIL is copied from the contact e-mail before the wait window runs the save.
             Me.DataContext.Model.DatosConfig.NEW_MAIL = Me.DataContext.Model.DatosConfig.DIRECCIONCONTACTO.E_MAIL
