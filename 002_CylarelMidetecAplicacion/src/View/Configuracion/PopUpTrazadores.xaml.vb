@@ -197,9 +197,12 @@ Partial Public Class PopUpAgenteTrazador
                 End With
 
                 ' A nonzero result means the user chose an item.
-                If SHBrowseForFolder(Browse_for_Folder) Then
+                Dim pidlElegido As Integer = SHBrowseForFolder(Browse_for_Folder)
+                If pidlElegido <> 0 Then
                     ' Strips the NUL padding left in the buffer.
                     Path = "\\" & Replace(Browse_for_Folder.pszDisplayName, Chr(0), Nothing)
+                    CoTaskMemFree(pidlElegido)
+                    CoTaskMemFree(Itemp)
                     Exit Try
                 End If
 
