@@ -75,6 +75,7 @@ Public Class anillas
                 ' user's inserts, edits and deletes.
                 oObjetoConsulta.oDataTable.AcceptChanges()
             Catch ex As Exception
+                MsgBox("Error: " & ex.Message)
 
             End Try
         ElseIf miRetorno = -1 Then
@@ -149,6 +150,7 @@ Public Class anillas
                     Return
                 End If
             Catch ex As Exception
+                MsgBox("Error guardando Anillas: " & ex.Message)
 
             End Try
         Finally
