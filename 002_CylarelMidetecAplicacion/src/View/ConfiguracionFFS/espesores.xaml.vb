@@ -208,6 +208,7 @@ Partial Public Class espesores
                 MsgBox("Error guardando macros:" & intError & "->" & strErrorDesc)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             ' Finally runs whether the save succeeds or fails. The reload puts a full table back
             ' on oObjetoConsulta, which the save had replaced with the change set, and shows the
@@ -251,6 +252,7 @@ Partial Public Class espesores
                 MsgBox("Error guardando Espesores borde:" & intError & "->" & strErrorDesc)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             ' Only the edge table is reloaded here; the standard table keeps its current state.
             BuscaEspesoresFFS2Command()
