@@ -131,6 +131,7 @@ Partial Public Class jobs_omain
 
 
             Catch oEx
+                MsgBox(oEx.Message)
             End Try
         End If
 
@@ -159,6 +160,7 @@ Partial Public Class jobs_omain
     ''' </summary>
     Private Sub datepFechaRango_SelectedDateChanged(ByVal sender As System.Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles datepFechaRango.SelectedDateChanged
         Dim myDate As Date
+        If Not datepFechaRango.SelectedDate.HasValue Then Exit Sub
         myDate = datepFechaRango.SelectedDate
         myDate = myDate.AddDays(-7)
         datepFechaIntervaloHasta.SelectedDate = datepFechaRango.SelectedDate
