@@ -129,7 +129,7 @@ Partial Public Class macros_talla
 
 
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
 
             ' Marking the loaded rows as unchanged keeps them out of a later GetChanges. Only
@@ -213,7 +213,7 @@ Partial Public Class macros_talla
             End If
 
         Catch ex As Exception
-
+            MsgBox(ex.Message)
         Finally
             ' This sits in Finally so the screen reloads from the server whether the save
             ' succeeded, returned an error code or threw.
