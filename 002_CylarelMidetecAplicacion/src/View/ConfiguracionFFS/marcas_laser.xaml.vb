@@ -141,6 +141,8 @@ Namespace View.ConfiguracionFFS
 
             ' Only added, modified and deleted rows are sent, by replacing oDataTable with the
             ' change set.
+            Dim oDatatableCompleta As DataTable = oObjetoConsulta.oDataTable
+            Dim bGuardado As Boolean = False
             oDatatableCambios = oObjetoConsulta.oDataTable.GetChanges()
             oObjetoConsulta.oDataTable = oDatatableCambios
 
@@ -150,6 +152,7 @@ Namespace View.ConfiguracionFFS
                 Modulos.Utilidades.AbrirVentanaEspera(Imagen, Mensaje, iRetorno, sDescripcion, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", oObjetoConsulta, Nothing, Nothing, Nothing)
 
                 If iRetorno = 0 Then
+                    bGuardado = True
                     Return
                 Else
                     MsgBox("Error:" & iRetorno & "->" & sDescripcion)
@@ -157,12 +160,18 @@ Namespace View.ConfiguracionFFS
                 End If
 
             Catch ex As Exception
+                MsgBox(ex.Message)
                 Return
             Finally
 
-                ' Finally runs after every Return, so the full table is always fetched again in
-                ' place of the change set.
-                BuscaMarcasLaserFFSCommand()
+                ' Finally runs after every Return. After a successful save the full table is fetched
+                ' again; otherwise the full table with the user's edits is put back in place of the
+                ' change set.
+                If bGuardado Then
+                    BuscaMarcasLaserFFSCommand()
+                Else
+                    oObjetoConsulta.oDataTable = oDatatableCompleta
+                End If
             End Try
 
         End Sub
