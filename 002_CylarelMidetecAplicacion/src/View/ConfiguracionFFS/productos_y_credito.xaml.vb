@@ -50,7 +50,7 @@ Public Class productos_y_credito
             If nCodRespuesta = 0 Then
                 If oDataTable Is Nothing Then Exit Sub
                 If oDataTable.Rows.Count < 1 Then Exit Sub
-                txtBonusRestantes.Text = oDataTable.Rows(0)("bonus_restantes")
+                txtBonusRestantes.Text = IIf(Not oDataTable.Rows(0)("bonus_restantes") Is DBNull.Value, oDataTable.Rows(0)("bonus_restantes"), "")
                 ' A DBNull in this column and the next two shows as an empty box.
                 txtBonusLocal.Text = IIf(Not oDataTable.Rows(0)("bonus_local") Is DBNull.Value, oDataTable.Rows(0)("bonus_local"), "")
                 txtBonusClicks.Text = IIf(Not oDataTable.Rows(0)("bonus_clicks") Is DBNull.Value, oDataTable.Rows(0)("bonus_clicks"), "")
@@ -58,7 +58,7 @@ Public Class productos_y_credito
 
             End If
         Catch ex As Exception
-
+            System.Windows.MessageBox.Show(ex.Message)
         End Try
     End Sub
     Private Sub BuscaProductosFFSCommand()
