@@ -25,6 +25,7 @@ Public Class DevolucionPedidoView
     ''' Aceptar in this dialog.
     ''' </summary>
     Private Sub btnImprimir_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
+        If oDevolucion Is Nothing Then Return
         DevolucionParaListado = New clsZES_IT_LIST_DEVOL
         With DevolucionParaListado
             .FECOFE = FechaDevolucion
@@ -379,6 +380,7 @@ Public Class DevolucionPedidoView
         ' The previous class and reason are restored by value. If they are no longer in the
         ' filtered lists, nothing stays selected.
         lvClaseDevolucion.SelectedValue = ClaseSeleccionada
+        If lvClaseDevolucion.SelectedItem Is Nothing Then lvMotivoDevolucion.ItemsSource = Nothing
 
         If MotivoSeleccionado IsNot Nothing Then
 
