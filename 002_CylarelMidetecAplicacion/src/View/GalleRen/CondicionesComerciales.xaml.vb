@@ -8,6 +8,7 @@ Partial Public Class CondicionesComerciales
     Private Sub CondicionesComerciales_Loaded(sender As Object, e As RoutedEventArgs) Handles Me.Loaded
         ' The session check runs only while the control is visible.
         If Not Me.IsVisible Then Exit Sub
+        If oWS Is Nothing Then Exit Sub
 
         Dim sResult As String = ""
 
