@@ -89,6 +89,7 @@ Partial Public Class Estadisticas
 
         'Control del logout por inactividad
         Dim rdo As String = ""
+        If oWS Is Nothing Then : Exit Sub : End If
         ' Any reply other than "OK" counts as an expired session. The login workflow starts only
         ' when abiertoLogin is False, and it receives the main view's selected tab index.
         rdo = oWS.MantenerSesionActiva_IP_IM(Me.DataContext.CodigoIM, comprobarip())
@@ -107,7 +108,8 @@ Partial Public Class Estadisticas
         ' SelectedValuePath is never set, so SelectedValue is the whole KeyValuePair and .key is
         ' read late-bound. For years that is the year text; for months it is the number 1-12.
         ' Month 3 gives "01/3/" plus the year, which en-GB reads day first as the first of March.
-        ' All four combos need a selection, or SelectedValue is Nothing and reading .key fails.
+        ' All four combos need a selection; while any of them is empty the search does not run.
+        If mes_desde.SelectedValue Is Nothing OrElse anyo_desde.SelectedValue Is Nothing OrElse mes_hasta.SelectedValue Is Nothing OrElse anyo_hasta.SelectedValue Is Nothing Then : Exit Sub : End If
         Me.DataContext.fecha_rec2_low = Date.Parse("01/" & mes_desde.SelectedValue.key & "/" & anyo_desde.SelectedValue.key, New System.Globalization.CultureInfo("en-GB", False))
         Me.DataContext.fecha_rec2_hi = Date.Parse("01/" & mes_hasta.SelectedValue.key & "/" & anyo_hasta.SelectedValue.key, New System.Globalization.CultureInfo("en-GB", False))
         Dim dc As Date = CDate(Me.DataContext.fecha_rec2_hi)
@@ -117,8 +119,8 @@ Partial Public Class Estadisticas
         ' DateDiff counts month boundaries crossed. January to December of one year gives 11 and
         ' passes; January to the next January gives 12 and is refused. At most twelve calendar
         ' months are accepted, so each month fills its own cons_m column without mixing years. A
-        ' "to" month earlier than the "from" month gives a negative count and passes this check.
-        If iMonths >= 12 Then
+        ' "to" month earlier than the "from" month gives a negative count and is also refused.
+        If iMonths >= 12 OrElse iMonths < 0 Then
             MsgBox(Aplicacion.Resources.Strings.periodo_maximo_es_un_año)
             Exit Sub
         End If
