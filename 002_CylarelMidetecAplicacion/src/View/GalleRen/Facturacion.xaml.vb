@@ -115,9 +115,9 @@ Namespace View.GalleRen
             ' Strings.selecciona.
             Me.cmbSolicitante.SelectedValue = Strings.selecciona
             Me.cmbTipologia.SelectedIndex = 0
-            ' Only the raw list is cleared here. oListaFacturasim, which the grid shows, is left
-            ' as it is.
+            ' The raw list is cleared and oListaFacturasim, which the grid shows, gets a new empty list.
             Me.DataContext.oListaFacturas = Nothing
+            Me.DataContext.oListaFacturasim = New List(Of clsFacturaIM)
         End Function
 
         Private Function CalcularConsumo() As Boolean
@@ -223,8 +223,8 @@ Namespace View.GalleRen
             Dim Result As String = ""
             ' Any answer other than "OK" sends the user to login, unless the login is already
             ' open.
-            Result = oWS.MantenerSesionActiva_IP_IM(Me.DataContext.CodigoIM, comprobarip())
-            If Result <> "OK" Then
+            If oWS IsNot Nothing Then Result = oWS.MantenerSesionActiva_IP_IM(Me.DataContext.CodigoIM, comprobarip())
+            If oWS IsNot Nothing AndAlso Result <> "OK" Then
                 If Me.DataContext.abiertoLogin = False Then
                     Dim pos As Integer
                     Dim vistaavion As n = Me.DataContext.view
@@ -257,9 +257,10 @@ Namespace View.GalleRen
                     Return
                 End If
                 ' Opening a .pdf path starts its associated viewer. Errors from the write or the
-                ' start are dropped without a message.
+                ' start are shown in a message.
                 Process.Start(sNombreFactura)
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         End Sub
 
