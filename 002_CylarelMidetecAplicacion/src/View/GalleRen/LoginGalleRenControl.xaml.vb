@@ -106,14 +106,14 @@ Partial Public Class LoginGalleRenControl
 
             Catch ex As System.Net.WebException
                 LogAlroza.EscribirEventLog("Ex: " & ex.ToString, "LoginGalleRenControl.IniciarSesion")
-                LogAlroza.EscribirEventLog("Ex.InnerException: " & ex.InnerException.Message, "LoginGalleRenControl.IniciarSesion")
+                LogAlroza.EscribirEventLog("Ex.InnerException: " & If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ""), "LoginGalleRenControl.IniciarSesion")
                 oServicio.Abort()
 
-                If ex.InnerException.Message.Contains("(407)") Then
+                If ex.InnerException IsNot Nothing AndAlso ex.InnerException.Message.Contains("(407)") Then
                     errores = Enumeraciones.eErrores.enumERROR407
                     Exit Do
                 End If
-                If ex.InnerException.Message.Contains("(403)") Then
+                If ex.InnerException IsNot Nothing AndAlso ex.InnerException.Message.Contains("(403)") Then
                     errores = Enumeraciones.eErrores.enumERROR403
                     Exit Do
                 End If
@@ -123,14 +123,14 @@ Partial Public Class LoginGalleRenControl
                 errores = Enumeraciones.eErrores.enumEXCEPCION
             Catch ex As System.ServiceModel.EndpointNotFoundException
                 LogAlroza.EscribirEventLog("Ex: " & ex.ToString, "LoginGalleRenControl.IniciarSesion")
-                LogAlroza.EscribirEventLog("Ex.InnerException: " & ex.InnerException.Message, "LoginGalleRenControl.IniciarSesion")
+                LogAlroza.EscribirEventLog("Ex.InnerException: " & If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ""), "LoginGalleRenControl.IniciarSesion")
                 oServicio.Abort()
 
-                If ex.InnerException.Message.Contains("(407)") Then
+                If ex.InnerException IsNot Nothing AndAlso ex.InnerException.Message.Contains("(407)") Then
                     errores = Enumeraciones.eErrores.enumERROR407
                     Exit Do
                 End If
-                If ex.InnerException.Message.Contains("(403)") Then
+                If ex.InnerException IsNot Nothing AndAlso ex.InnerException.Message.Contains("(403)") Then
                     errores = Enumeraciones.eErrores.enumERROR403
                     Exit Do
                 End If
@@ -140,14 +140,14 @@ Partial Public Class LoginGalleRenControl
                 errores = Enumeraciones.eErrores.enumEXCEPCION
             Catch ex As System.ServiceModel.ProtocolException
                 LogAlroza.EscribirEventLog("Ex: " & ex.ToString, "LoginGalleRenControl.IniciarSesion")
-                LogAlroza.EscribirEventLog("Ex.InnerException: " & ex.InnerException.Message, "LoginGalleRenControl.IniciarSesion")
+                LogAlroza.EscribirEventLog("Ex.InnerException: " & If(ex.InnerException IsNot Nothing, ex.InnerException.Message, ""), "LoginGalleRenControl.IniciarSesion")
                 oServicio.Abort()
 
-                If ex.InnerException.Message.Contains("(407)") Then
+                If ex.InnerException IsNot Nothing AndAlso ex.InnerException.Message.Contains("(407)") Then
                     errores = Enumeraciones.eErrores.enumERROR407
                     Exit Do
                 End If
-                If ex.InnerException.Message.Contains("(403)") Then
+                If ex.InnerException IsNot Nothing AndAlso ex.InnerException.Message.Contains("(403)") Then
                     errores = Enumeraciones.eErrores.enumERROR403
                     Exit Do
                 End If
@@ -156,7 +156,7 @@ Partial Public Class LoginGalleRenControl
                 sMensaje = Aplicacion.Resources.Strings.error_conexion_servicio
                 errores = Enumeraciones.eErrores.enumEXCEPCION
             Catch ex As Exception
-                oServicio.Abort()
+                If oServicio IsNot Nothing Then oServicio.Abort()
                 LogAlroza.EscribirEventLog(ex.ToString, "LoginGalleRenControl.IniciarSesion")
 
                 sMensaje = ex.Message.Trim
@@ -172,10 +172,11 @@ Partial Public Class LoginGalleRenControl
 
         oServicio = Nothing
 
-        ' The message box shows sMensajeSAP from the returned customer data, not sMensaje.
+        ' The message box shows sMensaje after an exception, otherwise sMensajeSAP from the
+        ' returned customer data.
         If errores <> Enumeraciones.eErrores.enumOK Then
 
-            MsgBox(oDatosCliente.sMensajeSAP)
+            MsgBox(If(errores = Enumeraciones.eErrores.enumEXCEPCION, sMensaje, oDatosCliente.sMensajeSAP))
 
         Else
             Me.DataContext.ConectadoIM = True
