@@ -20,9 +20,9 @@ Namespace View.GalleRen
                 Return False
             End If
 
-            ' Both passwords are compared after trimming, so they pass if they differ only by
-            ' surrounding spaces. The untrimmed values are what get sent.
-            If txtNuevaClave.Password.Trim <> txtConfirmarClave.Password.Trim Then
+            ' Both passwords are compared exactly as typed, which are the same
+            ' values that get sent.
+            If txtNuevaClave.Password <> txtConfirmarClave.Password Then
                 MsgBox("Las claves deben coincidir")
                 Return False
             End If
@@ -86,6 +86,7 @@ Namespace View.GalleRen
             Dim sRta As String = ""
             ' Any reply other than "OK" sends the user to login with the current tab index, unless
             ' a login is already open.
+            If oWS Is Nothing Then Return
             sRta = oWS.MantenerSesionActiva_IP_IM(DataContext.CodigoIM, Modulos.Utilidades.comprobarip())
             If sRta <> "OK" Then
                 If DataContext.abiertoLogin = False Then
