@@ -35,12 +35,13 @@ Public Class Renovar_Bonos
     Private Sub renovar_bono()
         Dim oRta As ValriRia.clsRespuestaBonoRenovado
         Dim sRta As String = ""
-        ' The renewal below runs whatever this session check returns.
+        ' The renewal below runs only when this session check returns OK.
         sRta = oWS.MantenerSesionActiva_IP_IM(DataContext.CodigoIM, Modulos.Utilidades.comprobarip())
         If sRta <> "OK" Then
             If DataContext.abiertoLogin = False Then
                 DataContext.ChangeWorkFlow(Constantes.Modulos.GalleRen)
             End If
+            Return
         End If
         ' A bono must be selected. Its bono and cliente members are resolved late-bound at run
         ' time.
