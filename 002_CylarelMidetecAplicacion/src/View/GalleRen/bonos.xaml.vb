@@ -61,7 +61,7 @@ Partial Public Class Bonos
             Dim MyLisTotales As New List(Of KeyValuePair(Of String, Double))
             Dim MyKeyValueTotales As KeyValuePair(Of String, Double)
             'Pasamos los datos de la lista sobre la que estamos asignando el binding a la lista que representa la gráfica.
-            MyKeyValueTotales = New KeyValuePair(Of String, Double)(bono.DESCRIPCION + "-" + bono.BONO, Val(bono.CANTIDAD_CONSUMIDA))
+            MyKeyValueTotales = New KeyValuePair(Of String, Double)(bono.DESCRIPCION + "-" + bono.BONO, Val(bono.CANTIDAD_CONSUMIDA.Replace(",", ".")))
             MyLisTotales.Add(MyKeyValueTotales)
 
             'Añadimos la lista como Series al control.
@@ -80,7 +80,7 @@ Partial Public Class Bonos
             Dim MyLisAvisos As New List(Of KeyValuePair(Of String, Double))
             Dim MyKeyValueAvisos As KeyValuePair(Of String, Double)
             'Pasamos los datos de la lista sobre la que estamos asignando el binding a la lista que representa la gráfica.
-            MyKeyValueAvisos = New KeyValuePair(Of String, Double)(bono.DESCRIPCION + "-" + bono.BONO, Val(bono.CANTIDAD_TOTAL_BONO) - Val(bono.CANTIDAD_CONSUMIDA))
+            MyKeyValueAvisos = New KeyValuePair(Of String, Double)(bono.DESCRIPCION + "-" + bono.BONO, Val(bono.CANTIDAD_TOTAL_BONO.Replace(",", ".")) - Val(bono.CANTIDAD_CONSUMIDA.Replace(",", ".")))
             MyLisAvisos.Add(MyKeyValueAvisos)
             ' tooltip bar
             Dim agotandose As Boolean = False
@@ -279,11 +279,13 @@ Partial Public Class Bonos
         ' traemos los datos visibles del bono y los exportamos a ' BonoDetallePuntos
         ' todos deben ser campos notificables para que se enganchen al XAML.
         Dim sColumSort As String = ""
-        ' Only the first column with a sort direction counts. The list is always sorted ascending,
-        ' whatever that direction is. Columns not named below keep the grid's item order.
+        Dim iSentido As Integer = 1
+        ' Only the first column with a sort direction counts. The list is sorted in that
+        ' direction. Columns not named below keep the grid's item order.
         For Each miColumna As Microsoft.Windows.Controls.DataGridColumn In dtgPuntosBonos.Columns
             If miColumna.SortDirection IsNot Nothing Then
                 sColumSort = miColumna.SortMemberPath
+                If miColumna.SortDirection.Value = System.ComponentModel.ListSortDirection.Descending Then iSentido = -1
                 Exit For
             End If
         Next
@@ -294,13 +296,13 @@ Partial Public Class Bonos
             oListado.Add(it)
         Next
         If sColumSort = "PUNTOS" Then
-            oListado.Sort(Function(x, y) x.PUNTOS.CompareTo(y.PUNTOS))
+            oListado.Sort(Function(x, y) iSentido * x.PUNTOS.CompareTo(y.PUNTOS))
         ElseIf sColumSort = "IMPORTE" Then
-            oListado.Sort(Function(x, y) x.IMPORTE.CompareTo(y.IMPORTE))
+            oListado.Sort(Function(x, y) iSentido * x.IMPORTE.CompareTo(y.IMPORTE))
         ElseIf sColumSort = "DESC_EDI" Then
-            oListado.Sort(Function(x, y) x.DESC_EDI.CompareTo(y.DESC_EDI))
+            oListado.Sort(Function(x, y) iSentido * x.DESC_EDI.CompareTo(y.DESC_EDI))
         ElseIf sColumSort = "JERGA_EDI" Then
-            oListado.Sort(Function(x, y) x.JERGA_EDI.CompareTo(y.JERGA_EDI))
+            oListado.Sort(Function(x, y) iSentido * x.JERGA_EDI.CompareTo(y.JERGA_EDI))
         End If
 
         Me.DataContext.ListaPuntosBonosParaImprimir = oListado
