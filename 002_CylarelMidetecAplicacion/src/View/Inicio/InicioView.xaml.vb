@@ -19,6 +19,8 @@ Partial Public Class InicioView
     Private primeraVez As Boolean
     Private primeraVezInicio As Boolean
     Private NumEntradas As Integer = 0
+    Private vistaVisible As Boolean = False
+    Private ReadOnly bloqueoTimer As New Object
     Public Sub New()
 
         ' Llamada necesaria para el Diseñador.
@@ -45,11 +47,14 @@ Partial Public Class InicioView
     ''' Banners rotate only while the view is shown.
     ''' </summary>
     Private Sub InicioView_IsVisibleChanged(sender As Object, e As DependencyPropertyChangedEventArgs) Handles Me.IsVisibleChanged
-        If Me.IsVisible() Then
-            tTimerInicio.Start()
-        Else
-            tTimerInicio.Stop()
-        End If
+        SyncLock bloqueoTimer
+            vistaVisible = Me.IsVisible()
+            If vistaVisible Then
+                tTimerInicio.Start()
+            Else
+                tTimerInicio.Stop()
+            End If
+        End SyncLock
     End Sub
     Private Sub InicioView_Loaded(sender As Object, e As RoutedEventArgs) Handles Me.Loaded
         If Not Me.IsVisible() Then
@@ -154,10 +159,10 @@ Partial Public Class InicioView
 
         Dim btn As Button = CType(sender, Button)
         Dim aem As clsZLISTPEDIDOS = btn.DataContext
-        ' Like treats REF_PEDIDO as a pattern, so any *, ?, # or [ in it acts as a wildcard.
+        ' Routes are matched by exact REF_PEDIDO.
         Dim rutas As List(Of clsZRUTAPEDIDOS) =
             (From ruta In ModelLocator.GetInstance.PedidosListaInicio.listLISTARUTAPEDIDOS
-             Where ruta.REF_PEDIDO Like aem.REF_PEDIDO
+             Where ruta.REF_PEDIDO = aem.REF_PEDIDO
              Order By ruta.LENTE).ToList()
 
         Dim VMRuta As ViewModelRutas = New ViewModelRutas()
@@ -305,7 +310,9 @@ Partial Public Class InicioView
                 Dim tiempoante As Date
                 Try
                     tiempoante = Now()
-                    tTimerInicio.Start()
+                    SyncLock bloqueoTimer
+                        If vistaVisible Then tTimerInicio.Start()
+                    End SyncLock
                 Catch ex As Exception
                 End Try
             Else
@@ -325,7 +332,9 @@ Partial Public Class InicioView
             Dim tiempoante As Date
             Try
                 tiempoante = Now()
-                tTimerInicio.Start()
+                SyncLock bloqueoTimer
+                    If vistaVisible Then tTimerInicio.Start()
+                End SyncLock
             Catch ex As Exception
 
             End Try
