@@ -22,6 +22,8 @@ Namespace View.Inicio
         Dim primeraVez As Boolean
         Dim primeraVezInicio As Boolean
         Dim NumEntradas As Integer = 0
+        Dim bVisible As Boolean = False
+        Dim oLockVisible As New Object
 
 
         Sub New()
@@ -53,11 +55,14 @@ Namespace View.Inicio
         End Sub
 
         Private Sub InicioView_IsVisibleChanged(ByVal sender As Object, ByVal e As System.Windows.DependencyPropertyChangedEventArgs) Handles Me.IsVisibleChanged
-            If Me.IsVisible Then
-                tTimerInicio.Start()
-            Else
-                tTimerInicio.Stop()
-            End If
+            SyncLock oLockVisible
+                bVisible = Me.IsVisible
+                If bVisible Then
+                    tTimerInicio.Start()
+                Else
+                    tTimerInicio.Stop()
+                End If
+            End SyncLock
         End Sub
 
         Private Sub InicioView_Loaded(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs) Handles Me.Loaded
@@ -193,10 +198,9 @@ Namespace View.Inicio
 
         Private Sub btnEstado_ToolTipOpening(ByVal sender As Object, ByVal e As System.Windows.Controls.ToolTipEventArgs)
             Dim pedidoSel As clsZLISTPEDIDOS = sender.DataContext
-            ' REF_PEDIDO is used as the Like pattern, so any *, ?, # or [ in it matches as a
-            ' wildcard.
+            ' Routes are matched by exact REF_PEDIDO.
             Dim rutas = ModelLocator.GetInstance().PedidosListaInicio.listLISTARUTAPEDIDOS.Where(
-                Function(ruta As clsZRUTAPEDIDOS) ruta.REF_PEDIDO Like
+                Function(ruta As clsZRUTAPEDIDOS) ruta.REF_PEDIDO =
                 pedidoSel.REF_PEDIDO).OrderBy(
                 Function(ruta As clsZRUTAPEDIDOS) ruta.LENTE).ToList()
             Dim model As New ViewModelRutas()
@@ -284,8 +288,8 @@ Namespace View.Inicio
                 Next
 
                 ' DiasPlazo turns negative once FECPLAZO has passed, and dias_ini is negative
-                ' before FECINI. So the FIN and INICIO tests also hold outside their windows
-                ' whenever DIAS_FIN or DIAS_INI is not negative.
+                ' before FECINI. So the INICIO test also holds before its window whenever
+                ' DIAS_INI is not negative; the FIN tests require DiasPlazo not to be negative.
                 DiasPlazo = DateDiff(DateInterval.Day, Now, model.ListaBonosCli(temp).FECPLAZO)
                 dias_ini = DateDiff(DateInterval.Day, model.ListaBonosCli(temp).FECINI, Now)
                 ' Branches are tried in order, and the first match sets
@@ -294,7 +298,7 @@ Namespace View.Inicio
                 If model.ListaBonosCli(temp).FLAG_NO_AVISAR = "X" Then
                     bMostrar = False
                     link = ""
-                ElseIf ((((CantTotalListaBonos - ConsumosListaBonos) / CantTotalListaBonos) < 0.15) And ((CantTotalListaBonos - ConsumosListaBonos) >= 0)) And (model.ListaBonosCli(temp).DIAS_FIN - DiasPlazo) >= 0 Then
+                ElseIf ((((CantTotalListaBonos - ConsumosListaBonos) / CantTotalListaBonos) < 0.15) And ((CantTotalListaBonos - ConsumosListaBonos) >= 0)) And (model.ListaBonosCli(temp).DIAS_FIN - DiasPlazo) >= 0 And DiasPlazo >= 0 Then
                     bMostrar = True
                     model.CondicionParaMostrarBannerInicio = "PUNTOS Y FIN"
                     model.TextoAMostrar_dias_BannerInicio = "" & CStr(DateDiff(DateInterval.Day, Now, model.ListaBonosCli(temp).FECPLAZO))
@@ -312,7 +316,7 @@ Namespace View.Inicio
                     model.TextoAMostrar_dias_BannerInicio = "" & CStr(DateDiff(DateInterval.Day, Now, model.ListaBonosCli(temp).FECPLAZO))
                     model.TextoAMostrar_Puntos_BannerInicio = "" & (CantTotalListaBonos - ConsumosListaBonos).ToString
                     link = model.ListaBonosCli(temp).URL_INICIO
-                ElseIf (model.ListaBonosCli(temp).DIAS_FIN - DiasPlazo) >= 0 Then
+                ElseIf (model.ListaBonosCli(temp).DIAS_FIN - DiasPlazo) >= 0 And DiasPlazo >= 0 Then
                     bMostrar = True
                     model.CondicionParaMostrarBannerInicio = "FIN"
                     model.TextoAMostrar_dias_BannerInicio = "" & CStr(DateDiff(DateInterval.Day, Now, model.ListaBonosCli(temp).FECPLAZO))
@@ -367,7 +371,9 @@ Namespace View.Inicio
                 ElseIf (numvueltas = model.ListaBonosCli.Count) And temp = 0 Then
                     Try
                         Dim Timer3 As DateTime = Now
-                        tTimerInicio.Start()
+                        SyncLock oLockVisible
+                            If bVisible Then tTimerInicio.Start()
+                        End SyncLock
                     Catch ex As Exception
 
                     End Try
@@ -386,7 +392,9 @@ Namespace View.Inicio
             Else
                 Try
                     Dim Timer3 As DateTime = Now
-                    tTimerInicio.Start()
+                    SyncLock oLockVisible
+                        If bVisible Then tTimerInicio.Start()
+                    End SyncLock
                 Catch ex As Exception
 
                 End Try
