@@ -17,12 +17,13 @@ Partial Public Class NoticiaEmergenteView
     Private Sub btnAceptar_Click(ByVal sender As Object, ByVal e As System.Windows.RoutedEventArgs)
         ' IsChecked is a nullable Boolean, and an unset value counts as not ticked.
         If cbxMostrarMensaje.IsChecked Then
-            ' If the service call throws, this stays -10 and csError stays empty.
+            ' If the service call throws, this stays -10 and csError holds the exception message.
             Dim icodError As Integer = -10
             Dim csError = ""
             Try
                 icodError = ServicioClientes.ModificarNoticiaEmergente(ModelLocator.GetInstance().AreaVenta, ModelLocator.GetInstance().AreaVenta.noticiaEmergente.oObjetoACargar.NUMNOTICIA, csError)
             Catch ex As Exception
+                csError = ex.Message
             End Try
 
             If icodError = GenericError.NO_ERROR Then
