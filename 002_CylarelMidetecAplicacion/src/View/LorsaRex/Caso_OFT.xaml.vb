@@ -153,7 +153,7 @@ Namespace View.LorsaRex
             Try
                 Me.DataContext.ImprimirPedido("D")
             Catch ex As Exception
-
+                MsgBox(ex.Message)
             End Try
         End Sub
         Private Function CompruebaTamanoCampos() As Boolean
@@ -510,6 +510,7 @@ Namespace View.LorsaRex
 
                 Dim HayError As Boolean = False
                 Dim sMensaje As String = ""
+                Dim bCopiado As Boolean = False
                 Try
 
                     sDestinationPath = FolderDialog.SelectedPath
@@ -520,6 +521,7 @@ Namespace View.LorsaRex
                             If dirs_bak(i).ToString = FolderAlroza() & "\temp\FicheroNavisDesComprimit\" & Me.DataContext.miCaso.sRutaFicheroCaso Then
                                 Dim CarpetaACopiar As String() = Directory.GetDirectories(FolderAlroza() & "\temp\FicheroNavisDesComprimit\" & Me.DataContext.miCaso.sRutaFicheroCaso)
                                 DirectoryCopy(CarpetaACopiar(0), sDestinationPath & "\" & Me.DataContext.miCaso.sReferenciaOFT, True)
+                                bCopiado = True
                                 ThreadVentanaEspera.Abort()
                                 MsgBox("Se ha copiado la carpeta")
                             End If
@@ -534,11 +536,21 @@ Namespace View.LorsaRex
                         End Try
                     Next
                 Catch ExInd As Exception
-
+                    HayError = True
+                    sMensaje = sMensaje & ExInd.Message
                 End Try
+
+                If Not bCopiado Then
+                    Try
+                        ThreadVentanaEspera.Abort()
+                    Catch errT As Exception
+                    End Try
+                End If
 
                 If HayError Then
                     MsgBox(sMensaje)
+                ElseIf Not bCopiado Then
+                    MsgBox("No se ha encontrado la carpeta a copiar")
                 End If
             End If
         End Sub
@@ -701,6 +713,7 @@ Namespace View.LorsaRex
             oInf.Append("FIN INFORME RETINOGRAFIA" & vbNewLine)
 
             Dim bytFirma() As Byte
+            Dim bFirmado As Boolean = False
 
             Try
                 bytFirma = SoloLaFirmaDelTexto(oInf.ToString, oCert)
@@ -710,16 +723,18 @@ Namespace View.LorsaRex
                 oInf.Append(Convert.ToBase64String(bytFirma) & vbNewLine)
 
                 File.WriteAllText(sFicheroTextoFirmado, oInf.ToString, System.Text.Encoding.UTF8)
-
+                bFirmado = True
 
             Catch ex As Exception
-
+                MsgBox("Error al firmar el informe: " & ex.Message)
             End Try
 
             GuardaValorEnConfig("DoctorDefault", txtNombreFaultativo.Text)
             GuardaValorEnConfig("ColegiadoDefault", txtColegiado.Text)
 
-            MsgBox("FIRMADO")
+            If bFirmado Then
+                MsgBox("FIRMADO")
+            End If
 
         End Sub
 
@@ -736,6 +751,8 @@ Namespace View.LorsaRex
 
             Call VerificaDocumentoFirmado(bytDatos)
 
+            Return bytDatos
+
         End Function
 
         Public Function SoloLaFirmaDelTexto(ByVal sTextoAFirmar As String, ByVal objCert As Security.Cryptography.X509Certificates.X509Certificate2) As Byte()
@@ -743,13 +760,13 @@ Namespace View.LorsaRex
 
             'Convierte el texto a bytes para firmarlo
             Dim bytFirma() As Byte
-            Dim oContent As New ContentInfo(System.Text.Encoding.ASCII.GetBytes(sTextoAFirmar))
+            Dim oContent As New ContentInfo(System.Text.Encoding.UTF8.GetBytes(sTextoAFirmar))
             Dim oSignedCms As New SignedCms(oContent, True)
             Dim oCmsSigner As New CmsSigner(objCert)
             oSignedCms.ComputeSignature(oCmsSigner)
             bytFirma = oSignedCms.Encode()
 
-            Call VerificaFirma(System.Text.Encoding.ASCII.GetBytes(sTextoAFirmar), bytFirma)
+            Call VerificaFirma(System.Text.Encoding.UTF8.GetBytes(sTextoAFirmar), bytFirma)
 
             Return bytFirma
 
@@ -899,9 +916,9 @@ Namespace View.LorsaRex
             sderOrigenDefault = System.Configuration.ConfigurationManager.AppSettings("UltimaCarpetaMedicare")
             FolderDialog.ShowNewFolderButton = False
             FolderDialog.SelectedPath = sderOrigenDefault
-            Dim dlgResult As Boolean = FolderDialog.ShowDialog()
+            Dim dlgResult As System.Windows.Forms.DialogResult = FolderDialog.ShowDialog()
             sResumenFicheros = ""
-            If dlgResult Then
+            If dlgResult = Windows.Forms.DialogResult.OK Then
                 Dim sSourcePath As String = FolderDialog.SelectedPath
                 Dim sDestinationPath As String = FileIO.SpecialDirectories.AllUsersApplicationData
                 sDestinationPath = sDestinationPath & Path.DirectorySeparatorChar & Format(Now, "yyyyMMddHHmmssff") & "FicheroTempMedicare.gz"
@@ -960,8 +977,7 @@ Namespace View.LorsaRex
                 Dim iLongExcedent As Integer = dirs_bak(0).ToString.Length
                 Dim sNombreOriginal As String = Right(sSubCarpeta, iLongExcedent - dirs_bak(0).ToString.LastIndexOf("\") - 1)
                 BuscaDadesPacient(dirs_bak(0).ToString)
-            Catch ex As Exception
-            Finally
+            Catch exCarga As Exception
                 dirs_bak = Directory.GetDirectories(FolderAlroza() & "\temp\FicheroNavisDesComprimit")
                 For i As Integer = 0 To dirs_bak.Length - 1
                     Try
@@ -1047,7 +1063,7 @@ Namespace View.LorsaRex
                         fields = parser.ReadFields()
                         Dim colCounterImage As Integer = 0
                         headersFotos = parser.ReadFields()
-                        While Not parser.EndOfData
+                        While headersFotos IsNot Nothing
                             colCounterImage = colCounterImage + 1
                             If colCounterImage = 5 Then
                                 Exit While
@@ -1264,7 +1280,7 @@ Namespace View.LorsaRex
                         Dim strFile As String
                         Dim originalFileStream As FileStream = File.OpenRead(fitxer)
                         Dim zip() As Byte
-                        ReDim zip(originalFileStream.Length)
+                        ReDim zip(originalFileStream.Length - 1)
                         originalFileStream.Read(zip, 0, zip.Length)
                         strFile = fitxer.Replace(sValueToReplace, "")
                         composite.Write(zip, 0, zip.Length)
@@ -1401,7 +1417,12 @@ Namespace View.LorsaRex
             GC.Collect(100)
 
             Dim exeproces As New Process()
-            exeproces.StartInfo.FileName = miImage.Tag
+            Dim bmpImagen As BitmapImage = TryCast(miImage.Source, BitmapImage)
+            If bmpImagen IsNot Nothing AndAlso bmpImagen.UriSource IsNot Nothing AndAlso bmpImagen.UriSource.IsAbsoluteUri Then
+                exeproces.StartInfo.FileName = bmpImagen.UriSource.LocalPath
+            Else
+                exeproces.StartInfo.FileName = miImage.Tag
+            End If
             exeproces.Start()
 
         End Sub
