@@ -31,8 +31,8 @@ Public Partial Class ImagenView
     End Sub
 
     Private Sub BotonValidar_Click(sender As Object, e As RoutedEventArgs)
-        ' The zoom and the drag share RenderTransform, so each assignment replaces whatever
-        ' transform the other handler set.
+        ' The zoom and the drag share RenderTransform, so both are applied together as one
+        ' transform group.
         Dim myScaleTransform As New ScaleTransform()
         Dim myScaleTransform2 As ScaleTransform
 
@@ -41,7 +41,7 @@ Public Partial Class ImagenView
 
         myScaleTransform2 = New ScaleTransform(dEscala, dEscala)
 
-        Me.Imatge.RenderTransform = myScaleTransform2
+        AplicarTransformacion()
     End Sub
 
     Private Sub Imatge_MouseLeftButtonDown(sender As Object, e As MouseButtonEventArgs) Handles Imatge.MouseLeftButtonDown
@@ -65,10 +65,20 @@ Public Partial Class ImagenView
         ' does not move it.
         If Me.Imatge.IsMouseCaptured Then
             '//translate transform randers the image
-            Dim tt As New TranslateTransform(start.X, start.Y)
+            Dim actual As Point = e.GetPosition(Nothing)
+            origin.X += actual.X - start.X
+            origin.Y += actual.Y - start.Y
+            start = actual
            
-            Me.Imatge.RenderTransform = tt
+            AplicarTransformacion()
         End If
+    End Sub
+
+    Private Sub AplicarTransformacion()
+        Dim grupo As New TransformGroup()
+        grupo.Children.Add(New ScaleTransform(dEscala, dEscala))
+        grupo.Children.Add(New TranslateTransform(origin.X, origin.Y))
+        Me.Imatge.RenderTransform = grupo
     End Sub
 End Class
 End Namespace
