@@ -54,6 +54,7 @@ Partial Public Class ListaCertificados
         store.Open(OpenFlags.ReadOnly)
         Dim colSelect As X509Certificate2Collection
         Dim CertificadoActual As X509Certificate2
+        Try
         For Each CertificadoActual In store.Certificates
 
             oCert = New clsCertificado
@@ -64,10 +65,14 @@ Partial Public Class ListaCertificados
             aListaCertificados.Add(oCert)
 
         Next
+        Finally
+            store.Close()
+        End Try
 
         store = New X509Store(StoreName.My, StoreLocation.LocalMachine)
         store.Open(OpenFlags.ReadOnly)
 
+        Try
         For Each CertificadoActual In store.Certificates
             oCert = New clsCertificado
 
@@ -77,13 +82,15 @@ Partial Public Class ListaCertificados
             aListaCertificados.Add(oCert)
 
         Next
+        Finally
+            store.Close()
+        End Try
 
         ' DataContext is late-bound. It must be set and expose LISTACERTIFICADOS, or this throws
         ' at run time.
         Me.DataContext.LISTACERTIFICADOS = Nothing
         Me.DataContext.LISTACERTIFICADOS = aListaCertificados
         dgCertificados.ItemsSource = Me.DataContext.LISTACERTIFICADOS
-        store.Close()
 
     End Sub
 
