@@ -12,8 +12,8 @@ Public Partial Class MensajesView
         InitializeComponent()
     End Sub
     ''' <summary>
-    ''' sMensajes and sError are filled back by the service call. A thrown exception is swallowed
-    ''' and leaves both empty.
+    ''' sMensajes and sError are filled back by the service call. A thrown exception puts its
+    ''' message in sError.
     ''' </summary>
     Public Function btnEnviarMensajeClick() As Boolean
         Dim oWS As New Service1
@@ -24,7 +24,7 @@ Public Partial Class MensajesView
             oWS.EnviaMensajesOptOft(Me.DataContext.micaso.sCodigo_Expediente, Me.DataContext.micaso.sRutaFicheroCaso, Me.txtMensajeNuevo.Text, "O", "192.0", "ES", sMensajes, sError)
 
         Catch ex As Exception
-
+            sError = If(String.IsNullOrEmpty(ex.Message), ex.GetType().Name, ex.Message)
         Finally
             oWS = Nothing
         End Try
