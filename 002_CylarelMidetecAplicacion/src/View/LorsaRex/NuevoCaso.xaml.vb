@@ -209,8 +209,8 @@ Namespace View.LorsaRex
                 oPaciente.RACE = ""
                 ' Quoting keeps commas typed in the history and comments from splitting the CSV
                 ' row.
-                oPaciente.HISTORY = """" & CasoBridavia.condicion_previa & """"
-                oPaciente.DESCRIPTION = """" & CasoBridavia.sComentarios & """"
+                oPaciente.HISTORY = """" & ("" & CasoBridavia.condicion_previa).Replace("""", """""") & """"
+                oPaciente.DESCRIPTION = """" & ("" & CasoBridavia.sComentarios).Replace("""", """""") & """"
                 oPaciente.STATUS = ""
 
                 paciente = oPaciente.RECID & "," & _
@@ -345,7 +345,7 @@ Namespace View.LorsaRex
                             ' ...\001\FOTO.JPG becomes ...\001\FOTOx.xml. Windows resolves the
                             ' upper-cased folders to the same ones. The name does not end in .jpg,
                             ' so comprimeixDirectory packs it unchanged.
-                            sDirectorioCompleto = sDirectorioCompleto.ToUpper.Replace(".JPG", "x.xml")
+                            sDirectorioCompleto = IO.Path.ChangeExtension(sDirectorioCompleto.ToUpper, Nothing) & "x.xml"
                             sTexto = "<?xml version=""1.0"" encoding=""UTF-16""?>" & vbCrLf
                             sTexto &= "<NAVIS-EX>" & vbCrLf
                             sTexto &= "<Params>" & vbCrLf
@@ -370,6 +370,7 @@ Namespace View.LorsaRex
                 ' From here sRutaFicherosImagenes points at the gzip file, not the folder, and
                 ' that file is what is read and sent below.
                 Me.sRutaFicherosImagenes = Cylarel.Midetec.Aplicacion.Modulos.Utilidades.FolderAlroza() & "\Temp\" & rutitaComprimia
+                sResumenFicheros = ""
                 comprimeixDirectory(sDirCompimir, Cylarel.Midetec.Aplicacion.Modulos.Utilidades.FolderAlroza() & "\Temp\" & rutitaComprimia)
 
             End If
@@ -617,6 +618,7 @@ Namespace View.LorsaRex
             ' comprimeixDirectory appends to sResumenFicheros, so it must start empty for each
             ' package.
             sResumenFicheros = ""
+            Dim bErrorCompresion As Boolean = False
             If result = System.Windows.Forms.DialogResult.OK Or result = System.Windows.Forms.DialogResult.Yes Then
 
                 Dim sDirecotioImagenes As String
@@ -650,11 +652,12 @@ Namespace View.LorsaRex
                     DataContext.BuscaDadesPacient(sDirecotioImagenes, False)
 
                 Catch ex As Exception
-
+                    bErrorCompresion = Me.sRutaFicherosImagenes <> sDirectorioComprimido
                 End Try
 
 
                 thr.Abort()
+                If bErrorCompresion Then MsgBox("No se ha podido comprimir la carpeta")
 
                 If Me.DataContext.miCaso.sgenero = "H" Then
                     rbHombre.IsChecked = True
@@ -665,8 +668,8 @@ Namespace View.LorsaRex
             Else
                 ReseteaPantalla()
             End If
-            ' Sending is possible only for a loaded case that has no state yet.
-            Me.btnAceptar.IsEnabled = Me.DataContext.miCaso.sEstadoExpediente = ""
+            ' Sending is possible only for a packed loaded case that has no state yet.
+            Me.btnAceptar.IsEnabled = Not bErrorCompresion AndAlso Me.DataContext.miCaso.sEstadoExpediente = ""
             Me.btnCancelar.IsEnabled = True
             Me.btnDescargarDiagnostico.IsEnabled = Me.DataContext.miCaso.sEstadoExpediente = "2" Or Me.DataContext.miCaso.sEstadoExpediente = "3"
 
@@ -875,10 +878,15 @@ Namespace View.LorsaRex
                                 End If
                             Catch ex As Exception
 
+                            Finally
+                                If bitmap IsNot Nothing Then bitmap.Dispose()
+                                If bitmap2 IsNot Nothing Then bitmap2.Dispose()
+                                bitmap = Nothing
+                                bitmap2 = Nothing
                             End Try
                         End If
                         destFile = File.OpenRead(sFitxer)
-                        Dim buffer(destFile.Length) As Byte
+                        Dim buffer(destFile.Length - 1) As Byte
                         destFile.Read(buffer, 0, buffer.Length)
 
                         Dim corrector As String = ""
@@ -913,7 +921,10 @@ Namespace View.LorsaRex
             Dim c As Integer = 0
             Using decompress As GZipStream = New IO.Compression.GZipStream(sourceFile, CompressionMode.Decompress, False)
                 c = decompress.Read(buffer, 0, buffer.Length)
-                destFile.Write(buffer, 0, c)
+                While c > 0
+                    destFile.Write(buffer, 0, c)
+                    c = decompress.Read(buffer, 0, buffer.Length)
+                End While
                 decompress.Close()
             End Using
             sourceFile.Close()
@@ -989,24 +1000,24 @@ Namespace View.LorsaRex
 
                     Try
                         If bDentroDestino Then
-                            destFile = File.Create(sRutaFichero)
                             ' ReDim takes the upper bound, so the buffer holds exactly
                             ' iLongitudFichero bytes.
                             ReDim buffer(iLongitudFichero - 1)
-                            bytesRead = decompress.Read(buffer, 0, buffer.Length)
+                            bytesRead = LeeBloqueCompleto(decompress, buffer)
+                            destFile = File.Create(sRutaFichero)
                             destFile.Write(buffer, 0, bytesRead)
                         Else
                             ' Entries that resolve outside the destination are not written, but
                             ' their bytes are still read so the next entry starts at its own
                             ' offset.
                             ReDim buffer(iLongitudFichero - 1)
-                            decompress.Read(buffer, 0, buffer.Length)
+                            LeeBloqueCompleto(decompress, buffer)
                         End If
                     Catch ex As Exception
 
                     End Try
 
-                    destFile.Close()
+                    If destFile IsNot Nothing Then destFile.Close()
                 End While
             Finally
                 If (decompress IsNot Nothing) Then
@@ -1015,8 +1026,19 @@ Namespace View.LorsaRex
             End Try
 
             sourceFile.Close()
-            destFile.Close()
+            If destFile IsNot Nothing Then destFile.Close()
             Return True
+        End Function
+
+        Friend Shared Function LeeBloqueCompleto(ByVal origen As Stream, ByVal buffer() As Byte) As Integer
+            Dim total As Integer = 0
+            Dim leidos As Integer
+            Do While total < buffer.Length
+                leidos = origen.Read(buffer, total, buffer.Length - total)
+                If leidos <= 0 Then Exit Do
+                total += leidos
+            Loop
+            Return total
         End Function
 
         Private Function RutaDentroDeCarpeta(ByVal sBase As String, ByVal sRuta As String) As Boolean
@@ -1086,6 +1108,8 @@ Namespace View.LorsaRex
                     ms3 = System.Drawing.Image.FromFile(Cylarel.Midetec.Aplicacion.Modulos.Utilidades.FolderAlroza() & "\Logo LorsaRex-CYLAREL BRes.jpg")
                 Catch ex As Exception
                     MsgBox("No se encuentra el logo LorsaRex")
+                    g.Dispose()
+                    ms.Dispose()
                     Return
                 End Try
 
