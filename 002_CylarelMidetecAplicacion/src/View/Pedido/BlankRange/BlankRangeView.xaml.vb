@@ -186,7 +186,7 @@ Public Class BlankRangeView
         Dim bListaBases As New Boolean
         Dim clsBases As New ClassLibraryAlroza.EntidadesAlroza.clsConsultaTablasFFS
         bListaBases = False
-        Me.DataContext.obtenerBasesFFS("I", bListaBases, clsBases)
+        Dim bObtenerBases As Boolean = Me.DataContext.obtenerBasesFFS("I", bListaBases, clsBases)
         If bListaBases Then
             dtgSTOI.ItemsSource = Me.DataContext.dtST_FFS_OI.DefaultView
             txtBaseOptimaOI.Text = clsBases.sBaseOptimaOI
@@ -194,8 +194,8 @@ Public Class BlankRangeView
             txtMaxFRNTOI.Text = clsBases.sMaxFRNTOI
             txtMinDIAMOI.Text = clsBases.sMinDIAMOI
         End If
-        ' Unlike the right eye, the left drop-down is reopened whatever obtenerBasesFFS returned.
-        cmbBaseNominalOI.IsDropDownOpen = True
+        ' As for the right eye, the left drop-down stays open only when obtenerBasesFFS returned True.
+        cmbBaseNominalOI.IsDropDownOpen = bObtenerBases
     End Sub
 
     Private Sub dtgSTOD_MouseDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs) Handles dtgSTOD.MouseDoubleClick
@@ -232,6 +232,7 @@ Public Class BlankRangeView
         txtBACKOI.Text = sourceRow("alroza_semiterminados-back")
         txtFabricanteOI.Text = sourceRow("alroza_st_fabricante-desc_Fabricante")
         txtDescripcionOI.Text = sourceRow("alroza_st_familias-descripcion")
+        txtCantidadOI.Text = sourceRow("alroza_semiterminados-Cantidad")
     End Sub
     Private Sub LimpiaControlesOD()
         txtFRNTOD.Text = ""
@@ -298,8 +299,8 @@ Public Class BlankRangeView
     End Sub
 
     ''' <summary>
-    ''' This rebuilds the filter from the nominal base and the description only. The Base Optima
-    ''' checkbox is not consulted, so typing here replaces a baseoptima='S' filter.
+    ''' This rebuilds the filter from the nominal base, or from baseoptima='S' while the Base Optima
+    ''' checkbox is checked, and the description.
     ''' </summary>
     Private Sub txtFiltroDescripcionOD_TextChanged(ByVal sender As System.Object, ByVal e As System.Windows.Controls.TextChangedEventArgs) Handles txtFiltroDescripcionOD.TextChanged
         Dim vData As ClassLibraryAlroza.EntidadesAlroza.ValuePair = cmbBaseNominalOD.SelectedItem
@@ -310,6 +311,7 @@ Public Class BlankRangeView
             'Filtro principal por Base (defecto) Nominal
             sFiltroOD = "[alroza_semiterminados-frnt]='" & Val(vData.name) & "'"
         End If
+        If cbxBaseOptimaOD.IsChecked = True Then sFiltroOD = "baseoptima='S'"
         'filtro adicional por Descricón de la familia
         Dim sFiltroLike As String = txtFiltroDescripcionOD.Text
         sCreaFiltroLike(sFiltroLike)
@@ -321,11 +323,16 @@ Public Class BlankRangeView
     ''' Turns user text into a RowFilter LIKE pattern. Quotes are doubled so the string literal
     ''' stays closed, and * becomes the % wildcard. Without any wildcard the text is matched
     ''' anywhere: "pal" becomes "%PAL%", "prog*" becomes "PROG%", and "o'n" becomes "%O''N%".
+    ''' RowFilter rejects a wildcard inside the pattern, so the pattern ends there: "pr*og" becomes "PR%".
     ''' </summary>
     Private Sub sCreaFiltroLike(ByRef sFiltro As String)
         sFiltro = sFiltro.Trim.ToUpper
         sFiltro = sFiltro.Replace("'", "''")
         If sFiltro.Contains("*") Then sFiltro = sFiltro.Replace("*", "%")
+        If sFiltro.Length > 2 Then
+            Dim iComodin As Integer = sFiltro.IndexOf("%", 1)
+            If iComodin > 0 AndAlso iComodin < sFiltro.Length - 1 Then sFiltro = sFiltro.Substring(0, iComodin + 1)
+        End If
         If Not sFiltro.Contains("%") Then sFiltro = "%" & sFiltro.Trim & "%"
     End Sub
     Private Sub txtFiltroDescripcionOI_TextChanged(ByVal sender As System.Object, ByVal e As System.Windows.Controls.TextChangedEventArgs) Handles txtFiltroDescripcionOI.TextChanged
@@ -337,6 +344,7 @@ Public Class BlankRangeView
             'Filtro principal por Base (defecto) Nominal
             sFiltroOI = "[alroza_semiterminados-frnt]='" & Val(vData.name) & "'"
         End If
+        If cbxBaseOptimaOI.IsChecked = True Then sFiltroOI = "baseoptima='S'"
         'filtro adicional por Descricón de la familia
         Dim sFiltroLike As String = txtFiltroDescripcionOI.Text
         sCreaFiltroLike(sFiltroLike)
@@ -357,7 +365,9 @@ Public Class BlankRangeView
         dvTrabajaFiltroOD.Table = Me.DataContext.dtST_FFS_OD
         Dim sFiltroOD As String = "baseoptima='S'"
         'filtro adicional por Descricón de la familia
-        If Not String.IsNullOrEmpty(txtFiltroDescripcionOD.Text.Trim) Then sFiltroOD &= " and " & "[alroza_st_familias-descripcion] like '" & txtFiltroDescripcionOD.Text.Trim.Replace("'", "''") & "%'"
+        Dim sFiltroLike As String = txtFiltroDescripcionOD.Text
+        sCreaFiltroLike(sFiltroLike)
+        If Not String.IsNullOrEmpty(txtFiltroDescripcionOD.Text.Trim) Then sFiltroOD &= " and " & "[alroza_st_familias-descripcion] like '" & sFiltroLike & "'"
         dvTrabajaFiltroOD.RowFilter = sFiltroOD
         dtgSTOD.ItemsSource = dvTrabajaFiltroOD
     End Sub
@@ -370,7 +380,9 @@ Public Class BlankRangeView
         dvTrabajaFiltroOI.Table = Me.DataContext.dtST_FFS_OI
         Dim sFiltroOI As String = "baseoptima='S'"
         'filtro adicional por Descricón de la familia
-        If Not String.IsNullOrEmpty(txtFiltroDescripcionOI.Text.Trim) Then sFiltroOI &= " and " & "[alroza_st_familias-descripcion] like '" & txtFiltroDescripcionOI.Text.Trim.Replace("'", "''") & "%'"
+        Dim sFiltroLike As String = txtFiltroDescripcionOI.Text
+        sCreaFiltroLike(sFiltroLike)
+        If Not String.IsNullOrEmpty(txtFiltroDescripcionOI.Text.Trim) Then sFiltroOI &= " and " & "[alroza_st_familias-descripcion] like '" & sFiltroLike & "'"
         dvTrabajaFiltroOI.RowFilter = sFiltroOI
         dtgSTOI.ItemsSource = dvTrabajaFiltroOI
     End Sub
@@ -390,7 +402,9 @@ Public Class BlankRangeView
             sFiltroOD = "[alroza_semiterminados-frnt]='" & Val(vData.name) & "'"
         End If
         'filtro adicional por Descricón de la familia
-        If Not String.IsNullOrEmpty(txtFiltroDescripcionOD.Text.Trim) Then sFiltroOD &= " and " & "[alroza_st_familias-descripcion] like '" & txtFiltroDescripcionOD.Text.Trim.Replace("'", "''") & "%'"
+        Dim sFiltroLike As String = txtFiltroDescripcionOD.Text
+        sCreaFiltroLike(sFiltroLike)
+        If Not String.IsNullOrEmpty(txtFiltroDescripcionOD.Text.Trim) Then sFiltroOD &= " and " & "[alroza_st_familias-descripcion] like '" & sFiltroLike & "'"
         dvTrabajaFiltroOD.RowFilter = sFiltroOD
         dtgSTOD.ItemsSource = dvTrabajaFiltroOD
     End Sub
@@ -406,7 +420,9 @@ Public Class BlankRangeView
             sFiltroOI = "[alroza_semiterminados-frnt]='" & Val(vData.name) & "'"
         End If
         'filtro adicional por Descricón de la familia
-        If Not String.IsNullOrEmpty(txtFiltroDescripcionOI.Text.Trim) Then sFiltroOI &= " and " & "[alroza_st_familias-descripcion] like '" & txtFiltroDescripcionOI.Text.Trim.Replace("'", "''") & "%'"
+        Dim sFiltroLike As String = txtFiltroDescripcionOI.Text
+        sCreaFiltroLike(sFiltroLike)
+        If Not String.IsNullOrEmpty(txtFiltroDescripcionOI.Text.Trim) Then sFiltroOI &= " and " & "[alroza_st_familias-descripcion] like '" & sFiltroLike & "'"
         dvTrabajaFiltroOI.RowFilter = sFiltroOI
         dtgSTOI.ItemsSource = dvTrabajaFiltroOI
     End Sub
