@@ -54,6 +54,7 @@ Public Class DatosAdicionalesView
         sender2.RowDefinitions.Clear()
         ModelLocator.GetInstance().bMuestraGraduacionResultante = False
         Me.DataContext.bMuestraCbxDatosOpcionales = False
+        Dim bHayPosicionUso As Boolean = False
         ' This first pass over the list only sets summary flags. VALOR_DEFECTO must not be
         ' Nothing, since Trim is called on it. Example: one item with POSICION_USO "X" and
         ' VALOR_DEFECTO "2" sets both bHiHaValorsPerDefecte and bMuestraGraduacionResultante.
@@ -63,6 +64,7 @@ Public Class DatosAdicionalesView
             End If
             If item.POSICION_USO = "X" Then
                 ModelLocator.GetInstance().bMuestraGraduacionResultante = True
+                bHayPosicionUso = True
             End If
             If item.OBLIGATORIO <> "X" Then
                 Me.DataContext.bMuestraCbxDatosOpcionales = True
@@ -83,12 +85,13 @@ Public Class DatosAdicionalesView
         ' before the rows are built, because addToContainer receives bEnableValoresPorDefecto.
         Me.CalculaEnablesDA()
 
-        ' Only the current mode's flag is reset. addToContainer sets it again for each
-        ' fitting-position row it builds, and the check after the loop compares both modes.
+        ' Only the current mode's flag is set, from the whole shared list, so the run for either
+        ' grid gives the same value. addToContainer sets it again for each fitting-position row
+        ' it builds, and the check after the loop compares both modes.
         If Me.DataContext.bestacomparando Then
-            ModelLocator.GetInstance().bDatosPosicionUsoEnComparar = False
+            ModelLocator.GetInstance().bDatosPosicionUsoEnComparar = bHayPosicionUso
         Else
-            ModelLocator.GetInstance().bDatosPosicionUsoEnPrincipal = False
+            ModelLocator.GetInstance().bDatosPosicionUsoEnPrincipal = bHayPosicionUso
         End If
 
         Dim iRow As Integer = 0
@@ -121,8 +124,8 @@ Public Class DatosAdicionalesView
 
     ''' <summary>
     ''' Rebuilds a grid after the defaults checkbox changes. Unlike the DataContext handler, it
-    ''' keeps the order values of rows with an empty Tag and passes bBorrar False, so per-eye rows
-    ''' rebuilt here have no separator.
+    ''' keeps the order values of rows with an empty Tag. It also passes bBorrar True, so per-eye
+    ''' rows rebuilt here keep their separator.
     ''' </summary>
     Private Sub CambiaEstadoControles(sender As Object)
         If bVieneDeCambiarJerga Then Exit Sub
@@ -143,7 +146,7 @@ Public Class DatosAdicionalesView
             Dim oRowDefinition As New RowDefinition
             oRowDefinition.Height = Windows.GridLength.Auto
             sender2.RowDefinitions.Add(oRowDefinition)
-            addToContainer(sender2, carac, iRow, ModelLocator.GetInstance().bEnableValoresPorDefecto, ModelLocator.GetInstance().bMuestraValoresPorDefecto, False)
+            addToContainer(sender2, carac, iRow, ModelLocator.GetInstance().bEnableValoresPorDefecto, ModelLocator.GetInstance().bMuestraValoresPorDefecto, True)
             iRow += 1
         Next
     End Sub
@@ -389,6 +392,7 @@ Public Class DatosAdicionalesView
         Dim url1 As Uri = New Uri(Global.Cylarel.Midetec.Aplicacion.Resources.Strings.url_ayuda_inset)
         oHelp.WebBrowser1.Navigate(url1)
         oHelp.ShowDialog()
+        oHelp.Dispose()
     End Function
 
     Private Function createLabelCodigoAlura(ByVal caracteristicas As OFT_LENDAT) As StackPanel
@@ -456,9 +460,8 @@ Public Class DatosAdicionalesView
             .Stretch = Stretch.Uniform
             .Source = bi
             .ToolTip = "Pulsa para ver ayuda del Inset"
-            ' This is hooked to MouseEnter, not a click, so moving the pointer over the icon opens
-            ' the modal help.
-            AddHandler .MouseEnter, AddressOf ButtonInset_Click
+            ' Clicking the icon opens the modal help.
+            AddHandler .MouseDown, AddressOf ButtonInset_Click
         End With
 
         With sp
@@ -614,7 +617,7 @@ Public Class DatosAdicionalesView
             Grid.SetRow(DD, row)
             Grid.SetRow(bdSeparador, row)
             Grid.SetRow(DI, row)
-            ' Only the DataContext handler passes True. The separator is still configured below
+            ' Both rebuilds pass True. The separator is still configured below
             ' even when it is not added.
             If bBorrar Then
                 oGrid.Children.Add(bdSeparador)
