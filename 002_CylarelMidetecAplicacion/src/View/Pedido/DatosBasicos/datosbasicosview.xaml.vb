@@ -583,10 +583,10 @@ Partial Public Class DatosBasicosView
         Dim VeceDaLaVuelta As Int32 = 0
 
 
-        ' Dim bonosCli2(0) creates a one-element array holding Nothing, so Count is 1 afterwards,
-        ' not 0.
+        ' Dim bonosCli2(-1) creates an empty array, so Count is 0 afterwards and the base link is
+        ' shown.
         If oModel.ListaBonosCli Is Nothing Then
-            Dim bonosCli2(0) As clsBonoCli
+            Dim bonosCli2(-1) As clsBonoCli
             oModel.ListaBonosCli = bonosCli2
         End If
 
