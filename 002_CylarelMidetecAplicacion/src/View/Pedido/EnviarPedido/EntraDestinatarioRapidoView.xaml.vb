@@ -105,8 +105,9 @@ Public Class EntraDestinatarioRapidoView
         Dim c As Char = Me.txtObservaciones.Text.Substring(Me.txtObservaciones.Text.Length - 1, 1)
         Dim asc As Byte() = Utilidades.RetornaBytesDeChar(c, 932)
         If asc.Length = 2 Then
-            ' Clearing raises TextChanged again, which returns at the empty check.
-            Me.txtObservaciones.Text = ""
+            ' Removing the character raises TextChanged again, which checks the new last character.
+            Me.txtObservaciones.Text = Me.txtObservaciones.Text.Substring(0, Me.txtObservaciones.Text.Length - 1)
+            Me.txtObservaciones.CaretIndex = Me.txtObservaciones.Text.Length
             MsgBox(Cylarel.Midetec.Aplicacion.Resources.Strings.aviso_caracter_no_valido)
             e.Handled = True
         End If
