@@ -96,7 +96,7 @@ Partial Public Class EnviarPedidoView
 
         If bConformeNoGarantiaColor = True Then
             ' Any earlier copy of the phrase is removed before the prefixed note is added.
-            Me.DataContext.Pedido.CABIN.OBSERV = Me.DataContext.Pedido.CABIN.OBSERV.Replace("SIN GARANTÍA DE COLOR", "")
+            Me.DataContext.Pedido.CABIN.OBSERV = Me.DataContext.Pedido.CABIN.OBSERV.Replace("()SIN GARANTÍA DE COLOR. ", "").Replace("SIN GARANTÍA DE COLOR", "")
             Me.DataContext.Pedido.CABIN.OBSERV = "()SIN GARANTÍA DE COLOR. " & Me.DataContext.Pedido.CABIN.OBSERV
         End If
 
