@@ -21,8 +21,8 @@ Partial Public Class ClipsSegundaGafaView
             If ModelLocator.GetInstance().listaMarcaMonturasCLIPS.Count = 0 Then
                 Cylarel.Midetec.Aplicacion.Modulos.Utilidades.obtenerMonturasSegundaGafa()
                 Me.RefrescaListaMarcasClips()
-                Me.cmbClipsMarca.IsEnabled = True
             End If
+            Me.cmbClipsMarca.IsEnabled = True
 
             ' Con vista obliga a refrescar 
             If Me.DataContext.ListaMarcasClips.count = 0 Then
@@ -50,7 +50,8 @@ Partial Public Class ClipsSegundaGafaView
         End If
 
         ' Every row with this EAN gets the same figure, including repeated entries of one clip.
-        For Each op As Object In Me.DataContext.pedido.ListaClipsPedido
+        Dim listaClips As System.Collections.IEnumerable = Parametros(2)
+        For Each op As Object In listaClips
             If op.codigoEAN = sEAN Then
                 op.existencias = Val(sError)
             End If
@@ -59,7 +60,7 @@ Partial Public Class ClipsSegundaGafaView
 
     Private Sub BuscaExistencias(ByVal sEAN As String, ByRef iExistencias As Integer)
         Dim sError As String = ""
-        Dim parametros As Object() = {sEAN, sError}
+        Dim parametros As Object() = {sEAN, sError, Me.DataContext.pedido.ListaClipsPedido}
         Dim thread As New System.Threading.Thread(AddressOf BuscaExistenciasThread)
 
         With thread
@@ -130,10 +131,10 @@ Partial Public Class ClipsSegundaGafaView
 
         Dim sError As String = ""
         Cylarel.Midetec.Aplicacion.Modulos.Utilidades.AbrirVentanaEspera(61, Cylarel.Midetec.Aplicacion.Resources.Strings.comprobar_disponibilidad, iError, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, sEAN11, sError, "", "", "", Nothing, Nothing, Nothing, Nothing)
-        ' Both '.' and ',' are turned into the current culture's decimal separator, so "12.5" and
+        ' Both '.' and ',' are turned into '.', the only separator Val reads, so "12.5" and
         ' "12,5" become the same text.
         sError = sError.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
-        sError = sError.Replace(",", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
+        sError = sError.Replace(",", ".")
         MsgBox("Existencia: " & Val(sError).ToString)
     End Sub
 
