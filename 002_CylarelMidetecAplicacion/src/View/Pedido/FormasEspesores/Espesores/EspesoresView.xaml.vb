@@ -146,9 +146,12 @@ Partial Public Class EspesoresView
     Private Sub EspesoresView_IsVisibleChanged(ByVal sender As System.Object, ByVal e As System.Windows.DependencyPropertyChangedEventArgs) Handles Me.IsVisibleChanged
         Dim ml As ModelLocator = ModelLocator.GetInstance
         If ml.pedido.bEsMaxima Then
-            ' Setting IsChecked raises Checked but not Click, so ShowView does not run and
-            ' PRECALIBRADO is left unchanged.
-            If rdbNinguno.IsChecked OrElse rdbPrecalCotas.IsChecked Then rdbPrecalDigital.IsChecked = True
+            ' Setting IsChecked raises Checked but not Click, so ShowView does not run;
+            ' PRECALIBRADO is set here before the Checked handler reads it.
+            If rdbNinguno.IsChecked OrElse rdbPrecalCotas.IsChecked Then
+                DataContext.pedido.PRECALIBRADO = "F"
+                rdbPrecalDigital.IsChecked = True
+            End If
         End If
 
         If rdbPrecalDigital.IsChecked Then
