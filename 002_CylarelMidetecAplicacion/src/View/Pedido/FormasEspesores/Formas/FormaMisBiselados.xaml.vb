@@ -17,12 +17,13 @@ Namespace View.Pedido.FormasEspesores.Formas
             'Actualizo todos los listados de selección
 
             If ModelLocator.GetInstance.listaMisBiselados.listFORMAS_CTE.Count = 0 Then
-                ' Saved shapes are loaded only while the list is empty; a failed load is swallowed
-                ' so the list refreshes below still run.
+                ' Saved shapes are loaded only while the list is empty; a failed load is reported
+                ' to the user (ExcepcionRecuperandoMonturas gives its text through ToString) and the
+                ' list refreshes below still run.
                 Try
                     DataContext.obtenermisbiselados()
                 Catch ex As Exception
-
+                    MsgBox(ex.ToString, vbExclamation)
                 End Try
 
             End If
