@@ -136,7 +136,8 @@ Namespace View.Pedido.FormasEspesores.Formas
 
                             filename = filename & ".jpg"
                         Catch ex As System.Exception
-
+                            MsgBox("Error en la conversión del fichero: " & ex.Message)
+                            Exit Sub
                         End Try
 
                     Case Else
@@ -189,7 +190,7 @@ Namespace View.Pedido.FormasEspesores.Formas
 
             Dim resultado As String = ""
             Try
-                Dim oXDoc As New System.Xml.XmlTextReader(ruta)
+                Using oXDoc As New System.Xml.XmlTextReader(ruta)
                 Dim MedidaVal As String
                 oXDoc.WhitespaceHandling = System.Xml.WhitespaceHandling.None
                 ' Keeps the reader from fetching external DTDs or entities named in the file.
@@ -243,7 +244,7 @@ Namespace View.Pedido.FormasEspesores.Formas
                     End If
 
                 Loop
-
+                End Using
 
             Catch ex As Exception
                 MsgBox("Error en la lectura del fichero: " & ex.Message)
