@@ -42,6 +42,7 @@ Partial Public Class ObtenerFormasScannerView
 
     Public Sub selectScan()
         Dim rutaScannerEx As String = getValueFromRegistry(rutaEntradasRegistro, regPathScanAndSave)
+        If String.IsNullOrEmpty(rutaScannerEx) Then Exit Sub
         Using proceso As Process = Process.Start(New ProcessStartInfo(rutaScannerEx, "-ss"))
             If proceso IsNot Nothing Then proceso.WaitForExit()
         End Using
@@ -67,9 +68,9 @@ Partial Public Class ObtenerFormasScannerView
     Private Function getValueFromRegistry(ByVal ruta As String, ByVal nombre As String) As String
         Dim res As String = ""
         Try
-            Dim regKey As Microsoft.Win32.RegistryKey
-            regKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(ruta, False)
-            res = regKey.GetValue(nombre).ToString
+            Using regKey As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(ruta, False)
+                res = regKey.GetValue(nombre).ToString
+            End Using
         Catch ex As Exception
             res = ""
         End Try
@@ -205,22 +206,26 @@ Partial Public Class ObtenerFormasScannerView
     End Sub
 
     Private Function ComprimeImagen(ByVal rutaEntrada As String, ByVal rutaSalida As String) As Boolean
-        Dim fis As New FileStream(rutaEntrada, FileMode.Open, FileAccess.Read, FileShare.Read)
-        Dim bytesR(fis.Length - 1) As Byte
-        Dim numBytes As Integer = fis.Read(bytesR, 0, bytesR.Length)
-        If numBytes <> bytesR.Length Then
+        Dim bytesR() As Byte = Nothing
+        Using fis As New FileStream(rutaEntrada, FileMode.Open, FileAccess.Read, FileShare.Read)
+            ReDim bytesR(fis.Length - 1)
+            Dim numBytes As Integer = fis.Read(bytesR, 0, bytesR.Length)
+            If numBytes <> bytesR.Length Then
+                fis.Close()
+                Return False
+            End If
             fis.Close()
-            Return False
-        End If
-        fis.Close()
+        End Using
 
-        Dim fos As New FileStream(rutaSalida, FileMode.Create, FileAccess.Write, FileShare.Write)
-        Dim gzs As New Compression.GZipStream(fos, CompressionMode.Compress, True)
-        gzs.Write(bytesR, 0, bytesR.Length)
-        gzs.Flush()
-        gzs.Close()
-        fos.Flush()
-        fos.Close()
+        Using fos As New FileStream(rutaSalida, FileMode.Create, FileAccess.Write, FileShare.Write)
+            Using gzs As New Compression.GZipStream(fos, CompressionMode.Compress, True)
+                gzs.Write(bytesR, 0, bytesR.Length)
+                gzs.Flush()
+                gzs.Close()
+            End Using
+            fos.Flush()
+            fos.Close()
+        End Using
         Return True
     End Function
 
