@@ -15,10 +15,12 @@ Partial Public Class PopUpMonturaBasica
     End Sub
     Private Sub btnClose_Click(sender As Object, e As System.Windows.RoutedEventArgs)
         Me.oDialogResult = System.Windows.Forms.DialogResult.None
+        Me.Close()
     End Sub
 
     Private Sub btnCancelar_Click(sender As Object, e As System.Windows.RoutedEventArgs)
         Me.oDialogResult = System.Windows.Forms.DialogResult.None
+        Me.Close()
     End Sub
     Private Sub MoverVentana(ByVal sender As Object, ByVal e As System.Windows.Input.MouseButtonEventArgs)
         ' DragMove needs the left button held down, which this MouseLeftButtonDown handler
@@ -30,9 +32,9 @@ Partial Public Class PopUpMonturaBasica
 
     End Sub
     Private Sub btnAceptar_Click(sender As Object, e As System.Windows.RoutedEventArgs) Handles btnAceptar.Click
-        ' Accept stores -1, which is not a named DialogResult member, so it stays distinct from
-        ' None and a caller checking for OK will not match it.
-        Me.oDialogResult = CType(-1, System.Windows.Forms.DialogResult)
+        ' Accept stores OK, which stays distinct from
+        ' None so a caller checking for OK will match it.
+        Me.oDialogResult = System.Windows.Forms.DialogResult.OK
         Me.Close()
     End Sub
 
