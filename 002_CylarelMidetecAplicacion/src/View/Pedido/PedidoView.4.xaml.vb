@@ -91,9 +91,8 @@ Namespace View.Pedido
 
         Private Sub contenedor_SizeChanged(ByVal sender As Object, ByVal e As System.Windows.SizeChangedEventArgs)
             tabNavegacion.Width = sender.ActualWidth
-            ' Leaves 30 units below the tabs. A container shorter than 30 gives a negative Height,
-            ' which WPF rejects with an ArgumentException.
-            tabNavegacion.Height = sender.ActualHeight - 30
+            ' Leaves 30 units below the tabs. A container shorter than 30 gives a Height of 0.
+            tabNavegacion.Height = Math.Max(0.0, CDbl(sender.ActualHeight) - 30)
             Me.viewAlert.Width = sender.ActualWidth
             Me.viewCesta.Width = sender.ActualWidth
         End Sub
@@ -168,11 +167,9 @@ Namespace View.Pedido
 
         Private Sub btnCancelar_Click(ByVal sender As System.Object, ByVal e As RoutedEventArgs)
 
-            ' The step is reset before the question, so it is "1" even when the user answers
-            ' Cancel.
-            ModelLocator.GetInstance.PasoSegundaReceta = "1" 'Ponemos el paso 1
-
+            ' The step is reset only once the user confirms the question.
             If MessageBox.Show(Cylarel.Midetec.Aplicacion.Resources.Strings.aviso_cancelar_pedido, "Alroza", MessageBoxButton.OKCancel, MessageBoxImage.Question, MessageBoxResult.OK) = MessageBoxResult.OK Then
+                ModelLocator.GetInstance.PasoSegundaReceta = "1" 'Ponemos el paso 1
                 Dim oCursor As Cursor
 
                 ' Damos valor a la hora de entrada en pantalla Realizo Pedido se utiliza para calcular el tiempo de uso de la pantalla del cliente
