@@ -88,10 +88,9 @@ Public Class DevolucionesView
 
         Dim itemCasos = CType(sender.DataContext, clsZLISTPEDIDOS)
 
-        ' Like treats *, ?, # and [ in REF_PEDIDO as pattern characters, so a reference holding
-        ' them can match other routes' references.
+        ' Routes are matched on an exact comparison of REF_PEDIDO.
         Dim oRutasPedidos As List(Of clsZRUTAPEDIDOS) = (From ruta In ModelLocator.GetInstance().PedidosListaBusqueda.listLISTARUTAPEDIDOS _
-                                                        Where ruta.REF_PEDIDO Like itemCasos.REF_PEDIDO) _
+                                                        Where ruta.REF_PEDIDO = itemCasos.REF_PEDIDO) _
                                                         .OrderBy(Function(ruta) ruta.LENTE) _
                                                         .ToList()
 
@@ -239,9 +238,11 @@ Public Class DevolucionesView
                 ModelLocator.GetInstance().DevolucionesListaBusqueda.listDEVOLUCIONES.Remove(oPedido)
                 ' Makes the grid re-read its items after the removal.
                 dtgBuscarPedidos.Items.Refresh()
+                bRes = True
             End If
         End With
 
+        Return bRes
     End Function
 
     Private Function bMiraSiBorrable(ByVal oPedido As clsPedido) As Boolean
