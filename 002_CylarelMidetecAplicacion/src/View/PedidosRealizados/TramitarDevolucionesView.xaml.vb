@@ -68,9 +68,8 @@ Namespace View.PedidosRealizados
 
         Private Sub btnEstado_ToolTipOpening(sender As Object, e As System.Windows.Controls.ToolTipEventArgs)
             Dim filaencontrada As clsZLISTPEDIDOS = CType(sender.DataContext, clsZLISTPEDIDOS)
-            ' Like treats REF_PEDIDO as a pattern, so wildcard characters such as * or ? in a
-            ' reference can match other orders.
-            Dim rutasGuardados As List(Of clsZRUTAPEDIDOS) = (From rutaPedido In ModelLocator.GetInstance().PedidosListaBusqueda.listLISTARUTAPEDIDOS Where rutaPedido.REF_PEDIDO Like filaencontrada.REF_PEDIDO Order By rutaPedido.LENTE).ToList
+            ' REF_PEDIDO is compared exactly, so only routes of this order are shown.
+            Dim rutasGuardados As List(Of clsZRUTAPEDIDOS) = (From rutaPedido In ModelLocator.GetInstance().PedidosListaBusqueda.listLISTARUTAPEDIDOS Where rutaPedido.REF_PEDIDO = filaencontrada.REF_PEDIDO Order By rutaPedido.LENTE).ToList
             Dim vmPedidos As ViewModelRutas = New ViewModelRutas()
             vmPedidos.ruta = rutasGuardados
             vmPedidos.FECHA_SRV = filaencontrada.FECHA_SRV
