@@ -319,7 +319,7 @@ Namespace ViewModel
                                 Case 3
                                     expediente.DESCESTADO_EXP = Strings.rechazado
                                 Case 4
-                                    expediente.DESCESTADO_EXP = Strings.anulado_optico
+                                    expediente.DESCESTADO_EXP = Strings.enviado_a_optico
 
                             End Select
 
