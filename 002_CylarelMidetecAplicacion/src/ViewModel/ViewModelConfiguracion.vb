@@ -669,8 +669,12 @@ Public Class ViewModelConfiguracion
             ' the Catch below.
             Dim diamescala As Double = 199.2 / CDbl(Diametro)
             ' The entered text is stored as typed, beside the computed factor. CStr also formats
-            ' the factor with the current culture. An entry of 0 throws nothing: Double division
-            ' gives infinity, and that is what gets stored.
+            ' the factor with the current culture. An entry of 0 or less gives no finite positive
+            ' factor, so nothing is stored and the error message is shown.
+            If Double.IsInfinity(diamescala) OrElse Not (diamescala > 0) Then
+                MessageBox.Show(Resources.Strings.error_calibracion, Resources.Strings.advertencia, MessageBoxButton.OK, MessageBoxImage.Exclamation)
+                Exit Sub
+            End If
             ConfiguracionDAO.updateDiametroEscala(Diametro, CStr(diamescala))
 
             ' This confirmation is shown only after the update call returns without throwing.
