@@ -226,10 +226,11 @@ Public Class ViewModelConfiguracionFFS
 
         Utilidades.AbrirVentanaEspera(100, Strings.ventana_espera_recuperar_datos, iRetorno, sMensaje, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
         Try
-            ' If the query returned no table, the exception is swallowed and dtProductos keeps its
-            ' previous value.
+            ' If the query returned no table, the exception is swallowed and the rows of the
+            ' previous dtProductos are cleared.
             dtProductos = oObjetoConsulta.oDataSet.Tables.Item(0)
         Catch ex As Exception
+            If dtProductos IsNot Nothing Then dtProductos.Clear()
         End Try
         ' iRetorno starts at -10, so the message also shows when the wait window never sets a
         ' return code.
@@ -387,7 +388,7 @@ Public Class ViewModelConfiguracionFFS
                 oObjetoConsulta.oDataTable.TableName = "Table"
             End If
 
-            If oObjetoConsulta.oDataSet.Tables.Item(1) IsNot Nothing Then
+            If oObjetoConsulta.oDataSet.Tables.Count >= 2 AndAlso oObjetoConsulta.oDataSet.Tables.Item(1) IsNot Nothing Then
                 dtFabricantes = oObjetoConsulta.oDataSet.Tables.Item(1)
                 dtFabricantes.AcceptChanges()
                 oListaFabricantes.Clear()
@@ -410,12 +411,12 @@ Public Class ViewModelConfiguracionFFS
                 oObjetoConsulta.oDataTable = BBDD.ObtieneTablaST_FABRICANTES
                 oObjetoConsulta.oDataTable.TableName = "ST_FABRICANTES"
             End If
-            If oObjetoConsulta.oDataSet.Tables.Item(2) IsNot Nothing Then
+            If oObjetoConsulta.oDataSet.Tables.Count >= 3 AndAlso oObjetoConsulta.oDataSet.Tables.Item(2) IsNot Nothing Then
                 dtIndiceNormalizado = oObjetoConsulta.oDataSet.Tables.Item(2)
                 dtIndiceNormalizado.AcceptChanges()
                 BBDD.Conectar()
                 BBDD.Actualizar_IndiceNormalizado(oObjetoConsulta.oDataSet.Tables.Item(2))
-                oObjetoConsulta.oDataTable = BBDD.ObtieneTablaST_FABRICANTES
+                oObjetoConsulta.oDataTable = BBDD.ObtieneTablaIndiceNormalizado
                 oObjetoConsulta.oDataTable.TableName = "IndiceNormalizado"
             End If
         End If
