@@ -128,7 +128,7 @@ Public Class ViewModelDevoluciones
     ''' Printing orders needs at least one selected row.
     ''' </summary>
     Private Function canPrintOrders() As Boolean
-        If Not Me.Model.PedidosListaBusqueda Is Nothing AndAlso Not Me.Model.DevolucionesListaBusqueda.listDEVOLUCIONES Is Nothing _
+        If Not Me.Model.DevolucionesListaBusqueda Is Nothing AndAlso Not Me.Model.DevolucionesListaBusqueda.listDEVOLUCIONES Is Nothing _
             AndAlso (From p In Me.Model.DevolucionesListaBusqueda.listDEVOLUCIONES Where p.SELECCION = True).Count > 0 Then
             Return True
         End If
@@ -525,7 +525,7 @@ NuevaComprobacionDeRecogidas:
                 win.stkSelecDestRecogida.HorizontalAlignment = HorizontalAlignment.Left
                 ' When exactly one destination equals exactly one requester, the destination
                 ' option is preselected. Otherwise both lists are shown next to the radio buttons.
-                If lListaClientesDest.Count = 1 And lListaClientesSoli.Count = 1 And lListaClientesDest(0) = lListaClientesSoli(0) Then
+                If lListaClientesDest.Count = 1 AndAlso lListaClientesSoli.Count = 1 AndAlso lListaClientesDest(0) = lListaClientesSoli(0) Then
                     win.rdbDestinatario.IsChecked = True
                 Else
                     win.stkSelecDestRecogida.Visibility = Windows.Visibility.Visible
@@ -590,7 +590,7 @@ NuevaComprobacionDeRecogidas:
                 win.Close()
                 win = Nothing
             Catch ex As Exception
-
+                LogAlroza.EscribirEventLog(ex.ToString(), "ViewModelDevoluciones.TramitarDevolucionesPendientes")
             End Try
         End If
         Try
@@ -710,6 +710,7 @@ NuevaComprobacionDeRecogidas:
 
                         Dim lNumRecogidas As String = ""
                         For Each sCliente As String In listaClientesRecibenDevolucion
+                          Try
 
                             Dim k As Integer = 0
                             Dim lError As Enumeraciones.eErrores = Enumeraciones.eErrores.enumERROR
@@ -763,8 +764,12 @@ NuevaComprobacionDeRecogidas:
                             If error1 <> 0 Then
                                 MsgBox("Error al solicitar la recogida para " & lNumRecogidas & ". " & sDev)
                             End If
+                          Catch ex As Exception
+                            LogAlroza.EscribirEventLog(ex.ToString(), "ViewModelDevoluciones.TramitarDevolucionesPendientes")
+                          End Try
                         Next
                     Catch ex As Exception
+                        LogAlroza.EscribirEventLog(ex.ToString(), "ViewModelDevoluciones.TramitarDevolucionesPendientes")
                     End Try
                 End If
 
