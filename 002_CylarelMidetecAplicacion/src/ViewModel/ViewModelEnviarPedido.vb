@@ -180,8 +180,7 @@ Public Class ViewModelEnviarPedido
 
                 If error1 = eErrores.enumOK Then
                     Me.RESULTADO_CLIPS = True
-                    ' The check uses this view model's MODO_FUNCIONAM, not the "L" set on
-                    ' cPedidoClip.
+                    ' The check uses the "L" mode set on cPedidoClip.
                     If pedidoCorrecto(cPedidoClip) Then
                         If String.IsNullOrEmpty(cPedidoClip.VBELN) Then
                             Me.referenciaPedido = strings.info_envio_pedido_revisar
@@ -203,6 +202,8 @@ Public Class ViewModelEnviarPedido
                         clip.mensaje = "" & IIf(String.IsNullOrEmpty(clip.mensaje), "", clip.mensaje) & "Clip#" & iContador.ToString() & ": " & Me.referenciaPedido & vbCrLf
                     End If
 
+                Else
+                    clip.mensaje = "" & clip.mensaje & "Clip#" & iContador.ToString() & ": " & strings.error_grabacion_pedido & vbCrLf
                 End If
             Next
 
@@ -623,17 +624,20 @@ Public Class ViewModelEnviarPedido
     ''' </summary>
     Private Function pedidoCorrecto(Optional pedido As clsPedido = Nothing) As Boolean
 
+        Dim modo As String = Me.MODO_FUNCIONAM
         If pedido Is Nothing Then
             pedido = Me.pedido
+        Else
+            modo = pedido.MODO_FUNCIONAM
         End If
         Dim resultado As Boolean = False
 
-        ' The mode always comes from this view model, even when a different order is passed in.
-        If (Me.MODO_FUNCIONAM = "L") Then
+        ' The mode comes from this view model, or from the order passed in when one is given.
+        If (modo = "L") Then
             If Not pedido.VBELN.IsWhiteSpaceOrEmpty() Or Not pedido.LLAMADA.IsWhiteSpaceOrEmpty() Then
                 resultado = True
             End If
-        ElseIf (Me.MODO_FUNCIONAM = "A") Then
+        ElseIf (modo = "A") Then
             If pedido.VBELN.IsWhiteSpaceOrEmpty() And Not pedido.LLAMADA.IsWhiteSpaceOrEmpty() Then
                 resultado = True
             End If
