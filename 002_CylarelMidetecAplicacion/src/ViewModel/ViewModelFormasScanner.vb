@@ -31,7 +31,7 @@ Public Class ViewModelFormasScanner
     ''' <remarks></remarks>
     Public Sub actualizarFormaDesdeXML(rutaIn As String, rutaOut As String)
         Dim err As Integer
-        Dim job As String = Format(Now, "yyyyMMddhhmmss")
+        Dim job As String = Format(Now, "yyyyMMddHHmmss")
         Dim formasLeidas() As ClassLibraryAlroza.EntidadesAlroza.clsLecturasTrazador
         Dim formasXML As List(Of ClassLibraryAlroza.Estructuras.clsZFORMAS)
         Dim outputString As String = ""
@@ -236,7 +236,7 @@ Public Class ViewModelFormasScanner
         result(0).ANCHURA_BOX = _formaR.ANCHURABOX
         result(1).ANCHURA_BOX = _formaL.ANCHURABOX
 
-        result(0).JOB = Format(Now, "yyyyMMddhhmmss")
+        result(0).JOB = Format(Now, "yyyyMMddHHmmss")
         result(1).JOB = result(0).JOB
 
         ' 600 matches the number of points produced by setEqDist.
@@ -302,6 +302,7 @@ Public Class ViewModelFormasScanner
         Dim bifocal As Boolean
         Dim bifocalPartPuntosX As Double
         Dim bifocalPartPuntosY As Double
+        Dim reader As XmlTextReader = Nothing
 
         strDTD = "<!ELEMENT FormaMontura (DatosAdicionales?, DatosProceso , ParametrosEntrada , Muestras?)> " + _
                 "<!ELEMENT DatosAdicionales (R?)> " + _
@@ -333,7 +334,7 @@ Public Class ViewModelFormasScanner
             rutaDTD = IO.Path.Combine(IO.Path.GetDirectoryName(_ruta), "FormaMontura.dtd")
             IO.File.WriteAllText(rutaDTD, strDTD)
 
-            Dim reader As New XmlTextReader(_ruta)
+            reader = New XmlTextReader(_ruta)
             ' With no resolver, the DTD and other external references are not fetched while
             ' reading.
             reader.XmlResolver = Nothing
@@ -399,6 +400,7 @@ Public Class ViewModelFormasScanner
             reader.Close()
         Catch ex As Exception
             ' _hayForma is left unchanged here, so callers must also check the list count.
+            If reader IsNot Nothing Then reader.Close()
             MsgBox(Strings.NoPosibleObtenerForma + vbNewLine + Strings.IntentarOtraVez)
             Return listaFormas
         End Try
@@ -450,6 +452,8 @@ Public Class ViewModelFormasScanner
             formasValidadas(1).PUNTOS = getStringFromPuntos(simetria600Puntos(puntos600))
             formasValidadas(0).ORIGEN = "F"
             formasValidadas(1).ORIGEN = "F"
+            ' As in ImportaOMA (HBOX into ALTURA_BOX), ALTURABOX carries the horizontal extent:
+            ' recuperarLecturas takes ALTURA_BOX as CALIBRE and ANCHURA_BOX as ALT_BOX.
             formasValidadas(0).ANCHURABOX = altura.ToString
             formasValidadas(1).ANCHURABOX = altura.ToString
             formasValidadas(0).ALTURABOX = anchura.ToString
@@ -505,7 +509,7 @@ Public Class ViewModelFormasScanner
         Dim ang0 As Double
         Dim ang1 As Double
         Dim prev_rad() As Double
-        ReDim prev_rad(600)
+        ReDim prev_rad(599)
         radio = 0
         ang = 0
 
@@ -528,8 +532,8 @@ Public Class ViewModelFormasScanner
                 radSup = radios(j)
             End If
 
-            If j = 0 Then
-                ' Before the first sample, the lower neighbour is the last one.
+            If j = 0 Or angulos(j) < ang0 Then
+                ' Before the first sample, or past the last one, the lower neighbour is the last one.
                 angInf = angulos(599)
                 radInf = radios(599)
             Else
