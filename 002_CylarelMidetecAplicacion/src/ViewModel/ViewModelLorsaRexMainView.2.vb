@@ -239,6 +239,8 @@ Namespace ViewModel
                         End If
                         IO.File.WriteAllBytes(rutaPlantilla, oFichero.contenido)
                     Catch exjh As Exception
+                        MsgBox("Error:" + exjh.Message)
+                        Exit Sub
                     End Try
                 Next
 
@@ -254,6 +256,7 @@ Namespace ViewModel
                     certificadoSelecionado = certificateEnumerator.Current
                 Else
                     MsgBox("Debe escoger un certificado")
+                    oStore.Close()
                     Exit Sub
                 End If
                 oStore.Close()
@@ -281,9 +284,11 @@ Namespace ViewModel
                 End Try
                 Try
 
-                    Dim ImagenRecor As System.Drawing.Image = System.Drawing.Image.FromFile(imagenDerecha2)
-                    Dim RedimensionDer1 As System.Drawing.Image = redimensionaImagen(ImagenRecor, 0.5)
-                    RedimensionDer1.Save(imagen01, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    Using ImagenRecor As System.Drawing.Image = System.Drawing.Image.FromFile(imagenDerecha2)
+                        Using RedimensionDer1 As System.Drawing.Image = redimensionaImagen(ImagenRecor, 0.5)
+                            RedimensionDer1.Save(imagen01, System.Drawing.Imaging.ImageFormat.Jpeg)
+                        End Using
+                    End Using
 
                 Catch ex As Exception
                     If Not String.IsNullOrEmpty(imagenDerecha2) Then
@@ -294,9 +299,11 @@ Namespace ViewModel
 
                 Try
 
-                    Dim ImagenRecor As System.Drawing.Image = System.Drawing.Image.FromFile(imagenIzquierda2)
-                    Dim RedimensionDer1 As System.Drawing.Image = redimensionaImagen(ImagenRecor, 0.5)
-                    RedimensionDer1.Save(imagen02, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    Using ImagenRecor As System.Drawing.Image = System.Drawing.Image.FromFile(imagenIzquierda2)
+                        Using RedimensionDer1 As System.Drawing.Image = redimensionaImagen(ImagenRecor, 0.5)
+                            RedimensionDer1.Save(imagen02, System.Drawing.Imaging.ImageFormat.Jpeg)
+                        End Using
+                    End Using
 
                 Catch ex As Exception
                     If Not String.IsNullOrEmpty(imagenIzquierda2) Then
@@ -305,9 +312,11 @@ Namespace ViewModel
                     End If
                 End Try
                 Try
-                    Dim ImagenRecor As System.Drawing.Image = System.Drawing.Image.FromFile(imagenDerecha4)
-                    Dim RedimensionDer2 As System.Drawing.Image = redimensionaImagen(ImagenRecor, 0.5)
-                    RedimensionDer2.Save(imagen03, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    Using ImagenRecor As System.Drawing.Image = System.Drawing.Image.FromFile(imagenDerecha4)
+                        Using RedimensionDer2 As System.Drawing.Image = redimensionaImagen(ImagenRecor, 0.5)
+                            RedimensionDer2.Save(imagen03, System.Drawing.Imaging.ImageFormat.Jpeg)
+                        End Using
+                    End Using
                 Catch ex As Exception
                     If Not String.IsNullOrEmpty(imagenDerecha4) Then
                         MsgBox("Error al tratar imagen3: " + imagenDerecha4)
@@ -315,9 +324,11 @@ Namespace ViewModel
                     End If
                 End Try
                 Try
-                    Dim ImagenRecor As System.Drawing.Image = System.Drawing.Image.FromFile(imagenIzquierda4)
-                    Dim RedimensionDer2 As System.Drawing.Image = redimensionaImagen(ImagenRecor, 0.5)
-                    RedimensionDer2.Save(imagen04, System.Drawing.Imaging.ImageFormat.Jpeg)
+                    Using ImagenRecor As System.Drawing.Image = System.Drawing.Image.FromFile(imagenIzquierda4)
+                        Using RedimensionDer2 As System.Drawing.Image = redimensionaImagen(ImagenRecor, 0.5)
+                            RedimensionDer2.Save(imagen04, System.Drawing.Imaging.ImageFormat.Jpeg)
+                        End Using
+                    End Using
                 Catch ex As Exception
                     If Not String.IsNullOrEmpty(imagenIzquierda4) Then
                         MsgBox("Error al tratar imagen4: " + imagenIzquierda4)
@@ -354,7 +365,7 @@ Namespace ViewModel
                 Dim ArchivoTemporal As String = DestinoCarpeta
 
                 Dim objReader As New Org.BouncyCastle.X509.X509CertificateParser
-                Dim _signature As IExternalSignature = New X509Certificate2Signature(certificadoSelecionado, "SHA-1")
+                Dim _signature As IExternalSignature = New X509Certificate2Signature(certificadoSelecionado, "SHA-256")
 
                 Dim _objCertificate As System.Collections.Generic.ICollection(Of Org.BouncyCastle.X509.X509Certificate) = New System.Collections.Generic.List(Of Org.BouncyCastle.X509.X509Certificate)()
 
@@ -394,6 +405,7 @@ Namespace ViewModel
                     Result = oWS.SubeDiagnosticoDesdeOftalm(Me.Model.Cliente.CLIENTESAP, oFicheroExpedienteFO, Caso, Bytes, "122", "ES", oResp)
 
                 Catch ex11 As Exception
+                    oResp.Mensaje = ex11.Message
                 End Try
                 If Result = "OK" Then
                     If sTipo = "D" Then
