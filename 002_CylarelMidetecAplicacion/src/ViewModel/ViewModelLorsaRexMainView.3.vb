@@ -525,6 +525,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         column.Go()
 
                         'Resultado 5
+                        sTexto = ""
                         If oCaso.sResultado5OI = "S" Then
                             sTexto = "Hallazgos patológicos en la retinografía"
                         ElseIf oCaso.sResultado5OI = "N" Then
@@ -540,6 +541,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         column.Go()
 
                         'Resultado 1
+                        sTexto = ""
                         If oCaso.sResultado1OI = "S" Then
                             sTexto = "El paciente presenta signos de retinopatía diabética."
                         ElseIf oCaso.sResultado1OI = "N" Then
@@ -555,6 +557,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         column.Go()
 
                         'Resultado 3
+                        sTexto = ""
                         If oCaso.sResultado3OI = "S" Then
                             sTexto = "El paciente presenta signos de DMAE."
                         ElseIf oCaso.sResultado3OI = "N" Then
@@ -570,6 +573,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         column.Go()
 
                         'Resultado 2
+                        sTexto = ""
                         If oCaso.sResultado2OI = "S" Then
                             sTexto = "El paciente presenta signos retinopatía hipertensiva."
                         ElseIf oCaso.sResultado2OI = "N" Then
@@ -585,6 +589,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         column.Go()
 
                         'Resultado 4
+                        sTexto = ""
                         If oCaso.sResultado4OI = "S" Then
                             sTexto = "Exploración dentro de la normalidad."
                         ElseIf oCaso.sResultado4OI = "N" Then
@@ -631,6 +636,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         column.Go()
 
                         'Resultado 5
+                        sTexto = ""
                         If oCaso.sResultado5OD = "S" Then
                             sTexto = "Hallazgos patológicos en la retinografía"
                         ElseIf oCaso.sResultado5OD = "N" Then
@@ -646,6 +652,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         column.Go()
 
                         'Resultado 1
+                        sTexto = ""
                         If oCaso.sResultado1OD = "S" Then
                             sTexto = "El paciente presenta signos de retinopatía diabética."
                         ElseIf oCaso.sResultado1OD = "N" Then
@@ -661,6 +668,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         column.Go()
 
                         'Resultado 3
+                        sTexto = ""
                         If oCaso.sResultado3OD = "S" Then
                             sTexto = "El paciente presenta signos de DMAE."
                         ElseIf oCaso.sResultado3OD = "N" Then
@@ -676,6 +684,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         column.Go()
 
                         'Resultado 2
+                        sTexto = ""
                         If oCaso.sResultado2OD = "S" Then
                             sTexto = "El paciente presenta signos retinopatía hipertensiva."
                         ElseIf oCaso.sResultado2OD = "N" Then
@@ -691,6 +700,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         column.Go()
 
                         'Resultado 4
+                        sTexto = ""
                         If oCaso.sResultado4OD = "S" Then
                             sTexto = "Exploración dentro de la normalidad."
                         ElseIf oCaso.sResultado4OD = "N" Then
@@ -735,6 +745,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         column.Go()
 
                         'Alteraciones OI
+                        sTexto = ""
                         If oCaso.sAlteracion2OI = "S" Then
                             sTexto = "Discos ópticos asimétricos"
                         ElseIf oCaso.sAlteracion2OI = "N" Then
@@ -750,6 +761,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         column.Go()
 
                         'Alteraciones OI
+                        sTexto = ""
                         If oCaso.sAlteracion3OI = "S" Then
                             sTexto = "Signos de arterioesclerosis retinal"
                         ElseIf oCaso.sAlteracion3OI = "N" Then
@@ -765,6 +777,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         column.Go()
 
                         'Alteraciones OI
+                        sTexto = ""
                         If oCaso.sAlteracion4OI = "S" Then
                             sTexto = "Irregularidad epitelio pigmentario de la retina macular."
                         ElseIf oCaso.sAlteracion4OI = "N" Then
@@ -794,6 +807,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         'Alteraciones OD
                         iY = 300
 
+                        sTexto = ""
                         If oCaso.sAlteracion1OD = "S" Then
                             sTexto = "Discos ópticos excavados"
                         ElseIf oCaso.sAlteracion1OD = "N" Then
@@ -807,6 +821,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         column.Go()
 
                         'Alteraciones OD
+                        sTexto = ""
                         If oCaso.sAlteracion2OD = "S" Then
                             sTexto = "Discos ópticos asimétricos"
                         ElseIf oCaso.sAlteracion2OD = "N" Then
@@ -822,6 +837,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         column.Go()
 
                         'Alteraciones OD
+                        sTexto = ""
                         If oCaso.sAlteracion3OD = "S" Then
                             sTexto = "Signos de arterioesclerosis retinal"
                         ElseIf oCaso.sAlteracion3OD = "N" Then
@@ -837,6 +853,7 @@ Partial Public Class ViewModelLorsaRexMainView
                         column.Go()
 
                         'Alteraciones OD
+                        sTexto = ""
                         If oCaso.sAlteracion4OD = "S" Then
                             sTexto = "Irregularidad epitelio pigmentario de la retina macular."
                         ElseIf oCaso.sAlteracion4OD = "N" Then
