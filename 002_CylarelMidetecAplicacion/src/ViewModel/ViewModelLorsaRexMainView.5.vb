@@ -102,13 +102,14 @@ Partial Public Class ViewModelLorsaRexMainView
                 End Using
             End Using
         End With
+        Return True
     End Function
     Private Function Firmar(ByRef sFirma As String, Optional ByVal sTipo As String = "") As Boolean
         Dim bFirmado As Boolean = False
 
         ' Type "R" skips the completeness check. Any other type needs VerificaDiagnostico to pass,
         ' and that function has already shown its own message.
-        If Not VerificaDiagnostico() And Not sTipo = "R" Then
+        If Not sTipo = "R" AndAlso Not VerificaDiagnostico() Then
             Return bFirmado
         End If
 
@@ -373,7 +374,7 @@ Partial Public Class ViewModelLorsaRexMainView
 
     ''' <summary>
     ''' Returns the PDF path when the first file is a PDF, an empty string once both image files are
-    ''' written, or an error text. An exception from the service call also returns the empty string.
+    ''' written, or an error text. An exception from the service call also returns an error text.
     ''' Callers must tell a path from a message.
     ''' </summary>
     Public Function RecuperaDiagnosticoParaOptico() As String
@@ -405,7 +406,7 @@ Partial Public Class ViewModelLorsaRexMainView
             sResW = oWS.ObtieneDiagnosticoLorsaRex(Me.Model.Cliente.CLIENTESAP, "122", "ES", miCaso.sCODIGO_EXPEDIENTE, cFicheros)
 
         Catch ex As Exception
-            sres = sResW
+            sres = "Error recuperando diagnóstico"
             Return sres
         Finally
             t.Abort()
@@ -495,7 +496,7 @@ Partial Public Class ViewModelLorsaRexMainView
 
         ListaImagenes = New List(Of Object)
         ' The case is reset first, so any field not copied below keeps its reset value. Results 20
-        ' to 24, checked for "S" clients, are not copied here.
+        ' to 24, checked for "S" clients, are copied too.
         miCaso.InicializaCaso()
         miCaso.sComentarios = casoToLoad.sComentarios
         miCaso.condicion_previa = casoToLoad.condicion_previa
@@ -551,6 +552,18 @@ Partial Public Class ViewModelLorsaRexMainView
         miCaso.sResultado4OI = casoToLoad.sResultado4OI
         miCaso.sResultado5OI = casoToLoad.sResultado5OI
         miCaso.sResultado6OI = casoToLoad.sResultado6OI
+
+        miCaso.sResultado_20_OD = casoToLoad.sResultado_20_OD
+        miCaso.sResultado_21_OD = casoToLoad.sResultado_21_OD
+        miCaso.sResultado_22_OD = casoToLoad.sResultado_22_OD
+        miCaso.sResultado_23_OD = casoToLoad.sResultado_23_OD
+        miCaso.sResultado_24_OD = casoToLoad.sResultado_24_OD
+
+        miCaso.sResultado_20_OI = casoToLoad.sResultado_20_OI
+        miCaso.sResultado_21_OI = casoToLoad.sResultado_21_OI
+        miCaso.sResultado_22_OI = casoToLoad.sResultado_22_OI
+        miCaso.sResultado_23_OI = casoToLoad.sResultado_23_OI
+        miCaso.sResultado_24_OI = casoToLoad.sResultado_24_OI
 
         miCaso.sOtrosResultadosOD = casoToLoad.sOtrosResultadosOD
         miCaso.sOtrosResultadosOI = casoToLoad.sOtrosResultadosOI
