@@ -124,7 +124,7 @@ Namespace ViewModel
                 System.IO.File.WriteAllBytes(stFitxerNavis, aMyFileBytesRx)
                 DescomprimeixFitxers(FolderAlroza() & "\temp\FicheroNavisComprimit.gz", "", FolderAlroza() & "\temp\FicheroNavisDesComprimit\" & myCASO.CARPETA, sMensaje)
             Catch ex As Exception
-
+                MsgBox(Resources.Strings.error_al_leer_fichero)
             End Try
 
             ' Written outside any Try, so an IO error here reaches the caller. NUM_EXP "1234"
@@ -361,9 +361,12 @@ Namespace ViewModel
                         Dim EngDate As DateTime = DateTime.ParseExact(sFechaBase, "dd/MM/yyyy", System.Globalization.DateTimeFormatInfo.InvariantInfo)
                         Fecha = DateAdd(DateInterval.Day, Val(sBirthId), EngDate)
                         Dim Anys As Long
-                        ' Counts year boundaries, not birthdays: 36524 days is 1 Jan 2000, and a
-                        ' date of 31 Dec 2000 gives 1 on 1 Jan 2001.
+                        ' Counts whole years up to the last birthday: 36524 days is 1 Jan 2000, and a
+                        ' date of 31 Dec 2000 gives 0 on 1 Jan 2001.
                         Anys = DateDiff(DateInterval.Year, Fecha, Now())
+                        If Fecha.AddYears(CInt(Anys)) > Now() Then
+                            Anys = Anys - 1
+                        End If
                         iEdad = Anys.ToString
                     Catch ex As Exception
                         iEdad = ""
