@@ -247,7 +247,7 @@ Partial Public Class ViewModelLorsaRexMainView
             sEsquema = sEsquema.Replace(vbCrLf, Chr(10))
             sEsquema = sEsquema.Replace(vbCr, Chr(10))
 
-            vArr = sEsquema.Split(Chr(10))
+            vArr = sEsquema.TrimEnd(Chr(10)).Split(Chr(10))
         End If
 
         Dim sArchivo As String = ""
