@@ -334,10 +334,10 @@ Partial Public Class ViewModelPedido
         Dim existencias As String = ""
         ' Operation 61 fills existencias with the stock for this EAN.
         Utilidades.AbrirVentanaEspera(61, Resources.Strings.comprobar_disponibilidad, resultado, , , , , , , , , pedido, , , , , , , , , , , , pedido.CABFRM.EAN11, existencias)
-        ' Both '.' and ',' are turned into the current culture's separator. An empty reply shows
+        ' Both '.' and ',' are turned into '.', the separator Val reads. An empty reply shows
         ' 0.
         existencias = existencias.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
-        existencias = existencias.Replace(",", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
+        existencias = existencias.Replace(",", ".")
         MsgBox("Existencia: " & Val(existencias).ToString)
     End Sub
 
@@ -353,7 +353,7 @@ Partial Public Class ViewModelPedido
         Dim existencias As String = ""
         Utilidades.AbrirVentanaEspera(61, Resources.Strings.comprobar_disponibilidad, resultado, , , , , , , , , pedido, , , , , , , , , , , , sEAN11, existencias)
         existencias = existencias.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
-        existencias = existencias.Replace(",", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
+        existencias = existencias.Replace(",", ".")
         MsgBox("Existencia: " & Val(existencias).ToString)
     End Sub
 
