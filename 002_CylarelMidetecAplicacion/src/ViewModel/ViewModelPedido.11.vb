@@ -436,7 +436,7 @@ Namespace ViewModel
                             BasesEspecialesOI = BasesEspecialesOD
                             hayQueObtenerBasesFFSOI = False
                             hayQueObtenerBasesOI = False
-                        Else
+                        ElseIf IgualSuplementos = True Then
                             'Actualizamos variable de selección por defecto
                             Lista_ST_FFS_OD = oLista_BF
 
