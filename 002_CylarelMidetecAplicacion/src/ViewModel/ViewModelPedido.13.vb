@@ -551,7 +551,7 @@ Namespace ViewModel
         End Property
         Private Sub printPedido()
             ' Logging happens before the clip check, so a refused print is still recorded.
-            Modulos.Utilidades.GuardaRegistroUsos(Me.Model.Cliente.CLIENTE, "PEDIDO", Modulos.Utilidades.TokenRegistro(dHoraRegistroEntradaPantallaRealizarPedido), Now, Now, "Imprimir Pedido", "ViewModelPedido.vb", "", "", "", "", "", "", "", "", "")
+            Modulos.Utilidades.GuardaRegistroUsos(Me.Model.Cliente.CLIENTE, Modulos.Utilidades.TokenRegistro(dHoraRegistroEntradaPantallaRealizarPedido), "PEDIDO", Now, Now, "Imprimir Pedido", "ViewModelPedido.vb", "", "", "", "", "", "", "", "", "")
             ' Origin "1" marks a clip order, and those cannot be printed. The report gets a list
             ' holding only this order.
             If pedido.CABFRM.ORIGEN_DATOS = "1" Then
