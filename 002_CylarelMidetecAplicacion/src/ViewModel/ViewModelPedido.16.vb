@@ -337,6 +337,11 @@ Partial Public Class ViewModelPedido
                 pedido.ojoInIzquierdo.ST_FFS = Strings.selecciona
                 pedido.ojoInDerecho.ALT_ARO = pedido.CABFRM.ALTURA_OD
             Case "ALTURA_OI"
+                hayQueObtenerBasesOD = True
+                hayQueObtenerBasesFFSOD = True
+                pedido.ojoInDerecho.ST_FFS = Strings.selecciona
+                hayQueObtenerBasesFFSOI = True
+                pedido.ojoInIzquierdo.ST_FFS = Strings.selecciona
                 pedido.ojoInIzquierdo.ALT_ARO = pedido.CABFRM.ALTURA_OI
             Case "COLOR_TXT"
                 cabFrm.EAN11 = MonturasDAO.filterEAN11SegundaGafa(cabFrm.MARCA, cabFrm.MODELO, cabFrm.ORIGEN_DATOS, "" + pedido.CABFRM.COLOR_TXT, cabFrm.CALIBRE)
