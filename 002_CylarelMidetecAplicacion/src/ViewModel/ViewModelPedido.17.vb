@@ -268,7 +268,7 @@ Namespace ViewModel
 
             ' Val gives 0 for empty or non-numeric text, so with both values blank or zero there
             ' is nothing to compare.
-            If Val(pedido.CABFRM.ALTURA_OD) = 0 And Val(pedido.CABFRM.DIST_NP_OI) = 0 Then Exit Function
+            If Val(pedido.CABFRM.ALTURA_OD) = 0 And Val(pedido.CABFRM.ALTURA_OI) = 0 Then Exit Function
 
             If Model.DatosConfig.DETALLES.TIPO_ALT <> pedido.CABFRM.TIPO_ALTURA Then
                 Dim Msamg As String
@@ -345,7 +345,7 @@ Namespace ViewModel
                 ' Right-eye values win; the left eye is used only when the right-eye value is
                 ' empty.
                 sJerg = IIf(String.IsNullOrEmpty(.ojoInDerecho.JER_EDI_INET), .ojoInIzquierdo.JER_EDI_INET, .ojoInDerecho.JER_EDI_INET)
-                sServicio = IIf(String.IsNullOrEmpty(.ojoOutDerecho.SERVICIO), .ojoOutDerecho.SERVICIO, .ojoOutDerecho.SERVICIO)
+                sServicio = IIf(String.IsNullOrEmpty(.ojoOutDerecho.SERVICIO), .ojoOutIzquierdo.SERVICIO, .ojoOutDerecho.SERVICIO)
                 sEP = IIf(String.IsNullOrEmpty(.ojoInDerecho.ESFERA_CON_SIGNO), .ojoInIzquierdo.ESFERA_CON_SIGNO, .ojoInDerecho.ESFERA_CON_SIGNO)
                 sCP = IIf(String.IsNullOrEmpty(.ojoInDerecho.CILINDRO_CON_SIGNO), .ojoInIzquierdo.CILINDRO_CON_SIGNO, .ojoInDerecho.CILINDRO_CON_SIGNO)
                 If autoSelect(sServicio, sJerg, sEP, sCP) Then
