@@ -94,9 +94,8 @@ Partial Public Class ViewModelPedido
         filasAux = New ArrayList
         If Not String.IsNullOrEmpty(lec.OMA) Then
 
-            ' Errors are swallowed at two levels. If the import fails, the loop still runs over
-            ' whatever filasAux holds. If anything fails inside the loop, the remaining rows are
-            ' dropped, and shapes already added stay in listFORMAS.
+            ' If the import fails, or anything fails inside the loop, the shapes on the order are
+            ' cleared and the user is shown the error.
             Try
                 Try
                     UtilidadesTrazador.ImportaFichero("JALMENIA", "", Nothing, lec.OMA, False, filasAux)
@@ -107,7 +106,7 @@ Partial Public Class ViewModelPedido
 
                     Dim frm As New Estructuras.clsZFORMAS
                 Catch ex As Exception
-
+                    Throw
                 End Try
 
                 ' Each ArrayList element is cast to clsLecturasTrazador. An element of another
@@ -155,7 +154,8 @@ Partial Public Class ViewModelPedido
                     End If
                 Next
             Catch ex2 As Exception
-
+                pedido.listFORMAS = New List(Of Estructuras.clsZFORMAS)
+                System.Windows.MessageBox.Show("No se han podido importar las formas de la lectura." & vbCrLf & ex2.Message)
             End Try
         End If
 
@@ -386,7 +386,7 @@ Partial Public Class ViewModelPedido
                     Else
                         For Each childElement In ctl.content.children
                             If childElement.name = "BorderNumericStepper" Then
-                                childElement.BorderBrush = Brushes.Red
+                                childElement.BorderBrush = If(conError, Brushes.Red, Brushes.Gray)
                                 If childElement.child.name = "valueText" Then
                                     If conError = True Then
                                         childElement.child.style = Model.oStyle_txtCylarel_Error
@@ -415,13 +415,13 @@ Partial Public Class ViewModelPedido
 
     ''' <summary>
     ''' This expects Content.children to hold an element named "BorderNumericStepper" whose child is
-    ''' named "valueText". Only that inner text gets the error or normal style.
+    ''' named "valueText". That border and the inner text get the error or normal look.
     ''' </summary>
     Private Sub CambiaEstadoNumericStepperAError(oControl As Object, conError As Boolean)
         Dim childElement As Object
         For Each childElement In oControl.Content.children
             If childElement.Name = "BorderNumericStepper" Then
-                childElement.BorderBrush = Brushes.Red
+                childElement.BorderBrush = If(conError, Brushes.Red, Brushes.Gray)
                 If childElement.child.name = "valueText" Then
                     If conError = True Then
                         childElement.child.style = Model.oStyle_txtCylarel_Error
