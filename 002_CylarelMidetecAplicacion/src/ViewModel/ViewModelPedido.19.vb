@@ -32,13 +32,13 @@ Partial Public Class ViewModelPedido
     Private Function BuscaBloque(ByVal OMA As String) As Object
         Dim _objeto As Object
         Dim wnd As MainView = Nothing
-        ' The loop does not stop at the first hit, so the last visible window in
-        ' Application.Current.Windows wins. That window must be a MainView, or the assignment
-        ' fails. If no window is visible, wnd stays Nothing and any known path throws; only
-        ' unknown paths still return Nothing.
+        ' The loop does not stop at the first hit, so the last visible MainView in
+        ' Application.Current.Windows wins. Other windows are skipped. If no MainView is visible,
+        ' wnd stays Nothing and every path returns Nothing.
         For Each item In Application.Current.Windows
-            If item.isvisible Then wnd = item
+            If item.isvisible AndAlso TypeOf item Is MainView Then wnd = item
         Next
+        If wnd Is Nothing Then Return Nothing
         ' The match ignores letter case and leading or trailing spaces on both sides. So "
         ' frmdatosbasicos.gridc" finds the same block as "frmDatosBasicos.GridC". The rest of the
         ' path must be spelled exactly as in a Case label.
@@ -325,8 +325,8 @@ Partial Public Class ViewModelPedido
         iExistenciasTotalesAuxi = ServicioSegundaGafa.ComprobarDispSegundaGafa(sExistenciasTotales, sEAN, Model.Cliente)
         ' A negative result leaves every clip in the order untouched.
         If iExistenciasTotalesAuxi < 0 Then Exit Sub
-        ' This changes pedido.ListaClipsPedido from the worker thread while the UI thread may also
-        ' be using it.
+        ' pedido.ListaClipsPedido is changed on the UI thread, through the application dispatcher.
+        Application.Current.Dispatcher.Invoke(New Action(Sub()
         For Each objClips As clsClip In pedido.ListaClipsPedido
             'Si es segunda gafa miramos las existencias centrales
             If objClips.codigoEAN = sEAN Then
@@ -342,6 +342,7 @@ Partial Public Class ViewModelPedido
 
             End If
         Next
+                                                         End Sub))
     End Sub
     ''' <summary>
     ''' Starts the stock check and returns at once, without waiting. Clip quantities in the order
