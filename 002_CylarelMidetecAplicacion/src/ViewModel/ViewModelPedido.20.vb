@@ -326,7 +326,8 @@ Partial Public Class ViewModelPedido
             Me.Model.bMuestraGraduacionResultante = False
 
         Catch ex As Exception
-
+            Me.Model.bMuestraGraduacionResultante = False
+            MsgBox(ex.Message, , "ALROZA")
         End Try
 
 
@@ -350,7 +351,7 @@ Partial Public Class ViewModelPedido
 
 
         Catch ex As Exception
-
+            MsgBox(ex.Message, , "ALROZA")
         End Try
     End Sub
 
@@ -554,6 +555,9 @@ Partial Public Class ViewModelPedido
         Dim win As Windows.Window = args.Result(1)
 
         win.Close()
+        If res.Count > 2 Then
+            MsgBox(res(2).Message, , "ALROZA")
+        End If
         ' MainWorkFlow is reset only when requested, but ChangeWorkFlow with 1 is always sent.
         If changeWorkFlow Then
             MainWorkFlow = 0
@@ -584,7 +588,11 @@ Partial Public Class ViewModelPedido
         args.Result.add(win)
 
         ' Runs on the worker thread while the modal progress window stays open.
-        rellenaValoresDesplegables(pedidoToLoad, changeWorkflow)
+        Try
+            rellenaValoresDesplegables(pedidoToLoad, changeWorkflow)
+        Catch ex As Exception
+            args.Result.add(ex)
+        End Try
 
 
         Return True
