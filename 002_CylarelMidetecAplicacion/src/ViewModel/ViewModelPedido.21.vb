@@ -157,8 +157,8 @@ Namespace ViewModel
                     Loop
 
                     If fila.enviadoEnPaso2 = False Then
-                        ' cadenaMsg is never cleared. Each entry added to listaPedidos carries
-                        ' every message gathered before it, including these failure lines. The
+                        ' cadenaMsg is cleared after each entry is added to listaPedidos, so an
+                        ' entry carries the messages gathered since the previous one, including these failure lines. The
                         ' reference is padded or cut to 30 characters: "ABC" gets 27 trailing
                         ' spaces, and a 35-character reference loses its last 5.
                         cadenaMsg = cadenaMsg + fila.pedido.CABIN.REF_CLIENT.PadRight(30, " "c).Substring(0, 30) + fila.pedido.cRETURN.MESSAGE + Chr(10)
@@ -172,10 +172,12 @@ Namespace ViewModel
                         If fila.pedido.cRETURN.TYPE = "E" Then
                             cadenaMsg = cadenaMsg + fila.pedido.cRETURN.MESSAGE
                             listaPedidos.Add(cadenaMsg)
+                            cadenaMsg = ""
                         Else
                             If fila.pedido.ListaClipsPedido.Count > 0 Then
                                 cadenaMsg = cadenaMsg + fila.pedido.cRETURN.MESSAGE
                                 listaPedidos.Add(cadenaMsg)
+                                cadenaMsg = ""
                             End If
                         End If
                         ' An order counted as correct still triggers marking when it returns an
