@@ -178,7 +178,7 @@ Partial Public Class ViewModelPedido
                 ' And does not short-circuit, so the reference and every right-eye field are
                 ' always compared; AndAlso means the left eye is compared only when all of those
                 ' match.
-                If .pedido.CABIN.REF_CLIENT.Trim = oPedido.CABIN.REF_CLIENT And
+                If String.Concat("", .pedido.CABIN.REF_CLIENT).Trim = String.Concat("", oPedido.CABIN.REF_CLIENT).Trim And
                    .pedido.ojoInDerecho.ESFERA = oPedido.ojoInDerecho.ESFERA _
                    And .pedido.ojoInDerecho.CILINDRO = oPedido.ojoInDerecho.CILINDRO _
                    And .pedido.ojoInDerecho.EJE = oPedido.ojoInDerecho.EJE _
