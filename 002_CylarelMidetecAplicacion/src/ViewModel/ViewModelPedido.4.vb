@@ -37,7 +37,7 @@ Partial Public Class ViewModelPedido
 		End If
 
 		'se chequea que los campos obligatorios se completan
-		If StringExtensions.IsWhiteSpaceOrEmpty(pedido.ojoInDerecho.JER_EDI_INET) And StringExtensions.IsWhiteSpaceOrEmpty(pedido.ojoInIzquierdo.DIAMETRO) And
+		If StringExtensions.IsWhiteSpaceOrEmpty(pedido.ojoInDerecho.JER_EDI_INET) And StringExtensions.IsWhiteSpaceOrEmpty(pedido.ojoInDerecho.DIAMETRO) And
 			StringExtensions.IsWhiteSpaceOrEmpty(pedido.ojoInIzquierdo.JER_EDI_INET) And StringExtensions.IsWhiteSpaceOrEmpty(pedido.ojoInIzquierdo.DIAMETRO) Then
 			MsgBox("Debe introducir datos de producto y diámetro")
 			Return False
