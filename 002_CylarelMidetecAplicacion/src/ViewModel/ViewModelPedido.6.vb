@@ -26,6 +26,7 @@ Namespace ViewModel
             ' is being shown.
             oPedido.CABIN.ACEPTA_DUPLI = ""
             Dim sError As String = ""
+            Dim bResultado As Boolean = False
             Dim error_ As Enumeraciones.eErrores = Enumeraciones.eErrores.enumOK
             If error_ = Enumeraciones.eErrores.enumOK Then
                 Dim v As View.Pedido.EnviarPedido.EnviarPedidoView = New View.Pedido.EnviarPedido.EnviarPedidoView
@@ -270,6 +271,7 @@ Namespace ViewModel
                         'el cliente ha decidido confirmar el pedido. Quiere decir que hemos llegado al final del este proceso de envio de pedido. Borramos receta si procede y mandamos. 
 
                         LogAlroza.EscribirEventLog("Fin envío`pedido a SAP (ref:'" & oPedido.CABIN.REF_CLIENT & "') (Confirmado): " & Now.ToString, "EnviarPedido")
+                        bResultado = True
                         ' The prescription is deleted only when RECETA is not blank, and the
                         ' prescription list is then searched again.
                         If Not String.IsNullOrEmpty(oPedido.RECETA.Trim) Then
@@ -338,6 +340,8 @@ Namespace ViewModel
                         End If
                     End If
                 Else
+                    Dim bErrorOT As Boolean = False
+                    Dim sErrorOT As String = ""
                     Try
                         Dim sNumPedido As String = sError
                         Dim ws As New SpycaWS.SpycaWS
@@ -349,7 +353,7 @@ Namespace ViewModel
                             Dim sMensajeLogin As String = ""
                             sRespuesta = ws.SpycaUsrLogin("<SPYCA_USER>", "<SPYCA_PASSWORD>", sMensajeLogin)
                             ' The work order is fetched and saved only when login answers exactly
-                            ' "OK". Any exception inside is swallowed.
+                            ' "OK". Any exception inside is reported to the user.
                             If sRespuesta = "OK" Then
                                 Dim sOT As String = ""
                                 sOT = ws.SpycaOMA_GetOMAOT("<SPYCA_USER>", sNumPedido, 0, "*", "101", Nothing, Nothing)
@@ -362,14 +366,22 @@ Namespace ViewModel
                             End If
                         Catch ex As Exception
                             sUrl = ""
+                            bErrorOT = True
+                            sErrorOT = ex.Message
                         End Try
                     Catch ex As Exception
-
+                        bErrorOT = True
+                        sErrorOT = ex.Message
                     End Try
-                    ' The screen reload and success message run whether or not the file was
-                    ' written.
+                    ' The screen reload runs whether or not the file was written. The success
+                    ' message is shown only when no exception was raised.
                     ViewModelBase.Mediator.NotifyColleagues(Of Integer)("RecargaPantallaPedido", 0)
-                    MsgBox("Order successfuly sent: " & vbCr & sError)
+                    If bErrorOT Then
+                        MsgBox(sErrorOT)
+                    Else
+                        MsgBox("Order successfuly sent: " & vbCr & sError)
+                        bResultado = True
+                    End If
                 End If
                 Try
                     ' Voucher list refresh. A failure here does not affect the order result.
@@ -386,6 +398,7 @@ Namespace ViewModel
                 End If
             End If
             oPedido.CABIN.ACEPTA_DUPLI = ""
+            Return bResultado
         End Function
 #End Region
     End Class
