@@ -33,8 +33,8 @@ Partial Public Class ViewModelPedido
                 ocesta.pedido.CABOUT.FP_LLEGADA_CTE = Nothing
                 ocesta.pedido.CABOUT.HP_LLEGADA_CTE = ""
 
-                ' "hh" is the 12-hour clock, so 14:05:09 is stored as 02:05:09.
-                ocesta.horaLanzamiento = Format(Now, "hh:mm:ss")
+                ' "HH" is the 24-hour clock, so 14:05:09 is stored as 14:05:09.
+                ocesta.horaLanzamiento = Format(Now, "HH:mm:ss")
                 ocesta.TieneAvisos = False
 
                 If ocesta.pedido.CABIN.KUNWE = Nothing Then
@@ -127,7 +127,9 @@ Partial Public Class ViewModelPedido
                 ' shown, do not clear SERVICIO and never set "W".
                 For Each baprret1 As clsBAPIRET1 In ocesta.pedido.listTRETURN
                     If (baprret1.TYPE = "W" Or baprret1.TYPE = "E") And Not baprret1.NUMBER = "552" Then
-                        sMensaje = sMensaje & baprret1.MESSAGE & vbCrLf
+                        If Not baprret1.MESSAGE = "Tiene promociones pendientes. Puedes ver el detalle apretando el botón de información" Then
+                            sMensaje = sMensaje & baprret1.MESSAGE & vbCrLf
+                        End If
                         ocesta.TieneAvisos = True
                         ocesta.SERVICIO = False
                     End If
