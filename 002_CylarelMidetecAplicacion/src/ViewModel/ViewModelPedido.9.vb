@@ -37,7 +37,7 @@ Partial Public Class ViewModelPedido
             If oPedidoEnCesta.TOKEN = Parametros(1) Then
                 oPedidoEnCesta.pedido.CABOUT.FP_LLEGADA_CTE = Nothing
                 oPedidoEnCesta.pedido.CABOUT.HP_LLEGADA_CTE = ""
-                oPedidoEnCesta.horaLanzamiento = Format(Now, "hh:mm:ss")
+                oPedidoEnCesta.horaLanzamiento = Format(Now, "HH:mm:ss")
                 Exit For
             End If
         Next
