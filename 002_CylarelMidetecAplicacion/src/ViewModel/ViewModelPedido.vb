@@ -126,12 +126,14 @@ Partial Public Class ViewModelPedido
     End Sub
 
     Public Sub ReCalculaListaLentes(Optional ByVal sOjo As String = "D")
-        ' Any exception from filterLentes is swallowed, so on failure the lens list keeps its
-        ' previous contents.
+        ' Any exception from filterLentes is shown to the user, and the lens list keeps its
+        ' previous contents. The caller carries on, as the views restore the order's codes after
+        ' this call.
         Try
             filterLentes(sOjo)
         Catch ex As Exception
             Dim ex2 As Exception = ex
+            MsgBox(ex.Message, , "ALROZA")
         End Try
     End Sub
 
