@@ -31,12 +31,16 @@ Public Class ViewStack
     End Property
 
     ''' <summary>
-    ''' Only the old and new children are touched. Both indexes must lie within Children, or the
-    ''' indexer throws.
+    ''' Only the old and new children are touched. An index outside Children is skipped, as when
+    ''' markup sets SelectedIndex before the children are added; EndInit then sets the visibility.
     ''' </summary>
     Private Sub DoChange(ByVal indexToShow As Integer, ByVal indexToHide As Integer)
-        Children(indexToHide).Visibility = System.Windows.Visibility.Collapsed
-        Children(indexToShow).Visibility = System.Windows.Visibility.Visible
+        If indexToHide >= 0 AndAlso indexToHide < Children.Count Then
+            Children(indexToHide).Visibility = System.Windows.Visibility.Collapsed
+        End If
+        If indexToShow >= 0 AndAlso indexToShow < Children.Count Then
+            Children(indexToShow).Visibility = System.Windows.Visibility.Visible
+        End If
     End Sub
 
     ''' <summary>
