@@ -229,12 +229,12 @@ Public Class clsReport_Caption
     Public Overrides Sub Draw(ByVal imagen As clsImagen)
         If Me.Visible = False Then Exit Sub
         Dim size As New Drawing.SizeF(0, 0)
+        imagen.PageUnit = GraphicsUnit.Millimeter
         size = imagen.MeasureString(Me.Text.ToString, Me.Font.GetFont)
 
 
         Dim x As Double
         Dim y As Double
-        imagen.PageUnit = GraphicsUnit.Millimeter
         Select Case Me.AlignX
             Case 0
                 x = cajaContenedora.Inicio.X + Me.Margen.Left
@@ -281,7 +281,7 @@ Public Class clsReport_ReportImage
 
     Public Property fitToBox As Boolean
         Get
-            Return CBool(_fitToBox)
+            Return _fitToBox IsNot Nothing AndAlso CBool(_fitToBox)
         End Get
         Set(ByVal value As Boolean)
             ' The flag is kept as the text of the Boolean, "True" or "False", and converted
@@ -314,8 +314,8 @@ Public Class clsReport_ReportImage
 
         ' Edge uses the same bit mask as the report box: 1 west, 2 north, 4 east, 8 south.
         caja = New clsCaja(p1, p2)
+        Dim logo As System.Drawing.Image = Nothing
         Try
-            Dim logo As System.Drawing.Image
             Try
                 ' A file that cannot be loaded leaves logo as Nothing; the frame lines below
                 ' are still drawn, then reading logo.Width throws and the outer Catch skips
@@ -350,7 +350,7 @@ Public Class clsReport_ReportImage
             Dim ratioY As Double = CDbl(rect.Width) / CDbl(rect.Height)
 
 
-            If (ratioX > ratioY) Then
+            If (ratioX < ratioY) Then
                 rect.Width = CType(rect.Height * (CDbl(logo.Width) / CDbl(logo.Height)), Integer)
             Else
                 rect.Height = CType(rect.Width * (CDbl(logo.Height) / CDbl(logo.Width)), Integer)
@@ -363,6 +363,8 @@ Public Class clsReport_ReportImage
 
         Catch ex As Exception
 
+        Finally
+            If logo IsNot Nothing Then logo.Dispose()
         End Try
 
 
@@ -611,8 +613,8 @@ Public Class clsReportBase
         Dim str As String
         ' GetBuffer returns the whole internal buffer, including unused capacity, so only
         ' Length bytes are decoded. The 100000 initial capacity grows if the XML is larger.
-        str = Encoding.[Default].GetString(memoryStream.GetBuffer(), 0, _
-         CInt(memoryStream.Length))
+        str = Encoding.UTF8.GetString(memoryStream.GetBuffer(), 0, _
+         CInt(memoryStream.Length)).TrimStart(ChrW(&HFEFF))
         Return str
     End Function
 
