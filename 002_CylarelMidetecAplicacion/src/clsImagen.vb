@@ -214,7 +214,8 @@ Public MustInherit Class clsImagen
     End Property
 
     Public Overridable Sub ResetClip()
-        mClip.Dispose()
+        If mClip IsNot Nothing Then mClip.Dispose()
+        mClip = Nothing
     End Sub
 
 #End Region
