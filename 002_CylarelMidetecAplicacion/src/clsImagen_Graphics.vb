@@ -57,8 +57,9 @@ Public Class clsImagen_Graphics
         End Get
         Set(ByVal value As Region)
             If value Is Nothing Then
-                mClip.Dispose()
-                mGraphics.Clip.Dispose()
+                If mClip IsNot Nothing Then mClip.Dispose()
+                mClip = Nothing
+                mGraphics.ResetClip()
             Else
                 mClip = value
                 mGraphics.Clip = mClip
@@ -124,6 +125,7 @@ Public Class clsImagen_Graphics
         mGraphics.PageUnit = GraphicsUnit.Millimeter
         mGraphics.DrawImage(bitmap, rectangulo)
         mGraphics.PageUnit = PU
+        bitmap.Dispose()
 
     End Sub
 
@@ -134,7 +136,8 @@ Public Class clsImagen_Graphics
     Public Overrides Sub ResetClip()
         mGraphics.ResetClip()
         mGraphics.Clip.Dispose()
-        mClip.Dispose()
+        If mClip IsNot Nothing Then mClip.Dispose()
+        mClip = Nothing
     End Sub
 
 
