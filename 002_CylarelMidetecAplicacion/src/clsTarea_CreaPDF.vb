@@ -282,7 +282,7 @@ Public Class clsTarea_CreaPDF
         Dim mPoint As New PointF(10, 10)
         Dim ReportBox As clsReportObject_ReportBox
         Dim ReportImage As clsReport_ReportImage
-        Dim xmlr As XmlTextReader
+        Dim xmlr As XmlTextReader = Nothing
         Dim estadoSimulacion As Integer
         Dim sOTMostrada As String = ""
         Dim ficheroLog As New AlroZa_Real.MensajeLog
@@ -331,9 +331,8 @@ Public Class clsTarea_CreaPDF
                             ReportBox = New clsReportObject_ReportBox(xmlr, db, OT)
                             ReportBox.offset = mPoint
                             If Not ReportBox.Name Is Nothing Then
-                                ' The Collection is keyed by Name. A repeated Name throws, the
-                                ' outer Catch returns "", and mlayout keeps only the objects added
-                                ' before it.
+                                ' The Collection is keyed by Name. A repeated Name throws, and the
+                                ' outer Catch passes the error on so that nothing is printed.
                                 mlayout.Add(ReportBox, ReportBox.Name)
                                 ficheroLog.WriteLog(Now & vbTab & "añade reportBox: " & ReportBox.Name)
                             End If
@@ -362,10 +361,12 @@ Public Class clsTarea_CreaPDF
             xmlr.Close()
 
         Catch ex As Exception
-            Return ""
+            Throw
+        Finally
+            If xmlr IsNot Nothing Then xmlr.Close()
         End Try
-        ' The caller gets the OT back on success. An empty string means there was no layout path
-        ' or an error happened.
+        ' The caller gets the OT back on success. An empty string means there was no layout path;
+        ' errors are passed on to the caller.
         Return sOTMostrada
     End Function
     ''' <summary>
