@@ -144,4 +144,17 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Next
     End Sub
 
+    <Test()> Public Sub Log_que_no_se_puede_abrir_no_bloquea_el_siguiente_hilo()
+        ' The day's log file cannot be opened (a folder stands in its place), so every write fails.
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N")) & "\"
+        Directory.CreateDirectory(sDir)
+        Directory.CreateDirectory(sDir & DateTime.Now.ToString("yyyy-MM-dd") & ".log")
+        Dim oLog As New AlroZa_Real.MensajeLog
+        oLog.Path = sDir
+        oLog.WriteLog("uno")
+
+        Dim tarea = Threading.Tasks.Task.Run(Function() oLog.WriteLog("dos"))
+        Assert.IsTrue(tarea.Wait(5000))
+    End Sub
+
 End Class
