@@ -177,7 +177,7 @@ Partial Public Class NumericStepperError
 
             Dim dValor As Decimal
             ' When parsing fails, dValor stays 0 and is range-checked as 0.
-            Double.TryParse(sSource, dValor)
+            Decimal.TryParse(sSource, System.Globalization.NumberStyles.Float Or System.Globalization.NumberStyles.AllowThousands, System.Globalization.CultureInfo.CurrentCulture, dValor)
 
             ' Out of range: OK clamps to the nearest bound, while Cancel keeps the typed number.
             If dValor < MinValue Then
