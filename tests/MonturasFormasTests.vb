@@ -67,4 +67,16 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Assert.AreEqual("2500817C", UtilidadesTrazador.ConvercionPuntosToHEX("2500;2502;2499"))
     End Sub
 
+    <Test()> Public Sub OMA_que_acaba_en_una_etiqueta_sin_salto_de_linea_da_su_lectura_del_dia()
+        ' The text ends in the DBL line with no line break after it.
+        Dim oma As String = "TRCFMT=1;400;E;R;F" & vbCrLf & "R=" & String.Join(";", Enumerable.Repeat("2500", 400)) & vbCrLf & "DBL=18.00"
+        Dim filas As New ArrayList
+
+        UtilidadesTrazador.ImportaFichero("JALMENIA", "", Nothing, oma, False, filas)
+
+        Dim lectura As clsLecturasTrazador = filas.Cast(Of clsLecturasTrazador).Single()
+        Assert.AreEqual({"R", "18.00"}, {lectura.LENTE, lectura.PUENTE})
+        Assert.AreEqual(Format(Now, "yyyyMMdd"), lectura.FECHA)
+    End Sub
+
 End Class
