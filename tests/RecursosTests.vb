@@ -65,4 +65,19 @@ Imports Cylarel.Midetec.Aplicacion.Modulos
         End Try
     End Sub
 
+    <Test()> Public Sub Plantilla_copiada_sobre_un_fichero_mas_largo_queda_entera_y_sin_restos()
+        Dim sCarpeta As String = Path.Combine(Path.GetTempPath(), "RecursosTests" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(sCarpeta)
+        Try
+            Utilidades.CargarPantillaMedCare(sCarpeta, "PlantillaInformeMedCare_5.pdf")
+            Dim sPlantilla As String = Path.Combine(sCarpeta, "PlantillaInformeMedCare_5.pdf")
+            Dim aPdf As Byte() = File.ReadAllBytes(sPlantilla)
+            File.AppendAllText(sPlantilla, "resto de un fichero anterior")
+            Utilidades.CargarPantillaMedCare(sCarpeta, "PlantillaInformeMedCare_5.pdf")
+            Assert.AreEqual(aPdf, File.ReadAllBytes(sPlantilla))
+        Finally
+            Directory.Delete(sCarpeta, True)
+        End Try
+    End Sub
+
 End Class
