@@ -362,4 +362,19 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         End With
     End Sub
 
+    <Test()> Public Sub Cesta_de_devoluciones_recupera_una_referencia_con_acentos()
+        With Model.ModelLocator.GetInstance()
+            Dim oCliente As clsCliente = .Cliente, oCesta As List(Of clsZES_IT_LIST_DEVOL) = .listaDevolucionesCesta
+            .Cliente = New clsCliente With {.CLIENTE = "CestaAcentosTest"}
+            .listaDevolucionesCesta = New List(Of clsZES_IT_LIST_DEVOL) From {
+                New clsZES_IT_LIST_DEVOL With {.VBELN = PEDIDO_DEVOLVER, .OJO = "OD", .REF_CLIENTE = "Peña Óptica"}}
+            Utilidades.PersistenciaCestaDevoluciones()
+            .listaDevolucionesCesta = New List(Of clsZES_IT_LIST_DEVOL)
+            Utilidades.recuperaPersistenciaCestaDevoluciones()
+            Assert.AreEqual("Peña Óptica", .listaDevolucionesCesta.Single().REF_CLIENTE)
+            .Cliente = oCliente
+            .listaDevolucionesCesta = oCesta
+        End With
+    End Sub
+
 End Class
