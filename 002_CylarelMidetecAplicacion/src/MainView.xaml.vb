@@ -660,7 +660,7 @@ Public Class MainView
                 'Utilizo este método porque si utilizamos un filestream para acceder al archivo,
                 'no permite abrirlo en modo de escritura
                 Try
-                    img.StreamSource = File.OpenRead(FolderAlroza() & "\" + viewInicio.DataContext.Model.LOGOTIPO)
+                    img.StreamSource = New MemoryStream(File.ReadAllBytes(FolderAlroza() & "\" + viewInicio.DataContext.Model.LOGOTIPO))
                 Catch ex As Exception
                     Throw ex
                 End Try
