@@ -72,6 +72,7 @@ Public Class peticiones_talla
     ''' Picking a Fecha day sets Hasta to that day and Desde to seven days earlier, as in jobs_omain.
     ''' </summary>
     Private Sub datepFechaRango_SelectedDateChanged(ByVal sender As System.Object, ByVal e As System.Windows.Controls.SelectionChangedEventArgs) Handles datepFechaRango.SelectedDateChanged
+        If Not datepFechaRango.SelectedDate.HasValue Then Exit Sub
         datepFechaIntervaloHasta.SelectedDate = datepFechaRango.SelectedDate
         datepFechaIntervaloDesde.SelectedDate = CDate(datepFechaRango.SelectedDate).AddDays(-7)
     End Sub
@@ -141,6 +142,7 @@ Public Class peticiones_talla
                     End If
                 End If
             Catch ex As Exception
+                MsgBox(ex.Message)
             End Try
         Else
             dtgPeticionesFFS.ItemsSource = entRec.oDataSet.Tables(0).DefaultView
