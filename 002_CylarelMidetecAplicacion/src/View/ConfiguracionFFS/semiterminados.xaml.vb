@@ -726,6 +726,7 @@ Public Class semiterminados
                     MsgBox("Error guardando Blanks:" & iRet & "->" & sRet)
                 End If
             Catch ex As Exception
+                MsgBox(ex.Message)
             Finally
                 ' The table is reloaded only after a successful save. On failure the edits stay
                 ' pending in the grid and can be saved again.
