@@ -87,7 +87,7 @@ Namespace View.LorsaRex
                         sestado = Aplicacion.Resources.Strings.rechazado
                         Oitem.DESCESTADO_EXP = sestado
                     Case 4
-                        sestado = Aplicacion.Resources.Strings.anulado_optico
+                        sestado = Aplicacion.Resources.Strings.enviado_a_optico
                         Oitem.DESCESTADO_EXP = sestado
                 End Select
             Next
