@@ -1343,7 +1343,7 @@ Namespace View.LorsaRex
             If Not String.IsNullOrEmpty(sEsquema) Then
                 sEsquema = sEsquema.Replace(ChrW(13) & ChrW(10), ChrW(10))
                 sEsquema = sEsquema.Replace(ChrW(13), ChrW(10))
-                aValors = sEsquema.Split(ChrW(10))
+                aValors = sEsquema.TrimEnd(ChrW(10)).Split(ChrW(10))
             End If
 
             Dim iLong As Integer = 0
@@ -1371,13 +1371,11 @@ Namespace View.LorsaRex
                     End While
 
                     Try
-                        If bDentroDeDestino Then
-                            outputFileStream = File.Create(sRutaFichero)
-                        End If
                         strBin = New Byte(iLong - 1) {}
 
-                        intLectura = decompressor.Read(strBin, 0, strBin.Length)
+                        intLectura = NuevoCaso.LeeBloqueCompleto(decompressor, strBin)
                         If bDentroDeDestino Then
+                            outputFileStream = File.Create(sRutaFichero)
                             outputFileStream.Write(strBin, 0, intLectura)
                         End If
 
