@@ -473,6 +473,7 @@ Namespace ViewModel
                             ct.Go()
 
                             'Resultado21OI
+                            texto_Provisional = ""
                             If oCaso.sResultado_21_OI = "S" Then
                                 texto_Provisional = "Se observan microaneurismas."
                             ElseIf oCaso.sResultado_21_OI = "N" Then
@@ -487,6 +488,7 @@ Namespace ViewModel
 
 
                             'Resultado22OI
+                            texto_Provisional = ""
                             If oCaso.sResultado_22_OI = "S" Then
                                 texto_Provisional = "Se observan drusas."
                             ElseIf oCaso.sResultado_22_OI = "N" Then
@@ -501,6 +503,7 @@ Namespace ViewModel
                             ct.Go()
 
                             'Resultado23OI
+                            texto_Provisional = ""
                             If oCaso.sResultado_23_OI = "S" Then
                                 texto_Provisional = "Cruces arterio-venosos fuera de la normalidad."
                             ElseIf oCaso.sResultado_23_OI = "N" Then
@@ -514,6 +517,7 @@ Namespace ViewModel
                             ct.Go()
 
                             'Resultado24OI
+                            texto_Provisional = ""
                             If oCaso.sResultado_24_OI = "S" Then
                                 ' For this row only "S" prints text; "N" prints nothing, the same
                                 ' as "N/A".
@@ -560,6 +564,7 @@ Namespace ViewModel
 
 
                             'Resultado21OD
+                            texto_Provisional = ""
                             If oCaso.sResultado_21_OD = "S" Then
                                 texto_Provisional = "Se observan micro aneurismas."
                             ElseIf oCaso.sResultado_21_OD = "N" Then
@@ -573,6 +578,7 @@ Namespace ViewModel
                             ct.Go()
 
                             'Resultado22OD
+                            texto_Provisional = ""
                             If oCaso.sResultado_22_OD = "S" Then
                                 texto_Provisional = "Se observan drusas."
                             ElseIf oCaso.sResultado_22_OD = "N" Then
@@ -586,6 +592,7 @@ Namespace ViewModel
                             ct.Go()
 
                             'Resultado23OD
+                            texto_Provisional = ""
                             If oCaso.sResultado_23_OD = "S" Then
                                 texto_Provisional = "Cruces artero-venosos fuera de la normalidad."
                             ElseIf oCaso.sResultado_23_OD = "N" Then
@@ -599,6 +606,7 @@ Namespace ViewModel
                             ct.Go()
 
                             'Resultado24OD
+                            texto_Provisional = ""
                             If oCaso.sResultado_24_OD = "S" Then
                                 texto_Provisional = "Exploración dentro de la normalidad."
                             ElseIf oCaso.sResultado_24_OD = "N" Then
@@ -640,6 +648,7 @@ Namespace ViewModel
                             ct.Go()
 
                             'Alteración2OI	
+                            texto_Provisional = ""
                             If oCaso.sAlteracion2OI = "S" Then
                                 texto_Provisional = "Discos ópticos asimétricos"
                             ElseIf oCaso.sAlteracion2OI = "N" Then
@@ -653,6 +662,7 @@ Namespace ViewModel
                             ct.Go()
 
                             'Alteración3OI
+                            texto_Provisional = ""
                             If oCaso.sAlteracion3OI = "S" Then
                                 texto_Provisional = "Signos de arterioesclerosis retinal"
                             ElseIf oCaso.sAlteracion3OI = "N" Then
@@ -666,6 +676,7 @@ Namespace ViewModel
                             ct.Go()
 
                             'Alteración4OI
+                            texto_Provisional = ""
                             If oCaso.sAlteracion4OI = "S" Then
                                 texto_Provisional = "Irregularidad epitelio pigmentario de la retina macular."
                             ElseIf oCaso.sAlteracion4OI = "N" Then
@@ -692,6 +703,7 @@ Namespace ViewModel
 
                             'Alteración1OD	
                             alto_F = 280
+                            texto_Provisional = ""
                             If oCaso.sAlteracion1OD = "S" Then
                                 texto_Provisional = "Discos ópticos excavados"
                             ElseIf oCaso.sAlteracion1OD = "N" Then
@@ -704,6 +716,7 @@ Namespace ViewModel
                             ct.Go()
 
                             'Alteración2OD	
+                            texto_Provisional = ""
                             If oCaso.sAlteracion2OD = "S" Then
                                 texto_Provisional = "Discos ópticos asimétricos"
                             ElseIf oCaso.sAlteracion2OD = "N" Then
@@ -717,6 +730,7 @@ Namespace ViewModel
                             ct.Go()
 
                             'Alteración3OD
+                            texto_Provisional = ""
                             If oCaso.sAlteracion3OD = "S" Then
                                 texto_Provisional = "Signos de arterioesclerosis retinal"
                             ElseIf oCaso.sAlteracion3OD = "N" Then
@@ -732,6 +746,7 @@ Namespace ViewModel
                             ct.Go()
 
                             'Alteración4OD
+                            texto_Provisional = ""
                             If oCaso.sAlteracion4OD = "S" Then
                                 texto_Provisional = "Irregularidad epitelio pigmentario de la retina macular."
                             ElseIf oCaso.sAlteracion4OD = "N" Then
