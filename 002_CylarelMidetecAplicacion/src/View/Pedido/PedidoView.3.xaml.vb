@@ -19,9 +19,9 @@ Partial Public Class PedidoView
         Dim oText As Object
         For Each oText In oControl.Content.children
             If oText.Name = "BorderNumericStepper" Then
-                oText.BorderBrush = Brushes.Red
+                oText.BorderBrush = If(conError, Brushes.Red, Brushes.Gray)
                 If oText.child.name = "valueText" Then
-                    ' Only the text style follows conError.
+                    ' The text style follows conError like the border.
                     If conError Then
                         oText.child.style = ModelLocator.GetInstance.oStyle_txtCylarel_Error
                     Else
