@@ -196,7 +196,7 @@ Partial Public Class PedidoView
                         ' border, BorderNumericStepper, and the valueText child inside it.
                         For Each ele2 As Object In ele.content.children
                             If ele2.name = "BorderNumericStepper" Then
-                                ele2.BorderBrush = System.Windows.Media.Brushes.Red
+                                ele2.BorderBrush = If(conError, System.Windows.Media.Brushes.Red, System.Windows.Media.Brushes.Gray)
                                 If ele2.child.name = "valueText" Then
                                     If conError Then
                                         ele2.child.style = ModelLocator.GetInstance.oStyle_txtCylarel_Error
