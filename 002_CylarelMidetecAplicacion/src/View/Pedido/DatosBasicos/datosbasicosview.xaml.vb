@@ -661,7 +661,7 @@ Partial Public Class DatosBasicosView
             If oModel.ListaBonosCli(Aux).FLAG_NO_AVISAR = "X" Then
                 bHayQueMostrarBanner = False
                 Url_promocion = ""
-            ElseIf ((ConsumidoT - ConsumidoA) / ConsumidoT < 0.15 And (ConsumidoT - ConsumidoA >= 0) And oModel.ListaBonosCli(Aux).DIAS_FIN - iDiasParaCaducar >= 0) Then
+            ElseIf ((ConsumidoT - ConsumidoA) / ConsumidoT < 0.15 And (ConsumidoT - ConsumidoA >= 0) And oModel.ListaBonosCli(Aux).DIAS_FIN - iDiasParaCaducar >= 0 And iDiasParaCaducar >= 0) Then
                 bHayQueMostrarBanner = True
                 oModel.CondicionParaMostrarBannerdatosbasicos1 = "PUNTOS Y FIN"
                 oModel.TextoAMostrar_dias_Bannerdatosbasicos1 = "" & DateDiff(DateInterval.Day, Now(), oModel.ListaBonosCli(Aux).FECPLAZO)
@@ -679,7 +679,7 @@ Partial Public Class DatosBasicosView
                 oModel.TextoAMostrar_dias_Bannerdatosbasicos1 = "" & DateDiff(DateInterval.Day, Now(), oModel.ListaBonosCli(Aux).FECPLAZO)
                 oModel.TextoAMostrar_Puntos_MostrarBannerdatosbasicos1 = "" & (ConsumidoT - ConsumidoA).ToString
                 Url_promocion = oModel.ListaBonosCli(Aux).URL_INICIO
-            ElseIf (oModel.ListaBonosCli(Aux).DIAS_FIN - iDiasParaCaducar >= 0) Then
+            ElseIf (oModel.ListaBonosCli(Aux).DIAS_FIN - iDiasParaCaducar >= 0 And iDiasParaCaducar >= 0) Then
                 bHayQueMostrarBanner = True
                 oModel.CondicionParaMostrarBannerdatosbasicos1 = "FIN"
                 oModel.TextoAMostrar_dias_Bannerdatosbasicos1 = "" & DateDiff(DateInterval.Day, Now(), oModel.ListaBonosCli(Aux).FECPLAZO)
@@ -925,7 +925,7 @@ Partial Public Class DatosBasicosView
             If oModel.ListaBonosCli(Aux).FLAG_NO_AVISAR = "X" Then
                 bHayQueMostrarBanner = False
                 Url_promocion = ""
-            ElseIf ((ConsumidoT - ConsumidoA) / ConsumidoT < 0.15 And (ConsumidoT - ConsumidoA >= 0) And oModel.ListaBonosCli(Aux).DIAS_FIN - iDiasParaCaducar >= 0) Then
+            ElseIf ((ConsumidoT - ConsumidoA) / ConsumidoT < 0.15 And (ConsumidoT - ConsumidoA >= 0) And oModel.ListaBonosCli(Aux).DIAS_FIN - iDiasParaCaducar >= 0 And iDiasParaCaducar >= 0) Then
                 bHayQueMostrarBanner = True
                 oModel.CondicionParaMostrarBannerdatosbasicos2 = "PUNTOS Y FIN"
                 oModel.TextoAMostrar_dias_Bannerdatosbasicos2 = "" & DateDiff(DateInterval.Day, Now(), oModel.ListaBonosCli(Aux).FECPLAZO)
@@ -943,7 +943,7 @@ Partial Public Class DatosBasicosView
                 oModel.TextoAMostrar_dias_Bannerdatosbasicos2 = "" & DateDiff(DateInterval.Day, Now(), oModel.ListaBonosCli(Aux).FECPLAZO)
                 oModel.TextoAMostrar_Puntos_MostrarBannerdatosbasicos2 = "" & (ConsumidoT - ConsumidoA).ToString
                 Url_promocion = oModel.ListaBonosCli(Aux).URL_INICIO
-            ElseIf (oModel.ListaBonosCli(Aux).DIAS_FIN - iDiasParaCaducar >= 0) Then
+            ElseIf (oModel.ListaBonosCli(Aux).DIAS_FIN - iDiasParaCaducar >= 0 And iDiasParaCaducar >= 0) Then
                 bHayQueMostrarBanner = True
                 oModel.CondicionParaMostrarBannerdatosbasicos2 = "FIN"
                 oModel.TextoAMostrar_dias_Bannerdatosbasicos2 = "" & DateDiff(DateInterval.Day, Now(), oModel.ListaBonosCli(Aux).FECPLAZO)
@@ -1104,7 +1104,7 @@ Partial Public Class DatosBasicosView
             If oModel.ListaBonosCli(Aux).FLAG_NO_AVISAR = "X" Then
                 bHayQueMostrarBanner = False
                 Url_promocion = ""
-            ElseIf ((ConsumidoT - ConsumidoA) / ConsumidoT < 0.15 And (ConsumidoT - ConsumidoA >= 0) And oModel.ListaBonosCli(Aux).DIAS_FIN - iDiasParaCaducar >= 0) Then
+            ElseIf ((ConsumidoT - ConsumidoA) / ConsumidoT < 0.15 And (ConsumidoT - ConsumidoA >= 0) And oModel.ListaBonosCli(Aux).DIAS_FIN - iDiasParaCaducar >= 0 And iDiasParaCaducar >= 0) Then
                 bHayQueMostrarBanner = True
                 oModel.CondicionParaMostrarBannerdatosbasicos3 = "PUNTOS Y FIN"
                 oModel.TextoAMostrar_dias_Bannerdatosbasicos3 = "" & DateDiff(DateInterval.Day, Now(), oModel.ListaBonosCli(Aux).FECPLAZO)
@@ -1122,7 +1122,7 @@ Partial Public Class DatosBasicosView
                 oModel.TextoAMostrar_dias_Bannerdatosbasicos3 = "" & DateDiff(DateInterval.Day, Now(), oModel.ListaBonosCli(Aux).FECPLAZO)
                 oModel.TextoAMostrar_Puntos_MostrarBannerdatosbasicos3 = "" & (ConsumidoT - ConsumidoA).ToString
                 Url_promocion = oModel.ListaBonosCli(Aux).URL_INICIO
-            ElseIf (oModel.ListaBonosCli(Aux).DIAS_FIN - iDiasParaCaducar >= 0) Then
+            ElseIf (oModel.ListaBonosCli(Aux).DIAS_FIN - iDiasParaCaducar >= 0 And iDiasParaCaducar >= 0) Then
                 bHayQueMostrarBanner = True
                 oModel.CondicionParaMostrarBannerdatosbasicos3 = "FIN"
                 oModel.TextoAMostrar_dias_Bannerdatosbasicos3 = "" & DateDiff(DateInterval.Day, Now(), oModel.ListaBonosCli(Aux).FECPLAZO)
