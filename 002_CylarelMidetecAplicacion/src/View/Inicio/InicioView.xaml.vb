@@ -241,7 +241,7 @@ Partial Public Class InicioView
 
             ElseIf ((cantidad_total_bono - cantidad_consumida) / cantidad_total_bono < 0.15 _
                     And (cantidad_total_bono - cantidad_consumida) >= 0) And
-                    ModeloLocator.ListaBonosCli(mostrado).DIAS_FIN - Dias >= 0 Then
+                    ModeloLocator.ListaBonosCli(mostrado).DIAS_FIN - Dias >= 0 And Dias >= 0 Then
                 esta = True
                 ModeloLocator.CondicionParaMostrarBannerInicio = "PUNTOS Y FIN"
                 ModeloLocator.TextoAMostrar_dias_BannerInicio = "" & DateDiff(DateInterval.Day, Now(), ModeloLocator.ListaBonosCli(mostrado).FECPLAZO)
@@ -260,7 +260,7 @@ Partial Public Class InicioView
                 ModeloLocator.TextoAMostrar_dias_BannerInicio = "" & DateDiff(DateInterval.Day, Now(), ModeloLocator.ListaBonosCli(mostrado).FECPLAZO)
                 ModeloLocator.TextoAMostrar_Puntos_BannerInicio = "" & (cantidad_total_bono - cantidad_consumida).ToString()
                 Url = ModeloLocator.ListaBonosCli(mostrado).URL_INICIO
-            ElseIf ModeloLocator.ListaBonosCli(mostrado).DIAS_FIN - Dias >= 0 Then
+            ElseIf ModeloLocator.ListaBonosCli(mostrado).DIAS_FIN - Dias >= 0 And Dias >= 0 Then
                 esta = True
                 ModeloLocator.CondicionParaMostrarBannerInicio = "FIN"
                 ModeloLocator.TextoAMostrar_dias_BannerInicio = "" & DateDiff(DateInterval.Day, Now(), ModeloLocator.ListaBonosCli(mostrado).FECPLAZO)
