@@ -511,10 +511,15 @@ Module Example
     ''' <param name="sFiltro"></param>
     ''' <remarks></remarks>
     Public Sub sCreaFiltroLike(ByRef sFiltro As String)
-        ' Examples: "  abc " becomes "%ABC%", "ab*" becomes "AB%", and "A%B" only changes case.
+        ' Examples: "  abc " becomes "%ABC%", "ab*" becomes "AB%", and "A%B" becomes "A%", as
+        ' RowFilter rejects a wildcard inside the pattern, so the pattern ends there.
         ' Empty input gives "%%", which matches everything. The caller's string is replaced.
         sFiltro = sFiltro.Trim.ToUpper
         If sFiltro.Contains("*") Then sFiltro = sFiltro.Replace("*", "%")
+        If sFiltro.Length > 2 Then
+            Dim iComodin As Integer = sFiltro.IndexOf("%", 1)
+            If iComodin > 0 AndAlso iComodin < sFiltro.Length - 1 Then sFiltro = sFiltro.Substring(0, iComodin + 1)
+        End If
         ' A filter that already has a wildcard is used as written, so it is not also wrapped in %.
         If sFiltro.Contains("%") Then Exit Sub
         sFiltro = "%" + sFiltro.Trim + "%"
