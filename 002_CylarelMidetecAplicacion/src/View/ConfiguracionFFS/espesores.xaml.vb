@@ -93,7 +93,7 @@ Partial Public Class espesores
                     End If
                 End If
             Catch ex As Exception
-
+                MsgBox("Error: " & ex.Message)
             End Try
             ' Marks every loaded row Unchanged, so a later GetChanges returns only what the user
             ' edited after this load.
@@ -157,7 +157,7 @@ Partial Public Class espesores
                 ' save.
                 oObjetoConsulta2.oDataTable.AcceptChanges()
             Catch ex As Exception
-
+                MsgBox("Error: " & ex.Message)
             End Try
 
         Else
