@@ -80,6 +80,7 @@ Namespace View.ConfiguracionFFS
                     End If
 
                 Catch ex As Exception
+                    MsgBox("Error: " & ex.Message)
                 End Try
 
 
