@@ -52,12 +52,12 @@ Public Class clsMargen
     End Sub
 
     Public Sub New(ByRef reader As XmlReader)
-        ' Every numeric attribute has commas turned into periods before conversion to Double;
-        ' the caption and value readers apply the same rule.
-        Me.Bottom = Replace(reader("Bottom"), ",", ".")
-        Me.Right = Replace(reader("Right"), ",", ".")
-        Me.Left = Replace(reader("Left"), ",", ".")
-        Me.Top = Replace(reader("Top"), ",", ".")
+        ' Every numeric attribute has commas turned into periods and is then parsed with the
+        ' invariant culture; the caption and value readers apply the same rule.
+        Me.Bottom = Double.Parse(Replace(reader("Bottom"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
+        Me.Right = Double.Parse(Replace(reader("Right"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
+        Me.Left = Double.Parse(Replace(reader("Left"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
+        Me.Top = Double.Parse(Replace(reader("Top"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
 
 
     End Sub
@@ -199,10 +199,10 @@ Public Class clsReport_Caption
         Me.FitToWidth = reader("FitToWidth").ToString = "1"
         ' Height must be set before the Font child is parsed, because clsFont receives
         ' Me.Height; parsing the font first would hand it 0.
-        Me.Height = Replace(reader("Height"), ",", ".")
-        Me.Width = Replace(reader("Width"), ",", ".")
-        Me.HPercent = Replace(reader("HPercent"), ",", ".")
-        Me.VPercent = Replace(reader("VPercent"), ",", ".")
+        Me.Height = Double.Parse(Replace(reader("Height"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
+        Me.Width = Double.Parse(Replace(reader("Width"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
+        Me.HPercent = Double.Parse(Replace(reader("HPercent"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
+        Me.VPercent = Double.Parse(Replace(reader("VPercent"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
         Me.Visible = reader("Visible").ToString = "1"
         Me.Text = reader("Text").ToString
 
@@ -229,12 +229,12 @@ Public Class clsReport_Caption
     Public Overrides Sub Draw(ByVal imagen As clsImagen)
         If Me.Visible = False Then Exit Sub
         Dim size As New Drawing.SizeF(0, 0)
+        imagen.PageUnit = GraphicsUnit.Millimeter
         size = imagen.MeasureString(Me.Text.ToString, Me.Font.GetFont)
 
 
         Dim x As Double
         Dim y As Double
-        imagen.PageUnit = GraphicsUnit.Millimeter
         Select Case Me.AlignX
             Case 0
                 x = cajaContenedora.Inicio.X + Me.Margen.Left
@@ -281,7 +281,7 @@ Public Class clsReport_ReportImage
 
     Public Property fitToBox As Boolean
         Get
-            Return CBool(_fitToBox)
+            Return _fitToBox IsNot Nothing AndAlso CBool(_fitToBox)
         End Get
         Set(ByVal value As Boolean)
             ' The flag is kept as the text of the Boolean, "True" or "False", and converted
@@ -314,8 +314,8 @@ Public Class clsReport_ReportImage
 
         ' Edge uses the same bit mask as the report box: 1 west, 2 north, 4 east, 8 south.
         caja = New clsCaja(p1, p2)
+        Dim logo As System.Drawing.Image = Nothing
         Try
-            Dim logo As System.Drawing.Image
             Try
                 ' A file that cannot be loaded leaves logo as Nothing; the frame lines below
                 ' are still drawn, then reading logo.Width throws and the outer Catch skips
@@ -350,7 +350,7 @@ Public Class clsReport_ReportImage
             Dim ratioY As Double = CDbl(rect.Width) / CDbl(rect.Height)
 
 
-            If (ratioX > ratioY) Then
+            If (ratioX < ratioY) Then
                 rect.Width = CType(rect.Height * (CDbl(logo.Width) / CDbl(logo.Height)), Integer)
             Else
                 rect.Height = CType(rect.Width * (CDbl(logo.Height) / CDbl(logo.Width)), Integer)
@@ -363,6 +363,8 @@ Public Class clsReport_ReportImage
 
         Catch ex As Exception
 
+        Finally
+            If logo IsNot Nothing Then logo.Dispose()
         End Try
 
 
@@ -520,10 +522,10 @@ Public Class clsReport_Value
         Me.FitToWidth = reader("FitToWidth").ToString = "1"
         ' As in the caption, Height is read before the Font element so clsFont gets the real
         ' height.
-        Me.Height = Replace(reader("Height"), ",", ".")
-        Me.Width = Replace(reader("Width"), ",", ".")
-        Me.HPercent = Replace(reader("HPercent"), ",", ".")
-        Me.VPercent = Replace(reader("VPercent"), ",", ".")
+        Me.Height = Double.Parse(Replace(reader("Height"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
+        Me.Width = Double.Parse(Replace(reader("Width"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
+        Me.HPercent = Double.Parse(Replace(reader("HPercent"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
+        Me.VPercent = Double.Parse(Replace(reader("VPercent"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
         Me.Visible = reader("Visible").ToString = "1"
         Me.Label = reader("Label").ToString
         Me.Value = reader("Value").ToString
@@ -611,8 +613,8 @@ Public Class clsReportBase
         Dim str As String
         ' GetBuffer returns the whole internal buffer, including unused capacity, so only
         ' Length bytes are decoded. The 100000 initial capacity grows if the XML is larger.
-        str = Encoding.[Default].GetString(memoryStream.GetBuffer(), 0, _
-         CInt(memoryStream.Length))
+        str = Encoding.UTF8.GetString(memoryStream.GetBuffer(), 0, _
+         CInt(memoryStream.Length)).TrimStart(ChrW(&HFEFF))
         Return str
     End Function
 

@@ -93,7 +93,7 @@ Partial Public Class espesores
                     End If
                 End If
             Catch ex As Exception
-
+                MsgBox("Error: " & ex.Message)
             End Try
             ' Marks every loaded row Unchanged, so a later GetChanges returns only what the user
             ' edited after this load.
@@ -157,7 +157,7 @@ Partial Public Class espesores
                 ' save.
                 oObjetoConsulta2.oDataTable.AcceptChanges()
             Catch ex As Exception
-
+                MsgBox("Error: " & ex.Message)
             End Try
 
         Else
@@ -208,6 +208,7 @@ Partial Public Class espesores
                 MsgBox("Error guardando macros:" & intError & "->" & strErrorDesc)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             ' Finally runs whether the save succeeds or fails. The reload puts a full table back
             ' on oObjetoConsulta, which the save had replaced with the change set, and shows the
@@ -251,6 +252,7 @@ Partial Public Class espesores
                 MsgBox("Error guardando Espesores borde:" & intError & "->" & strErrorDesc)
             End If
         Catch ex As Exception
+            MsgBox(ex.Message)
         Finally
             ' Only the edge table is reloaded here; the standard table keeps its current state.
             BuscaEspesoresFFS2Command()
