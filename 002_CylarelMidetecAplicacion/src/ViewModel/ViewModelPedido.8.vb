@@ -19,6 +19,8 @@ Partial Public Class ViewModelPedido
     ''' selects the basket entry.
     ''' </summary>
     Private Sub EnviarPedidoThread(ByVal Parametros As Object)
+        ' The pending-promotions warning this send adds; the basket's message text leaves it out.
+        Const sAvisoPromociones As String = "Tiene promociones pendientes. Puedes ver el detalle apretando el botón de información"
         While bSemaforo
             Thread.Sleep(500)
         End While
@@ -82,10 +84,10 @@ Partial Public Class ViewModelPedido
             ' text. Any exception here skips the warning and the send continues.
             If Not String.IsNullOrEmpty(Parametros(0).cabin.jer_edi_camb_od) Or Not String.IsNullOrEmpty(Parametros(0).cabin.jer_edi_camb_oi) Then
                 Dim Aviso As New clsBAPIRET1
-                Aviso.MESSAGE = "Tiene promociones pendientes. Puedes ver el detalle apretando el botón de información"
+                Aviso.MESSAGE = sAvisoPromociones
                 Aviso.TYPE = "W"
                 Parametros(0).listtreturn.add(Aviso)
-                Parametros(0).creturn.message = Parametros(0).creturn.message.ToString & vbCr & "Tiene promociones pendientes. Puedes ver el detalle apretando el botón de información"
+                Parametros(0).creturn.message = Parametros(0).creturn.message.ToString & vbCr & sAvisoPromociones
             End If
         Catch ex As Exception
 
@@ -127,7 +129,7 @@ Partial Public Class ViewModelPedido
                 ' shown, do not clear SERVICIO and never set "W".
                 For Each baprret1 As clsBAPIRET1 In ocesta.pedido.listTRETURN
                     If (baprret1.TYPE = "W" Or baprret1.TYPE = "E") And Not baprret1.NUMBER = "552" Then
-                        If Not baprret1.MESSAGE = "Tiene promociones pendientes. Puedes ver el detalle apretando el botón de información" Then
+                        If Not baprret1.MESSAGE = sAvisoPromociones Then
                             sMensaje = sMensaje & baprret1.MESSAGE & vbCrLf
                         End If
                         ocesta.TieneAvisos = True
