@@ -165,7 +165,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
             Assert.AreEqual(0, Codigo(New ServiciosVentanaEspera(eServicios.ePedidos)))
             With oModelo.PedidosListaInicio
                 Return .listLISTAPEDIDOS.Select(Function(p) p.PEDIDO & " " & p.ESTADO & " " & p.url_tracking & " " &
-                    String.Join(",", .listLISTARUTAPEDIDOS.Where(Function(r) r.REF_PEDIDO Like p.REF_PEDIDO).OrderBy(Function(r) r.LENTE).Select(Function(r) r.LENTE))).ToArray()
+                    String.Join(",", .listLISTARUTAPEDIDOS.Where(Function(r) r.REF_PEDIDO = p.REF_PEDIDO).OrderBy(Function(r) r.LENTE).Select(Function(r) r.LENTE))).ToArray()
             End With
         End Function
     End Class
