@@ -85,7 +85,7 @@ Public Class clsVersionesAlroza
             Dim nfichero As Byte() = Nothing  ' Declaramos la variable
             nfichero = New WebClient().DownloadData(surl) ' Leemos en bytes
 
-            VersionNueva = System.Text.Encoding.UTF8.GetString(nfichero) ' Convertimos los bytes a texto
+            VersionNueva = System.Text.Encoding.UTF8.GetString(nfichero).Trim().TrimStart(ChrW(&HFEFF)).Trim() ' Convertimos los bytes a texto
 
             Dim sVersAPI As String = ""
             VersionNueva = "" & VersionNueva
@@ -162,11 +162,13 @@ Public Class clsVersionesAlroza
         Try
             p1.StartInfo.FileName = Destino
             p1.Start()
+            If Sincrono Then p1.WaitForExit()
             Try
                 Try
                     Modulos.LogAlroza.EscribirEventLog("Elimina los accesos directos e ClickOnce", "")
                     Modulos.Utilidades.EliminaAccesosDirectos()
                 Catch ex As Exception
+                    Throw
                 End Try
 
             Catch ex As Exception
