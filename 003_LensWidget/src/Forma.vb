@@ -701,16 +701,15 @@ Public Class Forma
             If puntosForma.Count > 0 Then
 
                 If opcion = "up" Then
-                    ' Wraps within 0..598. When the shape has fewer points, posicionaManejador
-                    ' clamps the position to the last one.
-                    If _posicion = 598 Then
+                    ' Wraps within 0 and the last point of the shape.
+                    If _posicion >= puntosForma.Count - 1 Then
                         _posicion = 0
                     Else
                         _posicion += 1
                     End If
                 Else
                     If _posicion = 0 Then
-                        _posicion = 598
+                        _posicion = puntosForma.Count - 1
                     Else
                         _posicion -= 1
                     End If
