@@ -82,6 +82,8 @@ Public Class LensPainter
         rtb = New RenderTargetBitmap(CInt(sz.Width), CInt(sz.Height), 130, 130, PixelFormats.Default)
         'Render the image into the bitmap
         rtb.Render(Me)
+        'restore the layout transform the control had before
+        Me.LayoutTransform = prevTransform
         'Create and populate a PngBitmapEncoder with the RenderTargetBitmap
         png = New PngBitmapEncoder()
         ' The bitmap has ActualWidth by ActualHeight pixels at 130 DPI. For example, a 400 by 300
@@ -1867,8 +1869,8 @@ Public Class LensPainter
             Dim contador = 0
 
 
-            ' Points are consumed in order with no count check. Too few points throw
-            ' IndexOutOfRangeException, and a value CInt cannot convert throws
+            ' Points are consumed in order. Drawing stops at the first entry that lacks enough
+            ' points, and a value CInt cannot convert throws
             ' InvalidCastException. Extra points beyond what the sequence asks for are ignored.
             ' CInt rounds a text like "12.5" to the nearest even integer, 12.
             For x As Integer = 0 To matriz.Length - 1
@@ -1877,11 +1879,13 @@ Public Class LensPainter
                 If matriz(x) = "1" Then
                     'caso de un solo punto
                     'aplicamos la premisa que si solo tiene una coordenada, pintará un circulo que evidencia la posición del taladro.
+                    If contador + 1 >= secuenciaDePuntos.Length Then Exit For
                     listaGeometrias.Children.Add(createOneDrill(CInt(secuenciaDePuntos(contador)), CInt(secuenciaDePuntos(contador + 1)), ojo))
 
                     contador = contador + 2
                 Else
                     'caso de dos puntos
+                    If contador + 3 >= secuenciaDePuntos.Length Then Exit For
                     listaGeometrias.Children.Add(createTwoDrills(CInt(secuenciaDePuntos(contador)), CInt(secuenciaDePuntos(contador + 1)), CInt(secuenciaDePuntos(contador + 2)), CInt(secuenciaDePuntos(contador + 3)), ojo))
                     'en este caso tenemos una linea de corte entre los dos puntos
                     contador = contador + 4
