@@ -108,13 +108,13 @@ Public Class clsLentilla
 
         Dim g = New GeometryGroup()
         Dim r = New EllipseGeometry()
-        ' Only the centre is multiplied by escala, not the radius, so centre (10, 20) becomes
+        ' Both the centre and the radius are multiplied by escala, so centre (10, 20) becomes
         ' (33.2, 66.4).
         r.Center = New Windows.Point(CentroX * escala, CentroY * escala)
-        ' Both radii take AnchuraLentilla, so the outline is a circle whose diameter is twice the
-        ' width.
-        r.RadiusX = AnchuraLentilla
-        r.RadiusY = AnchuraLentilla
+        ' Both radii take half of AnchuraLentilla, so the outline is a circle whose diameter is the
+        ' scaled width.
+        r.RadiusX = AnchuraLentilla * escala / 2
+        r.RadiusY = AnchuraLentilla * escala / 2
         g.Children.Add(r)
         ' Each call replaces the whole group, and the data setter raises the change notification
         ' that bindings rely on.
