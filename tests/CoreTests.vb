@@ -157,4 +157,16 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Assert.IsTrue(tarea.Wait(5000))
     End Sub
 
+    <Test()> Public Sub Version_nueva_guardada_con_BOM_y_salto_de_linea_da_el_nombre_del_instalador()
+        ' The lab's version.txt as a Windows editor saves it: a byte order mark and a closing line break.
+        Dim sDir As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(sDir)
+        File.WriteAllText(Path.Combine(sDir, "version.txt"), "1.0.1.exe" & vbCrLf, New Text.UTF8Encoding(True))
+        Dim oVersiones As New clsVersionesAlroza("1.0.0", New Uri(sDir).AbsoluteUri)
+        Dim sVersionNueva As String = ""
+
+        Assert.AreEqual(1, oVersiones.ComprovarCambioVersion(sVersionNueva))
+        Assert.AreEqual("1.0.1.exe", sVersionNueva)
+    End Sub
+
 End Class
