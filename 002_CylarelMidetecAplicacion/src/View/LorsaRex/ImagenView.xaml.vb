@@ -34,12 +34,8 @@ Public Partial Class ImagenView
         ' The zoom and the drag share RenderTransform, so both are applied together as one
         ' transform group.
         Dim myScaleTransform As New ScaleTransform()
-        Dim myScaleTransform2 As ScaleTransform
 
         dEscala = dEscala + 0.1
-
-
-        myScaleTransform2 = New ScaleTransform(dEscala, dEscala)
 
         AplicarTransformacion()
     End Sub
