@@ -334,9 +334,8 @@ Partial Public Class ViewModelPedido
         Dim existencias As String = ""
         ' Operation 61 fills existencias with the stock for this EAN.
         Utilidades.AbrirVentanaEspera(61, Resources.Strings.comprobar_disponibilidad, resultado, , , , , , , , , pedido, , , , , , , , , , , , pedido.CABFRM.EAN11, existencias)
-        ' Both '.' and ',' are turned into '.', the separator Val reads. An empty reply shows
+        ' A ',' is turned into '.', the separator Val reads. An empty reply shows
         ' 0.
-        existencias = existencias.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
         existencias = existencias.Replace(",", ".")
         MsgBox("Existencia: " & Val(existencias).ToString)
     End Sub
@@ -352,7 +351,6 @@ Partial Public Class ViewModelPedido
         End If
         Dim existencias As String = ""
         Utilidades.AbrirVentanaEspera(61, Resources.Strings.comprobar_disponibilidad, resultado, , , , , , , , , pedido, , , , , , , , , , , , sEAN11, existencias)
-        existencias = existencias.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
         existencias = existencias.Replace(",", ".")
         MsgBox("Existencia: " & Val(existencias).ToString)
     End Sub

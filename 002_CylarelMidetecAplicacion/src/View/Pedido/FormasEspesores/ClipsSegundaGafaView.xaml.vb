@@ -131,9 +131,8 @@ Partial Public Class ClipsSegundaGafaView
 
         Dim sError As String = ""
         Cylarel.Midetec.Aplicacion.Modulos.Utilidades.AbrirVentanaEspera(61, Cylarel.Midetec.Aplicacion.Resources.Strings.comprobar_disponibilidad, iError, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, sEAN11, sError, "", "", "", Nothing, Nothing, Nothing, Nothing)
-        ' Both '.' and ',' are turned into '.', the only separator Val reads, so "12.5" and
+        ' A ',' is turned into '.', the only separator Val reads, so "12.5" and
         ' "12,5" become the same text.
-        sError = sError.Replace(".", Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
         sError = sError.Replace(",", ".")
         MsgBox("Existencia: " & Val(sError).ToString)
     End Sub
