@@ -52,12 +52,12 @@ Public Class clsMargen
     End Sub
 
     Public Sub New(ByRef reader As XmlReader)
-        ' Every numeric attribute has commas turned into periods and is then parsed with the
-        ' invariant culture; the caption and value readers apply the same rule.
-        Me.Bottom = Double.Parse(Replace(reader("Bottom"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
-        Me.Right = Double.Parse(Replace(reader("Right"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
-        Me.Left = Double.Parse(Replace(reader("Left"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
-        Me.Top = Double.Parse(Replace(reader("Top"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
+        ' Every numeric attribute is read with StringExtensions.ToDouble, which takes a comma or a
+        ' dot as the decimal separator; the caption and value readers apply the same rule.
+        Me.Bottom = reader("Bottom").ToDouble()
+        Me.Right = reader("Right").ToDouble()
+        Me.Left = reader("Left").ToDouble()
+        Me.Top = reader("Top").ToDouble()
 
 
     End Sub
@@ -199,10 +199,10 @@ Public Class clsReport_Caption
         Me.FitToWidth = reader("FitToWidth").ToString = "1"
         ' Height must be set before the Font child is parsed, because clsFont receives
         ' Me.Height; parsing the font first would hand it 0.
-        Me.Height = Double.Parse(Replace(reader("Height"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
-        Me.Width = Double.Parse(Replace(reader("Width"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
-        Me.HPercent = Double.Parse(Replace(reader("HPercent"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
-        Me.VPercent = Double.Parse(Replace(reader("VPercent"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
+        Me.Height = reader("Height").ToDouble()
+        Me.Width = reader("Width").ToDouble()
+        Me.HPercent = reader("HPercent").ToDouble()
+        Me.VPercent = reader("VPercent").ToDouble()
         Me.Visible = reader("Visible").ToString = "1"
         Me.Text = reader("Text").ToString
 
@@ -522,10 +522,10 @@ Public Class clsReport_Value
         Me.FitToWidth = reader("FitToWidth").ToString = "1"
         ' As in the caption, Height is read before the Font element so clsFont gets the real
         ' height.
-        Me.Height = Double.Parse(Replace(reader("Height"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
-        Me.Width = Double.Parse(Replace(reader("Width"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
-        Me.HPercent = Double.Parse(Replace(reader("HPercent"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
-        Me.VPercent = Double.Parse(Replace(reader("VPercent"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
+        Me.Height = reader("Height").ToDouble()
+        Me.Width = reader("Width").ToDouble()
+        Me.HPercent = reader("HPercent").ToDouble()
+        Me.VPercent = reader("VPercent").ToDouble()
         Me.Visible = reader("Visible").ToString = "1"
         Me.Label = reader("Label").ToString
         Me.Value = reader("Value").ToString

@@ -94,12 +94,12 @@ Public Class clsCaja
 
 
     Public Sub New(ByRef reader As System.Xml.XmlReader)
-        ' After commas become dots, the text is parsed with the invariant culture's
-        ' number format. Text that does not parse throws FormatException.
-        Dim Heightx As Double = Double.Parse(Replace(reader("Height"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
-        Dim Widthx As Double = Double.Parse(Replace(reader("Width"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
-        Dim Leftx As Double = Double.Parse(Replace(reader("Left"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
-        Dim Topx As Double = Double.Parse(Replace(reader("Top"), ",", "."), System.Globalization.CultureInfo.InvariantCulture)
+        ' StringExtensions.ToDouble reads a comma or a dot as the decimal separator. A missing
+        ' attribute gives 0, and text that does not parse throws InvalidCastException.
+        Dim Heightx As Double = reader("Height").ToDouble()
+        Dim Widthx As Double = reader("Width").ToDouble()
+        Dim Leftx As Double = reader("Left").ToDouble()
+        Dim Topx As Double = reader("Top").ToDouble()
 
         Me.Inicio = New PointF(Leftx, Topx)
         ' Fin is Inicio plus the size: Left 10 with Width 20 gives Fin.X 30.
