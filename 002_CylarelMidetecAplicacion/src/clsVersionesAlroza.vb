@@ -85,7 +85,7 @@ Public Class clsVersionesAlroza
             Dim nfichero As Byte() = Nothing  ' Declaramos la variable
             nfichero = New WebClient().DownloadData(surl) ' Leemos en bytes
 
-            VersionNueva = System.Text.Encoding.UTF8.GetString(nfichero).Trim().TrimStart(ChrW(&HFEFF)).Trim() ' Convertimos los bytes a texto
+            VersionNueva = System.Text.Encoding.UTF8.GetString(nfichero).TrimStart(ChrW(&HFEFF)).Trim() ' Convertimos los bytes a texto
 
             Dim sVersAPI As String = ""
             VersionNueva = "" & VersionNueva
