@@ -613,12 +613,12 @@ Public Class Forma
                 End If
                 ' The handle side is drawn above the axis (negative Y) and the opposite side below
                 ' it, each at its own radius.
-                p1.Y = (CDbl(puntosForma(_posicion))) * -1 * escala
+                p1.Y = puntosForma(_posicion) * -1 * escala
                 p2.X = CDbl(puntosN(_posicion) * f)
                 If ojo = tipoOjo.D Then
                     p2.X = p2.X * -1
                 End If
-                p2.Y = (CDbl(puntosForma(_posicion))) * -1 * escala
+                p2.Y = puntosForma(_posicion) * -1 * escala
                 seccionResult.Add(p1)
                 seccionResult.Add(p2)
 
@@ -634,14 +634,14 @@ Public Class Forma
                 If ojo = tipoOjo.D Then
                     p4.X = p4.X * -1
                 End If
-                p4.Y = (CDbl(puntosForma(posMax))) * escala
+                p4.Y = puntosForma(posMax) * escala
                 seccionResult.Add(p4)
 
                 p5.X = CDbl(puntosM(posMax) * f)
                 If ojo = tipoOjo.D Then
                     p5.X = p5.X * -1
                 End If
-                p5.Y = (CDbl(puntosForma(posMax))) * escala
+                p5.Y = puntosForma(posMax) * escala
                 seccionResult.Add(p5)
 
                 'Punto arbitarion 2, punto medio

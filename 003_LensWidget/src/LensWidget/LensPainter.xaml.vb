@@ -236,7 +236,7 @@ Public Class LensPainter
 
     Private Shared ReadOnly PrecisionProperty As DependencyProperty =
                                 DependencyProperty.Register("Precision", GetType(Integer), GetType(LensPainter),
-                                New FrameworkPropertyMetadata(CInt(0),
+                                New FrameworkPropertyMetadata(0,
                                                               New PropertyChangedCallback(AddressOf OnPrecisionChanged)))
 
     ''' <summary>
@@ -273,7 +273,7 @@ Public Class LensPainter
     'de que todos los puntos existen y estan bien formulados y definidos en el objeto.
     Private Shared ReadOnly NumeroPuntosProperty As DependencyProperty =
                                 DependencyProperty.Register("NumeroPuntos", GetType(Integer), GetType(LensPainter),
-                                New FrameworkPropertyMetadata(CInt(0),
+                                New FrameworkPropertyMetadata(0,
                                                                   New PropertyChangedCallback(AddressOf OnNumeroPuntosChanged)))
 
     Private Shared Sub OnNumeroPuntosChanged(obj As DependencyObject, args As DependencyPropertyChangedEventArgs)
@@ -310,7 +310,7 @@ Public Class LensPainter
 
     Private Shared ReadOnly OrigenLecturaProperty As DependencyProperty =
                             DependencyProperty.Register("OrigenLectura", GetType(Integer), GetType(LensPainter),
-                                New FrameworkPropertyMetadata(CInt(0),
+                                New FrameworkPropertyMetadata(0,
                                                                   New PropertyChangedCallback(AddressOf OnOrigenLecturaChanged)))
 
     ''' <summary>
@@ -414,8 +414,8 @@ Public Class LensPainter
             ' cross is mirrored horizontally against the left. With the default scale 3.32, a
             ' cross at (10, 5) goes to Left -33.2, Top -16.6 here, and to Left 33.2, Top -16.6 for
             ' OI.
-            PtX = CDbl(cruzMontaje.X) * Convert.ToDouble(escala) * -1
-            PtY = CDbl(cruzMontaje.Y) * Convert.ToDouble(escala) * -1
+            PtX = cruzMontaje.X * Convert.ToDouble(escala) * -1
+            PtY = cruzMontaje.Y * Convert.ToDouble(escala) * -1
 
             ' definimos em controle has d'existir en el xaml amb el nom altrament petará
             lp.CruzOD.SetValue(Canvas.LeftProperty, PtX)
@@ -985,8 +985,8 @@ Public Class LensPainter
             Dim escala = lp._dataContext.OjoI.escala
             ' Only Y is negated for the left eye. A cross at (10, 5) at scale 3.32 lands at Left
             ' 33.2, Top -16.6.
-            PtX = CDbl(cruzMontaje.X) * Convert.ToDouble(escala)
-            PtY = CDbl(cruzMontaje.Y) * Convert.ToDouble(escala) * -1
+            PtX = cruzMontaje.X * Convert.ToDouble(escala)
+            PtY = cruzMontaje.Y * Convert.ToDouble(escala) * -1
 
             ' definimos em controle has d'existir en el xaml amb el nom altrament petará
             lp.CruzOI.SetValue(Canvas.LeftProperty, PtX)
