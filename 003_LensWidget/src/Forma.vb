@@ -495,10 +495,8 @@ Public Class Forma
         ' At alfa 0 the first radius lies on the positive X axis (y = 0).
         Dim alfa As Double = 0 'comienza en la punta de las 12
         For Each radius As Double In plist
-            Dim nuevoRadio As Double = radius * Math.Cos(alfa) * escala
-            Dim x As Double = (nuevoRadio)
-            Dim nuevoRadio2 As Double = radius * Math.Sin(alfa) * escala
-            Dim y As Double = (nuevoRadio2)
+            Dim x As Double = radius * Math.Cos(alfa) * escala
+            Dim y As Double = radius * Math.Sin(alfa) * escala
 
             result.Add(New Point(x, y))
 
