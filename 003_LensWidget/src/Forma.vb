@@ -792,10 +792,10 @@ Public Class Forma
         ' A fixed radius of 50 times escala, which is 166 units at 3.32.
         Dim radioMachakladora As Double = 50 * escala
         ' Asin needs the width to be at most twice this radius, so a width above 100 yields NaN.
-        Dim seno As Single = Math.Asin(anchoEnMilimetros / (2 * radioMachakladora))
-        Dim anguloRadianes As Single = seno * 180 / Math.PI
-        Dim angulo As Single = (anguloRadianes) * -1 + 270
-        Dim arco As Single = anguloRadianes * 2
+        Dim anguloRadianes As Single = Math.Asin(anchoEnMilimetros / (2 * radioMachakladora))
+        Dim anguloGrados As Single = anguloRadianes * 180 / Math.PI
+        Dim angulo As Single = (anguloGrados) * -1 + 270
+        Dim arco As Single = anguloGrados * 2
 
         Dim pathGeometry As New PathGeometry
         Dim pathFigure As New PathFigure

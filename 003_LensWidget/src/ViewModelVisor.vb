@@ -167,33 +167,33 @@ Public Class ViewModelVisor
     ''' Only "D" or "I" do anything.
     ''' </summary>
     Public Sub SetInfoValores(ByVal ojo As Char)
-        Dim posicion As Integer = 0
+        Dim angulo As Integer = 0
         If ojo = "D" Then
             ' Converts the stored index back to degrees, for example index 50 of 200 points gives
             ' 90.
-            posicion = ((360 * OjoD._posicion) / OjoD.numeroPuntos)
+            angulo = ((360 * OjoD._posicion) / OjoD.numeroPuntos)
             OjoD.posicionaManejador(OjoD._posicion)
             view.RadioOD = Math.Round(OjoD.radio, 2)
             view.EspesorOD = Math.Round(OjoD.espesor, 2)
-            view.AnguloOD = Math.Round(posicion, 2)
+            view.AnguloOD = Math.Round(angulo, 2)
             If OjoDaComparar IsNot Nothing Then
                 OjoDaComparar.posicionaManejador(OjoD._posicion)
                 view.RadioODC = Math.Round(OjoDaComparar.radio, 2)
                 view.EspesorODC = Math.Round(OjoDaComparar.espesor, 2)
-                view.AnguloODC = Math.Round(posicion, 2)
+                view.AnguloODC = Math.Round(angulo, 2)
             End If
 
         ElseIf ojo = "I" Then
-            posicion = ((360 * OjoI._posicion) / OjoI.numeroPuntos)
+            angulo = ((360 * OjoI._posicion) / OjoI.numeroPuntos)
             OjoI.posicionaManejador(OjoI._posicion)
             view.RadioOI = Math.Round(OjoI.radio, 2)
             view.EspesorOI = Math.Round(OjoI.espesor, 2)
-            view.AnguloOI = Math.Round(posicion, 2)
+            view.AnguloOI = Math.Round(angulo, 2)
             If OjoIaComparar IsNot Nothing Then
                 OjoIaComparar.posicionaManejador(OjoI._posicion)
                 view.RadioOIC = Math.Round(OjoIaComparar.radio, 2)
                 view.EspesorOIC = Math.Round(OjoIaComparar.espesor, 2)
-                view.AnguloOIC = Math.Round(posicion, 2)
+                view.AnguloOIC = Math.Round(angulo, 2)
             End If
         End If
     End Sub
