@@ -406,7 +406,7 @@ Public Class LensPainter
             lp.DonutODI.Visibility = Windows.Visibility.Collapsed
         Else
             'creamos la cruz:
-            Dim PtX, PtY, espesorHorizontalPuede As Double
+            Dim PtX, PtY, topLineaReferencia As Double
             ' The scale is read once, here. The cross keeps this position until CruzMontajeOD is
             ' set again.
             Dim escala = lp._dataContext.OjoD.escala
@@ -424,9 +424,9 @@ Public Class LensPainter
 
             ' The reference line sits 4 scaled units above the origin: 4 × 3.32 = 13.28, so Top is
             ' -13.28 at the default scale. It depends only on the scale, not on the cross point.
-            espesorHorizontalPuede = Val(4 * escala) * -1
+            topLineaReferencia = Val(4 * escala) * -1
 
-            lp.LineaHoritzontalReferenciaCreuOD.SetValue(Canvas.TopProperty, espesorHorizontalPuede)
+            lp.LineaHoritzontalReferenciaCreuOD.SetValue(Canvas.TopProperty, topLineaReferencia)
             lp.LineaHoritzontalReferenciaCreuOD.Visibility = Windows.Visibility.Visible
             lp.DonutODD.Visibility = Windows.Visibility.Visible
             lp.DonutODI.Visibility = Windows.Visibility.Visible
@@ -981,7 +981,7 @@ Public Class LensPainter
             lp.DonutOII.Visibility = Windows.Visibility.Collapsed
         Else
             'creamos la cruz:
-            Dim PtX, PtY, espesorHorizontalPuede As Double
+            Dim PtX, PtY, topLineaReferencia As Double
             Dim escala = lp._dataContext.OjoI.escala
             ' Only Y is negated for the left eye. A cross at (10, 5) at scale 3.32 lands at Left
             ' 33.2, Top -16.6.
@@ -994,9 +994,9 @@ Public Class LensPainter
             lp.CruzOI.Visibility = Windows.Visibility.Visible
 
             ' Same reference line height as OD: minus four times the scale.
-            espesorHorizontalPuede = Val(4 * escala) * -1
+            topLineaReferencia = Val(4 * escala) * -1
 
-            lp.LineaHoritzontalReferenciaCreuOI.SetValue(Canvas.TopProperty, espesorHorizontalPuede)
+            lp.LineaHoritzontalReferenciaCreuOI.SetValue(Canvas.TopProperty, topLineaReferencia)
             lp.LineaHoritzontalReferenciaCreuOI.Visibility = Windows.Visibility.Visible
             lp.DonutOID.Visibility = Windows.Visibility.Visible
             lp.DonutOII.Visibility = Windows.Visibility.Visible
