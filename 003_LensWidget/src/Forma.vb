@@ -495,10 +495,8 @@ Public Class Forma
         ' At alfa 0 the first radius lies on the positive X axis (y = 0).
         Dim alfa As Double = 0 'comienza en la punta de las 12
         For Each radius As Double In plist
-            Dim nuevoRadio As Double = radius * Math.Cos(alfa) * escala
-            Dim x As Double = (nuevoRadio)
-            Dim nuevoRadio2 As Double = radius * Math.Sin(alfa) * escala
-            Dim y As Double = (nuevoRadio2)
+            Dim x As Double = radius * Math.Cos(alfa) * escala
+            Dim y As Double = radius * Math.Sin(alfa) * escala
 
             result.Add(New Point(x, y))
 
@@ -613,12 +611,12 @@ Public Class Forma
                 End If
                 ' The handle side is drawn above the axis (negative Y) and the opposite side below
                 ' it, each at its own radius.
-                p1.Y = (CDbl(puntosForma(_posicion))) * -1 * escala
+                p1.Y = puntosForma(_posicion) * -1 * escala
                 p2.X = CDbl(puntosN(_posicion) * f)
                 If ojo = tipoOjo.D Then
                     p2.X = p2.X * -1
                 End If
-                p2.Y = (CDbl(puntosForma(_posicion))) * -1 * escala
+                p2.Y = puntosForma(_posicion) * -1 * escala
                 seccionResult.Add(p1)
                 seccionResult.Add(p2)
 
@@ -634,14 +632,14 @@ Public Class Forma
                 If ojo = tipoOjo.D Then
                     p4.X = p4.X * -1
                 End If
-                p4.Y = (CDbl(puntosForma(posMax))) * escala
+                p4.Y = puntosForma(posMax) * escala
                 seccionResult.Add(p4)
 
                 p5.X = CDbl(puntosM(posMax) * f)
                 If ojo = tipoOjo.D Then
                     p5.X = p5.X * -1
                 End If
-                p5.Y = (CDbl(puntosForma(posMax))) * escala
+                p5.Y = puntosForma(posMax) * escala
                 seccionResult.Add(p5)
 
                 'Punto arbitarion 2, punto medio
@@ -794,10 +792,10 @@ Public Class Forma
         ' A fixed radius of 50 times escala, which is 166 units at 3.32.
         Dim radioMachakladora As Double = 50 * escala
         ' Asin needs the width to be at most twice this radius, so a width above 100 yields NaN.
-        Dim seno As Single = Math.Asin(anchoEnMilimetros / (2 * radioMachakladora))
-        Dim anguloRadianes As Single = seno * 180 / Math.PI
-        Dim angulo As Single = (anguloRadianes) * -1 + 270
-        Dim arco As Single = anguloRadianes * 2
+        Dim anguloRadianes As Single = Math.Asin(anchoEnMilimetros / (2 * radioMachakladora))
+        Dim anguloGrados As Single = anguloRadianes * 180 / Math.PI
+        Dim angulo As Single = (anguloGrados) * -1 + 270
+        Dim arco As Single = anguloGrados * 2
 
         Dim pathGeometry As New PathGeometry
         Dim pathFigure As New PathFigure
