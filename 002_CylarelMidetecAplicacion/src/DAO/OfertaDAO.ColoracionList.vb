@@ -16,9 +16,9 @@ Namespace DAO
                 Dim codCliente As String = ModelLocator.GetInstance().Cliente.CLIENTE
                 Dim result As List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair) = New List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair)
 
-                Dim er As New ValriRia.Service1()
+                Dim service As New ValriRia.Service1()
                 Dim z As String = ""
-                Dim vp As ValriRia.ValuePair() = er.getColoracionList(focoMaterialOD, focoMaterialOI, fotocromatico, soloStock, ModelLocator.GetInstance().AreaVenta.CLIENTE, ModelLocator.GetInstance().AreaVenta.ORG_VENTA, ModelLocator.GetInstance().AreaVenta.CANAL_DIST, ModelLocator.GetInstance().AreaVenta.SECTOR)
+                Dim vp As ValriRia.ValuePair() = service.getColoracionList(focoMaterialOD, focoMaterialOI, fotocromatico, soloStock, ModelLocator.GetInstance().AreaVenta.CLIENTE, ModelLocator.GetInstance().AreaVenta.ORG_VENTA, ModelLocator.GetInstance().AreaVenta.CANAL_DIST, ModelLocator.GetInstance().AreaVenta.SECTOR)
                 For Each v As ValriRia.ValuePair In vp
 
                     result.Add(New ClassLibraryAlroza.EntidadesAlroza.ValuePair(v.id, v.name))

@@ -15,7 +15,7 @@ Partial Public Class OfertaDAO
             Try
                 ' Non-generic IQueryable makes the field reads in the loop late-bound, resolved at
                 ' run time.
-                Dim tonoz As IQueryable
+                Dim tonosOrdenados As IQueryable
                 ' Any non-empty soloStock turns the stock filter on, whatever its value; Nothing
                 ' or "" lists every service type.
                 If Not String.IsNullOrEmpty(soloStock) Then
@@ -27,7 +27,7 @@ Partial Public Class OfertaDAO
                     And (tratamiento.COLORACION = coloracion)
                     Select tono.ORDEN, tono.CARACTERISTICA, tono.DESC_CARACT Distinct
 
-                    tonoz = (From l In consulta Order By l.ORDEN Select l)
+                    tonosOrdenados = (From l In consulta Order By l.ORDEN Select l)
                 Else
                     Dim consulta = From tono In clientCtx.OFT_CLAVES
                                    Join tratamiento In clientCtx.OFT_LENTRA
@@ -36,13 +36,13 @@ Partial Public Class OfertaDAO
                     And (tratamiento.COLORACION = coloracion)
                     Select tono.ORDEN, tono.CARACTERISTICA, tono.DESC_CARACT Distinct
 
-                    tonoz = (From l In consulta Order By l.ORDEN Select l)
+                    tonosOrdenados = (From l In consulta Order By l.ORDEN Select l)
                 End If
 
                 Dim counter = 0
                 ' The query runs here, inside the Try and before the context is disposed, so
                 ' database errors are logged instead of thrown.
-                For Each tonoOrden In tonoz
+                For Each tonoOrden In tonosOrdenados
                     counter += 1
                     tonos.Add(New ValuePair(tonoOrden.CARACTERISTICA, tonoOrden.DESC_CARACT))
                 Next

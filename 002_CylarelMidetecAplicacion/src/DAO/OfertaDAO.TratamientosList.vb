@@ -31,8 +31,8 @@ Namespace DAO
                 Dim service As New ValriRia.Service1
                 ' The service also needs the customer, sales organisation, distribution channel
                 ' and sector of the current sales area.
-                Dim asd As ValriRia.ValuePair() = service.getTratamientosList(fotocromatico, coloracion, focoMaterial, indice, ModelLocator.GetInstance().AreaVenta.CLIENTE, ModelLocator.GetInstance().AreaVenta.ORG_VENTA, ModelLocator.GetInstance().AreaVenta.CANAL_DIST, ModelLocator.GetInstance().AreaVenta.SECTOR)
-                For Each par As ValriRia.ValuePair In asd
+                Dim arrTratamientos As ValriRia.ValuePair() = service.getTratamientosList(fotocromatico, coloracion, focoMaterial, indice, ModelLocator.GetInstance().AreaVenta.CLIENTE, ModelLocator.GetInstance().AreaVenta.ORG_VENTA, ModelLocator.GetInstance().AreaVenta.CANAL_DIST, ModelLocator.GetInstance().AreaVenta.SECTOR)
+                For Each par As ValriRia.ValuePair In arrTratamientos
                     lista.Add(New ValuePair(par.id, par.name))
                 Next
                 Return lista
