@@ -1508,9 +1508,9 @@ salegit:
 
         Dim cCaracter As Char = CChar(txtClave.Password.Substring(txtClave.Password.Length - 1, 1))
 
-        Dim bykes() As Byte = Modulos.Utilidades.RetornaBytesDeChar(cCaracter, 932)
+        Dim aBytes() As Byte = Modulos.Utilidades.RetornaBytesDeChar(cCaracter, 932)
 
-        If bykes.Length = 2 Then
+        If aBytes.Length = 2 Then
             txtClave.Password = ""
             MsgBox(Cylarel.Midetec.Aplicacion.Resources.Strings.aviso_caracter_no_valido)
             bBorrarCaracter = True

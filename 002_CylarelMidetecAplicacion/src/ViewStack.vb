@@ -17,8 +17,8 @@ Public Class ViewStack
     Public Shared ReadOnly SelectedIndexProperty As DependencyProperty = DependencyProperty.Register("SelectedIndex", GetType(Integer), GetType(ViewStack), New PropertyMetadata(0, AddressOf SelectedIndexChanged))
     Private Shared Sub SelectedIndexChanged(ByVal obj As DependencyObject, _
                                    ByVal args As DependencyPropertyChangedEventArgs)
-        Dim asd As ViewStack = obj
-        asd.DoChange(args.NewValue, args.OldValue)
+        Dim oViewStack As ViewStack = obj
+        oViewStack.DoChange(args.NewValue, args.OldValue)
     End Sub
 
     Public Property SelectedIndex() As Integer
