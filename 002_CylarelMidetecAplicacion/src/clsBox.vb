@@ -66,9 +66,7 @@ Public Class clsBox
     ''' </summary>
     Private Function myCDbl(ByVal dato As Object) As Double
         Dim elnum As String = Replace(dato, ",", ".")
-        Dim OutD As Double
-        OutD = CDbl(Val(elnum))
-        Return OutD
+        Return Val(elnum)
 
     End Function
 

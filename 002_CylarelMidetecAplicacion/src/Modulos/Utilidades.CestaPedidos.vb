@@ -383,9 +383,7 @@ Partial Module Utilidades
             ' Nothing.
             binForm.Serialize(memStream, vObj)
             memStream.Position = 0
-            Dim salida As Object
-            salida = binForm.Deserialize(memStream)
-            Return salida
+            Return binForm.Deserialize(memStream)
         Catch ex As Exception
 
             Return Nothing
@@ -465,10 +463,7 @@ Partial Module Utilidades
 
 
             Dim oob As New System.IO.MemoryStream(System.Text.Encoding.UTF8.GetBytes(sCadena))
-            Dim salida As Object
-            salida = x.Deserialize(oob)
-
-            Return salida
+            Return x.Deserialize(oob)
         Catch ex As Exception
             Return Nothing
         End Try
