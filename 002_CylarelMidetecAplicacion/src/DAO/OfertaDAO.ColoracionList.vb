@@ -17,7 +17,6 @@ Namespace DAO
                 Dim result As List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair) = New List(Of ClassLibraryAlroza.EntidadesAlroza.ValuePair)
 
                 Dim service As New ValriRia.Service1()
-                Dim z As String = ""
                 Dim vp As ValriRia.ValuePair() = service.getColoracionList(focoMaterialOD, focoMaterialOI, fotocromatico, soloStock, ModelLocator.GetInstance().AreaVenta.CLIENTE, ModelLocator.GetInstance().AreaVenta.ORG_VENTA, ModelLocator.GetInstance().AreaVenta.CANAL_DIST, ModelLocator.GetInstance().AreaVenta.SECTOR)
                 For Each v As ValriRia.ValuePair In vp
 

@@ -436,8 +436,6 @@ Partial Module Utilidades
             ' vObj must be a clsPedido. Anything else fails here and returns Nothing.
             pedido = vObj
             ' eliminación del margen cuando no es un valor numérico
-            Dim bahia As Boolean
-            bahia = False
             ' Non-numeric MARGEN values are blanked on the caller's own clsPedido before it is
             ' serialized, so the source object is changed as well as the copy.
             For Each forma As Cylarel.Midetec.ClassLibraryAlroza.Estructuras.clsZFORMAS In pedido.listFORMAS
