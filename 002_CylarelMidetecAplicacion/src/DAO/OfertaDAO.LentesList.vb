@@ -213,7 +213,7 @@ Partial Public Class OfertaDAO
 
                 ' Any failure is logged, and entries added before it are still returned, so
                 ' callers can receive a partial list instead of an error.
-                Call LogAlroza.EscribirEventLog(Err.Description.ToString, "getLentesList")
+                Call LogAlroza.EscribirEventLog(Err.Description, "getLentesList")
 
             End Try
 
