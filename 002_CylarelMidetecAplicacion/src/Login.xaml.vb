@@ -1213,7 +1213,7 @@ Partial Public Class Login
             Try
                 txtMensajeEspera = Cylarel.Midetec.Aplicacion.Resources.Strings.ventana_espera_login
                 txtMensajeEspera = txtMensajeEspera.Replace("{0}", sCliente)
-                Utilidades.AbrirVentanaEspera(220, txtMensajeEspera, eRetorno, sErrorPasswordSAP, ofertaDefecto, listMonturas, oAgenteTrazador, listaAgentesTrazador, sXMLInputVarios, oReceta, listaRecetas, oPedido, sCliente, "", "", Nothing, siBonusStr, sFechaInicioBonus, sXMLInputOferta, oPedidoRetorno, oIOJO, False, listaZGAFAS, "", sError, "", sID, sDataPedido, clasebusqueda, Nothing, pToken, pServiceClient)
+                Utilidades.AbrirVentanaEspera(eServicios.eClientesCrearPwdTemporal, txtMensajeEspera, eRetorno, sErrorPasswordSAP, ofertaDefecto, listMonturas, oAgenteTrazador, listaAgentesTrazador, sXMLInputVarios, oReceta, listaRecetas, oPedido, sCliente, "", "", Nothing, siBonusStr, sFechaInicioBonus, sXMLInputOferta, oPedidoRetorno, oIOJO, False, listaZGAFAS, "", sError, "", sID, sDataPedido, clasebusqueda, Nothing, pToken, pServiceClient)
 
             Catch ex As Exception
                 LogAlroza.EscribirEventLog(ex.ToString, "Login.xaml.vb.OpenMailRecordarContrasenya")

@@ -280,7 +280,7 @@ Partial Module Utilidades
         Else
             mensaje = mensaje.Replace("{0}", pedido.VBELN)
         End If
-        AbrirVentanaEspera(15, mensaje, idError, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, pedido, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
+        AbrirVentanaEspera(eServicios.ePedidosRecuperar, mensaje, idError, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, pedido, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
         LogAlroza.EscribirEventLog("13.Fin Recupera Pedido VBELN->" & pedido.VBELN, "")
         ' A failed load only shows a message, unlike CargarReceta, which also throws.
         If idError <> eErrores.enumOK Then
@@ -300,7 +300,7 @@ Partial Module Utilidades
         Dim idError As Integer
         mensaje = Resources.Strings.ventana_espera_carga_receta
         mensaje = mensaje.Replace("{0}", receta.RECETA)
-        AbrirVentanaEspera(15, mensaje, idError, "", Nothing, Nothing, Nothing, Nothing, "", receta, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
+        AbrirVentanaEspera(eServicios.ePedidosRecuperar, mensaje, idError, "", Nothing, Nothing, Nothing, Nothing, "", receta, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
         If idError <> eErrores.enumOK Then
             MsgBox(Resources.Strings.error_recuperando_receta, vbOKOnly + vbExclamation)
             ' Callers must catch this. The message has already been shown.

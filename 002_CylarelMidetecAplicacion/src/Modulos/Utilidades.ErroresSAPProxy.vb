@@ -36,7 +36,7 @@ Namespace Modulos
                 ' SAP is called only while the list is empty. The prompt inserted below makes the
                 ' list non-empty, so later calls neither reload it nor add a second prompt.
                 If (model.AreaVenta.listDESTINATARIOS.Count = 0) Then ' Si no tengo la lista la invoco a SAP
-                    AbrirVentanaEspera(50, Resources.Strings.ventana_espera_destinatarios, iRet)
+                    AbrirVentanaEspera(eServicios.eDestinatarios, Resources.Strings.ventana_espera_destinatarios, iRet)
 
                     ' A non-zero iRet from the wait window means the recipients could not be
                     ' loaded.
@@ -92,7 +92,7 @@ Namespace Modulos
                 Else
                     mensaje = mensaje.Replace("{0}", "").Trim
                 End If
-                AbrirVentanaEspera(40, mensaje, iRet, , , , oTrazador)
+                AbrirVentanaEspera(eServicios.eVerificaConexionTrazador, mensaje, iRet, , , , oTrazador)
                 ' The agent counts as connected only when the wait window reports iRet = 0.
                 EsAgenteTrazadorConectado = (iRet = 0)
                 Exit Function

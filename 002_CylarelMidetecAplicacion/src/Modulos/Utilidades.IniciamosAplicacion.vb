@@ -263,7 +263,7 @@ Namespace Modulos
                         ' the configuration load.
                         Dim bAvatar(1) As Byte
                         model.AreaVenta.datosCliente.AVATAR() = bAvatar
-                        Utilidades.AbrirVentanaEspera(9, Resources.Strings.ventana_espera_configuracion, exStatus, devstatus, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
+                        Utilidades.AbrirVentanaEspera(eServicios.eObtenerDatosClienteIntegrados, Resources.Strings.ventana_espera_configuracion, exStatus, devstatus, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
 
                         LogAlroza.EscribirEventLog("Fi datos Integrados", "")
 

@@ -58,7 +58,7 @@ Partial Module Utilidades
 
         ' The first argument selects the lookup, and the list travels in a fixed argument slot.
         ' Only a zero iRetorno is taken as success.
-        AbrirVentanaEspera(51,
+        AbrirVentanaEspera(eServicios.eMonturas,
                            Resources.Strings.ventana_espera_monturas,
                            iRetorno,
                            "", Nothing, oListaMonturas, Nothing, Nothing, "", Nothing, Nothing, Nothing,
@@ -92,7 +92,7 @@ Partial Module Utilidades
             .SECTOR = model.AreaVenta.SECTOR
         End With
 
-        AbrirVentanaEspera(60,
+        AbrirVentanaEspera(eServicios.eMonturasSegundaGafa,
                            Resources.Strings.segunda_gafa,
                            iRetorno,
                            "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing,
@@ -134,7 +134,7 @@ Partial Module Utilidades
 
         Dim iRetorno As Integer
 
-        AbrirVentanaEspera(52, Resources.Strings.ventana_espera_misbiselados, iRetorno,
+        AbrirVentanaEspera(eServicios.eMisBiselados, Resources.Strings.ventana_espera_misbiselados, iRetorno,
                            "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing,
                            "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing,
                            "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
@@ -158,7 +158,7 @@ Partial Module Utilidades
 
             IniciamosPedidosListaInicio()
 
-            AbrirVentanaEspera(10, Resources.Strings.ventana_espera_carga_pedidos_inicial, iRetorno,
+            AbrirVentanaEspera(eServicios.ePedidos, Resources.Strings.ventana_espera_carga_pedidos_inicial, iRetorno,
                                "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing,
                                "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing,
                                "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
@@ -190,12 +190,12 @@ Partial Module Utilidades
             ' If neither flag is set, no lookup runs, iRetorno stays 0 and the caller gets an
             ' empty list with no message.
             If model.bParamEsCylarelMediCare Then
-                AbrirVentanaEspera(171, Resources.Strings.ventana_espera_busqueda_pedidos, iRetorno,
+                AbrirVentanaEspera(eServicios.eCasosBusqueda, Resources.Strings.ventana_espera_busqueda_pedidos, iRetorno,
                                    "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing,
                                    "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing,
                                    "", "", "", sInicial, "", Nothing, Nothing, oListaCasos, Nothing)
             ElseIf model.bParamEsCylarelMediCareOFT Then
-                AbrirVentanaEspera(173, Resources.Strings.ventana_espera_busqueda_pedidos, iRetorno,
+                AbrirVentanaEspera(eServicios.eCasosBusquedaOFT, Resources.Strings.ventana_espera_busqueda_pedidos, iRetorno,
                                    "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing,
                                    "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing,
                                    "", "", "", sInicial, "", Nothing, Nothing, oListaCasos, Nothing)
