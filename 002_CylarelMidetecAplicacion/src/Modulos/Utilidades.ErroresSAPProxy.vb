@@ -143,18 +143,18 @@ Namespace Modulos
         End Function
 
         Public Function EsErrorSAP(ByVal CodigoError As Integer) As Boolean
-            ' Only membership in this fixed set matters. The order of the tests and the repeated
-            ' 502 have no effect.
-            Return CodigoError = 500 Or
-                CodigoError = 501 Or CodigoError = 502 Or
-                CodigoError = 503 Or CodigoError = 504 Or
-                CodigoError = 505 Or CodigoError = 523 Or
-                CodigoError = 524 Or CodigoError = 528 Or
-                CodigoError = 529 Or CodigoError = 530 Or
-                CodigoError = 536 Or CodigoError = 502 Or
-                CodigoError = 520 Or CodigoError = 521 Or
-                CodigoError = 522 Or CodigoError = 525 Or
-                CodigoError = 526 Or CodigoError = 527
+            ' Only membership in this fixed set matters. The order of the tests and the second
+            ' test of 502, as rBAPICheckPass_DeudorInexistente, have no effect.
+            Return CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_UsuarioInternetNoExiste Or
+                CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_UsuarioInternetYaExiste Or CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_UsuarioInternetBloqueado Or
+                CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_ClaveAccesoIncorrecta Or CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_ClavesAccesoNoCoinciden Or
+                CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_IntroducirNuevaClaveAcceso Or CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_CaracteresNoPermitidosClaveAcceso Or
+                CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_SignoInterrogacionNoPermitidoClaveAcceso Or CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_ClaveAccesoNoPermitidas Or
+                CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_UsuarioInternetNoIniciado Or CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_TipoUsuarioNoValido Or
+                CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_PeriodoValidezExcedidoUsuarioInternet Or CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_DeudorInexistente Or
+                CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_IDAccionNoValido Or CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_ErrorGenerarClaveAcceso Or
+                CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_UsuarioNoExisteRegistroMaestro Or CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_IncorrectaClaveAccesoMinimoCaracteres Or
+                CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_PrimerosCaracteresDiferentesClaveAcceso Or CodigoError = eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_PrimerosCaracteresNoPermitidosClaveAcceso
         End Function
 
         Public Sub SetValorPrompt(ByRef lista As Object, ByVal literalPrompt As String)
