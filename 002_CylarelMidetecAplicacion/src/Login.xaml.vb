@@ -1213,7 +1213,7 @@ Partial Public Class Login
             Try
                 txtMensajeEspera = Cylarel.Midetec.Aplicacion.Resources.Strings.ventana_espera_login
                 txtMensajeEspera = txtMensajeEspera.Replace("{0}", sCliente)
-                Utilidades.AbrirVentanaEspera(220, txtMensajeEspera, eRetorno, sErrorPasswordSAP, ofertaDefecto, listMonturas, oAgenteTrazador, listaAgentesTrazador, sXMLInputVarios, oReceta, listaRecetas, oPedido, sCliente, "", "", Nothing, siBonusStr, sFechaInicioBonus, sXMLInputOferta, oPedidoRetorno, oIOJO, False, listaZGAFAS, "", sError, "", sID, sDataPedido, clasebusqueda, Nothing, pToken, pServiceClient)
+                Utilidades.AbrirVentanaEspera(eServicios.eClientesCrearPwdTemporal, txtMensajeEspera, eRetorno, sErrorPasswordSAP, ofertaDefecto, listMonturas, oAgenteTrazador, listaAgentesTrazador, sXMLInputVarios, oReceta, listaRecetas, oPedido, sCliente, "", "", Nothing, siBonusStr, sFechaInicioBonus, sXMLInputOferta, oPedidoRetorno, oIOJO, False, listaZGAFAS, "", sError, "", sID, sDataPedido, clasebusqueda, Nothing, pToken, pServiceClient)
 
             Catch ex As Exception
                 LogAlroza.EscribirEventLog(ex.ToString, "Login.xaml.vb.OpenMailRecordarContrasenya")
@@ -1508,9 +1508,9 @@ salegit:
 
         Dim cCaracter As Char = CChar(txtClave.Password.Substring(txtClave.Password.Length - 1, 1))
 
-        Dim bykes() As Byte = Modulos.Utilidades.RetornaBytesDeChar(cCaracter, 932)
+        Dim aBytes() As Byte = Modulos.Utilidades.RetornaBytesDeChar(cCaracter, 932)
 
-        If bykes.Length = 2 Then
+        If aBytes.Length = 2 Then
             txtClave.Password = ""
             MsgBox(Cylarel.Midetec.Aplicacion.Resources.Strings.aviso_caracter_no_valido)
             bBorrarCaracter = True

@@ -280,7 +280,7 @@ Partial Module Utilidades
         Else
             mensaje = mensaje.Replace("{0}", pedido.VBELN)
         End If
-        AbrirVentanaEspera(15, mensaje, idError, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, pedido, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
+        AbrirVentanaEspera(eServicios.ePedidosRecuperar, mensaje, idError, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, pedido, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
         LogAlroza.EscribirEventLog("13.Fin Recupera Pedido VBELN->" & pedido.VBELN, "")
         ' A failed load only shows a message, unlike CargarReceta, which also throws.
         If idError <> eErrores.enumOK Then
@@ -300,7 +300,7 @@ Partial Module Utilidades
         Dim idError As Integer
         mensaje = Resources.Strings.ventana_espera_carga_receta
         mensaje = mensaje.Replace("{0}", receta.RECETA)
-        AbrirVentanaEspera(15, mensaje, idError, "", Nothing, Nothing, Nothing, Nothing, "", receta, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
+        AbrirVentanaEspera(eServicios.ePedidosRecuperar, mensaje, idError, "", Nothing, Nothing, Nothing, Nothing, "", receta, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
         If idError <> eErrores.enumOK Then
             MsgBox(Resources.Strings.error_recuperando_receta, vbOKOnly + vbExclamation)
             ' Callers must catch this. The message has already been shown.
@@ -383,9 +383,7 @@ Partial Module Utilidades
             ' Nothing.
             binForm.Serialize(memStream, vObj)
             memStream.Position = 0
-            Dim salida As Object
-            salida = binForm.Deserialize(memStream)
-            Return salida
+            Return binForm.Deserialize(memStream)
         Catch ex As Exception
 
             Return Nothing
@@ -438,8 +436,6 @@ Partial Module Utilidades
             ' vObj must be a clsPedido. Anything else fails here and returns Nothing.
             pedido = vObj
             ' eliminación del margen cuando no es un valor numérico
-            Dim bahia As Boolean
-            bahia = False
             ' Non-numeric MARGEN values are blanked on the caller's own clsPedido before it is
             ' serialized, so the source object is changed as well as the copy.
             For Each forma As Cylarel.Midetec.ClassLibraryAlroza.Estructuras.clsZFORMAS In pedido.listFORMAS
@@ -465,10 +461,7 @@ Partial Module Utilidades
 
 
             Dim oob As New System.IO.MemoryStream(System.Text.Encoding.UTF8.GetBytes(sCadena))
-            Dim salida As Object
-            salida = x.Deserialize(oob)
-
-            Return salida
+            Return x.Deserialize(oob)
         Catch ex As Exception
             Return Nothing
         End Try
