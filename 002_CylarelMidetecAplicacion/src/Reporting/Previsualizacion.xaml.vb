@@ -125,9 +125,9 @@ Partial Public Class Previsualizacion
         ' Recipe rows carry a single product in Lente_OD, so the heading becomes the lens/product
         ' label instead of the lens label.
         Select Case (TIPO_REPORT)
-            Case 0 'Pedidos
+            Case Modulos.Enumeraciones.eTipoReport.eListaPedidos 'Pedidos
                 params(6) = New ReportParameter("Lente", Aplicacion.Resources.Strings.lente, False)      'Lente
-            Case 1 'Recetas
+            Case Modulos.Enumeraciones.eTipoReport.eListaRecetas 'Recetas
                 params(6) = New ReportParameter("Lente", Aplicacion.Resources.Strings.producto_lente, False)      'Lente/Producto
         End Select
         params(7) = New ReportParameter("RX", Aplicacion.Resources.Strings.rx, False)
@@ -147,11 +147,11 @@ Partial Public Class Previsualizacion
         Dim txtTitulo As String = "", fechaFrom As String = "", fechaTo As String = ""
         With ModelLocator.GetInstance
             Select Case TIPO_REPORT
-                Case 0
+                Case Modulos.Enumeraciones.eTipoReport.eListaPedidos
                     txtTitulo = Aplicacion.Resources.Strings.pedidos_realizados
                     fechaFrom = .PedidosListaBusqueda.FECHA_REC_LOW
                     fechaTo = .PedidosListaBusqueda.FECHA_REC_HI
-                Case 1
+                Case Modulos.Enumeraciones.eTipoReport.eListaRecetas
                     txtTitulo = Aplicacion.Resources.Strings.recetas_guardadas
                     fechaFrom = .RecetasListaBusqueda.FECHA_REC_LOW
                     fechaTo = .RecetasListaBusqueda.FECHA_REC_HI
@@ -186,7 +186,7 @@ Partial Public Class Previsualizacion
         'Cargar la lista con los elementos que se van a mostrar en la lista según Pedidos(0) o Recetas(1)
         '--------------------------------------------------------------------------------------------------
         Select Case TIPO_REPORT
-            Case 0 'Pedidos
+            Case Modulos.Enumeraciones.eTipoReport.eListaPedidos 'Pedidos
 
                 Dim filaPedidos As clsZLISTPEDIDOS
                 ' Rows keep the list order. An empty list still shows the report, with headings
@@ -260,7 +260,7 @@ Partial Public Class Previsualizacion
                     listaBusqueda.Tables(0).Rows.Add(nuevaFila)
                 Next
 
-            Case 1 'Recetas
+            Case Modulos.Enumeraciones.eTipoReport.eListaRecetas 'Recetas
 
                 Dim filaRecetas As clsZSS_RCTA_HD
                 For Each filaRecetas In ModelLocator.GetInstance.RecetasListaBusqueda.listRECETAS

@@ -46,7 +46,7 @@ Public Class PrevisualizacionDevoluciones
         Dim params As ReportParameter() = Nothing
         Dim ds As dsListaDevoluciones = Nothing
 
-        If TIPO_REPORT = 5 Then
+        If TIPO_REPORT = Modulos.Enumeraciones.eTipoReport.eDevolucionUnica Then
             PrepararDatosDevolucionUnica(ds)
         Else
             PrepararDatos(ds)
@@ -67,13 +67,13 @@ Public Class PrevisualizacionDevoluciones
 
             ' Types 4, 5 and 7 use the single-return layout, and types 3 and 6 use the list
             ' layout. SOLNELOR mode swaps in its own variant of the same layout.
-            If TIPO_REPORT = 4 Or TIPO_REPORT = 5 Or TIPO_REPORT = 7 Then
+            If TIPO_REPORT = Modulos.Enumeraciones.eTipoReport.eDevoluciones Or TIPO_REPORT = Modulos.Enumeraciones.eTipoReport.eDevolucionUnica Or TIPO_REPORT = Modulos.Enumeraciones.eTipoReport.eDevolucionesCesta Then
                 .ReportEmbeddedResource = "Cylarel.Midetec.Aplicacion.ImpresionDevoluciones.rdlc"
                 If ModelLocator.GetInstance.Mode = "SOLNELOR" Then
                     .ReportEmbeddedResource = "Cylarel.Midetec.Aplicacion.ImpresionDevoluciones_SOLNELOR.rdlc"
                 End If
 
-            ElseIf TIPO_REPORT = 3 Or TIPO_REPORT = 6 Then
+            ElseIf TIPO_REPORT = Modulos.Enumeraciones.eTipoReport.eListaDevoluciones Or TIPO_REPORT = Modulos.Enumeraciones.eTipoReport.eListaCestaDevoluciones Then
                 .ReportEmbeddedResource = "Cylarel.Midetec.Aplicacion.ImpresionListaDevoluciones.rdlc"
                 If ModelLocator.GetInstance.Mode = "SOLNELOR" Then
                     .ReportEmbeddedResource = "Cylarel.Midetec.Aplicacion.ImpresionListaDevoluciones_SOLNELOR.rdlc"
@@ -122,7 +122,7 @@ Public Class PrevisualizacionDevoluciones
 
         With ModelLocator.GetInstance()
             Select Case TIPO_REPORT
-                Case 3, 4
+                Case Modulos.Enumeraciones.eTipoReport.eListaDevoluciones, Modulos.Enumeraciones.eTipoReport.eDevoluciones
                     ' Prefers the FECHA_REC2 range and falls back to FECHA_REC1 when FECHA_REC2 is
                     ' empty. IIf evaluates both property reads either way.
                     FechaDevoluciones_Low = IIf(String.IsNullOrEmpty(ModelLocator.GetInstance.DevolucionesListaBusqueda.FECHA_REC2_LOW), ModelLocator.GetInstance.DevolucionesListaBusqueda.FECHA_REC1_LOW, ModelLocator.GetInstance.DevolucionesListaBusqueda.FECHA_REC2_LOW)
@@ -132,7 +132,7 @@ Public Class PrevisualizacionDevoluciones
         End With
 
 
-        If TIPO_REPORT = 3 Then
+        If TIPO_REPORT = Modulos.Enumeraciones.eTipoReport.eListaDevoluciones Then
             ' Only the search list gets the date range in its title. Low "A" and high "B" give the
             ' uppercased title, three spaces, then "(A - B)".
             strTitoloReport = strTitoloReport.ToUpper() & Space(3) & "(" & FechaDevoluciones_Low & " - " & FechaDevoluciones_High & ")"
@@ -160,11 +160,11 @@ Public Class PrevisualizacionDevoluciones
         End Select
 
         Select Case TIPO_REPORT
-            Case 3, 6
+            Case Modulos.Enumeraciones.eTipoReport.eListaDevoluciones, Modulos.Enumeraciones.eTipoReport.eListaCestaDevoluciones
                 params(21) = New ReportParameter("Aviso", Aplicacion.Resources.Strings.aviso_documento_devoluciones_2, False)
                 params(23) = New ReportParameter("importante", Aplicacion.Resources.Strings.importante.ToUpper(), False)
                 params(24) = New ReportParameter("MensajeImportanteDevolucion", Aplicacion.Resources.Strings.texto_importante_devoluciones, False)
-            Case 4, 7
+            Case Modulos.Enumeraciones.eTipoReport.eDevoluciones, Modulos.Enumeraciones.eTipoReport.eDevolucionesCesta
                 params(21) = New ReportParameter("Aviso", Aplicacion.Resources.Strings.aviso_documento_devoluciones_1, False)
                 params(23) = New ReportParameter("importante", Aplicacion.Resources.Strings.importante.ToUpper(), False)
                 params(24) = New ReportParameter("MensajeImportanteDevolucion", Aplicacion.Resources.Strings.texto_importante_devoluciones, False)
@@ -187,7 +187,7 @@ Public Class PrevisualizacionDevoluciones
         Dim viewRow As DataRow
 
         Select Case TIPO_REPORT
-            Case 3, 4
+            Case Modulos.Enumeraciones.eTipoReport.eListaDevoluciones, Modulos.Enumeraciones.eTipoReport.eDevoluciones
                 ' If no return is ticked, CheckAll stays True and every return in the search list
                 ' is printed. An empty list gives an empty table.
                 Dim CheckAll As Boolean = True
@@ -241,7 +241,7 @@ Public Class PrevisualizacionDevoluciones
                     End If
                 Next
 
-            Case 6, 7
+            Case Modulos.Enumeraciones.eTipoReport.eListaCestaDevoluciones, Modulos.Enumeraciones.eTipoReport.eDevolucionesCesta
                 ' Same rule for the basket: nothing ticked means every basket return is printed.
                 ' Basket entries are not filtered on OFEDEV.
                 Dim CheckAll As Boolean = True
@@ -299,7 +299,7 @@ Public Class PrevisualizacionDevoluciones
         Dim viewRow As DataRow
 
         Select Case TIPO_REPORT
-            Case 5
+            Case Modulos.Enumeraciones.eTipoReport.eDevolucionUnica
                 Dim CheckAll As Boolean = True
 
 
