@@ -41,7 +41,7 @@ Public Class DateToStringConverter
                         resul = nueva_fecha.ToString(Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern)
                         ' The Fecha_a_String result is compared as text with "20000101"; dates
                         ' that compare lower are shown as empty.
-                        If Fecha_a_String(nueva_fecha) < "20000101" Then
+                        If Fecha_a_String(nueva_fecha) < FECHA_LIMITE_STRING Then
                             retorno = ""
                             Return retorno
                         End If
@@ -57,7 +57,7 @@ Public Class DateToStringConverter
                         ' Shown as the short date, then " - ", then the short time, both in the
                         ' current culture.
                         resul = nueva_fecha.ToString(Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortDatePattern) & " - " & nueva_fecha.ToString(Threading.Thread.CurrentThread.CurrentCulture.DateTimeFormat.ShortTimePattern)
-                        If Fecha_a_String(nueva_fecha) < "20000101" Then
+                        If Fecha_a_String(nueva_fecha) < FECHA_LIMITE_STRING Then
                             retorno = ""
                             Return retorno
                         End If

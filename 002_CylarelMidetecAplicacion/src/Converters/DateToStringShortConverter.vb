@@ -39,7 +39,7 @@ Public Class DateToStringShortConverter
                         ' Days, Time and Day_time all give day/month with no year. Only the
                         ' blanking rule differs between them.
                         resul = Format(nueva_fecha, "d/M")
-                        If Fecha_a_String(nueva_fecha) < "20000101" Then
+                        If Fecha_a_String(nueva_fecha) < FECHA_LIMITE_STRING Then
                             retorno = ""
                             Return retorno
                         End If
@@ -54,7 +54,7 @@ Public Class DateToStringShortConverter
                         resul = Format(nueva_fecha, "d/M")
                         ' Dates whose Fecha_a_String result compares below "20000101" as text are
                         ' blanked.
-                        If Fecha_a_String(nueva_fecha) < "20000101" Then
+                        If Fecha_a_String(nueva_fecha) < FECHA_LIMITE_STRING Then
                             retorno = ""
                             Return retorno
                         End If
