@@ -344,74 +344,74 @@ Partial Public Class PedidoReport
             Dim currentLeft As Double = 130
             Dim currentTop As Double = 140
 
-            DirectCast(painter.FindName("itemSemiterminadoOD"), Object).SetValue(Canvas.LeftProperty, currentLeft)
-            DirectCast(painter.FindName("itemFormaOD"), Object).SetValue(Canvas.LeftProperty, currentLeft)
-            DirectCast(painter.FindName("taladrosOD"), Object).SetValue(Canvas.LeftProperty, currentLeft)
-            DirectCast(painter.FindName("CruzODCanvas"), Object).SetValue(Canvas.LeftProperty, currentLeft)
-            DirectCast(painter.FindName("adicionOD"), Object).SetValue(Canvas.LeftProperty, currentLeft)
+            painter.FindName("itemSemiterminadoOD").SetValue(Canvas.LeftProperty, currentLeft)
+            painter.FindName("itemFormaOD").SetValue(Canvas.LeftProperty, currentLeft)
+            painter.FindName("taladrosOD").SetValue(Canvas.LeftProperty, currentLeft)
+            painter.FindName("CruzODCanvas").SetValue(Canvas.LeftProperty, currentLeft)
+            painter.FindName("adicionOD").SetValue(Canvas.LeftProperty, currentLeft)
             ' The right eye's donuts sit at 130 + 51 = 181 and 130 - 51 = 79.
-            DirectCast(painter.FindName("DonutODD"), Object).SetValue(Canvas.LeftProperty, currentLeft + (17 * relacionImagenReport))
-            DirectCast(painter.FindName("DonutODI"), Object).SetValue(Canvas.LeftProperty, currentLeft - (17 * relacionImagenReport))
-            DirectCast(painter.FindName("LineaHoritzontalReferenciaOD"), Object).SetValue(Canvas.LeftProperty, currentLeft)
+            painter.FindName("DonutODD").SetValue(Canvas.LeftProperty, currentLeft + (17 * relacionImagenReport))
+            painter.FindName("DonutODI").SetValue(Canvas.LeftProperty, currentLeft - (17 * relacionImagenReport))
+            painter.FindName("LineaHoritzontalReferenciaOD").SetValue(Canvas.LeftProperty, currentLeft)
 
-            DirectCast(painter.FindName("maxEspesorOD"), Object).SetValue(Canvas.LeftProperty, currentLeft)
-            DirectCast(painter.FindName("minEspesorOD"), Object).SetValue(Canvas.LeftProperty, currentLeft)
+            painter.FindName("maxEspesorOD").SetValue(Canvas.LeftProperty, currentLeft)
+            painter.FindName("minEspesorOD").SetValue(Canvas.LeftProperty, currentLeft)
 
             '-----Datos Comunes------
-            DirectCast(painter.FindName("itemSemiterminadoOD"), Object).SetValue(Canvas.TopProperty, currentTop)
-            DirectCast(painter.FindName("itemFormaOD"), Object).SetValue(Canvas.TopProperty, currentTop)
-            DirectCast(painter.FindName("taladrosOD"), Object).SetValue(Canvas.TopProperty, currentTop)
-            DirectCast(painter.FindName("CruzODCanvas"), Object).SetValue(Canvas.TopProperty, currentTop)
-            DirectCast(painter.FindName("adicionOD"), Object).SetValue(Canvas.TopProperty, currentTop)
-            DirectCast(painter.FindName("DonutODD"), Object).SetValue(Canvas.TopProperty, currentTop)
-            DirectCast(painter.FindName("DonutODI"), Object).SetValue(Canvas.TopProperty, currentTop)
-            DirectCast(painter.FindName("LineaHoritzontalReferenciaOD"), Object).SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("itemSemiterminadoOD").SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("itemFormaOD").SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("taladrosOD").SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("CruzODCanvas").SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("adicionOD").SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("DonutODD").SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("DonutODI").SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("LineaHoritzontalReferenciaOD").SetValue(Canvas.TopProperty, currentTop)
 
-            DirectCast(painter.FindName("maxEspesorOD"), Object).SetValue(Canvas.TopProperty, currentTop)
-            DirectCast(painter.FindName("minEspesorOD"), Object).SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("maxEspesorOD").SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("minEspesorOD").SetValue(Canvas.TopProperty, currentTop)
 
             '----Ojo Izquierdo----
             'Coordenada izquierda
             currentLeft = 395
 
-            DirectCast(painter.FindName("itemSemiterminadoOI"), Object).SetValue(Canvas.LeftProperty, currentLeft)
-            DirectCast(painter.FindName("itemFormaOI"), Object).SetValue(Canvas.LeftProperty, currentLeft)
-            DirectCast(painter.FindName("taladrosOI"), Object).SetValue(Canvas.LeftProperty, currentLeft)
-            DirectCast(painter.FindName("CruzOICanvas"), Object).SetValue(Canvas.LeftProperty, currentLeft)
-            DirectCast(painter.FindName("adicionOI"), Object).SetValue(Canvas.LeftProperty, currentLeft)
+            painter.FindName("itemSemiterminadoOI").SetValue(Canvas.LeftProperty, currentLeft)
+            painter.FindName("itemFormaOI").SetValue(Canvas.LeftProperty, currentLeft)
+            painter.FindName("taladrosOI").SetValue(Canvas.LeftProperty, currentLeft)
+            painter.FindName("CruzOICanvas").SetValue(Canvas.LeftProperty, currentLeft)
+            painter.FindName("adicionOI").SetValue(Canvas.LeftProperty, currentLeft)
             ' The left eye's donuts sit at 395 + 51 = 446 and 395 - 51 = 344.
-            DirectCast(painter.FindName("DonutOID"), Object).SetValue(Canvas.LeftProperty, currentLeft + (17 * relacionImagenReport))
-            DirectCast(painter.FindName("DonutOII"), Object).SetValue(Canvas.LeftProperty, currentLeft - (17 * relacionImagenReport))
-            DirectCast(painter.FindName("LineaHoritzontalReferenciaOI"), Object).SetValue(Canvas.LeftProperty, currentLeft)
+            painter.FindName("DonutOID").SetValue(Canvas.LeftProperty, currentLeft + (17 * relacionImagenReport))
+            painter.FindName("DonutOII").SetValue(Canvas.LeftProperty, currentLeft - (17 * relacionImagenReport))
+            painter.FindName("LineaHoritzontalReferenciaOI").SetValue(Canvas.LeftProperty, currentLeft)
 
-            DirectCast(painter.FindName("maxEspesorOI"), Object).SetValue(Canvas.LeftProperty, currentLeft)
-            DirectCast(painter.FindName("minEspesorOI"), Object).SetValue(Canvas.LeftProperty, currentLeft)
+            painter.FindName("maxEspesorOI").SetValue(Canvas.LeftProperty, currentLeft)
+            painter.FindName("minEspesorOI").SetValue(Canvas.LeftProperty, currentLeft)
 
-            DirectCast(painter.FindName("itemSemiterminadoOI"), Object).SetValue(Canvas.TopProperty, currentTop)
-            DirectCast(painter.FindName("itemFormaOI"), Object).SetValue(Canvas.TopProperty, currentTop)
-            DirectCast(painter.FindName("taladrosOI"), Object).SetValue(Canvas.TopProperty, currentTop)
-            DirectCast(painter.FindName("CruzOICanvas"), Object).SetValue(Canvas.TopProperty, currentTop)
-            DirectCast(painter.FindName("adicionOI"), Object).SetValue(Canvas.TopProperty, currentTop)
-            DirectCast(painter.FindName("DonutOID"), Object).SetValue(Canvas.TopProperty, currentTop)
-            DirectCast(painter.FindName("DonutOII"), Object).SetValue(Canvas.TopProperty, currentTop)
-            DirectCast(painter.FindName("LineaHoritzontalReferenciaOI"), Object).SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("itemSemiterminadoOI").SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("itemFormaOI").SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("taladrosOI").SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("CruzOICanvas").SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("adicionOI").SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("DonutOID").SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("DonutOII").SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("LineaHoritzontalReferenciaOI").SetValue(Canvas.TopProperty, currentTop)
 
-            DirectCast(painter.FindName("maxEspesorOI"), Object).SetValue(Canvas.TopProperty, currentTop)
-            DirectCast(painter.FindName("minEspesorOI"), Object).SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("maxEspesorOI").SetValue(Canvas.TopProperty, currentTop)
+            painter.FindName("minEspesorOI").SetValue(Canvas.TopProperty, currentTop)
 
             '----Textos-----
             Dim fontSize As Double = 9
 
-            DirectCast(painter.FindName("lblOD"), Object).SetValue(TextBlock.FontSizeProperty, fontSize)
-            DirectCast(painter.FindName("lblOI"), Object).SetValue(TextBlock.FontSizeProperty, fontSize)
-            DirectCast(painter.FindName("descOD"), Object).SetValue(TextBlock.FontSizeProperty, fontSize)
-            DirectCast(painter.FindName("descOI"), Object).SetValue(TextBlock.FontSizeProperty, fontSize)
+            painter.FindName("lblOD").SetValue(TextBlock.FontSizeProperty, fontSize)
+            painter.FindName("lblOI").SetValue(TextBlock.FontSizeProperty, fontSize)
+            painter.FindName("descOD").SetValue(TextBlock.FontSizeProperty, fontSize)
+            painter.FindName("descOI").SetValue(TextBlock.FontSizeProperty, fontSize)
             ' If either BaseGafa element is missing or fails to take the font size, the error is
             ' ignored and the drawing continues.
             Try
 
-                DirectCast(painter.FindName("BaseGafaOD"), Object).setValue(TextBlock.FontSizeProperty, fontSize)
-                DirectCast(painter.FindName("BaseGafaOI"), Object).setValue(TextBlock.FontSizeProperty, fontSize)
+                painter.FindName("BaseGafaOD").setValue(TextBlock.FontSizeProperty, fontSize)
+                painter.FindName("BaseGafaOI").setValue(TextBlock.FontSizeProperty, fontSize)
 
             Catch ex As Exception
 
