@@ -66,9 +66,9 @@ Public Class NumericStepper
     ''' Runs on every change to Value, including from bindings, so the text box follows Value.
     ''' </summary>
     Private Shared Sub OnValueChanged(ByVal obj As DependencyObject, ByVal args As DependencyPropertyChangedEventArgs)
-        Dim me_ As NumericStepper = DirectCast(obj, NumericStepper)
+        Dim stepper As NumericStepper = DirectCast(obj, NumericStepper)
 
-        me_.UpdateTextBlock()
+        stepper.UpdateTextBlock()
     End Sub
 
     Private Sub upButton_Click(ByVal sender As Object, ByVal e As RoutedEventArgs)

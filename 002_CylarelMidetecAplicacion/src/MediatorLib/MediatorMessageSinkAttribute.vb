@@ -7,8 +7,8 @@ Namespace MediatorLib
 Public Class MediatorMessageSinkAttribute
     Inherits Attribute
 
-    Public Sub New(ByVal message__1 As String)
-        Message = message__1
+    Public Sub New(ByVal messageName As String)
+        Message = messageName
     End Sub
 
     Private _message As String

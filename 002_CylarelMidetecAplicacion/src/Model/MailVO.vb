@@ -81,20 +81,20 @@ Public Class MailVO
             Return Nothing
         End If
 
-        Dim error__1 As String = Nothing
+        Dim sError As String = Nothing
 
         Select Case propertyName
             Case "ConCopia"
-                error__1 = ValidateEmail()
+                sError = ValidateEmail()
 
             Case "Asunto"
-                error__1 = ValidateAsunto()
+                sError = ValidateAsunto()
 
             Case "Cuerpo"
-                error__1 = ValidateCuerpo()
+                sError = ValidateCuerpo()
         End Select
 
-        Return error__1
+        Return sError
     End Function
 
     Private Function ValidateEmail() As String
