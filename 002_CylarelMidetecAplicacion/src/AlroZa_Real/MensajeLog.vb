@@ -20,10 +20,8 @@ Public Class MensajeLog
     Private mMutex As New System.Threading.Mutex
 
     Public Function WriteLog(ByVal e As String) As String
-        Dim s As String
         Dim AdditionalInfo As String = ""
-        s = Me.EscribirLog(e, AdditionalInfo)
-        Return s
+        Return Me.EscribirLog(e, AdditionalInfo)
     End Function
 
     Private Sub CheckFilePath()

@@ -14,7 +14,6 @@ Public Class CheckedConverter
     Public Function Convert(ByVal value As Object, ByVal targetType As System.Type, ByVal parameter As Object, ByVal culture As System.Globalization.CultureInfo) As Object Implements System.Windows.Data.IValueConverter.Convert
 
         Dim IsChecked As Boolean = False
-        Dim retorno As Boolean = False
 
         If TypeOf value Is String And TypeOf parameter Is String Then
             If value.Equals(parameter) Then
@@ -33,11 +32,7 @@ Public Class CheckedConverter
             IsChecked = True
         End If
 
-        If IsChecked Then
-            retorno = True
-        End If
-
-        Return retorno
+        Return IsChecked
     End Function
 
     ''' <summary>
