@@ -559,17 +559,17 @@ Namespace Servicios
 
                 Dim Lenguaje As String = model.Lenguaje
 
-                Dim Resultado2 As String
+                Dim sRespuesta As String
                 Dim Resultado As eResultadoWCF
 
-                Resultado2 = proxy.ListaCasosLorsaRex(model.Cliente.CLIENTESAP, sTipoBusqueda, sInicial, "", Lenguaje, oLista)
+                sRespuesta = proxy.ListaCasosLorsaRex(model.Cliente.CLIENTESAP, sTipoBusqueda, sInicial, "", Lenguaje, oLista)
 
                 ' Only "" and the literal "ERROR" are mapped. Any other reply leaves Resultado at
                 ' the enum's default value. In BorrarCaso, by contrast, every non-empty reply is
                 ' rwcfKO.
-                If Resultado2 = "" Then
+                If sRespuesta = "" Then
                     Resultado = eResultadoWCF.rwcfOK
-                ElseIf Resultado2 = "ERROR" Then
+                ElseIf sRespuesta = "ERROR" Then
                     Resultado = eResultadoWCF.rwcfKO
                 End If
 
@@ -626,15 +626,15 @@ Namespace Servicios
 
                 ' This is the same call as FinalizarCaso; only the third argument differs, "B"
                 ' here and "M" there.
-                Dim Resultado2 As String = proxy.ModificaCasoLorsaRex(sCliente, oCaso, "B", "O", "122", Lenguaje)
+                Dim sRespuesta As String = proxy.ModificaCasoLorsaRex(sCliente, oCaso, "B", "O", "122", Lenguaje)
 
                 ' Any non-empty reply counts as failure, and its text is handed back to the caller
                 ' in sMensaje.
-                If Resultado2 = "" Then
+                If sRespuesta = "" Then
                     Resultado = eResultadoWCF.rwcfOK
                 Else
                     Resultado = eResultadoWCF.rwcfKO
-                    sMensaje = Resultado2
+                    sMensaje = sRespuesta
                 End If
 
                 proxy = Nothing
@@ -686,12 +686,12 @@ Namespace Servicios
 
                 Dim Lenguaje As String = model.Lenguaje
 
-                Dim Resultado2 As String = proxy.ModificaCasoLorsaRex(sCliente, oCaso, "M", "O", "122", Lenguaje)
+                Dim sRespuesta As String = proxy.ModificaCasoLorsaRex(sCliente, oCaso, "M", "O", "122", Lenguaje)
                 Dim Resultado As eResultadoWCF
 
-                If Resultado2 = "" Then
+                If sRespuesta = "" Then
                     Resultado = eResultadoWCF.rwcfOK
-                ElseIf Resultado2 = "ERROR" Then
+                ElseIf sRespuesta = "ERROR" Then
                     Resultado = eResultadoWCF.rwcfKO
                 End If
 
