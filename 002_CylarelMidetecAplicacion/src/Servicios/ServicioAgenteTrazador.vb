@@ -19,7 +19,7 @@ Module ServicioAgenteTrazador
     Public Function VerificarConexion(ByRef oTrazador As INFO_AGENTESTRAZADOR) As Modulos.Enumeraciones.eErrores
         ' -1 is returned when DIRECCION is empty or the agent reports no connection. -2 is
         ' returned after any exception, and 0 only when ser.Conexion is True.
-        Dim resultado As Integer = -1 'errores
+        Dim resultado As Integer = Modulos.Enumeraciones.eErrores.enumERROR 'errores
         Dim DireccionTrazador As String
         If Not String.IsNullOrEmpty(oTrazador.DIRECCION) Then
             If Not String.IsNullOrEmpty(oTrazador.PUERTO) Then
@@ -54,7 +54,7 @@ Module ServicioAgenteTrazador
                     ' pass False.
                     Utilidades.ConfiguracionServicioTrazador(ser, True)
                     If ser.Conexion = True Then
-                        resultado = 0
+                        resultado = Modulos.Enumeraciones.eErrores.enumOK
                     End If
                     ser.Close()
                 Catch ex As Exception
@@ -63,7 +63,7 @@ Module ServicioAgenteTrazador
                     ' fails.
                     If ser IsNot Nothing Then ser.Abort()
                     LogAlroza.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador.VerificarConexion")
-                    resultado = -2
+                    resultado = Modulos.Enumeraciones.eErrores.enumEXCEPCION
                 End Try
             End If
         End If
@@ -82,7 +82,7 @@ Module ServicioAgenteTrazador
                                         , Optional ByVal idjob As String = "") As Modulos.Enumeraciones.eErrores
         ' Same result codes as VerificarConexion. oLecturasTrazador is replaced by the service's
         ' list, not appended to.
-        Dim resultado As Integer = -1 'errores
+        Dim resultado As Integer = Modulos.Enumeraciones.eErrores.enumERROR 'errores
         Dim DireccionTrazador As String
         If Not String.IsNullOrEmpty(oTrazador.DIRECCION) Then
             If Not String.IsNullOrEmpty(oTrazador.PUERTO) Then
@@ -122,13 +122,13 @@ Module ServicioAgenteTrazador
                                 ' Readings from ObtenerLectura come back untagged.
                                 oLecturaTrazador.IDTrazador = oTrazador.ID
                             Next
-                            resultado = 0
+                            resultado = Modulos.Enumeraciones.eErrores.enumOK
                             ser.Close()
                         Catch ex As Exception
                             ' Failures while listing are neither logged nor shown. The caller sees
                             ' only -2.
                             ser.Abort()
-                            resultado = -2
+                            resultado = Modulos.Enumeraciones.eErrores.enumEXCEPCION
                         End Try
                         ' Exit Try leaves the outer Try as well. An empty idjob therefore only
                         ' lists all readings and never reaches ObtenerLectura.
@@ -136,7 +136,7 @@ Module ServicioAgenteTrazador
                     End If
                     Try
                         oLecturasTrazador = ser.ObtenerLectura(idjob)
-                        resultado = 0
+                        resultado = Modulos.Enumeraciones.eErrores.enumOK
                         ser.Close()
                     Catch ex As System.ServiceModel.EndpointNotFoundException
                         ser.Abort()
@@ -144,18 +144,18 @@ Module ServicioAgenteTrazador
                         ' Only an unreachable endpoint shows a message box. Other failures are
                         ' just logged and return -2.
                         MsgBox(Resources.Strings.agente_trazador_desconectado, MsgBoxStyle.Critical)
-                        resultado = -2
+                        resultado = Modulos.Enumeraciones.eErrores.enumEXCEPCION
                     Catch ex As Exception
                         ser.Abort()
                         LogAlroza.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador(2).LeerFormasTrazador")
-                        resultado = -2
+                        resultado = Modulos.Enumeraciones.eErrores.enumEXCEPCION
                     End Try
 
                 Catch ex As Exception
                     ' The client may not exist yet when this catch runs, so nothing is aborted
                     ' here.
                     LogAlroza.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador(3).LeerFormasTrazador")
-                    resultado = -2
+                    resultado = Modulos.Enumeraciones.eErrores.enumEXCEPCION
                 End Try
             End If
         End If
@@ -168,7 +168,7 @@ Module ServicioAgenteTrazador
     ''' <remarks></remarks>
     Public Function LeerDatosJalmeNia(ByRef oLecturasJalmeNia As List(Of ValriRia.clsLecturaJalmeNia) _
                                     , Optional ByVal idjob As String = "") As Modulos.Enumeraciones.eErrores
-        Dim resultado As Integer = -1 'errores
+        Dim resultado As Integer = Modulos.Enumeraciones.eErrores.enumERROR 'errores
         Dim servidor As New ValriRia.Service1
         Dim urlws As String = ""
         Try
@@ -206,10 +206,10 @@ Module ServicioAgenteTrazador
                     For Each obj As ValriRia.clsLecturaJalmeNia In lecturasJalmeNia
                         oLecturasJalmeNia.Add(obj)
                     Next
-                    resultado = 0
+                    resultado = Modulos.Enumeraciones.eErrores.enumOK
                 Catch ex As Exception
                     LogAlroza.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador.LeerDatosJalmeNia")
-                    resultado = -2
+                    resultado = Modulos.Enumeraciones.eErrores.enumEXCEPCION
                 Finally
                     ' The proxy is disposed on both success and failure of the download.
                     servidor.Dispose()
@@ -219,7 +219,7 @@ Module ServicioAgenteTrazador
 
         Catch ex As Exception
             LogAlroza.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador(3).LeerFormasTrazador")
-            resultado = -2
+            resultado = Modulos.Enumeraciones.eErrores.enumEXCEPCION
         End Try
         Return CType(resultado, Modulos.Enumeraciones.eErrores)
     End Function
@@ -228,7 +228,7 @@ Module ServicioAgenteTrazador
                                         , ByRef oLecturasTrazador As List(Of clsLecturasTrazador) _
                                         , Optional ByVal idjob As String = "" _
                                         , Optional byref sMensaje as String = "") As Modulos.Enumeraciones.eErrores
-        Dim resultado As Integer = -1 'errores
+        Dim resultado As Integer = Modulos.Enumeraciones.eErrores.enumERROR 'errores
         Dim DireccionTrazador As String
         If Not String.IsNullOrEmpty(oTrazador.DIRECCION) Then
             If Not String.IsNullOrEmpty(oTrazador.PUERTO) Then
@@ -307,14 +307,14 @@ Module ServicioAgenteTrazador
                             ' The result is 0 even when the dialog is cancelled or
                             ' IniciarImportacionFichero returns False. Callers that need the
                             ' import outcome must read sMensaje or oLecturasTrazador.
-                            resultado = 0 'todo ha ido bien
+                            resultado = Modulos.Enumeraciones.eErrores.enumOK 'todo ha ido bien
                             ser.Close()
                         Catch ex As Exception
                             ' Every failure in the import path is reported to the user as the
                             ' agent being disconnected.
                             MsgBox(Resources.Strings.agente_trazador_desconectado, MsgBoxStyle.Critical)
                             ser.Abort()
-                            resultado = -2
+                            resultado = Modulos.Enumeraciones.eErrores.enumEXCEPCION
                         End Try
                         Exit Try
                     End If
@@ -322,22 +322,22 @@ Module ServicioAgenteTrazador
                         ' With an idjob given, the method reads that job's reading instead of
                         ' importing a file.
                         oLecturasTrazador = ser.ObtenerLectura(idjob)
-                        resultado = 0
+                        resultado = Modulos.Enumeraciones.eErrores.enumOK
                         ser.Close()
                     Catch ex As System.ServiceModel.EndpointNotFoundException
                         ser.Abort()
                         LogAlroza.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador(1).LeerFormasTrazador")
                         MsgBox(Resources.Strings.agente_trazador_desconectado, MsgBoxStyle.Critical)
-                        resultado = -2
+                        resultado = Modulos.Enumeraciones.eErrores.enumEXCEPCION
                     Catch ex As Exception
                         ser.Abort()
                         LogAlroza.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador(2).LeerFormasTrazador")
-                        resultado = -2
+                        resultado = Modulos.Enumeraciones.eErrores.enumEXCEPCION
                     End Try
 
                 Catch ex As Exception
                     LogAlroza.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador(3).LeerFormasTrazador")
-                    resultado = -2
+                    resultado = Modulos.Enumeraciones.eErrores.enumEXCEPCION
                 End Try
             End If
         End If
@@ -351,7 +351,7 @@ Module ServicioAgenteTrazador
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Function CargarUltimaLectura(ByRef oTrazador As INFO_AGENTESTRAZADOR, ByRef oLecturasTrazador As List(Of clsLecturasTrazador)) As Modulos.Enumeraciones.eErrores
-        Dim resultado As Integer = -1 'errores
+        Dim resultado As Integer = Modulos.Enumeraciones.eErrores.enumERROR 'errores
         Dim DireccionTrazador As String
         If Not String.IsNullOrEmpty(oTrazador.DIRECCION) Then
             If Not String.IsNullOrEmpty(oTrazador.PUERTO) Then
@@ -384,21 +384,21 @@ Module ServicioAgenteTrazador
                         ' oLecturasTrazador is replaced by whatever the agent returns as its
                         ' latest reading.
                         oLecturasTrazador = ser.ObtenerUltimaLectura()
-                        resultado = 0
+                        resultado = Modulos.Enumeraciones.eErrores.enumOK
                         ser.Close()
                     Catch ex As System.ServiceModel.EndpointNotFoundException
                         ser.Abort()
                         LogAlroza.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador(1).LeerFormasTrazador")
                         MsgBox(Resources.Strings.agente_trazador_desconectado, MsgBoxStyle.Critical)
-                        resultado = -2
+                        resultado = Modulos.Enumeraciones.eErrores.enumEXCEPCION
                     Catch ex As Exception
                         ser.Abort()
                         LogAlroza.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador(2).LeerFormasTrazador")
-                        resultado = -2
+                        resultado = Modulos.Enumeraciones.eErrores.enumEXCEPCION
                     End Try
                 Catch ex As Exception
                     LogAlroza.EscribirEventLog(ex.ToString, "ServicioAgenteTrazador(3).LeerFormasTrazador")
-                    resultado = -2
+                    resultado = Modulos.Enumeraciones.eErrores.enumEXCEPCION
                 End Try
             End If
         End If
