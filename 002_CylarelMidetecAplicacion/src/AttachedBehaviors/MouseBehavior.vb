@@ -19,12 +19,12 @@ Public Module MouseBehavior
         Dim element As UIElement = CType(target, UIElement)
 
         If element IsNot Nothing Then
-            Dim bValidation1 As Boolean = e.NewValue IsNot Nothing
-            Dim bValidation2 As Boolean = e.OldValue Is Nothing
+            Dim bHasNewCommand As Boolean = e.NewValue IsNot Nothing
+            Dim bHadNoCommand As Boolean = e.OldValue Is Nothing
             ' The handler is added only when the value changes from null to a command, and removed
             ' only when it changes back. Swapping one command for another therefore never adds a
             ' second handler.
-            If (bValidation1 And bValidation2) Then
+            If (bHasNewCommand And bHadNoCommand) Then
                 AddHandler element.MouseRightButtonUp, AddressOf element_MouseRightButtonUp
             ElseIf (e.NewValue Is Nothing And Not (e.OldValue Is Nothing)) Then
                 RemoveHandler element.MouseRightButtonUp, AddressOf element_MouseRightButtonUp
@@ -66,9 +66,9 @@ Public Module MouseBehavior
         Dim element As UIElement = CType(target, UIElement)
 
         If element IsNot Nothing Then
-            Dim bValidation1 As Boolean = e.NewValue IsNot Nothing
-            Dim bValidation2 As Boolean = e.OldValue Is Nothing
-            If (bValidation1 And bValidation2) Then
+            Dim bHasNewCommand As Boolean = e.NewValue IsNot Nothing
+            Dim bHadNoCommand As Boolean = e.OldValue Is Nothing
+            If (bHasNewCommand And bHadNoCommand) Then
                 AddHandler element.MouseLeftButtonUp, AddressOf element_LeftClickButtonUp
             ElseIf (e.NewValue Is Nothing And Not (e.OldValue Is Nothing)) Then
                 RemoveHandler element.MouseLeftButtonUp, AddressOf element_LeftClickButtonUp

@@ -14,7 +14,7 @@ Public Class BackgroundCestaConverter
               ByVal targetType As System.Type, _
               ByVal parameter As Object, _
               ByVal culture As System.Globalization.CultureInfo) As Object Implements System.Windows.Data.IValueConverter.Convert
-        Dim temp1 As New SolidColorBrush()
+        Dim oBrush As New SolidColorBrush()
         Dim myColor As Color = New Color()
         myColor.R = 215
         myColor.G = 236
@@ -34,8 +34,8 @@ Public Class BackgroundCestaConverter
             Catch ex As Exception
             End Try
         End If
-        temp1.Color = myColor
-        Return temp1
+        oBrush.Color = myColor
+        Return oBrush
 
     End Function
 
