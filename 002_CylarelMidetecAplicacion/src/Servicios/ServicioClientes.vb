@@ -57,8 +57,8 @@ Module ServicioClientes
 
         Utilidades.InstalaProxy(False, Nothing, Nothing)
         Dim rep As ServRefAutenticacion.IwcfAutenticacionClient
-        ' Reintento starts True and no path clears it, so the loop body runs once.
-        Dim Reintento As Boolean = True
+        ' Terminado starts True and no path clears it, so the loop body runs once.
+        Dim Terminado As Boolean = True
         Do
             Try
                 Dim edo As eResultadoWCF
@@ -85,7 +85,7 @@ Module ServicioClientes
                 Else
                     Login = eErrores.enumOK
                 End If
-                Reintento = True
+                Terminado = True
                 Exit Do
             Catch exwe As WebException
 
@@ -141,13 +141,13 @@ Module ServicioClientes
                 LogAlroza.EscribirEventLog(ex.ToString(), "ServicioClientes.login")
                 MensajeErrorSAP = ex.Message.Trim
                 Login = eErrores.enumEXCEPCION
-                Reintento = True
+                Terminado = True
             Finally
                 ' Finally also runs on the Exit Function branches above, so the screen popup is
                 ' closed on every outcome.
                 Utilidades.CerrarScreenPopup()
             End Try
-        Loop Until Reintento
+        Loop Until Terminado
         rep = Nothing
     End Function
 
@@ -159,7 +159,7 @@ Module ServicioClientes
     Public Function LoginOFT(ByVal Cliente As String, ByVal Password As String, ByRef CodigoRetorno As eRetBAPI_CUSTOMER_CHECKPASS_INET, ByRef MensajeErrorSAP As String, ByRef EsVALTELOR As String) As eErrores
         Utilidades.InstalaProxy(False, Nothing, Nothing)
 
-        Dim Reintento As Boolean = True
+        Dim Terminado As Boolean = True
         Dim rep As New ValriRia.Service1
         Do
             Try
@@ -188,7 +188,7 @@ Module ServicioClientes
                     modelo.DatosConfig.DIRECCIONCONTACTO.FIRSTNAME = objDatosCliente.NOMBRE
                     rVal = eErrores.enumOK
                 End If
-                Reintento = True
+                Terminado = True
                 ' Returning from inside Try still runs Finally, which closes the screen popup.
                 Return rVal
             Catch exwe As WebException
@@ -235,12 +235,12 @@ Module ServicioClientes
                 rep.Abort()
                 LogAlroza.EscribirEventLog(ex.ToString(), "ServicioClientes.LoginOFT")
                 MensajeErrorSAP = ex.Message.Trim
-                Reintento = True
+                Terminado = True
                 Return eErrores.enumEXCEPCION
             Finally
                 Utilidades.CerrarScreenPopup()
             End Try
-        Loop Until Reintento
+        Loop Until Terminado
         rep = Nothing
     End Function
     ''' <summary>
@@ -257,7 +257,7 @@ Module ServicioClientes
     Public Function Login_old(ByVal Cliente As String, ByVal Password As String, ByRef CodigoRetorno As eRetBAPI_CUSTOMER_CHECKPASS_INET, ByRef MensajeErrorSAP As String) As eErrores
 
         Utilidades.InstalaProxy(False, Nothing, Nothing)
-        Dim Reintento As Boolean = True
+        Dim Terminado As Boolean = True
         Dim rep As ServRefAutenticacion.IwcfAutenticacionClient = Nothing
         Do
             Try
@@ -276,21 +276,21 @@ Module ServicioClientes
                 Else
                     Login_old = eErrores.enumOK
                 End If
-                Reintento = True
+                Terminado = True
             Catch exep As ServiceModel.EndpointNotFoundException
                 rep.Abort()
                 ' On a 407 the call is retried only if InstalaProxy(True, ...) returns True.
-                ' Continue Do goes to Loop Until with Reintento False, so a new client is built
+                ' Continue Do goes to Loop Until with Terminado False, so a new client is built
                 ' with the proxy just installed. There is no retry count: it repeats for as long
                 ' as each 407 is followed by InstalaProxy returning True.
                 If exep.InnerException.Message.Contains("(407)") Then
-                    Reintento = False
+                    Terminado = False
                     If Utilidades.InstalaProxy(True, Nothing, Nothing) Then
                         Continue Do
                     Else
                         ' When the proxy can't be set, execution falls through to the log below
                         ' and the result is enumEXCEPCION.
-                        Reintento = True
+                        Terminado = True
                     End If
                 End If
                 LogAlroza.EscribirEventLog(exep.ToString(), "ServicioClientes.login")
@@ -301,10 +301,10 @@ Module ServicioClientes
                 LogAlroza.EscribirEventLog(ex.ToString(), "ServicioClientes.login")
                 MensajeErrorSAP = ex.Message.Trim
                 Login_old = eErrores.enumEXCEPCION
-                Reintento = True
+                Terminado = True
             End Try
 
-        Loop Until Reintento
+        Loop Until Terminado
         rep = Nothing
 
     End Function
@@ -909,7 +909,7 @@ Module ServicioClientes
     Public Function CreaPwdTemporal(ByVal sUsuario As String, ByVal sPwd As String, ByVal sClienteSAP As String, ByVal sIP As String, ByRef CodigoRetorno As Integer, ByRef MensajeErrorSAP As String, ByVal sIdioma As String, ByRef sEmailCliente As String) As eErrores
 
         Utilidades.InstalaProxy(False, Nothing, Nothing)
-        Dim Reintento As Boolean = True
+        Dim Terminado As Boolean = True
         Dim rep As ServRefAutenticacion.IwcfAutenticacionClient = Nothing
         Do
             Try
@@ -932,7 +932,7 @@ Module ServicioClientes
                 Else
                     CreaPwdTemporal = eErrores.enumOK
                 End If
-                Reintento = True
+                Terminado = True
             Catch exwe As WebException
 
                 LogAlroza.EscribirEventLog("Ex: " & exwe.ToString(), "ServicioClientes.CreaPwdTemporal")
@@ -982,12 +982,12 @@ Module ServicioClientes
                 LogAlroza.EscribirEventLog(ex.ToString(), "ServicioClientes.CreaPwdTemporal")
                 MensajeErrorSAP = ex.Message.Trim
                 CreaPwdTemporal = eErrores.enumEXCEPCION
-                Reintento = True
+                Terminado = True
             Finally
                 Utilidades.CerrarScreenPopup()
             End Try
 
-        Loop Until Reintento
+        Loop Until Terminado
         rep = Nothing
 
     End Function
