@@ -408,7 +408,7 @@ Public Class Contacto
                     oFich(0).sNombre = ""
                 End If
 
-                .aFicheros = CType(oFich, Global.Cylarel.Midetec.Aplicacion.ValriRia.clsFichero())
+                .aFicheros = oFich
             End If
 
             ' los ficheros van aparte
@@ -432,12 +432,12 @@ Public Class Contacto
                 ' The request always carries exactly one petition with exactly one reason.
                 ReDim oMotivo(0)
                 oMotivo(0) = motivo
-                .Motivos = CType(oMotivo, Global.Cylarel.Midetec.Aplicacion.ValriRia.clsMotivo())
+                .Motivos = oMotivo
                 ReDim Preserve oPeticiones(0)
                 oPeticiones(0) = oPeticion
             End With
 
-            .Peticiones = CType(oPeticiones, Global.Cylarel.Midetec.Aplicacion.ValriRia.clsPeticion())
+            .Peticiones = oPeticiones
             .sCodigoCliente = Cylarel.Midetec.Aplicacion.Model.ModelLocator.GetInstance.Cliente.CLIENTE
             .sEmailContacto = txtContacto.Text
             .sObservaciones = txtDetalles.Text

@@ -34,7 +34,7 @@ Partial Public Class LoginGalleRen
         Dim ocliente As Cylarel.Midetec.Aplicacion.ValriRia.clsDatosCliente
         Dim password As String = txtClave.Password
         Dim ip As String = Cylarel.Midetec.Aplicacion.Modulos.Utilidades.comprobarip()
-        ocliente = CType(oWS.autenticar_GALLEREN_IP(txtCodigo.Text, txtClave.Password, "ES", ip), Cylarel.Midetec.Aplicacion.ValriRia.clsDatosCliente)
+        ocliente = oWS.autenticar_GALLEREN_IP(txtCodigo.Text, txtClave.Password, "ES", ip)
         ' A non-zero iRetorno only shows the message; the check below decides success.
         If ocliente.iRetorno <> 0 Then
             MsgBox(ocliente.sMensajeSAP)
