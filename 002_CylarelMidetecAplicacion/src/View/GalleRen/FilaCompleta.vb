@@ -167,56 +167,48 @@ Public Class FilaCompleta
                     c1.G = 255
                     c1.B = 255
                     c1.A = 255
-                    Dim brush As System.Windows.Media.SolidColorBrush = New System.Windows.Media.SolidColorBrush(c1)
-                    Return brush
+                    Return New System.Windows.Media.SolidColorBrush(c1)
                 Case "1" 'Items de nivel consumo NIVEL1
                     c1.R = 254
                     c1.G = 254
                     c1.B = 254
                     c1.A = 255
-                    Dim brush As System.Windows.Media.SolidColorBrush = New System.Windows.Media.SolidColorBrush(c1)
-                    Return brush
+                    Return New System.Windows.Media.SolidColorBrush(c1)
 
                 Case "2" 'Items de nivel consumo NIVEL2
                     c1.R = 235
                     c1.G = 235
                     c1.B = 235
                     c1.A = 255
-                    Dim brush As System.Windows.Media.SolidColorBrush = New System.Windows.Media.SolidColorBrush(c1)
-
-                    Return brush
+                    Return New System.Windows.Media.SolidColorBrush(c1)
 
                 Case "3" 'Items de nivel consumo NIVEL3
                     c1.R = 210
                     c1.G = 210
                     c1.B = 210
                     c1.A = 255
-                    Dim brush As System.Windows.Media.SolidColorBrush = New System.Windows.Media.SolidColorBrush(c1)
-                    Return brush
+                    Return New System.Windows.Media.SolidColorBrush(c1)
 
                 Case "4" 'Items de nivel consumo NIVEL4
                     c1.R = 225
                     c1.G = 225
                     c1.B = 225
                     c1.A = 255
-                    Dim brush As System.Windows.Media.SolidColorBrush = New System.Windows.Media.SolidColorBrush(c1)
-                    Return brush
+                    Return New System.Windows.Media.SolidColorBrush(c1)
 
                 Case "5" 'Items de nivel consumo NIVEL5
                     c1.R = 200
                     c1.G = 200
                     c1.B = 200
                     c1.A = 255
-                    Dim brush As System.Windows.Media.SolidColorBrush = New System.Windows.Media.SolidColorBrush(c1)
-                    Return brush
+                    Return New System.Windows.Media.SolidColorBrush(c1)
                 Case Else
                     c1.R = 190
                     c1.G = 190
                     c1.B = 190
                     ' Alpha 100 of 255 gives rows with an unknown level about 39 percent opacity.
                     c1.A = 100
-                    Dim brush As System.Windows.Media.SolidColorBrush = New System.Windows.Media.SolidColorBrush(c1)
-                    Return brush
+                    Return New System.Windows.Media.SolidColorBrush(c1)
             End Select
 
         End Get
@@ -239,8 +231,7 @@ Public Class FilaCompleta
                     c1.G = 102
                     c1.B = 204
                     c1.A = 255
-                    Dim brush As System.Windows.Media.SolidColorBrush = New System.Windows.Media.SolidColorBrush(c1)
-                    Return brush
+                    Return New System.Windows.Media.SolidColorBrush(c1)
                 Case "1" 'Items de nivel consumo NIVEL1
                     Return System.Windows.Media.Brushes.Black
 
