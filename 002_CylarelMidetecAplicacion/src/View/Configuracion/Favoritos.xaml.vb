@@ -56,10 +56,10 @@ Partial Public Class Favoritos
                     Exit Sub
                 End If
 
-                If favorito.SELECCION = CType("False", Boolean) Then
-                    favorito.SELECCION = CType("True", Boolean)
+                If favorito.SELECCION = False Then
+                    favorito.SELECCION = True
                 Else
-                    favorito.SELECCION = CType("False", Boolean)
+                    favorito.SELECCION = False
                 End If
 
             End If
@@ -75,10 +75,10 @@ Partial Public Class Favoritos
 
             If dgtNoFavoritos.SelectedItem IsNot Nothing Then
                 favorito = dgtNoFavoritos.SelectedItem
-                If favorito.SELECCION = CType("False", Boolean) Then
-                    favorito.SELECCION = CType("True", Boolean)
+                If favorito.SELECCION = False Then
+                    favorito.SELECCION = True
                 Else
-                    favorito.SELECCION = CType("False", Boolean)
+                    favorito.SELECCION = False
                 End If
             End If
         Catch ex As Exception
