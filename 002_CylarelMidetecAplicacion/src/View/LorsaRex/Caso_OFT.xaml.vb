@@ -1033,8 +1033,8 @@ Namespace View.LorsaRex
                 Else
                     Try
                         Dim DC As Date = DateAdd(DateInterval.Day, Val(evaluatedInt) * -1, Now)
-                        Dim otravar As Long = DateDiff(DateInterval.Year, DC, Now)
-                        resultReturn = otravar.ToString
+                        Dim edad As Long = DateDiff(DateInterval.Year, DC, Now)
+                        resultReturn = edad.ToString
                     Catch ex As Exception
                         resultReturn = ""
                     End Try
@@ -1149,8 +1149,8 @@ Namespace View.LorsaRex
                 Else
                     Try
                         Dim DC As Date = DateAdd(DateInterval.Day, Val(evaluatedInt) * -1, Now)
-                        Dim otravar As Long = DateDiff(DateInterval.Year, DC, Now)
-                        resultReturn = otravar.ToString
+                        Dim edad As Long = DateDiff(DateInterval.Year, DC, Now)
+                        resultReturn = edad.ToString
                     Catch ex As Exception
                         resultReturn = ""
                     End Try
