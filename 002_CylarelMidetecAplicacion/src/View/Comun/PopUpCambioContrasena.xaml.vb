@@ -49,7 +49,7 @@ Namespace View.Comun
 
                     Dim clave As String = ""
                     clave = temptemp()
-                    Modulos.Utilidades.AbrirVentanaEspera(6, Aplicacion.Resources.Strings.ventana_espera_cambio_clave, lRet, szPopError, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, _
+                    Modulos.Utilidades.AbrirVentanaEspera(Modulos.Enumeraciones.eServicios.eCambioPassword, Aplicacion.Resources.Strings.ventana_espera_cambio_clave, lRet, szPopError, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, _
                                                           Model.ModelLocator.GetInstance.Cliente.CLIENTESAP, clave.Trim, txtNuevaClave.Password.Trim, Nothing, "", "", "", Nothing, Nothing, False, _
                                                           Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
                     If lRet <> 0 Then

@@ -359,7 +359,7 @@ Public Class Configuracion
                 Else
                     ' Same positional call as in fCambiarClave, with operation 6 and the client's
                     ' SAP code and both passwords.
-                    Utilidades.AbrirVentanaEspera(6, _
+                    Utilidades.AbrirVentanaEspera(eServicios.eCambioPassword, _
                                                   Aplicacion.Resources.Strings.ventana_espera_cambio_clave, _
                                                   RC, _
                                                   MENSAJE_ERROR, _
@@ -421,7 +421,7 @@ Public Class Configuracion
 
             ' Operation 5 sends the whole configuration. RC is reused from the password step and
             ' overwritten here.
-            Utilidades.AbrirVentanaEspera(5, _
+            Utilidades.AbrirVentanaEspera(eServicios.eConfiguracionGuardar, _
                                           Aplicacion.Resources.Strings.ventana_espera_guardar_configuracion, _
                                           RC, _
                                           "", _
@@ -483,7 +483,7 @@ Public Class Configuracion
                     If (txtNuevaClave.Password.Trim.ToUpper = "ALROZA") Then
                         MsgBox(Aplicacion.Resources.Strings.aviso_nueva_clave_no_es_alroza, MsgBoxStyle.Exclamation)
                     Else
-                        Utilidades.AbrirVentanaEspera(6, _
+                        Utilidades.AbrirVentanaEspera(eServicios.eCambioPassword, _
                                                       Aplicacion.Resources.Strings.ventana_espera_cambio_clave, _
                                                       iRC, _
                                                       MENSAJE_ERROR, _

@@ -270,7 +270,7 @@ Partial Public Class DatosOptica
             ' NEW_MAIL is copied from the contact e-mail before the wait window runs the save.
             Me.DataContext.Model.DatosConfig.NEW_MAIL = Me.DataContext.Model.DatosConfig.DIRECCIONCONTACTO.E_MAIL
 
-            AbrirVentanaEspera(5, Strings.ventana_espera_guardar_datos_optica, rc, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
+            AbrirVentanaEspera(eServicios.eConfiguracionGuardar, Strings.ventana_espera_guardar_datos_optica, rc, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
 
             ' rc is filled by AbrirVentanaEspera, and any non-zero value is reported as a failed
             ' save.

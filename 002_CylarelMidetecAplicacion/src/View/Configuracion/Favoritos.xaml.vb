@@ -92,7 +92,7 @@ Partial Public Class Favoritos
         ' it.
         Dim eErrorType As Modulos.Enumeraciones.eErrores = Modulos.Enumeraciones.eErrores.enumERROR
 
-        Modulos.Utilidades.AbrirVentanaEspera(160,
+        Modulos.Utilidades.AbrirVentanaEspera(eServicios.eGuardaFavoritos,
                                         Aplicacion.Resources.Strings.ventana_espera_guardar_datos,
                                         eErrorType,
                                         "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing,
@@ -247,7 +247,7 @@ Partial Public Class Favoritos
 
         ' This is the same call as the save except for the True argument. Unlike the save, it
         ' never clears bEstaPendienteGrabarFavoritos.
-        Modulos.Utilidades.AbrirVentanaEspera(160,
+        Modulos.Utilidades.AbrirVentanaEspera(eServicios.eGuardaFavoritos,
                                               Aplicacion.Resources.Strings.ventana_espera_guardar_datos,
                                               eErrorType,
                                               "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing,

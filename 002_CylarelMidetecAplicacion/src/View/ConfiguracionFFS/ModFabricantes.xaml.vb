@@ -78,7 +78,7 @@ Public Class ModFabricantes
         consultaTablasFFS.oDataTable = dtModified
 
         Try
-            Utilidades.AbrirVentanaEspera(130, Global.Cylarel.Midetec.Aplicacion.Resources.Strings.ventana_espera_guardar_datos, resultado, mensaje, , , , , , , , , , , , Nothing, , , , , , , , , , , , , consultaTablasFFS, Nothing)
+            Utilidades.AbrirVentanaEspera(eServicios.eGuardaDatosSTFabricante, Global.Cylarel.Midetec.Aplicacion.Resources.Strings.ventana_espera_guardar_datos, resultado, mensaje, , , , , , , , , , , , Nothing, , , , , , , , , , , , , consultaTablasFFS, Nothing)
 
             If resultado = 0 Then
                 ' The manufacturers deleted here leave the local database too.

@@ -74,7 +74,7 @@ Partial Public Class ModFamilias
         Try
 
             'Llamar a metodo en otro hilo
-            Modulos.Utilidades.AbrirVentanaEspera(128, Aplicacion.Resources.Strings.ventana_espera_guardar_datos, iRes, sError, , , , , , , , , , , , , , , , , , , , , , , , , oRequest)
+            Modulos.Utilidades.AbrirVentanaEspera(Modulos.Enumeraciones.eServicios.eGuardaDatosSTFamilia, Aplicacion.Resources.Strings.ventana_espera_guardar_datos, iRes, sError, , , , , , , , , , , , , , , , , , , , , , , , , oRequest)
 
             ' iRes starts at -10, so the save counts as failed unless the waiting window sets it
             ' to 0; only then is the data reloaded and the dialog closed.

@@ -35,7 +35,7 @@ Public Class anillas
         End If
 
         Aplicacion.Modulos.Utilidades.AbrirVentanaEspera(
-            104, Aplicacion.Resources.Strings.ventana_espera_recuperar_datos, miRetorno, sTextoRetorno,,,,,,,,,,,,,,,,,,,,,,,,, oObjetoConsulta)
+            Aplicacion.Modulos.Enumeraciones.eServicios.eDescargaTablaAnillas, Aplicacion.Resources.Strings.ventana_espera_recuperar_datos, miRetorno, sTextoRetorno,,,,,,,,,,,,,,,,,,,,,,,,, oObjetoConsulta)
 
         ' 0 means data was loaded, -1 means no rows, and any other value is an error code.
         If miRetorno = 0 Then ' Todo Ha Ido  Bien
@@ -143,7 +143,7 @@ Public Class anillas
         Try
             Try
                 Aplicacion.Modulos.Utilidades.AbrirVentanaEspera(
-                       121, Aplicacion.Resources.Strings.ventana_espera_guardar_datos, miRetorno, sTextoRetorno,,,,,,,,,,,,,,,,,,,,,,,,, oObjetoConsulta)
+                       Aplicacion.Modulos.Enumeraciones.eServicios.eGuardaDatosAnillas, Aplicacion.Resources.Strings.ventana_espera_guardar_datos, miRetorno, sTextoRetorno,,,,,,,,,,,,,,,,,,,,,,,,, oObjetoConsulta)
 
                 If miRetorno <> 0 Then
                     MsgBox("Error guardando Anillas:" & miRetorno & "->" & sTextoRetorno)

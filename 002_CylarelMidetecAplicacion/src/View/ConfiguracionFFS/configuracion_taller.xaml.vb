@@ -56,7 +56,7 @@ Partial Public Class configuracion_taller
 
         oDatos.sCadena = sCadena
 
-        AbrirVentanaEspera(131, Aplicacion.Resources.Strings.ventana_espera_guardar_datos, iResultado, sError, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", oDatos, Nothing, Nothing, Nothing)
+        AbrirVentanaEspera(eServicios.eGuardaDatosOMAPersonalizada, Aplicacion.Resources.Strings.ventana_espera_guardar_datos, iResultado, sError, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", oDatos, Nothing, Nothing, Nothing)
 
         ' Any nonzero iResultado counts as failure. The text boxes keep the edited text and
         ' nothing is reloaded.
@@ -189,7 +189,7 @@ Partial Public Class configuracion_taller
         oDataTable = Nothing
         oDatos.oDataTable = oDataTable
         oDatos.sCadena = ""
-        AbrirVentanaEspera(110, Aplicacion.Resources.Strings.ventana_espera_recuperar_datos, iResultado, sError, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", oDatos, Nothing, Nothing, Nothing)
+        AbrirVentanaEspera(eServicios.eDescargaConfiguracion, Aplicacion.Resources.Strings.ventana_espera_recuperar_datos, iResultado, sError, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", oDatos, Nothing, Nothing, Nothing)
 
         If iResultado = 0 Then
             Try

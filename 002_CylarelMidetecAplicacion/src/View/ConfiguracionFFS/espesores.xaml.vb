@@ -57,7 +57,7 @@ Partial Public Class espesores
         oObjetoConsulta.oDataTable = oDataTable
 
 
-        Aplicacion.Modulos.Utilidades.AbrirVentanaEspera(108, Aplicacion.Resources.Strings.ventana_espera_recuperar_datos, pError, pErrorDesc, Nothing, Nothing, Nothing, Nothing, pCabecera, Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", pMensaje, "", "", "", oObjetoConsulta, Nothing, Nothing, Nothing)
+        Aplicacion.Modulos.Utilidades.AbrirVentanaEspera(eServicios.eDescargaTablaEspesores, Aplicacion.Resources.Strings.ventana_espera_recuperar_datos, pError, pErrorDesc, Nothing, Nothing, Nothing, Nothing, pCabecera, Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", pMensaje, "", "", "", oObjetoConsulta, Nothing, Nothing, Nothing)
 
         If pError = 0 Then
             Try
@@ -121,7 +121,7 @@ Partial Public Class espesores
 
         oObjetoConsulta2.oDataTable = oDataTableBorde
 
-        Aplicacion.Modulos.Utilidades.AbrirVentanaEspera(109, Aplicacion.Resources.Strings.ventana_espera_recuperar_datos, pError, pErrorDesc, Nothing, Nothing, Nothing, Nothing, pCabecera, Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", pMensaje, "", "", "", oObjetoConsulta2, Nothing, Nothing, Nothing)
+        Aplicacion.Modulos.Utilidades.AbrirVentanaEspera(eServicios.eDescargaTablaEspesoresBorde, Aplicacion.Resources.Strings.ventana_espera_recuperar_datos, pError, pErrorDesc, Nothing, Nothing, Nothing, Nothing, pCabecera, Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", pMensaje, "", "", "", oObjetoConsulta2, Nothing, Nothing, Nothing)
 
         If pError = 0 Then
             Try
@@ -203,7 +203,7 @@ Partial Public Class espesores
         oDatatableCambios = oObjetoConsulta.oDataTable.GetChanges
         oObjetoConsulta.oDataTable = oDatatableCambios
         Try
-            Aplicacion.Modulos.Utilidades.AbrirVentanaEspera(126, Aplicacion.Resources.Strings.ventana_espera_guardar_datos, intError, strErrorDesc, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", oObjetoConsulta, Nothing, Nothing, Nothing)
+            Aplicacion.Modulos.Utilidades.AbrirVentanaEspera(eServicios.eGuardaDatosEspesores, Aplicacion.Resources.Strings.ventana_espera_guardar_datos, intError, strErrorDesc, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", oObjetoConsulta, Nothing, Nothing, Nothing)
             If intError <> 0 Then
                 MsgBox("Error guardando macros:" & intError & "->" & strErrorDesc)
             End If
@@ -247,7 +247,7 @@ Partial Public Class espesores
         oDatatableCambios = oObjetoConsulta2.oDataTable.GetChanges
         oObjetoConsulta2.oDataTable = oDatatableCambios
         Try
-            Aplicacion.Modulos.Utilidades.AbrirVentanaEspera(127, Aplicacion.Resources.Strings.ventana_espera_guardar_datos, intError, strErrorDesc, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", oObjetoConsulta2, Nothing, Nothing, Nothing)
+            Aplicacion.Modulos.Utilidades.AbrirVentanaEspera(eServicios.eGuardaDatosEspesoresBorde, Aplicacion.Resources.Strings.ventana_espera_guardar_datos, intError, strErrorDesc, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", oObjetoConsulta2, Nothing, Nothing, Nothing)
             If intError <> 0 Then
                 MsgBox("Error guardando Espesores borde:" & intError & "->" & strErrorDesc)
             End If

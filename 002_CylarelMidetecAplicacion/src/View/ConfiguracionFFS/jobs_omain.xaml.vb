@@ -61,7 +61,7 @@ Partial Public Class jobs_omain
 
         ' The grid is only filled when iHayError comes back 0. It starts at -10, so a call that
         ' never sets it shows nothing.
-        Call Modulos.Utilidades.AbrirVentanaEspera(101, _
+        Call Modulos.Utilidades.AbrirVentanaEspera(eServicios.eDescargaTablaOMAS, _
                                                     Strings.ventana_espera_recuperar_datos, iHayError, sHayError, _
                                                 oConsultaTablaFFS:=ogclsConsultaTablasFFS)
 
@@ -190,7 +190,7 @@ Partial Public Class jobs_omain
         End If
 
 
-        Call AbrirVentanaEspera(102, _
+        Call AbrirVentanaEspera(eServicios.eDescargaOMA, _
                                          Strings.ventana_espera_cargando_clientes, iHayError, sCadena, _
                                         oConsultaTablaFFS:=ogclsConsultaTablasFFS)
 

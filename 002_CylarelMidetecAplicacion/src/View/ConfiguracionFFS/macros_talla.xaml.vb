@@ -78,7 +78,7 @@ Partial Public Class macros_talla
         End If
 
         'Pintamos la pantalla de espera
-        Call Utilidades.AbrirVentanaEspera(107, sTituloProgreso, iReturn, sDescripError,
+        Call Utilidades.AbrirVentanaEspera(eServicios.eDescargaTablaMacrosTalla, sTituloProgreso, iReturn, sDescripError,
                            oOfertaZBANALA, oMontura, oAgente, olecturasTrazador, sNumeroLista, oRecetaBusq, oRecetasLista, oPedido,
                            sNumeroWEB, sStatusWEB, sFechaWEB, Nothing, sNumeroSolicitante, sNumeroServicio, sIdPedidoWeb, oPedidoWeb,
                            oEstructuraInput, bConsultaLocal, oAccesorios, sIndexBD, sselCabAlbaran, sselLinAlbaran, sselCodAlbaran, sselNumAlbaran,
@@ -202,7 +202,7 @@ Partial Public Class macros_talla
         Try
 
             'En el caso de que queramos guardar
-            Call Utilidades.AbrirVentanaEspera(122, Strings.ventana_espera_guardar_datos, iReturn, sDescripError,
+            Call Utilidades.AbrirVentanaEspera(eServicios.eGuardaDatosMacros, Strings.ventana_espera_guardar_datos, iReturn, sDescripError,
                            Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing,
                            "", "", "", Nothing, "", "", "", Nothing,
                            Nothing, False, Nothing, "", "", "", "", "",

@@ -111,7 +111,7 @@ Public Class peticiones_talla
 
         ' Runs query 103 for entRec behind a wait window. Results are read back from nCodRespuesta
         ' and entRec.oDataSet.
-        Utilidades.AbrirVentanaEspera(103, Aplicacion.Resources.Strings.ventana_espera_recuperar_datos, nCodRespuesta, sNombre, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", entRec, Nothing, Nothing, Nothing)
+        Utilidades.AbrirVentanaEspera(eServicios.eDescargaTablaPeticiones, Aplicacion.Resources.Strings.ventana_espera_recuperar_datos, nCodRespuesta, sNombre, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", entRec, Nothing, Nothing, Nothing)
 
         If nCodRespuesta = 0 Then
             Try

@@ -86,7 +86,7 @@ Public Class semiterminados
 
         ' Wait window action 111 fills oObjetoConsulta.oDataTable. An iRet of 0 means rows were
         ' returned, -1 means no data, and any other value is an error described in sRet.
-        AbrirVentanaEspera(111, Cylarel.Midetec.Aplicacion.Resources.Strings.ventana_espera_recuperar_semiterminados, iRet, sRet, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
+        AbrirVentanaEspera(eServicios.eDescargaTablaSemiterminados, Cylarel.Midetec.Aplicacion.Resources.Strings.ventana_espera_recuperar_semiterminados, iRet, sRet, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
 
         If iRet = 0 Then
 
@@ -233,7 +233,7 @@ Public Class semiterminados
 
 
         Try
-            AbrirVentanaEspera(123, Cylarel.Midetec.Aplicacion.Resources.Strings.ventana_espera_guardar_datos, iRet, sRet, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
+            AbrirVentanaEspera(eServicios.eGuardaDatosSemiterminados, Cylarel.Midetec.Aplicacion.Resources.Strings.ventana_espera_guardar_datos, iRet, sRet, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
 
             If iRet <> 0 Then
                 MsgBox("Error guardando Semiterminados:" & iRet & "->" & sRet)
@@ -281,7 +281,7 @@ Public Class semiterminados
 
 
         Try
-            AbrirVentanaEspera(128, Cylarel.Midetec.Aplicacion.Resources.Strings.ventana_espera_guardar_datos, iRet, sRet, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
+            AbrirVentanaEspera(eServicios.eGuardaDatosSTFamilia, Cylarel.Midetec.Aplicacion.Resources.Strings.ventana_espera_guardar_datos, iRet, sRet, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
 
             If iRet <> 0 Then
                 MsgBox("Error guardando FabyFamilias:" & iRet & "->" & sRet)
@@ -719,7 +719,7 @@ Public Class semiterminados
         If Not oDatatableCambios Is Nothing Then
 
             Try
-                AbrirVentanaEspera(123, Cylarel.Midetec.Aplicacion.Resources.Strings.ventana_espera_guardar_datos, iRet, sRet, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
+                AbrirVentanaEspera(eServicios.eGuardaDatosSemiterminados, Cylarel.Midetec.Aplicacion.Resources.Strings.ventana_espera_guardar_datos, iRet, sRet, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
 
 
                 If iRet <> 0 Then

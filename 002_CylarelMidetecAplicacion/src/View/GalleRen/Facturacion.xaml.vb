@@ -72,7 +72,7 @@ Namespace View.GalleRen
                 End With
                 ' The loop below reads DataContext.oListaFacturas after this call, so the call
                 ' must come first.
-                Utilidades.AbrirVentanaEspera(200, Strings.ventana_espera_busqueda_facturas, _
+                Utilidades.AbrirVentanaEspera(eServicios.eGalleRenBuscarFacturas, Strings.ventana_espera_busqueda_facturas, _
                                   id, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Me.DataContext.oListaFacturas, datosfactura)
                 ' Each search starts a new list, so rows from an earlier search are not kept.
                 Me.DataContext.oListaFacturasim = New List(Of clsFacturaIM)
@@ -134,7 +134,7 @@ Namespace View.GalleRen
                 .sIP = comprobarip()
                 .sIdioma = "ES"
             End With
-            Utilidades.AbrirVentanaEspera(201, Strings.ventana_espera_busqueda_albaranes, _
+            Utilidades.AbrirVentanaEspera(eServicios.eGalleRenCalcularConsumo, Strings.ventana_espera_busqueda_albaranes, _
                  id, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, resultado, datosconsumo)
             ' The list is cleared before the answer is checked, so a failed query leaves no
             ' delivery notes from an earlier client.

@@ -537,7 +537,7 @@ Partial Public Class Bonos
             .sIdioma = "ES"
         End With
         ' Esto es para que espere un segundo o dos
-        Modulos.Utilidades.AbrirVentanaEspera(205, Aplicacion.Resources.Strings.ventana_espera_esperar, respuesta, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, ListaWSDetallePuntosBono, _datosPedido)
+        Modulos.Utilidades.AbrirVentanaEspera(Modulos.Enumeraciones.eServicios.eGalleRenBuscarDetallesPuntosBonos, Aplicacion.Resources.Strings.ventana_espera_esperar, respuesta, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, ListaWSDetallePuntosBono, _datosPedido)
 
         'gestion de peticion de WS
         Dim oListaPuntosBono As New List(Of clsDetallePuntosBonoIM)

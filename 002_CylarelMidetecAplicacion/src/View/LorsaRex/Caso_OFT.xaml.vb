@@ -850,7 +850,7 @@ Namespace View.LorsaRex
             Dim sError As String = ""
 
             Try
-                Midetec.Aplicacion.Modulos.Utilidades.AbrirVentanaEspera(150,
+                Midetec.Aplicacion.Modulos.Utilidades.AbrirVentanaEspera(eServicios.eGuardaMailMiBuzon,
                                        Aplicacion.Resources.Strings.ventana_espera_guardar_configuracion,
                                        iResultadoVentanaEspera,
                                        "",

@@ -186,7 +186,7 @@ Partial Public Class CasosRealizadosView
             sTexto = ""
 
             'Lamada a SAP
-            Utilidades.AbrirVentanaEspera(172, sTextoEspera, iEstado, sTexto, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, ModelLocator.GetInstance.Cliente.CLIENTESAP, "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, itemBorrar, sTexto)
+            Utilidades.AbrirVentanaEspera(eServicios.eCasosBorrar, sTextoEspera, iEstado, sTexto, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, ModelLocator.GetInstance.Cliente.CLIENTESAP, "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, itemBorrar, sTexto)
 
             'Actualizamos la Caja de texto sTexto con el pop-up de espera
             oPopUp = New PopUpMsgBoxGeneral()
@@ -270,7 +270,7 @@ Partial Public Class CasosRealizadosView
         eResultWS = Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones.eErrores.enumERROR
 
         'Llamamos al WS para que nos diga si es anulable
-        Utilidades.AbrirVentanaEspera(18, oMensaje, eResultWS, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, oPedido, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
+        Utilidades.AbrirVentanaEspera(eServicios.ePedidosConsultaAnulabilidad, oMensaje, eResultWS, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, oPedido, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
 
         If eResultWS = Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones.eErrores.enumOK Then
             'nos devuelve si es o no anulable

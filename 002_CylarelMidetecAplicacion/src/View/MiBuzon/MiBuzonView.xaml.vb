@@ -33,7 +33,7 @@ Partial Public Class MiBuzonView
         Dim iRes As Integer
         Dim csError As String = ""
         Try
-            Modulos.Utilidades.AbrirVentanaEspera(150, Aplicacion.Resources.Strings.ventana_espera_guardar_configuracion, iRes, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
+            Modulos.Utilidades.AbrirVentanaEspera(eServicios.eGuardaMailMiBuzon, Aplicacion.Resources.Strings.ventana_espera_guardar_configuracion, iRes, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
 
             ' Any nonzero result counts as failure. Only zero shows the success message.
             If iRes <> 0 Then

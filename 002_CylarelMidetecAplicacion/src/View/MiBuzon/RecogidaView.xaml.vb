@@ -27,7 +27,7 @@ Namespace View.MiBuzon
         Private Sub GuardarMailMiBuzon()
             Dim eErroresEspera As Integer
             Try
-                Modulos.Utilidades.AbrirVentanaEspera(150, Aplicacion.Resources.Strings.ventana_espera_guardar_configuracion, eErroresEspera)
+                Modulos.Utilidades.AbrirVentanaEspera(Modulos.Enumeraciones.eServicios.eGuardaMailMiBuzon, Aplicacion.Resources.Strings.ventana_espera_guardar_configuracion, eErroresEspera)
                 If eErroresEspera <> 0 Then
                     MsgBox(Aplicacion.Resources.Strings.error_guardando_datos_configuracion, MsgBoxStyle.Exclamation, Aplicacion.Resources.Strings.alroza)
                 Else
@@ -42,7 +42,7 @@ Namespace View.MiBuzon
         Private Sub GuardarAceptarCondiciones()
             Dim eErroresEspera As Integer
             Try
-                Modulos.Utilidades.AbrirVentanaEspera(151, Aplicacion.Resources.Strings.ventana_espera_guardar_configuracion, eErroresEspera)
+                Modulos.Utilidades.AbrirVentanaEspera(Modulos.Enumeraciones.eServicios.eGuardarAceptarCondiciones, Aplicacion.Resources.Strings.ventana_espera_guardar_configuracion, eErroresEspera)
                 If eErroresEspera <> 0 Then
                     MsgBox(Aplicacion.Resources.Strings.error_guardando_datos_configuracion, MsgBoxStyle.Exclamation, Aplicacion.Resources.Strings.alroza)
                 Else
@@ -100,7 +100,7 @@ Namespace View.MiBuzon
             mensaje = ""
             ' This call differs from the mounting request only in "G" where that one passes "M".
             ' The selected recipient is passed last.
-            Modulos.Utilidades.AbrirVentanaEspera(19, Aplicacion.Resources.Strings.ventana_espera_esperar, nerror, mensaje, , , , , , , , , , , , , , , , , , , , , , , "G", , , , "I", cmbDestinatario.SelectedValue)
+            Modulos.Utilidades.AbrirVentanaEspera(Modulos.Enumeraciones.eServicios.ePedidosSolicitarRecogida, Aplicacion.Resources.Strings.ventana_espera_esperar, nerror, mensaje, , , , , , , , , , , , , , , , , , , , , , , "G", , , , "I", cmbDestinatario.SelectedValue)
 
             MsgBox(Strings.recogida_para_garantia & vbCr & mensaje)
             ' The counts are reloaded only when nerror is not negative. The reload does nothing
@@ -129,7 +129,7 @@ Namespace View.MiBuzon
             End If
 
             mensaje = ""
-            Modulos.Utilidades.AbrirVentanaEspera(19, Aplicacion.Resources.Strings.ventana_espera_esperar, nerror, mensaje, , , , , , , , , , , , , , , , , , , , , , , "M", , , , "I", cmbDestinatario.SelectedValue)
+            Modulos.Utilidades.AbrirVentanaEspera(Modulos.Enumeraciones.eServicios.ePedidosSolicitarRecogida, Aplicacion.Resources.Strings.ventana_espera_esperar, nerror, mensaje, , , , , , , , , , , , , , , , , , , , , , , "M", , , , "I", cmbDestinatario.SelectedValue)
 
             ' A failure with no text still shows "ERROR", so the box never holds just the title.
             If nerror < 0 And String.IsNullOrEmpty(mensaje) Then mensaje = "ERROR"
@@ -151,7 +151,7 @@ Namespace View.MiBuzon
             If String.IsNullOrEmpty(oPedido.SPART) Then oPedido.SPART = Model.ModelLocator.GetInstance().AreaVenta.SECTOR
 
             mensaje = ""
-            Modulos.Utilidades.AbrirVentanaEspera(19, Aplicacion.Resources.Strings.ventana_espera_esperar, nerror, mensaje, , , , , , , , , , , , , , , , , , , , , , , "M", , , , "I", cmbDestinatario.SelectedValue)
+            Modulos.Utilidades.AbrirVentanaEspera(Modulos.Enumeraciones.eServicios.ePedidosSolicitarRecogida, Aplicacion.Resources.Strings.ventana_espera_esperar, nerror, mensaje, , , , , , , , , , , , , , , , , , , , , , , "M", , , , "I", cmbDestinatario.SelectedValue)
 
             MsgBox("Recogida Comprobación:" & vbCr & mensaje)
             If nerror >= 0 Then Call MiBuzonView_Loaded(Nothing, New Windows.RoutedEventArgs())

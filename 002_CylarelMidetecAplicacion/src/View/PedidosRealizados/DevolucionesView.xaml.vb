@@ -153,7 +153,7 @@ Public Class DevolucionesView
 
         Dim Mensaje As String = ""
 
-        Utilidades.AbrirVentanaEspera(19, Strings.ventana_espera_esperar, er, Mensaje, Nothing, Nothing, Nothing, Nothing, "", Nothing, _
+        Utilidades.AbrirVentanaEspera(eServicios.ePedidosSolicitarRecogida, Strings.ventana_espera_esperar, er, Mensaje, Nothing, Nothing, Nothing, Nothing, "", Nothing, _
                                       Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, _
                                       Nothing, False, Nothing, "", "", "", "G", "", Nothing, Nothing, _
                                       "I", Nothing)
@@ -208,7 +208,7 @@ Public Class DevolucionesView
         Dim er As Integer
         Dim Mensaje As String = ""
 
-        Utilidades.AbrirVentanaEspera(212, Strings.ventana_espera_esperar, er, Mensaje, Nothing, Nothing, Nothing, Nothing, "", Nothing, _
+        Utilidades.AbrirVentanaEspera(eServicios.eDevolucionesBorrar, Strings.ventana_espera_esperar, er, Mensaje, Nothing, Nothing, Nothing, Nothing, "", Nothing, _
                                       Nothing, Nothing, ModelLocator.GetInstance().Cliente.CLIENTESAP, "", "", Nothing, "", "", "", Nothing, _
                                       Nothing, False, Nothing, "", "", "", oPedido.OFEDEV, "", Nothing, Nothing, _
                                       Nothing, Nothing)
@@ -265,7 +265,7 @@ Public Class DevolucionesView
         ' BORRABLE is not read.
         er = Enumeraciones.eErrores.enumERROR
 
-        Utilidades.AbrirVentanaEspera(18, sTexto, er, Mensaje, Nothing, Nothing, Nothing, Nothing, "", Nothing, _
+        Utilidades.AbrirVentanaEspera(eServicios.ePedidosConsultaAnulabilidad, sTexto, er, Mensaje, Nothing, Nothing, Nothing, Nothing, "", Nothing, _
                                       Nothing, oPedido, "", "", "", Nothing, "", "", "", Nothing, _
                                       Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, _
                                       Nothing, Nothing)

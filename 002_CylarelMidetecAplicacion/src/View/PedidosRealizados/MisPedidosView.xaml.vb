@@ -423,7 +423,7 @@ Partial Public Class MisPedidosView
                 Dim itmax As Integer
                 ' itmax comes back from the wait window. Non-zero means failure, and sTextoPopup
                 ' then carries the text to show.
-                Utilidades.AbrirVentanaEspera(17, sTextoEspera, itmax, sTextoPopup, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, oPedidoCabecera, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, liPedido, Nothing, Nothing)
+                Utilidades.AbrirVentanaEspera(eServicios.ePedidosBorrar, sTextoEspera, itmax, sTextoPopup, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, oPedidoCabecera, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, liPedido, Nothing, Nothing)
 
                 win_PopUpMsgBox = New Cylarel.Midetec.Aplicacion.View.Comun.PopUpMsgBoxGeneral
 
@@ -516,7 +516,7 @@ Partial Public Class MisPedidosView
         ' deletable.
         err = Enumeraciones.eErrores.enumERROR
 
-        Utilidades.AbrirVentanaEspera(18, sTextoPopup, err, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, oPedido, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
+        Utilidades.AbrirVentanaEspera(eServicios.ePedidosConsultaAnulabilidad, sTextoPopup, err, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, oPedido, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
 
         If err = Enumeraciones.eErrores.enumOK Then
 

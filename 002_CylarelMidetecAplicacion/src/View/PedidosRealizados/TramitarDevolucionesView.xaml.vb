@@ -214,7 +214,7 @@ Namespace View.PedidosRealizados
             ' The result starts as an error, so the return stays False unless the waiting window
             ' reports enumOK.
             errorResult = eErrores.enumERROR
-            Utilidades.AbrirVentanaEspera(18, mDatoEspera, errorResult, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, oPedido, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
+            Utilidades.AbrirVentanaEspera(eServicios.ePedidosConsultaAnulabilidad, mDatoEspera, errorResult, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, oPedido, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
 
             If errorResult = eErrores.enumOK Then
                 ' BORRABLE is read only after a successful query; any failure counts as not

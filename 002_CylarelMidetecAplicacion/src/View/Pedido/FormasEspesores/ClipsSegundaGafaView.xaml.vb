@@ -130,7 +130,7 @@ Partial Public Class ClipsSegundaGafaView
         End If
 
         Dim sError As String = ""
-        Cylarel.Midetec.Aplicacion.Modulos.Utilidades.AbrirVentanaEspera(61, Cylarel.Midetec.Aplicacion.Resources.Strings.comprobar_disponibilidad, iError, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, sEAN11, sError, "", "", "", Nothing, Nothing, Nothing, Nothing)
+        Cylarel.Midetec.Aplicacion.Modulos.Utilidades.AbrirVentanaEspera(Cylarel.Midetec.Aplicacion.Modulos.Enumeraciones.eServicios.eComprobarDispSegundaGafa, Cylarel.Midetec.Aplicacion.Resources.Strings.comprobar_disponibilidad, iError, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, sEAN11, sError, "", "", "", Nothing, Nothing, Nothing, Nothing)
         ' A ',' is turned into '.', the only separator Val reads, so "12.5" and
         ' "12,5" become the same text.
         sError = sError.Replace(",", ".")
