@@ -18,7 +18,7 @@ Partial Public Class CondicionesComerciales
         If sResult <> "OK" Then
             If Me.DataContext.abiertoLogin = False Then
 
-                Me.DataContext.ChangeWorkFlow(0)
+                Me.DataContext.ChangeWorkFlow(Constantes.Modulos.GalleRen)
 
             End If
 

@@ -98,7 +98,7 @@ Partial Public Class Estadisticas
             Dim oView As n = CType(Me.DataContext.view, n)
             Dim p_value As Integer
             p_value = oView.MainTab.SelectedIndex
-            Me.DataContext.ChangeWorkFlowlogin(0, p_value)
+            Me.DataContext.ChangeWorkFlowlogin(Constantes.Modulos.GalleRen, p_value)
         End If
 
     End Sub

@@ -230,7 +230,7 @@ Namespace View.GalleRen
                     Dim vistaavion As n = Me.DataContext.view
                     ' The current tab index is passed along with the switch to login.
                     pos = vistaavion.MainTab.SelectedIndex()
-                    Me.DataContext.ChangeWorkFlowlogin(0, pos)
+                    Me.DataContext.ChangeWorkFlowlogin(Constantes.Modulos.GalleRen, pos)
                 End If
             End If
             ' Clients are loaded whatever the session check returned.
