@@ -239,7 +239,7 @@ Public Class DevolucionPedidoView
                     MsgBox2.Close()
                     DataContext = ModelLocator.GetInstance().DataContextDevolucionesView
                     DataContext.BuscarDevolucionesDesdeCrearDevoluciones()
-                    ModelLocator.GetInstance().DataContextMainView.ChangeWorkFlow(3)
+                    ModelLocator.GetInstance().DataContextMainView.ChangeWorkFlow(VistasWF.DEVOLUCIONES)
                     ModelLocator.GetInstance().DataContextDevolucionesView.ChangeWorkFlow(1)
 
                 End If
