@@ -120,9 +120,8 @@ Partial Public Class ViewModelPedido
                 pedido.BISEL_ESPECIAL.ETYP = "4"
         End Select
 
-        ' ETYP must hold an integer string here; only bevels "05", "06", "10" and "11" set it just
-        ' above.
-        selectBiselEspecial(CInt(pedido.BISEL_ESPECIAL.ETYP))
+        ' Only bevels "05", "06", "10" and "11" set ETYP just above.
+        selectBiselEspecial(pedido.BISEL_ESPECIAL.ETYP)
 
         ' Orientation is applied after the bevel type, so these position values take precedence.
         ' Only "01" also sets BEVM; the others keep the current distance.
