@@ -284,12 +284,12 @@ Namespace ViewModel
 
                             ' The code 171 or 173 depends on which MediCare flag is set. If
                             ' neither flag is set, no search runs and lNumRegistros stays 0.
-                            Modulos.Utilidades.AbrirVentanaEspera(171,
+                            Modulos.Utilidades.AbrirVentanaEspera(eServicios.eCasosBusqueda,
                                       Strings.ventana_espera_busqueda_pedidos, lNumRegistros, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False,
                                       Nothing, "", "", "", "", "", Nothing, Nothing, oListaCasos, Nothing)
                         ElseIf Model.bParamEsCylarelMediCareOFT Then
 
-                            Modulos.Utilidades.AbrirVentanaEspera(173,
+                            Modulos.Utilidades.AbrirVentanaEspera(eServicios.eCasosBusquedaOFT,
                                       Strings.ventana_espera_busqueda_pedidos, lNumRegistros, "", Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False,
                                       Nothing, "", "", "", "", "", Nothing, Nothing, oListaCasos, Nothing)
                         End If

@@ -224,7 +224,7 @@ Public Class ViewModelConfiguracionFFS
         End If
 
 
-        Utilidades.AbrirVentanaEspera(100, Strings.ventana_espera_recuperar_datos, iRetorno, sMensaje, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
+        Utilidades.AbrirVentanaEspera(eServicios.eDescargaTablaProductos, Strings.ventana_espera_recuperar_datos, iRetorno, sMensaje, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
         Try
             ' If the query returned no table, the exception is swallowed and the rows of the
             ' previous dtProductos are cleared.
@@ -253,7 +253,7 @@ Public Class ViewModelConfiguracionFFS
 
         ' Results come back in oObjetoConsulta.oDataSet: table 0 is families, table 1 is
         ' manufacturers and table 2 is the normalized index.
-        Utilidades.AbrirVentanaEspera(112, Strings.ventana_espera_recuperar_familias, iRetorno, sMensaje, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
+        Utilidades.AbrirVentanaEspera(eServicios.eDescargaTablaSTFamilia, Strings.ventana_espera_recuperar_familias, iRetorno, sMensaje, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
         If iRetorno = 0 Then
             ' Tables.Item(0) throws when the data set has no tables, so a zero return code must
             ' come with at least one table.
@@ -350,7 +350,7 @@ Public Class ViewModelConfiguracionFFS
 
         oObjetoConsulta.FechaModificacion = DAO.OfertaDAO.FechaUltimaModificacionST_FABRICANTES()
 
-        Utilidades.AbrirVentanaEspera(112, Strings.ventana_espera_recuperar_familias, iRetorno, sMensaje, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
+        Utilidades.AbrirVentanaEspera(eServicios.eDescargaTablaSTFamilia, Strings.ventana_espera_recuperar_familias, iRetorno, sMensaje, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
         If iRetorno = 0 Then
             ' Here the lists are filled straight from the service tables before anything is stored
             ' in the cache.
@@ -436,7 +436,7 @@ Public Class ViewModelConfiguracionFFS
 
         Try
             ' Buscas los creditos
-            Utilidades.AbrirVentanaEspera(143, Strings.ventana_espera_recuperar_credito, iRetorno, sMensaje, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
+            Utilidades.AbrirVentanaEspera(eServicios.eConsultaCredito, Strings.ventana_espera_recuperar_credito, iRetorno, sMensaje, , , , , , , , , , , , , , , , , , , , , , , , , oObjetoConsulta)
 
             ' oDataTable is replaced only on a zero return code; on failure the caller keeps its
             ' own table and gets False.

@@ -356,7 +356,7 @@ Public Class ViewModelDevoluciones
                     _listaCompleta = Me.Model.DevolucionesListaBusqueda.listDEVOLUCIONES
                     lError = 0
                 Else
-                    Utilidades.AbrirVentanaEspera(211, Resources.Strings.ventana_espera_esperar, lError)
+                    Utilidades.AbrirVentanaEspera(eServicios.eDevolucionesBuscar, Resources.Strings.ventana_espera_esperar, lError)
                 End If
 
 
@@ -627,7 +627,7 @@ NuevaComprobacionDeRecogidas:
                         .FECHACLIENTE = o.FECCLI
                     End With
 
-                    Utilidades.AbrirVentanaEspera(210, Resources.Strings.ventana_espera_esperar, error1, sDev, _
+                    Utilidades.AbrirVentanaEspera(eServicios.eDevolucionesCrear, Resources.Strings.ventana_espera_esperar, error1, sDev, _
                                            , , , , , , , , , , _
                                            , , , , , , , , , , _
                                            , , , , , , lDev)
@@ -756,7 +756,7 @@ NuevaComprobacionDeRecogidas:
                             End If
 
                             ' Solicitud recogida
-                            Utilidades.AbrirVentanaEspera(19, Resources.Strings.ventana_espera_esperar, error1, sDev, _
+                            Utilidades.AbrirVentanaEspera(eServicios.ePedidosSolicitarRecogida, Resources.Strings.ventana_espera_esperar, error1, sDev, _
                                    , , , , , , , , , , _
                                    , , , , , , , , , , _
                                    , , Tipo, , , , "I", lNumRecogidas)
@@ -886,7 +886,7 @@ NuevaComprobacionDeRecogidas:
         End If
         sMsgVal = ""
         ' Solicitud recogida
-        Utilidades.AbrirVentanaEspera(19, Resources.Strings.ventana_espera_esperar, lError, sMsgVal, _
+        Utilidades.AbrirVentanaEspera(eServicios.ePedidosSolicitarRecogida, Resources.Strings.ventana_espera_esperar, lError, sMsgVal, _
          , , , , , , , , , , _
          , , , , , , , , , , _
          , , "G", , , , "I", lPedido.CLIENTE)

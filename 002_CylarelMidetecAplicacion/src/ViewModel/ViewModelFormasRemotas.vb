@@ -92,7 +92,7 @@ Public Class ViewModelFormasRemotas
         MsgEspera = Strings.ventana_espera_lectura_trazador
         ' The message template carries {0} where the job id goes.
         MsgEspera = MsgEspera.Replace("{0}", _selectedForma.ID_JOB)
-        Utilidades.AbrirVentanaEspera(42, MsgEspera, err, "", Nothing, Nothing, trazador, lentillas, _selectedForma.ID_JOB, _
+        Utilidades.AbrirVentanaEspera(eServicios.eObtenerJobTrazador, MsgEspera, err, "", Nothing, Nothing, trazador, lentillas, _selectedForma.ID_JOB, _
                                       Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, _
                                       Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
         If err <> 0 Then

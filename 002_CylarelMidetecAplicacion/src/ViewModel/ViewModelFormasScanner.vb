@@ -90,7 +90,7 @@ Public Class ViewModelFormasScanner
         puntosAuxString = Convert.ToBase64String(imageByte, 0, imageByte.Length)
 
         'mandamos a procesar la imagen con el backend y el servidor
-        Utilidades.AbrirVentanaEspera(70, Strings.AnalizandoImagen, err, "", Nothing, Nothing, Nothing, Nothing, "", _
+        Utilidades.AbrirVentanaEspera(eServicios.eGetFormaFromImagen, Strings.AnalizandoImagen, err, "", Nothing, Nothing, Nothing, Nothing, "", _
                                       Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, _
                                       Nothing, "", "", puntosAuxString, contenidoAdicionales, outputString, _
                                       Nothing, Nothing, Nothing, Nothing)

@@ -23,7 +23,7 @@ Module ViewModelLogin
             Dim MsgEspera As String = Cylarel.Midetec.Aplicacion.Resources.Strings.ventana_espera_login
             ' "{0}" in the resource text becomes the current Cliente's CLIENTE.
             MsgEspera = MsgEspera.Replace("{0}", Model.ModelLocator.GetInstance.Cliente.CLIENTE)
-            Utilidades.AbrirVentanaEspera(0, MsgEspera, CodigoRetorno, MensajeErrorSAP, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
+            Utilidades.AbrirVentanaEspera(eServicios.eLogin, MsgEspera, CodigoRetorno, MensajeErrorSAP, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
 
             Select Case CodigoRetorno
                 Case eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_OK
@@ -65,7 +65,7 @@ Module ViewModelLogin
 
             Dim MsgEspera As String = Cylarel.Midetec.Aplicacion.Resources.Strings.ventana_espera_login
             MsgEspera = MsgEspera.Replace("{0}", Model.ModelLocator.GetInstance.Cliente.CLIENTE)
-            Utilidades.AbrirVentanaEspera(180, MsgEspera, CodigoRetorno, MensajeErrorSAP, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
+            Utilidades.AbrirVentanaEspera(eServicios.eLoginOFT, MsgEspera, CodigoRetorno, MensajeErrorSAP, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
 
             Select Case CodigoRetorno
                 Case eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_OK

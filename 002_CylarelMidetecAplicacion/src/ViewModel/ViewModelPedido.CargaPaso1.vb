@@ -458,7 +458,7 @@ Partial Public Class ViewModelPedido
                             If resultadoRecogida = "I" Then
                                 CodigoRetorno = Modulos.Enumeraciones.eErrores.enumERROR
                                 errores = ""
-                                Modulos.Utilidades.AbrirVentanaEspera(19, Strings.ventana_espera_esperar, CodigoRetorno, errores, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "M", "", Nothing, Nothing, "I", sKunnrRecogida)
+                                Modulos.Utilidades.AbrirVentanaEspera(Modulos.Enumeraciones.eServicios.ePedidosSolicitarRecogida, Strings.ventana_espera_esperar, CodigoRetorno, errores, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "M", "", Nothing, Nothing, "I", sKunnrRecogida)
                                 If CodigoRetorno = Modulos.Enumeraciones.eErrores.enumOK Then
                                     MsgBox("Recogida Montaje:" & ControlChars.Cr & errores & ControlChars.Cr + ControlChars.Cr + "Recuerde escribir en el exterior del paquete la palabra ""MONTAJE""")
                                 Else

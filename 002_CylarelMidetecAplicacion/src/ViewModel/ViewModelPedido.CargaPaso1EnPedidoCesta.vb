@@ -303,7 +303,7 @@ Namespace ViewModel
                                         'REALIZAR PETICION RECOGIDA
                                         error_ = Enumeraciones.eErrores.enumERROR
                                         sError = ""
-                                        Utilidades.AbrirVentanaEspera(19, Resources.Strings.ventana_espera_esperar, error_, sError, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "M", "", Nothing, Nothing, "I", Nothing)
+                                        Utilidades.AbrirVentanaEspera(eServicios.ePedidosSolicitarRecogida, Resources.Strings.ventana_espera_esperar, error_, sError, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, "", "", "", Nothing, "", "", "", Nothing, Nothing, False, Nothing, "", "", "", "M", "", Nothing, Nothing, "I", Nothing)
                                         If error_ = Enumeraciones.eErrores.enumOK Then
                                             MsgBox("Recogida Montaje:" & vbCr & sError & vbCr & vbCr & "Recuerde escribir en el exterior del paquete la palabra ""MONTAJE""")
                                         Else

@@ -40,7 +40,7 @@ Partial Public Class ViewModelPedido
 
         ' iReturn starts at -9, so if the wait window never writes it, the caller gets -9 and no
         ' local list is touched.
-        Utilidades.AbrirVentanaEspera(31, Resources.Strings.ventana_espera_borrar_forma, iReturn, sMensajeError, , , , , , , , pedido, , , , foL)
+        Utilidades.AbrirVentanaEspera(eServicios.eFormasBorrar, Resources.Strings.ventana_espera_borrar_forma, iReturn, sMensajeError, , , , , , , , pedido, , , , foL)
 
         Codigo_Retorno = iReturn
 
@@ -268,7 +268,7 @@ Partial Public Class ViewModelPedido
         Try
             Me.pedidoComparar = New clsPedido
             Dim listBapiRet = New List(Of clsBAPIRET1)
-            Utilidades.AbrirVentanaEspera(16, Resources.Strings.ventana_espera_comparando_lentes, iReturn, , , , , , , , , pedido, , , , , , , , pedidoComparar, datosComparacion)
+            Utilidades.AbrirVentanaEspera(eServicios.ePedidosComparar, Resources.Strings.ventana_espera_comparando_lentes, iReturn, , , , , , , , , pedido, , , , , , , , pedidoComparar, datosComparacion)
 
 
             If iReturn = Enumeraciones.eErrores.enumOK And pedidoComparar.cRETURN.TYPE <> "E" Then
@@ -339,7 +339,7 @@ Partial Public Class ViewModelPedido
             Me.pedidoComparar = New clsPedido
             ' Preset to enumERROR, so a wait window that never writes iReturn counts as a failure.
             iReturn = Enumeraciones.eErrores.enumERROR
-            Utilidades.AbrirVentanaEspera(16, Resources.Strings.ventana_espera_comparando_lentes, iReturn, , , , , , , , , pedido, , , , , , , , pedidoComparar, pedido.ojoInDerecho, True)
+            Utilidades.AbrirVentanaEspera(eServicios.ePedidosComparar, Resources.Strings.ventana_espera_comparando_lentes, iReturn, , , , , , , , , pedido, , , , , , , , pedidoComparar, pedido.ojoInDerecho, True)
 
             ' Unlike compararLentes, this does not check cRETURN.TYPE, leaves listTRETURN
             ' untouched and switches workFlowComparador on.

@@ -124,7 +124,7 @@ Partial Public Class ViewModelPedido
         ' Starts at -1 so that a wait window which never sets it counts as a failure. Only 0 means
         ' the prescription was saved.
         Dim resultado As Int32 = -1
-        Utilidades.AbrirVentanaEspera(23, ventanaEspera, resultado, , , , , , , aReceta, , pedido)
+        Utilidades.AbrirVentanaEspera(eServicios.eRecetasSalvar, ventanaEspera, resultado, , , , , , , aReceta, , pedido)
 
         ' The prescription list is refreshed whether or not the save succeeded.
         If pedido.bVieneDeReceta Then
@@ -333,7 +333,7 @@ Partial Public Class ViewModelPedido
         End If
         Dim existencias As String = ""
         ' Operation 61 fills existencias with the stock for this EAN.
-        Utilidades.AbrirVentanaEspera(61, Resources.Strings.comprobar_disponibilidad, resultado, , , , , , , , , pedido, , , , , , , , , , , , pedido.CABFRM.EAN11, existencias)
+        Utilidades.AbrirVentanaEspera(eServicios.eComprobarDispSegundaGafa, Resources.Strings.comprobar_disponibilidad, resultado, , , , , , , , , pedido, , , , , , , , , , , , pedido.CABFRM.EAN11, existencias)
         ' A ',' is turned into '.', the separator Val reads. An empty reply shows
         ' 0.
         existencias = existencias.Replace(",", ".")
@@ -350,7 +350,7 @@ Partial Public Class ViewModelPedido
             Exit Sub
         End If
         Dim existencias As String = ""
-        Utilidades.AbrirVentanaEspera(61, Resources.Strings.comprobar_disponibilidad, resultado, , , , , , , , , pedido, , , , , , , , , , , , sEAN11, existencias)
+        Utilidades.AbrirVentanaEspera(eServicios.eComprobarDispSegundaGafa, Resources.Strings.comprobar_disponibilidad, resultado, , , , , , , , , pedido, , , , , , , , , , , , sEAN11, existencias)
         existencias = existencias.Replace(",", ".")
         MsgBox("Existencia: " & Val(existencias).ToString)
     End Sub

@@ -53,7 +53,7 @@ Partial Public Class ViewModelPedido
                 End With
 
                 Dim eError As eErrores = eErrores.enumNULO
-                Utilidades.AbrirVentanaEspera(24, Strings.ventana_espera_envio_recetas, eError, , , , , , , , ListRecetas)
+                Utilidades.AbrirVentanaEspera(eServicios.eRecetasEnvio, Strings.ventana_espera_envio_recetas, eError, , , , , , , , ListRecetas)
                 ' eError starts as enumNULO, so any value other than enumOK, including one never
                 ' set, counts as a failure.
                 If eError <> eErrores.enumOK Then
@@ -100,7 +100,7 @@ Partial Public Class ViewModelPedido
                 ListRecetas.listRECETAS = (From Reg In Model.RecetasListaBusqueda.listRECETAS
                                            Where Reg.Seleccionado = True).ToList
 
-                Utilidades.AbrirVentanaEspera(22, Strings.ventana_espera_borrar_recetas, eError, , , , , , , , ListRecetas)
+                Utilidades.AbrirVentanaEspera(eServicios.eRecetasBorrado, Strings.ventana_espera_borrar_recetas, eError, , , , , , , , ListRecetas)
 
                 ' Throwing sends a failed delete through the same log and message as any other
                 ' exception.
