@@ -562,7 +562,7 @@ Partial Public Class ViewModelPedido
         If changeWorkFlow Then
             MainWorkFlow = 0
         End If
-        Mediator.NotifyColleagues("ChangeWorkFlow", 1)
+        Mediator.NotifyColleagues("ChangeWorkFlow", CInt(VistasWF.REALIZARPEDIDO))
 
         Return True
 

@@ -284,7 +284,7 @@ Partial Public Class ViewModelPedido
 
     Private Sub SaltaPantallaFormas()
         ' 1 selects the shapes screen, 2 the blank range and 0 the basic data.
-        MainWorkFlow = 1
+        MainWorkFlow = ClassLibraryAlroza.WorkItemName.frmEspesor1
     End Sub
 
 
