@@ -26,7 +26,7 @@ Partial Public Class ViewModelPedido
     Private Sub preparaDibujo()
         Escala = ConfiguracionDAO.getEscala()
 
-        Dim ojoIzdo As New lentilla
+        Dim ojoDcho As New lentilla
 
         'ojo derecho
         Dim sTipoLente As String = OfertaDAO.getTipoLente(pedido.ojoInDerecho.JER_EDI_INET)
@@ -34,19 +34,19 @@ Partial Public Class ViewModelPedido
         If sTipoLente = "B" Then
             CruzMontajeOD = New Windows.Point(0, 0)
 
-            ojoIzdo = OfertaDAO.getLentilla(pedido.ojoInDerecho.JER_EDI_INET)
+            ojoDcho = OfertaDAO.getLentilla(pedido.ojoInDerecho.JER_EDI_INET)
             ' A lens with no Tipo is drawn at the origin instead of at its mounting cross.
-            If String.IsNullOrEmpty(ojoIzdo.Tipo) Then
-                ojoIzdo.Posicion = New Windows.Point(0, 0)
+            If String.IsNullOrEmpty(ojoDcho.Tipo) Then
+                ojoDcho.Posicion = New Windows.Point(0, 0)
             Else
-                ojoIzdo.Posicion = OfertaDAO.getCruzMontaje(pedido.ojoInDerecho.JER_EDI_INET)
+                ojoDcho.Posicion = OfertaDAO.getCruzMontaje(pedido.ojoInDerecho.JER_EDI_INET)
             End If
-            LentillaOD = ojoIzdo
+            LentillaOD = ojoDcho
 
         ElseIf sTipoLente = "P" Then 'si es progresiva ..
             CruzMontajeOD = OfertaDAO.getCruzMontaje(pedido.ojoInDerecho.JER_EDI_INET)
 
-            ojoIzdo = OfertaDAO.getLentilla(pedido.ojoInDerecho.JER_EDI_INET)
+            ojoDcho = OfertaDAO.getLentilla(pedido.ojoInDerecho.JER_EDI_INET)
             Dim fila As String = "" & pedido.ojoOutDerecho.ADIC_POSX
             Dim columna As String = "" & pedido.ojoOutDerecho.ADIC_POSY
 
@@ -57,47 +57,47 @@ Partial Public Class ViewModelPedido
 
             ' The Y coordinate is made non-negative. For example, ADIC_POSY "-14" places the lens
             ' at Y = 14.
-            ojoIzdo.Posicion = New Windows.Point(fila.ToDouble, Math.Abs(columna.ToDouble))
+            ojoDcho.Posicion = New Windows.Point(fila.ToDouble, Math.Abs(columna.ToDouble))
         Else
             CruzMontajeOD = New Windows.Point(0, 0)
 
-            ojoIzdo = New lentilla
+            ojoDcho = New lentilla
         End If
         ' Every branch leaves LentillaOD set, including to an empty lentilla for unknown types.
-        LentillaOD = ojoIzdo
+        LentillaOD = ojoDcho
 
         'ojo izquierdo..
-        Dim ojoDcho As lentilla
+        Dim ojoIzdo As lentilla
 
         sTipoLente = OfertaDAO.getTipoLente(pedido.ojoInIzquierdo.JER_EDI_INET)
         If sTipoLente = "B" Then
             CruzMontajeOI = New Windows.Point(0, 0)
 
-            ojoDcho = OfertaDAO.getLentilla(pedido.ojoInIzquierdo.JER_EDI_INET)
-            If String.IsNullOrEmpty(ojoDcho.Tipo) Then
-                ojoDcho.Posicion = New Windows.Point(0, 0)
+            ojoIzdo = OfertaDAO.getLentilla(pedido.ojoInIzquierdo.JER_EDI_INET)
+            If String.IsNullOrEmpty(ojoIzdo.Tipo) Then
+                ojoIzdo.Posicion = New Windows.Point(0, 0)
             Else
-                ojoDcho.Posicion = OfertaDAO.getCruzMontaje(pedido.ojoInIzquierdo.JER_EDI_INET)
+                ojoIzdo.Posicion = OfertaDAO.getCruzMontaje(pedido.ojoInIzquierdo.JER_EDI_INET)
             End If
-            LentillaOI = ojoDcho
+            LentillaOI = ojoIzdo
 
         ElseIf sTipoLente = "P" Then 'si es progresiva ..
             CruzMontajeOI = OfertaDAO.getCruzMontaje(pedido.ojoInIzquierdo.JER_EDI_INET)
 
-            ojoDcho = OfertaDAO.getLentilla(pedido.ojoInIzquierdo.JER_EDI_INET)
+            ojoIzdo = OfertaDAO.getLentilla(pedido.ojoInIzquierdo.JER_EDI_INET)
             Dim fila As String = "" & pedido.ojoOutIzquierdo.ADIC_POSX
             Dim columna As String = "" & pedido.ojoOutIzquierdo.ADIC_POSY
 
             fila = fila.Replace(",", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
             columna = columna.Replace(".", System.Threading.Thread.CurrentThread.CurrentCulture.NumberFormat.NumberDecimalSeparator)
 
-            ojoDcho.Posicion = New Windows.Point(fila.ToDouble, Math.Abs(columna.ToDouble))
+            ojoIzdo.Posicion = New Windows.Point(fila.ToDouble, Math.Abs(columna.ToDouble))
         Else
             CruzMontajeOI = New Windows.Point(0, 0)
 
-            ojoDcho = New lentilla
+            ojoIzdo = New lentilla
         End If
-        LentillaOI = ojoDcho
+        LentillaOI = ojoIzdo
 
         ' Runs only after both eyes' lenses and crosses have been set.
         pedido.preparaFormas()
