@@ -364,7 +364,7 @@ Partial Public Class ViewModelPedido
         Dim bw As ComponentModel.BackgroundWorker
 
         bw = New System.ComponentModel.BackgroundWorker()
-        AddHandler bw.DoWork, AddressOf elegirLente2
+        AddHandler bw.DoWork, AddressOf elegirLente
         AddHandler bw.RunWorkerCompleted, AddressOf elegirLenteOK
         params.Add(lente)
         params.Add(frm)
@@ -398,7 +398,7 @@ Partial Public Class ViewModelPedido
     ''' Runs on the worker thread. Argument index 0 is the lens code and index 1 is the progress
     ''' window.
     ''' </summary>
-    Public Function elegirLente2(ByVal o As Object, ByVal args As System.ComponentModel.DoWorkEventArgs)
+    Public Function elegirLente(ByVal o As Object, ByVal args As System.ComponentModel.DoWorkEventArgs)
         Dim f = args.Argument
         Dim lente As String
         Dim win As Windows.Window = f(1)
@@ -476,7 +476,7 @@ Partial Public Class ViewModelPedido
 
         End If
 
-        CargaPedido2(pedidoToLoad)
+        CargaPedidoEnSegundoPlano(pedidoToLoad)
 
 
     End Sub
@@ -525,7 +525,7 @@ Partial Public Class ViewModelPedido
 
     End Sub
 
-    Private Sub CargaPedido2(pedidoToLoad As clsPedido, Optional ByVal changeWorkFlow As Boolean = True)
+    Private Sub CargaPedidoEnSegundoPlano(pedidoToLoad As clsPedido, Optional ByVal changeWorkFlow As Boolean = True)
 
 
         Dim params As New List(Of Object)
