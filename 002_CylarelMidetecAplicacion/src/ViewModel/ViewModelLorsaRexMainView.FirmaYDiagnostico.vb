@@ -207,9 +207,9 @@ Partial Public Class ViewModelLorsaRexMainView
 
         Dim myBitmapImage As System.Windows.Media.Imaging.BitmapImage
 
-        Dim sRuta24540 As String
+        Dim sRutaDiagnostico As String
 
-        sRuta24540 = RutaEnTemp(cFicheros(0).Mensaje)
+        sRutaDiagnostico = RutaEnTemp(cFicheros(0).Mensaje)
         contador = 0
         ' Each write is tried up to 10 times, one second apart (about 9 seconds of waiting). A
         ' full collection runs before each retry, releasing unreachable objects that may still
@@ -219,7 +219,7 @@ Partial Public Class ViewModelLorsaRexMainView
 
             Try
                 'write your file here
-                System.IO.File.WriteAllBytes(sRuta24540, cFicheros(0).contenido)
+                System.IO.File.WriteAllBytes(sRutaDiagnostico, cFicheros(0).contenido)
                 Exit Do
             Catch ex As Exception
                 'do nothing here; unable to read from file, most probably due to file being locked
@@ -260,7 +260,7 @@ Partial Public Class ViewModelLorsaRexMainView
 
         myBitmapImage = New System.Windows.Media.Imaging.BitmapImage()
         myBitmapImage.BeginInit()
-        myBitmapImage.UriSource = New Uri(sRuta24540)
+        myBitmapImage.UriSource = New Uri(sRutaDiagnostico)
         myBitmapImage.EndInit()
 
 
@@ -271,7 +271,7 @@ Partial Public Class ViewModelLorsaRexMainView
         th.Bottom = 15
 
         imgEcografia.Margin = th
-        imgEcografia.Tag = sRuta24540
+        imgEcografia.Tag = sRutaDiagnostico
         imgEcografia.Stretch = System.Windows.Media.Stretch.Uniform
         imgEcografia.Margin = New System.Windows.Thickness(5, 5, 5, 0)
         imgEcografia.ToolTip = imgEcografia.Tag
@@ -285,14 +285,14 @@ Partial Public Class ViewModelLorsaRexMainView
 
         winecografia.Show()
 
-        sRuta24540 = RutaEnTemp(cFicheros(1).Mensaje)
+        sRutaDiagnostico = RutaEnTemp(cFicheros(1).Mensaje)
         contador = 0
         ' This also stops after 10 failures, because the inner exit is reached before the loop
         ' condition turns false.
         Do While contador <= 10
             Try
                 'write your file here
-                System.IO.File.WriteAllBytes(sRuta24540, cFicheros(1).contenido)
+                System.IO.File.WriteAllBytes(sRutaDiagnostico, cFicheros(1).contenido)
                 Exit Do
             Catch ex As Exception
                 'do nothing here; unable to read from file, most probably due to file being locked
@@ -311,14 +311,14 @@ Partial Public Class ViewModelLorsaRexMainView
 
         myBitmapImage = New System.Windows.Media.Imaging.BitmapImage()
         myBitmapImage.BeginInit()
-        myBitmapImage.UriSource = New Uri(sRuta24540)
+        myBitmapImage.UriSource = New Uri(sRutaDiagnostico)
         myBitmapImage.EndInit()
 
         imgEcografia = New System.Windows.Controls.Image
         imgEcografia.Source = myBitmapImage
 
         imgEcografia.Margin = th
-        imgEcografia.Tag = sRuta24540
+        imgEcografia.Tag = sRutaDiagnostico
         imgEcografia.Stretch = System.Windows.Media.Stretch.Uniform
         imgEcografia.Margin = New System.Windows.Thickness(5, 5, 5, 0)
         imgEcografia.ToolTip = imgEcografia.Tag
@@ -328,14 +328,14 @@ Partial Public Class ViewModelLorsaRexMainView
 
         ' After the first image is shown in its window, both files are also opened with their
         ' associated programs.
-        Dim op24540 As New Process
-        op24540.StartInfo.FileName = RutaEnTemp(cFicheros(0).Mensaje)
-        op24540.Start()
+        Dim opPrimerFichero As New Process
+        opPrimerFichero.StartInfo.FileName = RutaEnTemp(cFicheros(0).Mensaje)
+        opPrimerFichero.Start()
 
-        sRuta24540 = RutaEnTemp(cFicheros(1).Mensaje)
+        sRutaDiagnostico = RutaEnTemp(cFicheros(1).Mensaje)
 
         Dim op As New Process
-        op.StartInfo.FileName = sRuta24540
+        op.StartInfo.FileName = sRutaDiagnostico
 
         op.Start()
 

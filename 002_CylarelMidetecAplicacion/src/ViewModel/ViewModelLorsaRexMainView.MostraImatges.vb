@@ -251,7 +251,7 @@ Partial Public Class ViewModelLorsaRexMainView
         End If
 
         Dim sArchivo As String = ""
-        Dim figa2 As FileStream = Nothing
+        Dim fsFicheroDestino As FileStream = Nothing
         Dim iLength As Integer = 0
         Dim iPosicio As Integer = 0
         Dim bufferRead As Byte() = New [Byte](0) {}
@@ -316,23 +316,23 @@ Partial Public Class ViewModelLorsaRexMainView
                         ' The bytes are read before the path check so that a rejected entry is
                         ' still consumed and the next entry starts at the right offset.
                         If RutaDentroDeCarpeta(sDestinationPath, sRutaFicheroDestino) Then
-                            figa2 = File.Create(sRutaFicheroDestino)
+                            fsFicheroDestino = File.Create(sRutaFicheroDestino)
                             Try
-                                figa2.Write(bufferRead, 0, iBytesLlegits)
+                                fsFicheroDestino.Write(bufferRead, 0, iBytesLlegits)
                             Catch ex As Exception
                             End Try
 
-                            figa2.Flush()
+                            fsFicheroDestino.Flush()
                         End If
                     Catch ex As Exception
                     End Try
                 Catch ex As Exception
                 Finally
-                    ' figa2 keeps the last stream created; closing it again for a later skipped
+                    ' fsFicheroDestino keeps the last stream created; closing it again for a later skipped
                     ' entry has no effect.
-                    If figa2 IsNot Nothing Then
-                        figa2.Close()
-                        figa2.Dispose()
+                    If fsFicheroDestino IsNot Nothing Then
+                        fsFicheroDestino.Close()
+                        fsFicheroDestino.Dispose()
                     End If
                 End Try
             End While
