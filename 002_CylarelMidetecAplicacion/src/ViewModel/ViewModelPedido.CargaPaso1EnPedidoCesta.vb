@@ -207,14 +207,14 @@ Namespace ViewModel
                 End If
                 ' ALROZAFFS mode skips the send dialog and writes a work-order file instead.
                 If Not Model.Mode = "ALROZAFFS" Then
-                    Dim sTipoLenteDerOIPer As String = OfertaDAO.getTipoLente(oPedido.ojoInDerecho.JER_EDI_INET)
+                    Dim sTipoLente As String = OfertaDAO.getTipoLente(oPedido.ojoInDerecho.JER_EDI_INET)
                     Dim esDer As Boolean = False
-                    esDer = OfertaDAO.MiraSiEsDeStock(oPedido.ojoInDerecho.JER_EDI_INET, sTipoLenteDerOIPer, oPedido.ojoInDerecho.CILINDRO_CON_SIGNO, oPedido.ojoInDerecho.ESFERA_CON_SIGNO, oPedido.ojoInDerecho.SIGNO_ESF)
+                    esDer = OfertaDAO.MiraSiEsDeStock(oPedido.ojoInDerecho.JER_EDI_INET, sTipoLente, oPedido.ojoInDerecho.CILINDRO_CON_SIGNO, oPedido.ojoInDerecho.ESFERA_CON_SIGNO, oPedido.ojoInDerecho.SIGNO_ESF)
 
                     ' The same variable is reused for the left lens type.
-                    sTipoLenteDerOIPer = OfertaDAO.getTipoLente(oPedido.ojoInIzquierdo.JER_EDI_INET)
+                    sTipoLente = OfertaDAO.getTipoLente(oPedido.ojoInIzquierdo.JER_EDI_INET)
                     Dim esIz As Boolean = False
-                    esIz = OfertaDAO.MiraSiEsDeStock(oPedido.ojoInIzquierdo.JER_EDI_INET, sTipoLenteDerOIPer, oPedido.ojoInIzquierdo.CILINDRO_CON_SIGNO, oPedido.ojoInIzquierdo.ESFERA_CON_SIGNO, oPedido.ojoInIzquierdo.SIGNO_ESF)
+                    esIz = OfertaDAO.MiraSiEsDeStock(oPedido.ojoInIzquierdo.JER_EDI_INET, sTipoLente, oPedido.ojoInIzquierdo.CILINDRO_CON_SIGNO, oPedido.ojoInIzquierdo.ESFERA_CON_SIGNO, oPedido.ojoInIzquierdo.SIGNO_ESF)
 
                     ' The dates and centre turn red when the order centre name lacks "STOCK"
                     ' (case-insensitive) but either lens is stock-only, whether by its flag or by
