@@ -89,7 +89,7 @@ Namespace ViewModel
 
             Try
 
-                Dim iTAMVentanaEspera As Integer = 140
+                Dim iTAMVentanaEspera As Integer = Enumeraciones.eServicios.eConsultaBasesFFS
                 Dim sMensaje As String = Resources.Strings.ventana_espera_obteniendo_bases
 
                 Utilidades.AbrirVentanaEspera(iTAMVentanaEspera, sMensaje, oEnumSys, , , , , , , , , pedido, , , , , , , , , , , , , , , sOjo, , oClaseBases)
@@ -356,7 +356,7 @@ Namespace ViewModel
                         bHaRecalculado = True
                         Try
 
-                            Dim iTAMVentanaEspera As Integer = 140
+                            Dim iTAMVentanaEspera As Integer = Enumeraciones.eServicios.eConsultaBasesFFS
                             Dim sMensaje As String = Resources.Strings.ventana_espera_obteniendo_bases
 
                             Utilidades.AbrirVentanaEspera(iTAMVentanaEspera, sMensaje, oEnumSys, , , , , , , , , pedido, , , , , , , , , , , , , , , sOjo, , oClaseBases)
@@ -500,7 +500,7 @@ Namespace ViewModel
                         oClaseBases.sProducto = pedido.ojoInIzquierdo.JER_EDI_INET
                     End If
 
-                    Dim iTAMVentanaEspera As Integer = 141
+                    Dim iTAMVentanaEspera As Integer = Enumeraciones.eServicios.eConsultaMacrosTalla
                     Dim sMensaje As String = Resources.Strings.ventana_espera_obteniendo_bases
 
                     Utilidades.AbrirVentanaEspera(iTAMVentanaEspera, sMensaje, oEnumSys, , , , , , , , , pedido, , , , , , , , , , , , , , , sOjo, , oClaseBases)
