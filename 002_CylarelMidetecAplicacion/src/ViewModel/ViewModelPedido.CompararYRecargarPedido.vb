@@ -40,7 +40,7 @@ Partial Public Class ViewModelPedido
 
         ' iReturn starts at -9, so if the wait window never writes it, the caller gets -9 and no
         ' local list is touched.
-        Utilidades.AbrirVentanaEspera(31, Resources.Strings.ventana_espera_borrar_forma, iReturn, sMensajeError, , , , , , , , pedido, , , , foL)
+        Utilidades.AbrirVentanaEspera(eServicios.eFormasBorrar, Resources.Strings.ventana_espera_borrar_forma, iReturn, sMensajeError, , , , , , , , pedido, , , , foL)
 
         Codigo_Retorno = iReturn
 
@@ -268,7 +268,7 @@ Partial Public Class ViewModelPedido
         Try
             Me.pedidoComparar = New clsPedido
             Dim listBapiRet = New List(Of clsBAPIRET1)
-            Utilidades.AbrirVentanaEspera(16, Resources.Strings.ventana_espera_comparando_lentes, iReturn, , , , , , , , , pedido, , , , , , , , pedidoComparar, datosComparacion)
+            Utilidades.AbrirVentanaEspera(eServicios.ePedidosComparar, Resources.Strings.ventana_espera_comparando_lentes, iReturn, , , , , , , , , pedido, , , , , , , , pedidoComparar, datosComparacion)
 
 
             If iReturn = Enumeraciones.eErrores.enumOK And pedidoComparar.cRETURN.TYPE <> "E" Then
@@ -339,7 +339,7 @@ Partial Public Class ViewModelPedido
             Me.pedidoComparar = New clsPedido
             ' Preset to enumERROR, so a wait window that never writes iReturn counts as a failure.
             iReturn = Enumeraciones.eErrores.enumERROR
-            Utilidades.AbrirVentanaEspera(16, Resources.Strings.ventana_espera_comparando_lentes, iReturn, , , , , , , , , pedido, , , , , , , , pedidoComparar, pedido.ojoInDerecho, True)
+            Utilidades.AbrirVentanaEspera(eServicios.ePedidosComparar, Resources.Strings.ventana_espera_comparando_lentes, iReturn, , , , , , , , , pedido, , , , , , , , pedidoComparar, pedido.ojoInDerecho, True)
 
             ' Unlike compararLentes, this does not check cRETURN.TYPE, leaves listTRETURN
             ' untouched and switches workFlowComparador on.
@@ -364,7 +364,7 @@ Partial Public Class ViewModelPedido
         Dim bw As ComponentModel.BackgroundWorker
 
         bw = New System.ComponentModel.BackgroundWorker()
-        AddHandler bw.DoWork, AddressOf elegirLente2
+        AddHandler bw.DoWork, AddressOf elegirLente
         AddHandler bw.RunWorkerCompleted, AddressOf elegirLenteOK
         params.Add(lente)
         params.Add(frm)
@@ -398,7 +398,7 @@ Partial Public Class ViewModelPedido
     ''' Runs on the worker thread. Argument index 0 is the lens code and index 1 is the progress
     ''' window.
     ''' </summary>
-    Public Function elegirLente2(ByVal o As Object, ByVal args As System.ComponentModel.DoWorkEventArgs)
+    Public Function elegirLente(ByVal o As Object, ByVal args As System.ComponentModel.DoWorkEventArgs)
         Dim f = args.Argument
         Dim lente As String
         Dim win As Windows.Window = f(1)
@@ -476,7 +476,7 @@ Partial Public Class ViewModelPedido
 
         End If
 
-        CargaPedido2(pedidoToLoad)
+        CargaPedidoEnSegundoPlano(pedidoToLoad)
 
 
     End Sub
@@ -525,7 +525,7 @@ Partial Public Class ViewModelPedido
 
     End Sub
 
-    Private Sub CargaPedido2(pedidoToLoad As clsPedido, Optional ByVal changeWorkFlow As Boolean = True)
+    Private Sub CargaPedidoEnSegundoPlano(pedidoToLoad As clsPedido, Optional ByVal changeWorkFlow As Boolean = True)
 
 
         Dim params As New List(Of Object)
@@ -562,7 +562,7 @@ Partial Public Class ViewModelPedido
         If changeWorkFlow Then
             MainWorkFlow = 0
         End If
-        Mediator.NotifyColleagues("ChangeWorkFlow", 1)
+        Mediator.NotifyColleagues("ChangeWorkFlow", CInt(VistasWF.REALIZARPEDIDO))
 
         Return True
 
