@@ -174,10 +174,9 @@ Public Class MainView
 
         viewConfiguracion.DataContext = New ViewModel.ViewModelConfiguracion
 
-        ' Workflow indexes follow the tab order in MainTab, as MainView_Activated shows, so 2
-        ' is Pedidos realizados.
+        ' Workflow indexes follow the tab order in MainTab, as MainView_Activated shows.
         If Model.Cliente.TIPO = "1" Then
-            DataContext.ChangeWorkFlow(2)
+            DataContext.ChangeWorkFlow(CInt(VistasWF.PEDIDOSREALIZADOS))
         End If
 
 
@@ -560,7 +559,7 @@ Public Class MainView
                     col.Visibility = Visibility.Visible
                 End If
             Next
-            DataContext.ChangeWorkFlow(2)
+            DataContext.ChangeWorkFlow(CInt(VistasWF.PEDIDOSREALIZADOS))
 
         End If
 
@@ -644,7 +643,7 @@ Public Class MainView
         End Try
 
         If Me.Model.Mode = "ALROZAFFS" Then
-            DataContext.ChangeWorkFlow(1)
+            DataContext.ChangeWorkFlow(CInt(VistasWF.REALIZARPEDIDO))
         End If
 
     End Sub

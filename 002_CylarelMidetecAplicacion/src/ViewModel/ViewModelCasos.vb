@@ -177,7 +177,7 @@ Namespace ViewModel
 
         Private Sub ImprimirListadoPedidos()
             ' The preview window is modal, so this command blocks until it is closed.
-            Dim oVista As New Previsualizacion(0)
+            Dim oVista As New Previsualizacion(Enumeraciones.eTipoReport.eListaPedidos)
 
             oVista.ShowDialog()
         End Sub

@@ -178,7 +178,7 @@ Namespace ViewModel
             Dim retorno As String = ""
             retorno = LogOutDesdeFuera()
             If retorno = "OK" Then
-                ChangeWorkFlow(0)
+                ChangeWorkFlow(Constantes.Modulos.GalleRen)
                 MsgBox(retorno)
             Else
                 MsgBox("Error en la desconexión")
@@ -626,7 +626,7 @@ Namespace ViewModel
         ''' </summary>
         Private Sub ImprimirListadoFacturas()
             Dim PrevisualizacionFacturas As Reporting.PrevisualizacionFacturas
-            PrevisualizacionFacturas = New Reporting.PrevisualizacionFacturas(2)
+            PrevisualizacionFacturas = New Reporting.PrevisualizacionFacturas(Enumeraciones.eTipoReport.eListaFacturas)
             PrevisualizacionFacturas.DataContext = Me
             PrevisualizacionFacturas.ShowDialog()
         End Sub
@@ -674,7 +674,7 @@ Namespace ViewModel
             Dim Bono As String = ""
             Dim PrevisualizacionPuntosBonos As Reporting.PrevisualizacionPuntosBonos
 
-            PrevisualizacionPuntosBonos = New Reporting.PrevisualizacionPuntosBonos(8, ClienteDetallePuntos, BonoDetallePuntos)
+            PrevisualizacionPuntosBonos = New Reporting.PrevisualizacionPuntosBonos(Enumeraciones.eTipoReport.eListaDetallePuntosBonos, ClienteDetallePuntos, BonoDetallePuntos)
             PrevisualizacionPuntosBonos.DataContext = Me
             PrevisualizacionPuntosBonos.ShowDialog()
         End Sub

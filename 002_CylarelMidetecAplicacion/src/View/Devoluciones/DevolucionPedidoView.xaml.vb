@@ -55,7 +55,7 @@ Public Class DevolucionPedidoView
             .REF_CLIENTE = _PedidoParaDevolucion(0).REF_CLIENTE
             .VBELN = oDevolucion.NUMPEDIDO
         End With
-        Dim Reporte As New Reporting.PrevisualizacionDevoluciones(5, DevolucionParaListado)
+        Dim Reporte As New Reporting.PrevisualizacionDevoluciones(Enumeraciones.eTipoReport.eDevolucionUnica, DevolucionParaListado)
         Reporte.ShowDialog()
     End Sub
     Private Sub btnAceptar_Click(ByVal sender As System.Object, ByVal e As System.Windows.RoutedEventArgs)
