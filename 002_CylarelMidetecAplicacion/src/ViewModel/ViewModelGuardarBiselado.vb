@@ -121,7 +121,7 @@ Namespace ViewModel
         Inherits ViewModelBase
 
 
-        Public view As View.GalleRen.n
+        Public view As View.GalleRen.GalleRenView
         Public ConectadoIM As Boolean
 
         Private _workFlow As Integer

@@ -95,7 +95,7 @@ Partial Public Class Estadisticas
         rdo = oWS.MantenerSesionActiva_IP_IM(Me.DataContext.CodigoIM, comprobarip())
 
         If rdo <> "OK" AndAlso Me.DataContext.abiertoLogin = False Then
-            Dim oView As n = CType(Me.DataContext.view, n)
+            Dim oView As GalleRenView = CType(Me.DataContext.view, GalleRenView)
             Dim p_value As Integer
             p_value = oView.MainTab.SelectedIndex
             Me.DataContext.ChangeWorkFlowlogin(Constantes.Modulos.GalleRen, p_value)

@@ -227,9 +227,9 @@ Namespace View.GalleRen
             If oWS IsNot Nothing AndAlso Result <> "OK" Then
                 If Me.DataContext.abiertoLogin = False Then
                     Dim pos As Integer
-                    Dim vistaavion As n = Me.DataContext.view
+                    Dim vistaGalleRen As GalleRenView = Me.DataContext.view
                     ' The current tab index is passed along with the switch to login.
-                    pos = vistaavion.MainTab.SelectedIndex()
+                    pos = vistaGalleRen.MainTab.SelectedIndex()
                     Me.DataContext.ChangeWorkFlowlogin(Constantes.Modulos.GalleRen, pos)
                 End If
             End If

@@ -90,7 +90,7 @@ Namespace View.GalleRen
             sRta = oWS.MantenerSesionActiva_IP_IM(DataContext.CodigoIM, Modulos.Utilidades.comprobarip())
             If sRta <> "OK" Then
                 If DataContext.abiertoLogin = False Then
-                    Dim view As n = DataContext.view
+                    Dim view As GalleRenView = DataContext.view
                     Dim tabActual As Integer = view.MainTab.SelectedIndex()
                     DataContext.ChangeWorkFlowlogin(Constantes.Modulos.GalleRen, tabActual)
                 End If

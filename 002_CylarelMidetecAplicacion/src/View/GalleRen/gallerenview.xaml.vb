@@ -2,7 +2,7 @@ Imports System.Data.SqlClient
 Imports Cylarel.Midetec.Aplicacion.BBDD.TgmBBDD
 
 Namespace View.GalleRen
-Partial Public Class n
+Partial Public Class GalleRenView
 
     Private Sub GalleRenView_IsVisibleChanged(ByVal sender As Object, ByVal e As System.Windows.DependencyPropertyChangedEventArgs) Handles Me.IsVisibleChanged
         Dim Visibility As Boolean
