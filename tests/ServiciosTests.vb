@@ -62,7 +62,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
 
         ''' <summary>
         ''' "Forgot my password" (code 220) when bTemporal, then the forced change as
-        ''' PopUpCambioContrasena sends it (code 6): the agent key its temptemp makes from the
+        ''' PopUpCambioContrasena sends it (code 6): the agent key its ClaveAgente makes from the
         ''' client code and the clock as the current password. The codes of both steps.
         ''' </summary>
         Public Function CambiarClaveConClaveDeAgente(ByVal sCliente As String, ByVal bTemporal As Boolean) As Integer()

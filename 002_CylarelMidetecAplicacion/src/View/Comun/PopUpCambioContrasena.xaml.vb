@@ -48,7 +48,7 @@ Namespace View.Comun
                     End If
 
                     Dim clave As String = ""
-                    clave = temptemp()
+                    clave = ClaveAgente()
                     Modulos.Utilidades.AbrirVentanaEspera(Modulos.Enumeraciones.eServicios.eCambioPassword, Aplicacion.Resources.Strings.ventana_espera_cambio_clave, lRet, szPopError, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, _
                                                           Model.ModelLocator.GetInstance.Cliente.CLIENTESAP, clave.Trim, txtNuevaClave.Password.Trim, Nothing, "", "", "", Nothing, Nothing, False, _
                                                           Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
@@ -72,7 +72,7 @@ Namespace View.Comun
             End Try
         End Sub
 
-        Private Function temptemp() As String
+        Private Function ClaveAgente() As String
             Dim s As String
             Dim salt As Integer
             s = ""
