@@ -345,7 +345,7 @@ Module Example
     Private Continguts_PT As New SortedList
     Private Continguts_RU As New SortedList
 
-    Public Sub Main123()
+    Public Sub BuscaTextosSinTraducir()
 
         Dim file As String = ".\CarResources.resx"
         Dim el_com_valor As Entrada, el_com_valor_es As Entrada, el_com_valor_fr As Entrada, el_com_valor_pt As Entrada, el_com_valor_us As Entrada, el_com_valor_gb As Entrada, el_com_valor_ru As Entrada
