@@ -89,10 +89,9 @@ Namespace ViewModel
 
             Try
 
-                Dim iTAMVentanaEspera As Integer = Enumeraciones.eServicios.eConsultaBasesFFS
                 Dim sMensaje As String = Resources.Strings.ventana_espera_obteniendo_bases
 
-                Utilidades.AbrirVentanaEspera(iTAMVentanaEspera, sMensaje, oEnumSys, , , , , , , , , pedido, , , , , , , , , , , , , , , sOjo, , oClaseBases)
+                Utilidades.AbrirVentanaEspera(Enumeraciones.eServicios.eConsultaBasesFFS, sMensaje, oEnumSys, , , , , , , , , pedido, , , , , , , , , , , , , , , sOjo, , oClaseBases)
 
             Catch ex As Exception
 
@@ -356,10 +355,9 @@ Namespace ViewModel
                         bHaRecalculado = True
                         Try
 
-                            Dim iTAMVentanaEspera As Integer = Enumeraciones.eServicios.eConsultaBasesFFS
                             Dim sMensaje As String = Resources.Strings.ventana_espera_obteniendo_bases
 
-                            Utilidades.AbrirVentanaEspera(iTAMVentanaEspera, sMensaje, oEnumSys, , , , , , , , , pedido, , , , , , , , , , , , , , , sOjo, , oClaseBases)
+                            Utilidades.AbrirVentanaEspera(Enumeraciones.eServicios.eConsultaBasesFFS, sMensaje, oEnumSys, , , , , , , , , pedido, , , , , , , , , , , , , , , sOjo, , oClaseBases)
 
                         Catch ex As Exception
                             contador_int = 1
@@ -500,10 +498,9 @@ Namespace ViewModel
                         oClaseBases.sProducto = pedido.ojoInIzquierdo.JER_EDI_INET
                     End If
 
-                    Dim iTAMVentanaEspera As Integer = Enumeraciones.eServicios.eConsultaMacrosTalla
                     Dim sMensaje As String = Resources.Strings.ventana_espera_obteniendo_bases
 
-                    Utilidades.AbrirVentanaEspera(iTAMVentanaEspera, sMensaje, oEnumSys, , , , , , , , , pedido, , , , , , , , , , , , , , , sOjo, , oClaseBases)
+                    Utilidades.AbrirVentanaEspera(Enumeraciones.eServicios.eConsultaMacrosTalla, sMensaje, oEnumSys, , , , , , , , , pedido, , , , , , , , , , , , , , , sOjo, , oClaseBases)
 
                     oLista_BF = New List(Of ValuePair)
                     oLista_BF.Clear()
