@@ -135,8 +135,9 @@ Namespace View.Configuracion
             Dim sURLLogo As String = ""
             ' The logo is uploaded first so its returned URL can go into url_logo in the same
             ' save. Only exceptions retry, up to 3 attempts. A False result stops at once, and the
-            ' entry is then saved with an empty url_logo. With no logo picked in this session,
-            ' oCadenaB64 is empty, the loop is skipped and url_logo is also sent empty.
+            ' entry then keeps the url_logo it has. With no logo picked in this session,
+            ' oCadenaB64 is empty, the loop is skipped and url_logo is sent as loaded from the
+            ' service (empty after btnLimpiarLogo).
             While iIntento < 3 And Not String.IsNullOrEmpty(oCadenaB64)
                 Try
                     If wsServicios.LogoBuscadorWeb(sCodigoClienteSinCeros, oCadenaB64, sExtensionLogo, sURLLogo) Then
@@ -155,9 +156,6 @@ Namespace View.Configuracion
                     ' DataContext.
                     If bLogo Then
                         DataContext.logo_cliente = sURLLogo
-                    Else
-                        DataContext.logo_cliente = ""
-
                     End If
                     Dim SHora As String = ConstruyeJSON("")
                     wsServicios.DatosBuscadorWeb("ALROZA", "SERVICE_PASSWORD", SHora, oRespuesta)
@@ -839,6 +837,7 @@ Namespace View.Configuracion
             imgPreLogo.Source = img
             ' With oCadenaB64 empty, the next save skips the upload and sends url_logo empty.
             oCadenaB64 = ""
+            DataContext.logo_cliente = ""
 
         End Sub
 
