@@ -48,7 +48,8 @@ Namespace View.Comun
                     End If
 
                     Dim clave As String = ""
-                    clave = ClaveAgente()
+                    ' The current password the window holds (Login fills in the one just signed in with).
+                    clave = txtClaveActual.Password
                     Modulos.Utilidades.AbrirVentanaEspera(Modulos.Enumeraciones.eServicios.eCambioPassword, Aplicacion.Resources.Strings.ventana_espera_cambio_clave, lRet, szPopError, Nothing, Nothing, Nothing, Nothing, "", Nothing, Nothing, Nothing, _
                                                           Model.ModelLocator.GetInstance.Cliente.CLIENTESAP, clave.Trim, txtNuevaClave.Password.Trim, Nothing, "", "", "", Nothing, Nothing, False, _
                                                           Nothing, "", "", "", "", "", Nothing, Nothing, Nothing, Nothing)
