@@ -261,14 +261,15 @@ Public Class PopUpSeleccionPremio
 #End Region
 
     ''' <summary>
-    ''' Clears SELECCION on every item and then sets it on the current item, so only one item is
-    ''' flagged after a selection change.
+    ''' Clears SELECCION on every item and then sets it on the current item, if there is one, so
+    ''' at most one item is flagged after a selection change.
     ''' </summary>
     Private Sub dtgPremios_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles dtgPremios.SelectionChanged
         For Each xtrm In sender.itemssource
             xtrm.seleccion = False
         Next
-        sender.currentitem.seleccion = True
+        ' A replaced list (filter typed, window reactivated) can leave no current item.
+        If sender.currentitem IsNot Nothing Then sender.currentitem.seleccion = True
     End Sub
 End Class
 End Namespace
