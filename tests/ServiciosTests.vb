@@ -61,23 +61,6 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
         End Function
 
         ''' <summary>
-        ''' "Forgot my password" (code 220) when bTemporal, then the forced change as
-        ''' PopUpCambioContrasena sends it (code 6): the agent key its ClaveAgente makes from the
-        ''' client code and the clock as the current password. The codes of both steps.
-        ''' </summary>
-        Public Function CambiarClaveConClaveDeAgente(ByVal sCliente As String, ByVal bTemporal As Boolean) As Integer()
-            Dim iTemporal As Integer = 0
-            If bTemporal Then
-                Dim oServicios As New ServiciosVentanaEspera(eServicios.eClientesCrearPwdTemporal, CodigoClienteSAP:=sCliente)
-                oServicios.Ejecutar()
-                iTemporal = oServicios.CODIGO_RETORNO
-            End If
-            Dim iSal As Integer = Math.Abs(CInt(Format(Now(), "HH")) - CInt(Format(DateAdd(DateInterval.Day, -1, Now()), "dd")) + CInt(Format(Now(), "MM")))
-            Dim sClave As String = "*" & sCliente.TrimStart("0"c).First() & sCliente.Last() & iSal
-            Return {iTemporal, Ejecutar(eServicios.eCambioPassword, sCliente.PadLeft(10, "0"c), sClave, "nueva" & sCliente)}
-        End Function
-
-        ''' <summary>
         ''' The client's data as IniciamosAplicacion loads it (code 9), then its news as it reads them
         ''' next (BuscaNoticiaEmergente): the code, Inicio's banner link, the contact's first name, the
         ''' pop-up notice and each entry of Inicio's news panel, as title|text.
@@ -201,11 +184,19 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
         Assert.AreEqual(0, oLlamadas.Ejecutar(eServicios.eCambioPassword, "0000010002", "abcd", "nueva"))
     End Sub
 
-    <Test()> Public Sub Cambio_forzado_tras_una_clave_temporal_acepta_la_clave_de_agente()
+    <Test()> Public Sub Cambio_forzado_tras_una_clave_temporal_pide_la_clave_temporal()
         Dim oLlamadas As LlamadasServicio = Llamadas()
-        ' Without a temporary password the agent key is a wrong password.
-        Assert.AreEqual({0, CInt(eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_ClaveAccesoIncorrecta)}, oLlamadas.CambiarClaveConClaveDeAgente("20001", False))
-        Assert.AreEqual({0, 0}, oLlamadas.CambiarClaveConClaveDeAgente("20001", True))
+        Assert.AreEqual(0, oLlamadas.Ejecutar(eServicios.eClientesCrearPwdTemporal, "20001", "", ""))
+        ' The lab mails the temporary password; the stand-in writes it on its console.
+        Dim sLinea As String
+        Do
+            sLinea = oServidor.StandardOutput.ReadLine()
+        Loop Until sLinea.StartsWith("Temporary password for 20001 ")
+        ' PopUpCambioContrasena sends the password Login signed in with; a key made from the client
+        ' code and the clock is a wrong one.
+        Dim iSal As Integer = Math.Abs(Now.Hour - Now.AddDays(-1).Day + Now.Month)
+        Assert.AreEqual(CInt(eRetBAPI_CUSTOMER_CHECKPASS_INET.rBAPICheckPass_ClaveAccesoIncorrecta), oLlamadas.Ejecutar(eServicios.eCambioPassword, "0000020001", "*21" & iSal, "nueva20001"))
+        Assert.AreEqual(0, oLlamadas.Ejecutar(eServicios.eCambioPassword, "0000020001", sLinea.Substring(sLinea.LastIndexOf(": ") + 2), "nueva20001"))
     End Sub
 
     ''' <summary>

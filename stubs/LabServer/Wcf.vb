@@ -60,7 +60,7 @@ Module Wcf
         Dim code As Integer = 0
         If c Is Nothing Then
             code = 500
-        ElseIf c.Password <> r.S("sPasswordSAP") AndAlso Not (c.MustReset AndAlso r.S("sPasswordSAP") = AgentKey(c.Code)) Then
+        ElseIf c.Password <> r.S("sPasswordSAP") Then
             code = 503
         ElseIf String.IsNullOrEmpty(nueva) Then
             code = 505
@@ -71,16 +71,6 @@ Module Wcf
         c.Password = nueva
         c.MustReset = False
         Return r.Reply(0, "CodigoRetorno", 0, "MensajeErrorSAP", "")
-    End Function
-
-    ''' <summary>
-    ''' The agent key the forced password change sends as the current password after a temporary
-    ''' one: "*", the first and last digit of the client code without its leading zeros, and
-    ''' |hour - yesterday's day of the month + month| by this machine's clock.
-    ''' </summary>
-    Private Function AgentKey(code As String) As String
-        Dim n As String = code.TrimStart("0"c)
-        Return "*" & n.First() & n.Last() & Math.Abs(Now.Hour - Now.AddDays(-1).Day + Now.Month)
     End Function
 
     ''' <summary>A mail to the lab (access requests, suggestions): kept on the console, as the lab's mailbox would keep it.</summary>
