@@ -1041,12 +1041,13 @@ Partial Public Class configuracion_taller
         If TypeOf sender Is CheckBox Then
             Dim oControl As CheckBox = DirectCast(sender, CheckBox)
             sOMA = txtOMA.Text
-            ' The position is the first occurrence of the control name anywhere in txtOMA, not a
-            ' whole-tag match. i0, i1 and i2 are then searched forward from there. So the tag's
-            ' line must contain "=" and end with a line feed, and for a "D" or "I" control it must
-            ' also contain ";". If the name is absent nothing changes, which means a tag missing
-            ' from the text is never added by editing a control.
-            i3 = sOMA.IndexOf(oControl.Name)
+            ' The position is the start of the line whose tag, the text before its "=", is the
+            ' control name, as CarregaOMAenDades matches it; a tag that merely begins with the
+            ' name, like _EBMINPRECALFF for _EBMINPRECAL, is another line. i0, i1 and i2 are then
+            ' searched forward from there. So the tag's line must end with a line feed, and for a
+            ' "D" or "I" control it must also contain ";". If the tag is absent nothing changes,
+            ' which means a tag missing from the text is never added by editing a control.
+            i3 = (vbLf & sOMA).IndexOf(vbLf & oControl.Name & "=")
             ' A check box always writes "Y" or "N", even where the loaded text used "1" or "0".
             sNou = IIf(oControl.IsChecked, "Y", "N")
             If i3 >= 0 Then
@@ -1080,7 +1081,7 @@ Partial Public Class configuracion_taller
                 sOMA = txtOMA.Text
                 ' Same rules as the check box branch. This handler runs on LostFocus, so txtOMA is
                 ' only updated when the field is left, not on each keystroke.
-                i3 = sOMA.IndexOf(oControl.Name)
+                i3 = (vbLf & sOMA).IndexOf(vbLf & oControl.Name & "=")
                 sNou = oControl.Text
                 If i3 >= 0 Then
                     i1 = sOMA.IndexOf(vbLf, i3)
