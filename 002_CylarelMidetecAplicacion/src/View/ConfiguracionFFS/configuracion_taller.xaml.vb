@@ -1044,9 +1044,9 @@ Partial Public Class configuracion_taller
             ' The position is the start of the line whose tag, the text before its "=", is the
             ' control name, as CarregaOMAenDades matches it; a tag that merely begins with the
             ' name, like _EBMINPRECALFF for _EBMINPRECAL, is another line. i0, i1 and i2 are then
-            ' searched forward from there. So the tag's line must end with a line feed, and for a
-            ' "D" or "I" control it must also contain ";". If the tag is absent nothing changes,
-            ' which means a tag missing from the text is never added by editing a control.
+            ' searched forward from there. So the tag's line must end with a line feed. If the tag
+            ' is absent nothing changes, which means a tag missing from the text is never added by
+            ' editing a control.
             i3 = (vbLf & sOMA).IndexOf(vbLf & oControl.Name & "=")
             ' A check box always writes "Y" or "N", even where the loaded text used "1" or "0".
             sNou = IIf(oControl.IsChecked, "Y", "N")
@@ -1054,6 +1054,14 @@ Partial Public Class configuracion_taller
                 i1 = sOMA.IndexOf(vbLf, i3)
                 i0 = sOMA.IndexOf(";", i3)
                 i2 = sOMA.IndexOf("=", i3)
+                ' A per-eye line without ";", like "_CHECKLIND=Y", loads as an empty "I" part. It
+                ' gets the ";" at its end, "_CHECKLIND=Y;", so each side has its part to replace. An
+                ' untagged control replaces up to the line feed, that ";" included.
+                If i1 >= 0 And (i0 < 0 Or i0 > i1) Then
+                    sOMA = sOMA.Insert(i1, ";")
+                    i0 = i1
+                    i1 += 1
+                End If
 
 
                 If oControl.Tag = "D" Then
@@ -1087,6 +1095,11 @@ Partial Public Class configuracion_taller
                     i1 = sOMA.IndexOf(vbLf, i3)
                     i0 = sOMA.IndexOf(";", i3)
                     i2 = sOMA.IndexOf("=", i3)
+                    If i1 >= 0 And (i0 < 0 Or i0 > i1) Then
+                        sOMA = sOMA.Insert(i1, ";")
+                        i0 = i1
+                        i1 += 1
+                    End If
 
                     If oControl.Tag = "D" Then
                         sRes = sOMA.Substring(0, i2 + 1) & sNou & sOMA.Substring(i0, sOMA.Length - i0)
