@@ -46,9 +46,10 @@ Partial Public Class configuracion_taller
         Dim oDatos As New clsConsultaTablasFFS
 
         ' Lines with a control are saved first and the unmatched ones after, so line order can
-        ' differ from what was loaded. txtOMA must end with a line break, or its last line runs
-        ' into the first unmatched one. As loaded, every line ends in LF.
-        Dim sCadena As String = txtOMA.Text & txtOMACalculado.Text
+        ' differ from what was loaded. A txtOMA whose last line was typed or left without a line
+        ' break gets one, so that line does not run into the first unmatched one. As loaded,
+        ' every line ends in LF.
+        Dim sCadena As String = txtOMA.Text & If(txtOMA.Text = "" Or txtOMA.Text.EndsWith(vbLf), "", vbLf) & txtOMACalculado.Text
         ' Example for text with bare LFs, as the boxes hold after loading: "A=1" LF "B=2" LF
         ' becomes "A=1" CR LF "B=2" CR LF. The CR replace changes nothing in that case.
         sCadena = sCadena.Replace(Microsoft.VisualBasic.vbCr, Microsoft.VisualBasic.vbCrLf)
