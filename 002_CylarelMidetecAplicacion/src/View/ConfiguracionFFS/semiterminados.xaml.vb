@@ -1427,8 +1427,8 @@ Public Class semiterminados
         ' This is an index into the table, not into the grid.
         Dim iIndexDTG As Integer
 
-        ' Only rows visible under the current filter are examined. Their table indexes are
-        ' collected first, and the rows are deleted afterwards.
+        ' Only rows visible under the current filter are examined. The rows are collected
+        ' first, and deleted afterwards.
         For Each orowSeleccionada As DataRowView In dtgSemiterminadosFFS.Items
             Try
                 ' A row whose check fails reports its error, and the loop goes on with the next
@@ -1436,9 +1436,9 @@ Public Class semiterminados
                 If orowSeleccionada.Item("SELECCION") = "" Then
                     Dim orow As DataRow = orowSeleccionada.Row
                     iIndexDTG = Me.DataContext.dtSemiterminados.Rows.IndexOf(orowSeleccionada.Row)
-                    ' The indexes are stored instead of the rows, and the rows are looked up again
-                    ' when deleting.
-                    orowsSeleccionadas.Add(iIndexDTG)
+                    ' The rows themselves are stored: deleting a row added since the load removes
+                    ' it from the table and moves the indexes of the rows after it.
+                    orowsSeleccionadas.Add(orow)
 
                 End If
             Catch ex As Exception
@@ -1449,9 +1449,9 @@ Public Class semiterminados
 
         Try
             For Each index As Object In orowsSeleccionadas
-                ' Delete only marks the rows. They are removed on the server when Guardar is
-                ' pressed.
-                Me.DataContext.dtSemiterminados.Rows.Item(Val(index)).Delete()
+                ' Delete marks the loaded rows. They are removed on the server when Guardar is
+                ' pressed; a row added since the load goes at once.
+                DirectCast(index, DataRow).Delete()
             Next
         Catch ex As Exception
             ' An error stops the remaining deletions. The rows already deleted stay deleted.
