@@ -46,9 +46,10 @@ Partial Public Class configuracion_taller
         Dim oDatos As New clsConsultaTablasFFS
 
         ' Lines with a control are saved first and the unmatched ones after, so line order can
-        ' differ from what was loaded. txtOMA must end with a line break, or its last line runs
-        ' into the first unmatched one. As loaded, every line ends in LF.
-        Dim sCadena As String = txtOMA.Text & txtOMACalculado.Text
+        ' differ from what was loaded. A txtOMA whose last line was typed or left without a line
+        ' break gets one, so that line does not run into the first unmatched one. As loaded,
+        ' every line ends in LF.
+        Dim sCadena As String = txtOMA.Text & If(txtOMA.Text = "" Or txtOMA.Text.EndsWith(vbLf), "", vbLf) & txtOMACalculado.Text
         ' Example for text with bare LFs, as the boxes hold after loading: "A=1" LF "B=2" LF
         ' becomes "A=1" CR LF "B=2" CR LF. The CR replace changes nothing in that case.
         sCadena = sCadena.Replace(Microsoft.VisualBasic.vbCr, Microsoft.VisualBasic.vbCrLf)
@@ -1041,18 +1042,27 @@ Partial Public Class configuracion_taller
         If TypeOf sender Is CheckBox Then
             Dim oControl As CheckBox = DirectCast(sender, CheckBox)
             sOMA = txtOMA.Text
-            ' The position is the first occurrence of the control name anywhere in txtOMA, not a
-            ' whole-tag match. i0, i1 and i2 are then searched forward from there. So the tag's
-            ' line must contain "=" and end with a line feed, and for a "D" or "I" control it must
-            ' also contain ";". If the name is absent nothing changes, which means a tag missing
-            ' from the text is never added by editing a control.
-            i3 = sOMA.IndexOf(oControl.Name)
+            ' The position is the start of the line whose tag, the text before its "=", is the
+            ' control name, as CarregaOMAenDades matches it; a tag that merely begins with the
+            ' name, like _EBMINPRECALFF for _EBMINPRECAL, is another line. i0, i1 and i2 are then
+            ' searched forward from there. So the tag's line must end with a line feed. If the tag
+            ' is absent nothing changes, which means a tag missing from the text is never added by
+            ' editing a control.
+            i3 = (vbLf & sOMA).IndexOf(vbLf & oControl.Name & "=")
             ' A check box always writes "Y" or "N", even where the loaded text used "1" or "0".
             sNou = IIf(oControl.IsChecked, "Y", "N")
             If i3 >= 0 Then
                 i1 = sOMA.IndexOf(vbLf, i3)
                 i0 = sOMA.IndexOf(";", i3)
                 i2 = sOMA.IndexOf("=", i3)
+                ' A per-eye line without ";", like "_CHECKLIND=Y", loads as an empty "I" part. It
+                ' gets the ";" at its end, "_CHECKLIND=Y;", so each side has its part to replace. An
+                ' untagged control replaces up to the line feed, that ";" included.
+                If i1 >= 0 And (i0 < 0 Or i0 > i1) Then
+                    sOMA = sOMA.Insert(i1, ";")
+                    i0 = i1
+                    i1 += 1
+                End If
 
 
                 If oControl.Tag = "D" Then
@@ -1080,12 +1090,17 @@ Partial Public Class configuracion_taller
                 sOMA = txtOMA.Text
                 ' Same rules as the check box branch. This handler runs on LostFocus, so txtOMA is
                 ' only updated when the field is left, not on each keystroke.
-                i3 = sOMA.IndexOf(oControl.Name)
+                i3 = (vbLf & sOMA).IndexOf(vbLf & oControl.Name & "=")
                 sNou = oControl.Text
                 If i3 >= 0 Then
                     i1 = sOMA.IndexOf(vbLf, i3)
                     i0 = sOMA.IndexOf(";", i3)
                     i2 = sOMA.IndexOf("=", i3)
+                    If i1 >= 0 And (i0 < 0 Or i0 > i1) Then
+                        sOMA = sOMA.Insert(i1, ";")
+                        i0 = i1
+                        i1 += 1
+                    End If
 
                     If oControl.Tag = "D" Then
                         sRes = sOMA.Substring(0, i2 + 1) & sNou & sOMA.Substring(i0, sOMA.Length - i0)
