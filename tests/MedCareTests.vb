@@ -360,4 +360,13 @@ Imports Cylarel.Midetec.Aplicacion.View.ProgressBar
         Assert.IsNull(oOptico.EnviarMensaje("F", sPregunta))
     End Sub
 
+    <Test()> Public Sub Caso_BRIDAVIA_traducido_llena_el_caso_MedCare()
+        Dim oCasoBridavia As New ValriRia.clsCasoBririNor With {.sCODIGO_EXPEDIENTE = "0000000042", .sEsferaOD = "-1.25"}
+        Dim oMiCaso As New ClassLibraryAlroza.EntidadesAlroza.clsCASOMedCare
+        Modulos.Utilidades.TraduceCasoBRIDAVIAaMedCare(oCasoBridavia, oMiCaso)
+        Assert.AreEqual({"0000000042", "-1.25"}, {oMiCaso.sCODIGO_EXPEDIENTE, oMiCaso.sEsferaOD})
+        ' The Bridavia case it is read from stays as it was.
+        Assert.AreEqual("0000000042", oCasoBridavia.sCODIGO_EXPEDIENTE)
+    End Sub
+
 End Class

@@ -271,12 +271,12 @@ Partial Module Utilidades
     End Sub
 
     ''' <summary>
-    ''' Despite the parameter names, data flows from CasoBridavia (clsCASOMedCare) into miCaso
-    ''' (clsCasoBririNor). sReferenciaOPT, the _20_ to _24_ results and the OCT fields are not
+    ''' Fills the existing MedCare case miCaso in place from the Bridavia case CasoBridavia, the
+    ''' reverse of TraduceCaso. sReferenciaOPT, the _20_ to _24_ results and the OCT fields are not
     ''' copied, so they keep whatever miCaso already held, and a round trip through TraduceCaso
     ''' loses them.
     ''' </summary>
-    Sub TraduceCasoBRIDAVIAaMedCare(ByVal miCaso As clsCasoBririNor, ByRef CasoBridavia As clsCASOMedCare)
+    Sub TraduceCasoBRIDAVIAaMedCare(ByVal CasoBridavia As clsCasoBririNor, ByRef miCaso As clsCASOMedCare)
 
         With miCaso
             .sCODIGO_CLIENTE = CasoBridavia.sCODIGO_CLIENTE
