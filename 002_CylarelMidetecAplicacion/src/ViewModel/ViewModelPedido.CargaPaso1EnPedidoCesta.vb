@@ -18,8 +18,8 @@ Namespace ViewModel
 
         ''' <summary>
         ''' Runs the order system's return messages for a prepared order, then either opens the send
-        ''' dialog or, in ALROZAFFS mode, saves a work-order file. The early exits on an error
-        ''' return or on rejected heights return False before the send dialog is built.
+        ''' dialog or, in ALROZAFFS mode, places the order and saves a work-order file. The early
+        ''' exits on an error return, on rejected heights or on a failed ALROZAFFS send return False.
         ''' </summary>
         Public Function CargaPaso1EnPedidoCesta(ByVal oPedido As clsPedido) As Boolean
             ' The duplicate-accepted flag starts empty and is set only while a duplicate warning
@@ -205,7 +205,8 @@ Namespace ViewModel
                     ' collected.
                     v.Paso1.txtAvisoErrores.Text &= vbCr & sMensajeValidacionAlternativa
                 End If
-                ' ALROZAFFS mode skips the send dialog and writes a work-order file instead.
+                ' ALROZAFFS mode skips the send dialog, places the order and writes a work-order
+                ' file instead.
                 If Not Model.Mode = "ALROZAFFS" Then
                     Dim sTipoLente As String = OfertaDAO.getTipoLente(oPedido.ojoInDerecho.JER_EDI_INET)
                     Dim esDer As Boolean = False
@@ -340,10 +341,17 @@ Namespace ViewModel
                         End If
                     End If
                 Else
+                    ' ALROZAFFS has no send window: the order is placed here (mode "L") and the work
+                    ' ticket is asked for and named under the number the lab gives it.
+                    oPedido.MODO_FUNCIONAM = "L"
+                    If Servicios.ServicioPedidos.EnviarPedido(oPedido) <> Enumeraciones.eErrores.enumOK OrElse String.IsNullOrEmpty(oPedido.VBELN) Then
+                        MsgBox(Resources.Strings.error_envio_pedido_paso2_1 & vbCr & Resources.Strings.error_envio_pedido_paso2_2 & vbCr & Resources.Strings.error_envio_pedido_paso2_3)
+                        Return False
+                    End If
                     Dim bErrorOT As Boolean = False
                     Dim sErrorOT As String = ""
                     Try
-                        Dim sNumPedido As String = sError
+                        Dim sNumPedido As String = oPedido.VBELN
                         Dim ws As New SpycaWS.SpycaWS
                         Dim sUrl As String = ""
                         Try
@@ -379,7 +387,7 @@ Namespace ViewModel
                     If bErrorOT Then
                         MsgBox(sErrorOT)
                     Else
-                        MsgBox("Order successfuly sent: " & vbCr & sError)
+                        MsgBox("Order successfuly sent: " & vbCr & oPedido.VBELN)
                         bResultado = True
                     End If
                 End If
