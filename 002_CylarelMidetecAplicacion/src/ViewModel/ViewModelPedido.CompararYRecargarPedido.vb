@@ -502,10 +502,12 @@ Partial Public Class ViewModelPedido
 
         ' Polls every 500 ms until whoever holds bSemaforo clears it, blocking the calling thread
         ' meanwhile. Any code that sets the flag must reset it, or this loop never ends.
-        Do While bSemaforo
-            Thread.Sleep(500)
-        Loop
-        bSemaforo = True
+        SyncLock Me
+            Do While bSemaforo
+                Thread.Sleep(500)
+            Loop
+            bSemaforo = True
+        End SyncLock
 
         ' Builds a new list instead of removing items from the one being iterated. Every order
         ' with a matching TOKEN is dropped, and an unknown token leaves the basket contents

@@ -49,10 +49,12 @@ Namespace ViewModel
             oPedidoEnCesta.dTokenReg = dTokenRegistro
             ' Waits in 500 ms steps while another caller holds the flag; it is cleared only after
             ' the basket is persisted.
-            While bSemaforo
-                Threading.Thread.Sleep(500)
-            End While
-            bSemaforo = True
+            SyncLock Me
+                While bSemaforo
+                    Threading.Thread.Sleep(500)
+                End While
+                bSemaforo = True
+            End SyncLock
             oPedidoEnCesta.EnCalculo = True
             LogAlroza.EscribirEventLog("EnviarPedidoCestaBackground.Ha marcado en cálculo", "")
             If oPedidoEnCesta.pedido.CABIN.MONTAJE = "X" Then

@@ -21,10 +21,12 @@ Partial Public Class ViewModelPedido
     Private Sub EnviarPedidoThread(ByVal Parametros As Object)
         ' The pending-promotions warning this send adds; the basket's message text leaves it out.
         Const sAvisoPromociones As String = "Tiene promociones pendientes. Puedes ver el detalle apretando el botón de información"
-        While bSemaforo
-            Thread.Sleep(500)
-        End While
-        bSemaforo = True
+        SyncLock Me
+            While bSemaforo
+                Thread.Sleep(500)
+            End While
+            bSemaforo = True
+        End SyncLock
         Dim iEnvio As eTipoConsultaBD
         Dim oPasoEnviarPedido As EnviarPedidoView
         ' Clears the previous send's results on the matching entry so old messages are not carried
@@ -108,10 +110,12 @@ Partial Public Class ViewModelPedido
         End If
 
         ' The flag is taken again before the service results are written back to the basket.
-        While bSemaforo
-            Thread.Sleep(500)
-        End While
-        bSemaforo = True
+        SyncLock Me
+            While bSemaforo
+                Thread.Sleep(500)
+            End While
+            bSemaforo = True
+        End SyncLock
 
         For Each ocesta As clsPedidoEnCesta In Me.Model.listaPedidosCesta
             If ocesta.TOKEN = Parametros(0).token Then
