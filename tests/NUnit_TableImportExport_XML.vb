@@ -136,4 +136,25 @@ Imports NUnit.Framework
         Return (fila * 10000 + columna) + 1
     End Function
 
+    <TestAttribute()> Public Sub test_ImportTable_libera_el_archivo()
+        ' A table imported, changed and exported back to the same file, and a file that fails to
+        ' import replaced: both need the import to have let go of the file.
+        Dim destino As String = IO.Path.Combine(IO.Path.GetTempPath(), "tablaImportada.xml")
+        Dim retorno As String = String.Empty
+        Dim dt As DataTable = createEmptyTable()
+        dt.Rows.Add("a", "b", "c", "d", "e", 1, 2, 3, 4, 5)
+        clase.ExportTable(dt, destino)
+
+        dt = clase.ImportTable(createEmptyTable(), destino, retorno)
+        StringAssert.StartsWith(":-)", retorno)
+        dt.Rows(0).Item(0) = "z"
+        StringAssert.StartsWith(":-)", clase.ExportTable(dt, destino))
+
+        IO.File.WriteAllText(destino, "no es XML")
+        clase.ImportTable(createEmptyTable(), destino, retorno)
+        StringAssert.StartsWith(":-(", retorno)
+        IO.File.WriteAllText(destino, "")
+        IO.File.Delete(destino)
+    End Sub
+
 End Class

@@ -146,11 +146,12 @@ Public Class TableImporExport_XML
             End If
 
             ' Cargamos el archivo en el documento
-            Dim srOrigen As New StreamReader(Origin, Encoding.UTF8)
-            ' XmlResolver is cleared before Load, so external DTDs and entities referenced by the
-            ' file are not fetched.
-            doc.XmlResolver = Nothing
-            doc.Load(srOrigen)
+            Using srOrigen As New StreamReader(Origin, Encoding.UTF8)
+                ' XmlResolver is cleared before Load, so external DTDs and entities referenced by
+                ' the file are not fetched.
+                doc.XmlResolver = Nothing
+                doc.Load(srOrigen)
+            End Using
 
             ' Index 1 expects the XML declaration as first child, as ExportTable writes it, making
             ' the root element the second child. A file without the declaration fails here and
