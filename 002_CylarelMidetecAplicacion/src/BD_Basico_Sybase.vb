@@ -180,9 +180,9 @@ Public Class BD_Basico_Sybase
 
     Public Sub New(value As String)
         ' In Visual Basic, Nothing also equals String.Empty here. Both fall back to the
-        ' built-in connection string below.
+        ' connection string of the ConexionSybase setting in the application's configuration.
         If value = String.Empty Then
-            value = "Provider=ASAProv.90;UID='dba';PWD='<password>';EngineName='be';AutoStop=YES;Driver={Adaptive Server Anywhere 9.0};Integrated=No;LivenessTimeout=7200;CommLinks=SharedMemory,TCPIP{host=dbserver.example;port=2641};Debug=NO;DisableMultiRowFetch=NO;Compress=NO"
+            value = System.Configuration.ConfigurationManager.AppSettings("ConexionSybase")
         End If
         Me.connectionString = value
     End Sub
