@@ -194,8 +194,13 @@ Public Class frmZaldaNix
   Public Sub finEscaneo(ByVal resultat As Integer) Handles filtro.finEscaneo
     Dim i As Integer = 0
     Dim resolucion As Integer = 1400000
-    ' The pixel budget comes from the service on every scan.
-    resolucion = WSIScan.GetResolucion()
+    ' The pixel budget comes from the service on every scan. If the call fails the default above
+    ' is kept and the form is still re-enabled below; a service that stays down then fails
+    ' GeneraImagen's calls, which the Catch below reports.
+    Try
+      resolucion = WSIScan.GetResolucion()
+    Catch ex As Exception
+    End Try
     mResolucion = resolucion
 
     ' The form is re-enabled whatever the scan result.
