@@ -312,8 +312,9 @@ Public Class clsTarea_CreaPDF
             If rutalayout <> "" Then
                 xmlr = New XmlTextReader(rutalayout)
             Else
-                ' This returns before mlayout is replaced, so mlayout still holds whatever the
-                ' previous call loaded.
+                ' With no layout mlayout is emptied, as before the first call, so the caller's
+                ' AdjudicaValoresCaso fails and nothing is printed, not the previous call's layout.
+                mlayout = Nothing
                 Return ""
             End If
 
