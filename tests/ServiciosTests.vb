@@ -261,4 +261,40 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.EntidadesAlroza
         Assert.AreEqual({"0", "X"}, Llamadas().AceptarCondicionesRecogida())
     End Sub
 
+    ''' <summary>
+    ''' A proxy between the program and the lab that asks for its credentials (407) or refuses
+    ''' (403): the sign-ins (codes 0 and 180) and the temporary password (220) report it by its
+    ''' code, which the sign-in screen turns into the proxy or certificates message.
+    ''' </summary>
+    <Test()> Public Sub Error_HTTP_del_proxy_llega_con_su_codigo_al_inicio_de_sesion()
+        Dim iPuerto As Integer = PuertoLibre(), iEstado As Integer
+        Dim oProxy As New HttpListener
+        oProxy.Prefixes.Add("http://127.0.0.1:" & iPuerto & "/")
+        oProxy.Start()
+        Dim oHilo As New Threading.Thread(Sub()
+                                              Try
+                                                  Do
+                                                      Dim oContexto As HttpListenerContext = oProxy.GetContext()
+                                                      oContexto.Request.InputStream.CopyTo(Stream.Null)
+                                                      oContexto.Response.StatusCode = iEstado
+                                                      oContexto.Response.Close()
+                                                  Loop
+                                              Catch ex As Exception
+                                              End Try
+                                          End Sub) With {.IsBackground = True}
+        oHilo.Start()
+        Dim sConfigProxy As String = ConfiguracionAplicacion("ServiciosProxy", iPuerto, iPuerto, PuertoLibre())
+        Try
+            For Each iEstado In {407, 403}
+                For Each iCodigo As Integer In {eServicios.eLogin, eServicios.eLoginOFT, eServicios.eClientesCrearPwdTemporal}
+                    Dim oLlamadas As LlamadasServicio = NuevasLlamadas(Of LlamadasServicio)("ServiciosProxy", sConfigProxy, oDominio, iCodigo <> eServicios.eClientesCrearPwdTemporal)
+                    Assert.AreEqual(iEstado, oLlamadas.Ejecutar(iCodigo, "10001", "1234", ""), "código " & iCodigo)
+                Next
+            Next
+        Finally
+            oProxy.Stop()
+            File.Delete(sConfigProxy)
+        End Try
+    End Sub
+
 End Class

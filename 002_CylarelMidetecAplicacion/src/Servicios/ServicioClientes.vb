@@ -89,16 +89,18 @@ Module ServicioClientes
                 Exit Do
             Catch exwe As WebException
 
+                Dim sError As String = If(exwe.InnerException IsNot Nothing, exwe.InnerException.Message, If(TypeOf exwe.Response Is HttpWebResponse, "(" & CInt(CType(exwe.Response, HttpWebResponse).StatusCode) & ")", exwe.Message))
                 LogAlroza.EscribirEventLog("Ex: " & exwe.ToString(), "ServicioClientes.login")
-                LogAlroza.EscribirEventLog("Ex.InnerException: " & exwe.InnerException.Message, "ServicioClientes.login")
+                LogAlroza.EscribirEventLog("Ex.InnerException: " & sError, "ServicioClientes.login")
                 If rep IsNot Nothing Then rep.Abort()
-                ' The HTTP status is recognised only by the text "(407)" or "(403)" in the inner
-                ' exception message. Any other message is reported as a connection error with
+                ' The HTTP status is recognised by the text "(407)" or "(403)" in the inner
+                ' exception message or, when there is none (an HTTP error status), by the
+                ' response's status. Any other failure is reported as a connection error with
                 ' enumEXCEPCION.
-                If exwe.InnerException.Message.Contains("(407)") Then
+                If sError.Contains("(407)") Then
                     Login = eErrores.enumERRORPROXY
                     Exit Function
-                ElseIf exwe.InnerException.Message.Contains("(403)") Then
+                ElseIf sError.Contains("(403)") Then
                     Login = eErrores.enumERRORCERTIFICADOS
                     Exit Function
                 Else
@@ -193,12 +195,13 @@ Module ServicioClientes
                 Return rVal
             Catch exwe As WebException
 
+                Dim sError As String = If(exwe.InnerException IsNot Nothing, exwe.InnerException.Message, If(TypeOf exwe.Response Is HttpWebResponse, "(" & CInt(CType(exwe.Response, HttpWebResponse).StatusCode) & ")", exwe.Message))
                 LogAlroza.EscribirEventLog("Ex: " & exwe.ToString(), "ServicioClientes.LoginOFT")
-                LogAlroza.EscribirEventLog("Ex.InnerException: " & exwe.InnerException.Message, "ServicioClientes.LoginOFT")
+                LogAlroza.EscribirEventLog("Ex.InnerException: " & sError, "ServicioClientes.LoginOFT")
                 rep.Abort()
-                If exwe.InnerException.Message.Contains("(407)") Then
+                If sError.Contains("(407)") Then
                     Return eErrores.enumERRORPROXY
-                ElseIf exwe.InnerException.Message.Contains("(403)") Then
+                ElseIf sError.Contains("(403)") Then
                     Return eErrores.enumERRORCERTIFICADOS
                 Else
                     LogAlroza.EscribirEventLog(exwe.ToString(), "ServicioClientes.LoginOFT")
@@ -935,12 +938,13 @@ Module ServicioClientes
                 Terminado = True
             Catch exwe As WebException
 
+                Dim sError As String = If(exwe.InnerException IsNot Nothing, exwe.InnerException.Message, If(TypeOf exwe.Response Is HttpWebResponse, "(" & CInt(CType(exwe.Response, HttpWebResponse).StatusCode) & ")", exwe.Message))
                 LogAlroza.EscribirEventLog("Ex: " & exwe.ToString(), "ServicioClientes.CreaPwdTemporal")
                 rep.Abort()
-                If exwe.InnerException.Message.Contains("(407)") Then
+                If sError.Contains("(407)") Then
                     CreaPwdTemporal = eErrores.enumERRORPROXY
                     Exit Function
-                ElseIf exwe.InnerException.Message.Contains("(403)") Then
+                ElseIf sError.Contains("(403)") Then
                     CreaPwdTemporal = eErrores.enumERRORCERTIFICADOS
                     Exit Function
                 Else
