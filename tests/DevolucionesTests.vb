@@ -208,6 +208,11 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         Public Function BorrarDevolucion(ByVal sOferta As String) As Integer
             Return Codigo(New ServiciosVentanaEspera(eServicios.eDevolucionesBorrar, CodigoClienteSAP:=CLIENTE, otrosDatos:=sOferta))
         End Function
+
+        ''' <summary>The anulability query of the bin (code 18) for an order number: its code.</summary>
+        Public Function ConsultarAnulabilidad(ByVal sPedido As String) As Integer
+            Return Codigo(New ServiciosVentanaEspera(eServicios.ePedidosConsultaAnulabilidad, Pedido:=New clsPedido With {.VBELN = sPedido, .CLIENTE = CLIENTE}))
+        End Function
     End Class
 
     <OneTimeSetUp()> Public Sub Arrancar()
@@ -375,6 +380,13 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             .Cliente = oCliente
             .listaDevolucionesCesta = oCesta
         End With
+    End Sub
+
+    <Test()> Public Sub Anulabilidad_de_un_pedido_que_el_laboratorio_no_tiene_es_un_error()
+        ' The screens read BORRABLE only on enumOK: an order the lab doesn't have gets its error.
+        Dim oLlamadas As Llamadas = Nuevas(False)
+        Assert.AreEqual(CInt(eErrores.enumERROR), oLlamadas.ConsultarAnulabilidad("0039999999"))
+        Assert.AreEqual(0, oLlamadas.ConsultarAnulabilidad(PEDIDO_ANTIGUO))
     End Sub
 
 End Class

@@ -1336,6 +1336,11 @@ Namespace Servicios
 
                 Dim Lenguaje As String = model.Lenguaje
                 Dim resultado As eResultadoWCF = proxyWS.Execute(cPedido, oListaPedidos, sMensaje, Lenguaje)
+                If resultado <> eResultadoWCF.rwcfOK Then
+                    ConsultaAnulabilidadPedido = eErrores.enumERROR
+                Else
+                    ConsultaAnulabilidadPedido = eErrores.enumOK
+                End If
 
 
             Catch ex As Exception
