@@ -43,6 +43,14 @@ Module ServicioClientes
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The text the sign-in handlers look for "(407)" or "(403)" in: the inner exception's message or,
+    ''' where there is none (an HTTP error status), the response's status in parentheses.
+    ''' </summary>
+    Private Function MensajeErrorWeb(ByVal exwe As WebException) As String
+        Return If(exwe.InnerException IsNot Nothing, exwe.InnerException.Message, If(TypeOf exwe.Response Is HttpWebResponse, "(" & CInt(CType(exwe.Response, HttpWebResponse).StatusCode) & ")", exwe.Message))
+    End Function
+
 #End Region
 
 #Region "FUNCIONES PUBLICAS"
@@ -89,7 +97,7 @@ Module ServicioClientes
                 Exit Do
             Catch exwe As WebException
 
-                Dim sError As String = If(exwe.InnerException IsNot Nothing, exwe.InnerException.Message, If(TypeOf exwe.Response Is HttpWebResponse, "(" & CInt(CType(exwe.Response, HttpWebResponse).StatusCode) & ")", exwe.Message))
+                Dim sError As String = MensajeErrorWeb(exwe)
                 LogAlroza.EscribirEventLog("Ex: " & exwe.ToString(), "ServicioClientes.login")
                 LogAlroza.EscribirEventLog("Ex.InnerException: " & sError, "ServicioClientes.login")
                 If rep IsNot Nothing Then rep.Abort()
@@ -195,7 +203,7 @@ Module ServicioClientes
                 Return rVal
             Catch exwe As WebException
 
-                Dim sError As String = If(exwe.InnerException IsNot Nothing, exwe.InnerException.Message, If(TypeOf exwe.Response Is HttpWebResponse, "(" & CInt(CType(exwe.Response, HttpWebResponse).StatusCode) & ")", exwe.Message))
+                Dim sError As String = MensajeErrorWeb(exwe)
                 LogAlroza.EscribirEventLog("Ex: " & exwe.ToString(), "ServicioClientes.LoginOFT")
                 LogAlroza.EscribirEventLog("Ex.InnerException: " & sError, "ServicioClientes.LoginOFT")
                 rep.Abort()
@@ -938,7 +946,7 @@ Module ServicioClientes
                 Terminado = True
             Catch exwe As WebException
 
-                Dim sError As String = If(exwe.InnerException IsNot Nothing, exwe.InnerException.Message, If(TypeOf exwe.Response Is HttpWebResponse, "(" & CInt(CType(exwe.Response, HttpWebResponse).StatusCode) & ")", exwe.Message))
+                Dim sError As String = MensajeErrorWeb(exwe)
                 LogAlroza.EscribirEventLog("Ex: " & exwe.ToString(), "ServicioClientes.CreaPwdTemporal")
                 rep.Abort()
                 If sError.Contains("(407)") Then
