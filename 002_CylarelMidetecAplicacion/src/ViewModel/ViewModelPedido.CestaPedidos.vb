@@ -42,12 +42,7 @@ Namespace ViewModel
         ''' rebuilt in the same order as a new instance before it is written to disk.
         ''' </summary>
         Public Sub CompactarListaPedidosCesta()
-            SyncLock Me
-                Do While bSemaforo
-                    System.Threading.Thread.Sleep(500)
-                Loop
-                bSemaforo = True
-            End SyncLock
+            TomarSemaforo()
             'Se rectifican los indexos puestos manualmente para que el pedido mas arriba del grid tenga el index 1
             'Para esto es necesario rehacer la lista, que estará sincronizada con el grid tanto en contenido como en orden
             Dim listaTemp As New List(Of clsPedidoEnCesta)
@@ -431,12 +426,7 @@ Namespace ViewModel
                     oFita.DescripcionOD = buscaDescripcionParaPedidoEnCesta(oFita.pedido.ojoInDerecho)
                     oFita.DescripcionOI = buscaDescripcionParaPedidoEnCesta(oFita.pedido.ojoInIzquierdo)
                     'Grabamos los pedidos de la cesta en disco para recargarlos si la aplicación se cierra
-                    SyncLock Me
-                        Do While bSemaforo
-                            System.Threading.Thread.Sleep(500)
-                        Loop
-                        bSemaforo = True
-                    End SyncLock
+                    TomarSemaforo()
                     Utilidades.PersistenciaCestaPedidos()
                     bSemaforo = False
                     Dim lParams(1) As Object

@@ -502,12 +502,7 @@ Partial Public Class ViewModelPedido
 
         ' Polls every 500 ms until whoever holds bSemaforo clears it, blocking the calling thread
         ' meanwhile. Any code that sets the flag must reset it, or this loop never ends.
-        SyncLock Me
-            Do While bSemaforo
-                Thread.Sleep(500)
-            Loop
-            bSemaforo = True
-        End SyncLock
+        TomarSemaforo()
 
         ' Builds a new list instead of removing items from the one being iterated. Every order
         ' with a matching TOKEN is dropped, and an unknown token leaves the basket contents

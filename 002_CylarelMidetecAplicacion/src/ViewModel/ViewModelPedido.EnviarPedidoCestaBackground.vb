@@ -9,6 +9,20 @@ Namespace ViewModel
 
         Public bSemaforo As Boolean
 
+        ''' <summary>
+        ''' Waits in 500 ms steps, with no timeout, until whoever holds bSemaforo clears it, then
+        ''' sets it. The wait and the set are one step under the lock on this view model, so no two
+        ''' basket writers find the flag clear together; the holder clears it without the lock.
+        ''' </summary>
+        Private Sub TomarSemaforo()
+            SyncLock Me
+                While bSemaforo
+                    Threading.Thread.Sleep(500)
+                End While
+                bSemaforo = True
+            End SyncLock
+        End Sub
+
         Private Sub EnviarPedidoCestaBackground(ByVal oPedido As clsPedido)
             ' Crear el array de ojos de salida
             oPedido.listOJOOUT = New List(Of clsZES_OJO_OUTPUT)
@@ -49,12 +63,7 @@ Namespace ViewModel
             oPedidoEnCesta.dTokenReg = dTokenRegistro
             ' Waits in 500 ms steps while another caller holds the flag; it is cleared only after
             ' the basket is persisted.
-            SyncLock Me
-                While bSemaforo
-                    Threading.Thread.Sleep(500)
-                End While
-                bSemaforo = True
-            End SyncLock
+            TomarSemaforo()
             oPedidoEnCesta.EnCalculo = True
             LogAlroza.EscribirEventLog("EnviarPedidoCestaBackground.Ha marcado en cálculo", "")
             If oPedidoEnCesta.pedido.CABIN.MONTAJE = "X" Then

@@ -23,16 +23,7 @@ Partial Public Class ViewModelPedido
         '[0] --> Pedido a enviar en el Paso2
         '[1] --> token del pedido en la cesta
 
-        ' The wait and the set are one step under the lock on this view model, so two step-2
-        ' threads never both find the flag clear and take the basket together.
-        SyncLock Me
-            While (bSemaforo = True)
-                ' Polls every 500 ms until the basket is released; there is no timeout.
-                Thread.Sleep(500)
-            End While
-            'Ponemos el semáforo
-            bSemaforo = True
-        End SyncLock
+        TomarSemaforo()
 
         'Actualizamos las horas de lanzamiento de todos los trabajos
         For Each oPedidoEnCesta In Model.listaPedidosCesta
@@ -116,13 +107,7 @@ Partial Public Class ViewModelPedido
         Parametros(0) = oEnviarPedido.pedido
 
         'Debo poner el semáforo por si el ViewModelRecuperarOferta termina a la vez.
-        SyncLock Me
-            While (bSemaforo = True)
-                Thread.Sleep(500)
-            End While
-            'Ponemos el semáforo
-            bSemaforo = True
-        End SyncLock
+        TomarSemaforo()
 
         For Each oPedidoEnCesta In Model.listaPedidosCesta
             If oPedidoEnCesta.TOKEN = Parametros(1) Then

@@ -21,12 +21,7 @@ Partial Public Class ViewModelPedido
     Private Sub EnviarPedidoThread(ByVal Parametros As Object)
         ' The pending-promotions warning this send adds; the basket's message text leaves it out.
         Const sAvisoPromociones As String = "Tiene promociones pendientes. Puedes ver el detalle apretando el botón de información"
-        SyncLock Me
-            While bSemaforo
-                Thread.Sleep(500)
-            End While
-            bSemaforo = True
-        End SyncLock
+        TomarSemaforo()
         Dim iEnvio As eTipoConsultaBD
         Dim oPasoEnviarPedido As EnviarPedidoView
         ' Clears the previous send's results on the matching entry so old messages are not carried
@@ -110,12 +105,7 @@ Partial Public Class ViewModelPedido
         End If
 
         ' The flag is taken again before the service results are written back to the basket.
-        SyncLock Me
-            While bSemaforo
-                Thread.Sleep(500)
-            End While
-            bSemaforo = True
-        End SyncLock
+        TomarSemaforo()
 
         For Each ocesta As clsPedidoEnCesta In Me.Model.listaPedidosCesta
             If ocesta.TOKEN = Parametros(0).token Then
