@@ -133,6 +133,13 @@ Namespace Servicios
 
                 resultado = proxyWS.obtenerListaPedidos(PedidosLista, mensaje, Lenguaje)
 
+                ' A search the service refuses leaves the lists emptied above, and the caller
+                ' shows its error.
+                If resultado <> eResultadoWCF.rwcfOK Then
+                    EscribirEventLog(mensaje, "ServicioPedidos.ObtenerListaPedidos")
+                    Return eErrores.enumERROR
+                End If
+
                 ' The proxy's clsPedidosLista is converted into the library's clsPedidosLista by
                 ' serializing one and deserializing it as the other. Both types must keep matching
                 ' element names for every field and list that should reach the caller.
@@ -159,8 +166,6 @@ Namespace Servicios
                 ' only the lists cleared above.
                 cPedidosLista = s2.Deserialize(stream1)
 
-                ' enumOK means only that no exception occurred; resultado and mensaje from the
-                ' service are not examined here.
                 Return eErrores.enumOK
 
             Catch ex As Exception
