@@ -11,8 +11,8 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
 ''' My orders and returns as the screens reach them: the wait-window codes run ServicioPedidos
 ''' against the stand-in lab server (stubs/LabServer), started here on free ports and given
 ''' three placed orders of client 10001 and a request sent for review; the pickups of the day;
-''' the orders a clip places; and the returns basket the request dialog saves
-''' and the main window reads back.
+''' the orders a clip places; the returns basket the request dialog saves
+''' and the main window reads back; and the lab's promotions, one of them ending today.
 ''' </summary>
 <TestFixture()> Public Class DevolucionesTests
 
@@ -22,6 +22,8 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
     Private Const PEDIDO_ANTIGUO As String = "0039000003"
     ''' <summary>The reference and the right lens's text the order to return was placed with.</summary>
     Private Const REFERENCIA As String = "GARCIA", LENTE As String = "Monofocal 1.5"
+    ''' <summary>The promotion added to the lab's that ends today.</summary>
+    Private Const PROMO_HOY As String = "PRHOY"
     ''' <summary>seed.xml: client 10001 has two free pickups a day.</summary>
     Private Const GRATUITAS As Integer = 2
 
@@ -55,6 +57,21 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             Assert.IsTrue(New ViewModel.ViewModelPedidos().FijarFechasBusqueda())
             Assert.AreEqual(0, Codigo(New ServiciosVentanaEspera(eServicios.ePedidosBusqueda)))
             Return Model.ModelLocator.GetInstance().PedidosListaBusqueda.listLISTAPEDIDOS.Select(Function(p) p.PEDIDO).ToArray()
+        End Function
+
+        ''' <summary>Code 11 as BuscarPedidos runs it, for a client the lab may not have: its code.</summary>
+        Public Function CodigoBusquedaDe(ByVal sCliente As String) As Integer
+            Model.ModelLocator.GetInstance().Cliente.CLIENTE = sCliente
+            Utilidades.IniciamosPedidosListaBusqueda(True)
+            Assert.IsTrue(New ViewModel.ViewModelPedidos().FijarFechasBusqueda())
+            Return Codigo(New ServiciosVentanaEspera(eServicios.ePedidosBusqueda))
+        End Function
+
+        ''' <summary>The promotions the program downloads (DescarregaTotesLesPromos): their codes.</summary>
+        Public Function PromocionesDescargadas() As String()
+            Dim sMensaje As String = ""
+            Assert.AreEqual(eErrores.enumOK, Utilidades.DescarregaTotesLesPromos(sMensaje))
+            Return Model.ModelLocator.GetInstance().ListaTodasLasPromos.Select(Function(p) p.PROMO).ToArray()
         End Function
 
         ''' <summary>The requester of each order of the last search, as the grid shows it.</summary>
@@ -237,6 +254,11 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             oFechas(oPedido) = Now.AddDays(If(sPedido = PEDIDO_DEVOLVER, -1, If(sPedido = PEDIDO_ANTIGUO, -10, 0)))
         Next
 
+        ' A promotion of the lab that ends today: its end day has no time part.
+        CType(tStore.GetField("Seed").GetValue(Nothing), XElement).Element("Promos").Add(New XElement("clsZUNL_PROM_PROMO",
+            New XElement("PROMO", PROMO_HOY), New XElement("EFECTO", "2"), New XElement("ESTADO", "V"),
+            New XElement("FECHA_INI", Today.AddDays(-7).ToString("s")), New XElement("FECHA_FIN", Today.ToString("s"))))
+
         Dim sWcf As String = "http://127.0.0.1:" & iWcf & "/"
         sConfig = Path.Combine(Path.GetTempPath(), "DevolucionesTests" & iWcf & ".config")
         File.WriteAllText(sConfig,
@@ -245,7 +267,7 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             "<add key=""ServicioTimeout"" value=""1"" /><add key=""CarpetaDatos"" value=""User"" /><add key=""EntornoAppConfig"" value=""PRUEBAS"" />" &
             "</appSettings><system.serviceModel><client>" &
             String.Concat({"BorrarPedido", "BuscarAnulPedido", "BuscarPedido", "SolicitarRecogida2", "RecuperarPedido", "EnviarPedido", "ComprobarDispSegundaGafa",
-                           "ObtenerDatosClienteIntegrado"}.Select(Function(s) "<endpoint address=""" & sWcf & "ServRef" & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
+                           "ObtenerDatosClienteIntegrado", "InfoBonos"}.Select(Function(s) "<endpoint address=""" & sWcf & "ServRef" & s & """ binding=""basicHttpBinding"" contract=""ServRef" & s & ".Iwcf" & s & """ />")) &
             "</client></system.serviceModel></configuration>")
     End Sub
 
@@ -295,6 +317,8 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
         ' The request sent for review has no order number yet.
         Assert.AreEqual({""}, oLlamadas.BuscarPedidos(sEstado:="N"))
         Assert.That(oLlamadas.BuscarPedidos(sEstado:="S"), Has.No.Member("").And.Member(PEDIDO_DEVOLVER))
+        ' A search the lab refuses is an error, which the screen shows, not an empty list.
+        Assert.AreEqual(CInt(eErrores.enumERROR), Nuevas(True).CodigoBusquedaDe("99999"))
     End Sub
 
     <Test()> Public Sub Devolucion_se_crea_con_el_motivo_del_dialogo_se_busca_y_se_anula()
@@ -380,6 +404,10 @@ Imports Cylarel.Midetec.ClassLibraryAlroza.Estructuras
             .Cliente = oCliente
             .listaDevolucionesCesta = oCesta
         End With
+    End Sub
+
+    <Test()> Public Sub Promocion_que_acaba_hoy_sigue_en_vigor_todo_el_dia()
+        Assert.That(Nuevas(False).PromocionesDescargadas(), Has.Member(PROMO_HOY))
     End Sub
 
     <Test()> Public Sub Anulabilidad_de_un_pedido_que_el_laboratorio_no_tiene_es_un_error()

@@ -56,13 +56,12 @@ Module ServicioInfoBonos
                 If  oPromo.ESTADO <> "V" Then
                   Continue For
                 End If
-                ' The date window is inclusive at both ends and is compared against the local
-                ' clock including the time of day. A FECHA_FIN with no time part therefore ends at
-                ' midnight at the start of that day.
+                ' The date window is inclusive at both ends: it starts at FECHA_INI and the
+                ' promotion still holds on the whole day of FECHA_FIN, which has no time part.
                 If Now < oPromo.FECHA_INI Then
                   Continue For
                 End If
-                If Now > oPromo.FECHA_FIN Then
+                If Today > oPromo.FECHA_FIN Then
                   Continue For
                 End If
                 oListaPromos.Add(oPromo)

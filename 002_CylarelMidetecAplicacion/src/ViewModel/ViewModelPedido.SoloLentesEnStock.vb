@@ -263,7 +263,7 @@ Partial Public Class ViewModelPedido
             Dim PromosPremio As New List(Of clsZES_PROM_PROD)
 
             ' A promotion counts as current only when ESTADO is "V" and Now lies between FECHA_INI
-            ' and FECHA_FIN. Both end dates are inclusive.
+            ' and the end of the day FECHA_FIN. Both end dates are inclusive.
             For Each item In Model.ListaPromos
                 If item.ESTADO <> "V" Then
                     Continue For
@@ -271,7 +271,7 @@ Partial Public Class ViewModelPedido
                 If Now < item.FECHA_INI Then
                     Continue For
                 End If
-                If Now > item.FECHA_FIN Then
+                If Today > item.FECHA_FIN Then
                     Continue For
                 End If
 
