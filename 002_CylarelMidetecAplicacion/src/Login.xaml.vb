@@ -1217,6 +1217,8 @@ Partial Public Class Login
 
             Catch ex As Exception
                 LogAlroza.EscribirEventLog(ex.ToString, "Login.xaml.vb.OpenMailRecordarContrasenya")
+                ' Disabled before the client pop-up; the window is usable again after the error.
+                Me.IsEnabled = True
                 Throw ex
                 ' --- NO SEGUIMOS
 
