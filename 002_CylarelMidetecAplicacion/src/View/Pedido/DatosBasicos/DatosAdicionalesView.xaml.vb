@@ -668,7 +668,7 @@ Public Class DatosAdicionalesView
             End If
         Else
             ' With no eye suffix and BAPI_PARAM "O", createBinding fills an empty default into
-            ' both eyes, but this single control is bound only to the right-eye field.
+            ' both eyes and binds this single control to the field of both.
             Dim unico As Control = controlsfactory(_caracteristicas)
             Grid.SetColumnSpan(unico, 3)
             Grid.SetColumn(unico, 1)
@@ -762,18 +762,22 @@ Public Class DatosAdicionalesView
         End If
         If Not (BindingOperations.IsDataBound(item, textboxbinding)) Then
             If Not String.IsNullOrEmpty(nombreBapiInderecho) Then
-                Dim textBinding As New Binding(nombreBapi)
+                ' One control for both eyes: it shows the right eye's field and writes into both.
+                Dim textBinding As New MultiBinding()
                 textBinding.Mode = BindingMode.TwoWay
                 textBinding.UpdateSourceTrigger = UpdateSourceTrigger.PropertyChanged
-                ' The path is read from the enclosing DatosAdicionalesView's DataContext, not the
+                textBinding.Converter = New AmbosOjosConverter()
+                ' The paths are read from the enclosing DatosAdicionalesView's DataContext, not the
                 ' grid's. The grid's DataContext is the OFT_LENDAT list, so paths that start with
                 ' "DataContext.pedido" only resolve through the view.
-                textBinding.RelativeSource = New RelativeSource(RelativeSourceMode.FindAncestor, GetType(DatosAdicionalesView), 1)
+                For Each ruta As String In {nombreBapi, nombreBapiInderecho}
+                    textBinding.Bindings.Add(New Binding(ruta) With {.RelativeSource = New RelativeSource(RelativeSourceMode.FindAncestor, GetType(DatosAdicionalesView), 1)})
+                Next
                 If TypeOf item Is CheckBox Then
                     ' Checkbox values pass through CharToBoolConverter in both directions, since
                     ' the binding is TwoWay.
                     Dim convertir As New CharToBoolConverter()
-                    textBinding.Converter = convertir
+                    DirectCast(textBinding.Converter, AmbosOjosConverter).Conversor = convertir
                 End If
                 BindingOperations.SetBinding(item, textboxbinding, textBinding)
             Else
