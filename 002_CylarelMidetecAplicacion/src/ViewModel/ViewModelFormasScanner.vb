@@ -98,6 +98,8 @@ Public Class ViewModelFormasScanner
         'grabamos en el disco los resultados
         IO.File.WriteAllBytes(rutaOut + ".gzip", Convert.FromBase64String(outputString))
         Utilidades.DescomprimeImagen(rutaOut + ".gzip", rutaOut + ".bmp")
+        ' The wait window hands back, in contenidoAdicionales (otrosDatos), the shape's XML that
+        ' the service answered; that is what is saved and read below.
         IO.File.WriteAllText(rutaOut + ".XML", contenidoAdicionales)
 
         'cargamos el formas XML a una estructura de trabajo
