@@ -764,9 +764,10 @@ Public Class DatosAdicionalesView
             If Not String.IsNullOrEmpty(nombreBapiInderecho) Then
                 ' One control for both eyes: it shows the right eye's field and writes into both.
                 Dim textBinding As New MultiBinding()
+                Dim ambosOjos As New AmbosOjosConverter()
                 textBinding.Mode = BindingMode.TwoWay
                 textBinding.UpdateSourceTrigger = UpdateSourceTrigger.PropertyChanged
-                textBinding.Converter = New AmbosOjosConverter()
+                textBinding.Converter = ambosOjos
                 ' The paths are read from the enclosing DatosAdicionalesView's DataContext, not the
                 ' grid's. The grid's DataContext is the OFT_LENDAT list, so paths that start with
                 ' "DataContext.pedido" only resolve through the view.
@@ -777,7 +778,7 @@ Public Class DatosAdicionalesView
                     ' Checkbox values pass through CharToBoolConverter in both directions, since
                     ' the binding is TwoWay.
                     Dim convertir As New CharToBoolConverter()
-                    DirectCast(textBinding.Converter, AmbosOjosConverter).Conversor = convertir
+                    ambosOjos.Conversor = convertir
                 End If
                 BindingOperations.SetBinding(item, textboxbinding, textBinding)
             Else
